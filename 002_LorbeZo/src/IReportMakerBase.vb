@@ -1,0 +1,12 @@
+Public Interface IReportMakerBase
+    Sub BuildReport()
+End Interface
+''' <summary>
+''' Adds setup, data fetching and attachment clearing to the BuildReport contract.
+''' </summary>
+Public Interface IReportMakerBasewithInit
+    Inherits IReportMakerBase
+    Sub Init()
+    Function Getdatasource() As IList
+    Sub ClearAttachments()
+End Interface

@@ -1,0 +1,6 @@
+''' <summary>
+''' Has no members; it declares only the type.
+''' </summary>
+Public Class Storedprocinfo
+
+End Class

@@ -1,0 +1,11 @@
+Namespace Columns
+    ''' <summary>
+    ''' Formatting kind for a column, with explicit numbers. 0 means no formatting.
+    ''' </summary>
+    Public Enum FormatType
+        None = 0
+        Numeric = 1
+        DateTime = 2
+        Custom = 3
+    End Enum
+End Namespace

@@ -1,0 +1,346 @@
+Namespace Encryption
+Public Class NonSiteencrypter
+#Disable Warning BC40000 ' Type or member is obsolete
+#Disable Warning BC42105 ' Function doesn't return a value on all code paths
+    Protected Overridable ReadOnly Property EncryptionKey As String
+        Get
+            Return "ENCRYPTION_KEY_PLACEHOLDER"
+        End Get
+    End Property
+    Public Overridable Function EncryptAsBytes(str As String) As Byte()
+        Dim ssErr As String = ""
+        Return MarCrypt.EncryptAsByte(str, ssErr, EncryptionKey)
+    End Function
+    Public Overridable Function EncryptAsString(str As String) As String
+        Dim ssErr As String = ""
+        Return MarCrypt.EncryptAsString(str, ssErr, EncryptionKey)
+    End Function
+    Public Overridable Function DecryptBytestoString(ByteArray As Byte()) As String
+        If ByteArray Is Nothing Then Return ""
+        Dim strByte As String = System.Text.ASCIIEncoding.ASCII.GetString(ByteArray)
+        If strByte.Length = 50 Then
+            Dim BC As New BackwardsCompat
+            Return BC.Decrypt50Bytes(strByte)
+        End If
+        Dim ssErr As String = ""
+        Return MarCrypt.DecryptasString(ByteArray, ssErr, EncryptionKey)
+    End Function
+    Public Overridable Function DecryptStringtoString(str As String) As String
+        If str.Length < 50 Then Return str
+        If str.Length = 50 Then
+            Dim BC As New BackwardsCompat
+            Return BC.Decrypt50Bytes(str)
+        End If
+        Dim ssErr As String = ""
+        Return MarCrypt.DecryptasString(str, ssErr, EncryptionKey)
+    End Function
+#Enable Warning BC42105 ' Function doesn't return a value on all code paths
+#Enable Warning BC40000 ' Type or member is obsolete
+    Protected Class BackwardsCompat
+        Private _dict As New Dictionary(Of Char, Int32)
+        Friend Sub New()
+            LoadChars()
+        End Sub
+
+        Private WriteOnly Property Addchar(i As Int32) As Char
+            Set(value As Char)
+                If _dict.ContainsKey(value) Then Return
+                _dict.Add(value, i)
+            End Set
+        End Property
+
+        Public Sub LoadChars()
+            Addchar(0) = Chr(0)
+            Addchar(1) = Chr(1)
+            Addchar(2) = Chr(2)
+            Addchar(3) = Chr(3)
+            Addchar(4) = Chr(4)
+            Addchar(5) = Chr(5)
+            Addchar(6) = Chr(6)
+            Addchar(7) = Chr(7)
+            Addchar(8) = Chr(8)
+            Addchar(9) = Chr(9)
+            Addchar(10) = Chr(10)
+            Addchar(11) = Chr(11)
+            Addchar(12) = Chr(12)
+            Addchar(13) = Chr(13)
+            Addchar(14) = Chr(14)
+            Addchar(15) = Chr(15)
+            Addchar(16) = Chr(16)
+            Addchar(17) = Chr(17)
+            Addchar(18) = Chr(18)
+            Addchar(19) = Chr(19)
+            Addchar(20) = Chr(20)
+            Addchar(21) = Chr(21)
+            Addchar(22) = Chr(22)
+            Addchar(23) = Chr(23)
+            Addchar(24) = Chr(24)
+            Addchar(25) = Chr(25)
+            Addchar(26) = Chr(26)
+            Addchar(27) = Chr(27)
+            Addchar(28) = Chr(28)
+            Addchar(29) = Chr(29)
+            Addchar(30) = Chr(30)
+            Addchar(31) = Chr(31)
+            Addchar(32) = Chr(32)
+            Addchar(33) = Chr(33)
+            Addchar(34) = Chr(34)
+            Addchar(35) = Chr(35)
+            Addchar(36) = Chr(36)
+            Addchar(37) = Chr(37)
+            Addchar(38) = Chr(38)
+            Addchar(39) = Chr(39)
+            Addchar(40) = Chr(40)
+            Addchar(41) = Chr(41)
+            Addchar(42) = Chr(42)
+            Addchar(43) = Chr(43)
+            Addchar(44) = Chr(44)
+            Addchar(45) = Chr(45)
+            Addchar(46) = Chr(46)
+            Addchar(47) = Chr(47)
+            Addchar(48) = Chr(48)
+            Addchar(49) = Chr(49)
+            Addchar(50) = Chr(50)
+            Addchar(51) = Chr(51)
+            Addchar(52) = Chr(52)
+            Addchar(53) = Chr(53)
+            Addchar(54) = Chr(54)
+            Addchar(55) = Chr(55)
+            Addchar(56) = Chr(56)
+            Addchar(57) = Chr(57)
+            Addchar(58) = Chr(58)
+            Addchar(59) = Chr(59)
+            Addchar(60) = Chr(60)
+            Addchar(61) = Chr(61)
+            Addchar(62) = Chr(62)
+            Addchar(63) = Chr(63)
+            Addchar(64) = Chr(64)
+            Addchar(65) = Chr(65)
+            Addchar(66) = Chr(66)
+            Addchar(67) = Chr(67)
+            Addchar(68) = Chr(68)
+            Addchar(69) = Chr(69)
+            Addchar(70) = Chr(70)
+            Addchar(71) = Chr(71)
+            Addchar(72) = Chr(72)
+            Addchar(73) = Chr(73)
+            Addchar(74) = Chr(74)
+            Addchar(75) = Chr(75)
+            Addchar(76) = Chr(76)
+            Addchar(77) = Chr(77)
+            Addchar(78) = Chr(78)
+            Addchar(79) = Chr(79)
+            Addchar(80) = Chr(80)
+            Addchar(81) = Chr(81)
+            Addchar(82) = Chr(82)
+            Addchar(83) = Chr(83)
+            Addchar(84) = Chr(84)
+            Addchar(85) = Chr(85)
+            Addchar(86) = Chr(86)
+            Addchar(87) = Chr(87)
+            Addchar(88) = Chr(88)
+            Addchar(89) = Chr(89)
+            Addchar(90) = Chr(90)
+            Addchar(91) = Chr(91)
+            Addchar(92) = Chr(92)
+            Addchar(93) = Chr(93)
+            Addchar(94) = Chr(94)
+            Addchar(95) = Chr(95)
+            Addchar(96) = Chr(96)
+            Addchar(97) = Chr(97)
+            Addchar(98) = Chr(98)
+            Addchar(99) = Chr(99)
+            Addchar(100) = Chr(100)
+            Addchar(101) = Chr(101)
+            Addchar(102) = Chr(102)
+            Addchar(103) = Chr(103)
+            Addchar(104) = Chr(104)
+            Addchar(105) = Chr(105)
+            Addchar(106) = Chr(106)
+            Addchar(107) = Chr(107)
+            Addchar(108) = Chr(108)
+            Addchar(109) = Chr(109)
+            Addchar(110) = Chr(110)
+            Addchar(111) = Chr(111)
+            Addchar(112) = Chr(112)
+            Addchar(113) = Chr(113)
+            Addchar(114) = Chr(114)
+            Addchar(115) = Chr(115)
+            Addchar(116) = Chr(116)
+            Addchar(117) = Chr(117)
+            Addchar(118) = Chr(118)
+            Addchar(119) = Chr(119)
+            Addchar(120) = Chr(120)
+            Addchar(121) = Chr(121)
+            Addchar(122) = Chr(122)
+            Addchar(123) = Chr(123)
+            Addchar(124) = Chr(124)
+            Addchar(125) = Chr(125)
+            Addchar(126) = Chr(126)
+            Addchar(127) = Chr(127)
+            Addchar(128) = Chr(128)
+            Addchar(129) = Chr(129)
+            Addchar(130) = Chr(130)
+            Addchar(131) = Chr(131)
+            Addchar(132) = Chr(132)
+            Addchar(133) = Chr(133)
+            Addchar(134) = Chr(134)
+            Addchar(135) = Chr(135)
+            Addchar(136) = Chr(136)
+            Addchar(137) = Chr(137)
+            Addchar(138) = Chr(138)
+            Addchar(139) = Chr(139)
+            Addchar(140) = Chr(140)
+            Addchar(141) = Chr(141)
+            Addchar(142) = Chr(142)
+            Addchar(143) = Chr(143)
+            Addchar(144) = Chr(144)
+            Addchar(145) = Chr(145)
+            Addchar(146) = Chr(146)
+            Addchar(147) = Chr(147)
+            Addchar(148) = Chr(148)
+            Addchar(149) = Chr(149)
+            Addchar(150) = Chr(150)
+            Addchar(151) = Chr(151)
+            Addchar(152) = Chr(152)
+            Addchar(153) = Chr(153)
+            Addchar(154) = Chr(154)
+            Addchar(155) = Chr(155)
+            Addchar(156) = Chr(156)
+            Addchar(157) = Chr(157)
+            Addchar(158) = Chr(158)
+            Addchar(159) = Chr(159)
+            Addchar(160) = Chr(160)
+            Addchar(161) = Chr(161)
+            Addchar(162) = Chr(162)
+            Addchar(163) = Chr(163)
+            Addchar(164) = Chr(164)
+            Addchar(165) = Chr(165)
+            Addchar(166) = Chr(166)
+            Addchar(167) = Chr(167)
+            Addchar(168) = Chr(168)
+            Addchar(169) = Chr(169)
+            Addchar(170) = Chr(170)
+            Addchar(171) = Chr(171)
+            Addchar(172) = Chr(172)
+            Addchar(173) = Chr(173)
+            Addchar(174) = Chr(174)
+            Addchar(175) = Chr(175)
+            Addchar(176) = Chr(176)
+            Addchar(177) = Chr(177)
+            Addchar(178) = Chr(178)
+            Addchar(179) = Chr(179)
+            Addchar(180) = Chr(180)
+            Addchar(181) = Chr(181)
+            Addchar(182) = Chr(182)
+            Addchar(183) = Chr(183)
+            Addchar(184) = Chr(184)
+            Addchar(185) = Chr(185)
+            Addchar(186) = Chr(186)
+            Addchar(187) = Chr(187)
+            Addchar(188) = Chr(188)
+            Addchar(189) = Chr(189)
+            Addchar(190) = Chr(190)
+            Addchar(191) = Chr(191)
+            Addchar(192) = Chr(192)
+            Addchar(193) = Chr(193)
+            Addchar(194) = Chr(194)
+            Addchar(195) = Chr(195)
+            Addchar(196) = Chr(196)
+            Addchar(197) = Chr(197)
+            Addchar(198) = Chr(198)
+            Addchar(199) = Chr(199)
+            Addchar(200) = Chr(200)
+            Addchar(201) = Chr(201)
+            Addchar(202) = Chr(202)
+            Addchar(203) = Chr(203)
+            Addchar(204) = Chr(204)
+            Addchar(205) = Chr(205)
+            Addchar(206) = Chr(206)
+            Addchar(207) = Chr(207)
+            Addchar(208) = Chr(208)
+            Addchar(209) = Chr(209)
+            Addchar(210) = Chr(210)
+            Addchar(211) = Chr(211)
+            Addchar(212) = Chr(212)
+            Addchar(213) = Chr(213)
+            Addchar(214) = Chr(214)
+            Addchar(215) = Chr(215)
+            Addchar(216) = Chr(216)
+            Addchar(217) = Chr(217)
+            Addchar(218) = Chr(218)
+            Addchar(219) = Chr(219)
+            Addchar(220) = Chr(220)
+            Addchar(221) = Chr(221)
+            Addchar(222) = Chr(222)
+            Addchar(223) = Chr(223)
+            Addchar(224) = Chr(224)
+            Addchar(225) = Chr(225)
+            Addchar(226) = Chr(226)
+            Addchar(227) = Chr(227)
+            Addchar(228) = Chr(228)
+            Addchar(229) = Chr(229)
+            Addchar(230) = Chr(230)
+            Addchar(231) = Chr(231)
+            Addchar(232) = Chr(232)
+            Addchar(233) = Chr(233)
+            Addchar(234) = Chr(234)
+            Addchar(235) = Chr(235)
+            Addchar(236) = Chr(236)
+            Addchar(237) = Chr(237)
+            Addchar(238) = Chr(238)
+            Addchar(239) = Chr(239)
+            Addchar(240) = Chr(240)
+            Addchar(241) = Chr(241)
+            Addchar(242) = Chr(242)
+            Addchar(243) = Chr(243)
+            Addchar(244) = Chr(244)
+            Addchar(245) = Chr(245)
+            Addchar(246) = Chr(246)
+            Addchar(247) = Chr(247)
+            Addchar(248) = Chr(248)
+            Addchar(249) = Chr(249)
+            Addchar(250) = Chr(250)
+            Addchar(251) = Chr(251)
+            Addchar(252) = Chr(252)
+            Addchar(253) = Chr(253)
+
+        End Sub
+        Friend Function AscVal(chr As Char) As Byte
+            Return _dict(chr)
+        End Function
+        Friend Function GetChar(intval As Int32) As Char
+            If intval < 0 Then Return _dict.Keys(254 + intval)
+            Return _dict.Keys(intval Mod 254)
+        End Function
+        Public Function Decrypt50Bytes(stext As String) As String
+            Dim SmicCaret As Int32 = 14
+            If stext.Length <> 50 Then Return ""
+            Dim vlength As Int32 = AscVal(stext(SmicCaret))
+            Dim strHold As String = ""
+            Dim intarray() As Int32 = Get40ByteEncArray50MaxSize()
+            For i As Int32 = 0 To vlength - 1
+                strHold &= (stext(intarray(i)))
+            Next
+            Dim robot As String = "LEGACY_KEY_PLACEHOLDER"
+            Dim intval As Int32 = 0
+            Dim intval2 As Byte
+            Dim Sout As String = String.Empty
+            Dim BQ(49) As Byte
+            Dim robcount As Int32
+            For i As Int32 = 0 To vlength - 1
+                Dim SecInt As Byte = AscVal(strHold(i))
+                intval2 = AscVal(robot(robcount))
+                intval = CInt(SecInt) - intval2
+                Sout &= GetChar(intval)
+                If robcount >= robot.Length - 1 Then robcount = 0 Else robcount += 1
+            Next
+            Return Sout
+        End Function
+        Public Shared Function Get40ByteEncArray50MaxSize() As Int32()
+            Return {9, 13, 37, 1, 33, 8, 19, 34, 42, 12, 27, 2, 17, 3, 45, 30, 11, 4, 24, 39, 25, 0, 29, 15, 31, 22, 5, 6, 38, 21, 26, 7, 28, 20, 35, 32, 18, 48, 23, 10}
+        End Function
+
+    End Class
+End Class
+End Namespace

@@ -1,0 +1,12 @@
+Public Interface IProgramRunner
+
+    ''' <summary>
+    ''' watch is how long the program is followed after it starts; StillRunning means it outlived
+    ''' that span.
+    ''' </summary>
+    Function StartAndWatch(
+        ByVal app As AppTarget,
+        ByVal args As String,
+        ByVal watch As TimeSpan) As RunOutcome
+
+End Interface

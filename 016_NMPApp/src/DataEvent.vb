@@ -1,0 +1,18 @@
+Public Enum SocketTypes
+    Client = 1
+    Server = 2
+End Enum
+
+''' <summary>
+''' Numbering starts at 7; no member uses 1 to 6.
+''' </summary>
+Public Enum DataEvent
+    Client_Connection = 7
+    Maxgaming_Connection = 8
+    MaxGaming_Client_Data = 9
+    Data_Received_at_Server = 10
+    Heartbeat_From_Client = 11
+    MaxGaming_Exception = 12
+    MaxGaming_Closed = 13
+    Msg_Group_End = 14
+End Enum

@@ -1,0 +1,4 @@
+Imports NMPApp.PlaySafe
+
+Namespace MemSess
+End Namespace

@@ -1,0 +1,5 @@
+Imports NMPApp.PlaySafe
+
+Namespace NotifyMe
+
+End Namespace

@@ -1,0 +1,3 @@
+Namespace PlaySafe
+
+End Namespace

@@ -1,0 +1,57 @@
+Namespace Report
+    Public Enum ActivationTypes
+        OnAlert = 1
+        Scheduled = 2
+    End Enum
+
+    ''' <summary>
+    ''' Numbering starts at 1; an unset value (0) matches neither style.
+    ''' </summary>
+    Public Enum AMLReportStyles
+        OldandUgly = 1
+        NewMoreModern = 2
+    End Enum
+End Namespace
+
+''' <summary>
+''' Values are not in order of length (Month 2, Day 4, Week 5), so comparing them does not rank
+''' periods.
+''' </summary>
+Public Enum ReportFrequency
+    Day = 4
+    Week = 5
+    Month = 2
+End Enum
+
+Namespace PlaySafe
+    ''' <summary>
+    ''' A report has several fiters.
+    ''' Filter1PKs, is used to filter, and exclude pokies. 
+    ''' </summary>
+    ''' <remarks></remarks>
+    Public Interface IEReport
+        ''' <summary>
+        ''' A Usergroup 
+        ''' </summary>
+        ''' <value></value>
+        ''' <remarks></remarks>
+        Property Filter1PKs As String
+
+
+        ''' <summary>
+        ''' amount threshold for player alerts / ammount matched for AML reports
+        ''' </summary>
+        ''' <value></value>
+        ''' <remarks></remarks>
+        Property Filter2PKs As String
+
+        ''' <summary>
+        ''' The PKs of the reciptients
+        ''' </summary>
+        ''' <value></value>
+        ''' <remarks></remarks>
+        Property UserIds As String
+
+    End Interface
+
+End Namespace

@@ -1,0 +1,9 @@
+Imports NMPApp.PlaySafe
+
+''' <summary>
+''' NotReset is 0, so the default value means no reset.
+''' </summary>
+Public Enum ResetStatus
+    NotReset = 0
+    WasReset = 1
+End Enum

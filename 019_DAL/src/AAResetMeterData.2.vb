@@ -1,0 +1,5 @@
+''' <summary>
+''' Declares no members, so instances carry no state or behaviour.
+''' </summary>
+Public Class AAResetMeterData
+End Class
