@@ -18,7 +18,7 @@ Imports CR.ThreadClasses
 Imports SQLLib.SQLServ
 Imports SQLLib.Serv.Init
 Imports CR
-Imports ELTENORApp
+Imports NMPApp
 Partial Public Class ServiceFuncs
     Inherits SafeThread
     Implements IWinServFunctions, SULogic.FileClient.IGrandParent, UpgraderApp.Registration.IRegGrandparent

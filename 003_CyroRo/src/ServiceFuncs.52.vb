@@ -2,8 +2,8 @@ Imports System.Threading
 Imports DAL
 Imports DAL.Serv
 Imports DAL.OBJ
-Imports ELTENORApp
-Imports ELTENORApp.AmErrorlogging
+Imports NMPApp
+Imports NMPApp.AmErrorlogging
 Imports Newtonsoft.Json
 Imports SQLLib.Utilities
 Imports SQLLib.Serv.Init

@@ -88,12 +88,20 @@ Public MustInherit Class SQlDirectObject
             If sprop.ToUpper() = "PrimaryKey".ToUpper Then
                 vRet = pki.GetActualColVal(dr, defaultval)
             Else
-                vRet = LocalList(sprop).GetActualColVal(dr, defaultval)
+                vRet = GetNonPKValuefromDataRow(defaultval, sprop)
 
             End If
         End If
 
         Return vRet
+    End Function
+
+    ''' <summary>
+    ''' Reads a column other than the key from the attached row; subclasses map columns of other
+    ''' tables here.
+    ''' </summary>
+    Protected Overridable Function GetNonPKValuefromDataRow(Optional defaultval As Object = Nothing, <System.Runtime.CompilerServices.CallerMemberName> Optional sprop As String = "") As Object
+        Return LocalList(sprop).GetActualColVal(dr, defaultval)
     End Function
 
     ''' <summary>

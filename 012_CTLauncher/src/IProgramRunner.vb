@@ -1,5 +1,9 @@
 Public Interface IProgramRunner
 
+    Property LastExitCode As Integer?
+    Property LastCrashReport As String
+    Property StartProblem As String
+
     ''' <summary>
     ''' watch is how long the program is followed after it starts; StillRunning means it outlived
     ''' that span.

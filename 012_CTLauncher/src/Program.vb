@@ -100,7 +100,7 @@ Public Module Program
     Public Function ParseArgs(args As String(), defaultDataFolder As String,
         ByRef usage As String) As LaunchFlow.Options
         ' RawArgs keeps the command line as given.
-        Dim options As LaunchFlow.Options = New LaunchFlow.Options With {.RawArgs = args,
+        Dim options As LaunchFlow.Options = New LaunchFlow.Options With {.RawArgs = args, .AppKey = "",
             .DataFolder = defaultDataFolder}
         usage = ""
         Dim after As List(Of String) = New List(Of String)()

@@ -11,9 +11,9 @@ Public Class ProgramRunner
 
     Private ReadOnly _log As ILauncherLog
 
-    Public Property LastExitCode As Integer?
-    Public Property LastCrashReport As String = ""
-    Public Property StartProblem As String = ""
+    Public Property LastExitCode As Integer? Implements IProgramRunner.LastExitCode
+    Public Property LastCrashReport As String = "" Implements IProgramRunner.LastCrashReport
+    Public Property StartProblem As String = "" Implements IProgramRunner.StartProblem
 
     Public Sub New(log As ILauncherLog)
         _log = log

@@ -14,6 +14,8 @@ Public Class AmRegistry
     Inherits CR.Reg.RegAccessLocalMachine
     Implements IServerSettings
 
+    Public Shared ReadOnly Property Inst As New AmRegistry
+
     Public ReadOnly Property MessageTimeFrequency As String
         Get
             ' For example, the default 40 gives "One per 40 reads".
@@ -277,6 +279,8 @@ Public Class AmRegistry
     Public Class DataBaseSettings
         Inherits CR.Reg.RegAccessLocalMachine
         Implements IConnectionDataIndexandSQLSVName
+
+        Public Shared ReadOnly Property Inst As New DataBaseSettings
 
         Protected Overrides ReadOnly Property RegPath As String
             Get

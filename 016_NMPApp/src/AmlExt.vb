@@ -8,6 +8,12 @@ Public Enum AlertdataReportSeverity
     Red = 3
     ILGA = 4
     Funds_Out = 5
+    Funds_in_no_play = 6
+    Total_cash_out = 7
+    Funds_out_immediately = 8
+    Duration = 9
+    all = 10
+    EFTIFailureWarning = 11
 End Enum
 Public Enum AlertdataSeverity
     Normal = 0
@@ -16,16 +22,66 @@ Public Enum AlertdataSeverity
     Red = 3
     ILGA = 4
     Funds_Out = 5   ' severity is alerttype for amlmiscalerts
+    Misc = 6
+    AmlTotalSession = 7
+    Approaching_Threshold = 8
+    LargeWin = 9
+    NoAlert = 10
+    greenalert = Green
+    orangeAlert = Orange
+    RedAlert = Red
+    Critical = 11
+    Medium = 12
+    OTHERILGA = 13
+    AMLMiscAlert = 14
+    FundsOutAlert = 15
+    Low = 16
+    High = 17
+    Custom1 = 18
+    Custom2 = 19
+    Custom3 = 20
+    Custom4 = 21
+    Info = 22
+    SoftAlarm = 23
+    HardAlarm = 24
+    DefaultSeverty = 25
+    LocationDiagnosticsCleared = 26
+    MajorWin = 27
+    Sev6 = 28
+    FundsOut = Funds_Out
+    HighCashOnHand = 29
+    RunDownHighCashOnHand = 30
 End Enum
 
 Public Enum AlertdataType
     AML = 1
     ILGA = 2
     FundsOut = 3
+    Approaching_Threshold = 4
+    NMSessionRead = 5
+    NMSessionClosed = 6
+    NMSessionStarted = 7
+    WashdaySales = 8
+    AMLAlert = 9
+    Immediate_RaisedPlayer = 10
+    CardingPlayerInactivity_RaisedPlayer = 11
+    ExtendedPlay_RaisedPlayer = 12
+    EGM_FundsOut = 13
+    IlgaWatchData = 14
+    RatingExceed = 15
+    AmlHit = 16
+    IlgaEvent = 17
+    FundOut = FundsOut
+    TripleI = 18
+    Test = 19
 End Enum
 
 Public Enum AmlMiscAlertType
     Funds_Out = 1
+    HighCashable = 2
+    LargeWin = 3
+    FundsOut = Funds_Out
+    Unknown = 4
 End Enum
 
 Public Enum MessageParts
@@ -41,6 +97,9 @@ Public Enum MessageParts
     Ticket_InOut_Amount = 9
     BarCode = 10
     MachineOut = 11
+    Notification_Type = 12
+    Notification_DateTime = 13
+    NotifyType = 14
 End Enum
 
 Public Enum SplitterTypes
@@ -48,6 +107,15 @@ Public Enum SplitterTypes
     End_And_StartChar = 3
     End_String = 4
     Start_and_End_String = 6
+    EndCharacter = 7
+    EndString = 8
+    StartEndString = 9
+    StartEndChar = 10
+    SingleByte = 11
+    StartEnd = 12
+    StartCharsEndByte = 13
+    StartEndBytes = 14
+    Tabs = 15
 End Enum
 
 ''' <summary>
@@ -57,6 +125,8 @@ End Enum
 Public Enum AdminLimitedUserAccess
     Viewer = NMPApp.UserAcess.Viewer
     Admin = NMPApp.UserAcess.Admin
+    Administrator = 1
+    SuperAdmin = 2
 End Enum
 
 Public Enum ViewerLimitedUserAccess

@@ -1,6 +1,9 @@
 Public Enum SocketTypes
     Client = 1
     Server = 2
+    HTTPS = 3
+    UDP = 4
+    Tcp = 5
 End Enum
 
 ''' <summary>
@@ -15,4 +18,16 @@ Public Enum DataEvent
     MaxGaming_Exception = 12
     MaxGaming_Closed = 13
     Msg_Group_End = 14
+    DataSent = 15
+    ReadCycleEnd = 16
+    Null = 17
+    Data = 18
+    [Nothing] = 19
+    StDebug = 20
+    ClientConnection = 21
+    DataReceivedAtServer = 22
+    HeartBeatReceived = 23
+    MaxGamingClientData = 24
+    MaxGamingConnected = 25
+    MaxGamingException = 26
 End Enum

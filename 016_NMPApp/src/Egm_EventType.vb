@@ -6,6 +6,9 @@ Public Enum JackpotLevelState
     BelowWarningLevel = 1
     CloseToJackpot = 2
     OverJackpot = 3
+    More_Than_JackpotWarnPercent = 4
+    JACKPOT_WARNING = 5
+    JACKPOT_GONE = 6
 End Enum
 
 ''' <summary>
@@ -44,4 +47,5 @@ Public Enum EGMImportColumns
     Tag_Location = 29
     Tag_Number = 30
     Not_Set = 0
+    DeviceActive_Inactive_Yes_No_ = 31
 End Enum

@@ -6,6 +6,9 @@ Public Enum ConInputTypes
 
     Input = 4     'tservercommand
     FileInput = 5
+    DataBase = 6
+    File = 7
+    CsvFile = 8
 End Enum
 
 Public Enum ConnectionTypes
@@ -14,6 +17,19 @@ Public Enum ConnectionTypes
     SMS = 3
     Input = 4
     FileInput = 5
+    AmCtrlInput = 6
+    InputConnection = 7
+    Persentec = 8
+    File = 9
+    Member_Pass_Through_Scanner = 10
+    FileConnection = 11
+    FILE_IMPORT = 12
+    ImportFileInput = 13
+    InputDevice = 14
+    OutputDevice = 15
+    Neogate = 16
+    Tito = 17
+    Server = 18
 End Enum
 
 Public Enum ConnectionAlertType
@@ -24,6 +40,8 @@ Public Enum ConnectionAlertType
     ''' SMS_and_Email (3) equals SMS Or Email (1 Or 2).
     ''' </summary>
     SMS_and_Email = 3
+    SMSAndEmail = 4
+    Both = 5
 End Enum
 
 Public Enum ChangeOverMode
@@ -35,4 +53,5 @@ End Enum
 Public Enum ThreadMode
     Muilthread = 1
     Asysconoustask = 2
+    ManualThread = 3
 End Enum

@@ -11,6 +11,39 @@ Public Enum NotifyTypes
     Ticket_Out = 4
 
     Unknown = 0
+    ECard = 5
+    CardOut = 6
+    NOT_SET_ = 7
+    None = 8
+    cardin = 9
+    MechLogIn = 10
+    MechLogOut = 11
+    ACTIVATE = 12
+    NotifyIn = 13
+    [Event] = 14
+    NotSet = 15
+    Ends = 16
+    CardsIn = 17
+    CardsOut = 18
+    carded_out = 19
+    LockCard = 20
+    DEACIVATE = 21
+    ntCardOut = 22
+    EvenRefused = 23
+    ResetDown = 24
+    SiteUnKnown = 25
+    TicketIn = 26
+    Ticketout = 27
+    DataNotSupplied = 28
+    EAlert = 29
+    EUnknown = 30
+    UnlockCard = 31
+    NotifyOut = 32
+    added = 33
+    all = 34
+    closed = 35
+    ncautobarcode = 36
+    sessionstart = 37
 End Enum
 
 

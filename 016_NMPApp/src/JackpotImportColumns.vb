@@ -5,6 +5,11 @@ End Enum
 Public Enum ImportTypes
     EGM_and_MTGM = 1
     Jackpot_Link_Controller = 2
+    EGMimport = 3
+    NewEGMsCleanIt = 4
+    JackpotLink = 5
+    EJournalLevel = 6
+    EGM = 7
 End Enum
 
 ''' <summary>

@@ -6,4 +6,7 @@ Imports NMPApp.PlaySafe
 Public Enum ResetStatus
     NotReset = 0
     WasReset = 1
+    Reset = 2
+    No = 3
+    Idle = 4
 End Enum

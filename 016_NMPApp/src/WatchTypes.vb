@@ -30,6 +30,7 @@ Public Enum WatchTypes
     resetContributionsMeter = 28
     incrementContributionsMeter = 29
     Cashable = 30
+    Coin_In = 31
 End Enum
 
 ''' <summary>
@@ -47,4 +48,32 @@ Public Enum WatchGoups
     TicketedFundsIn = 8
     HistoryOnly = 9
     Cashable = 10
+    Cashin = 11
+    Ticketsin = 12
+    Cash_In = 13
+    FundsIn = 14
+    Cashdrop = 15
+    GameWon = 16
+    Games = 17
+    Ignore = 18
+    Ticket_Creation = 19
+    TicketEgm = 20
+    GraphicalNotPresent = 21
+    EFT_FundsIn = 22
+    WinMeter = 23
+    Fundout = 24
+    GamesPlayed = 25
+    TicketIn = 26
+    EFundsIn = 27
+    ChangeVersion = 28
+    [Nothing] = 29
+    ecbillin = 30
+    BILLOUT = 31
+    sapaftgames = 32
+    Wins = 33
+    hpin = 34
+    Meters = 35
+    FundsinCalculated = 36
+    FundsOut = 37
+    FundsTransferFromEgm = 38
 End Enum

@@ -179,13 +179,13 @@ Public Class AppLogger
                       tags As String(), detail As String, background As Boolean, actor As String, ref As String,
                       Optional fields As String = Nothing)
         Try
-            ' Levels whose numeric value is at least Verbose's count as low, as do lines carrying
-            ' a noise tag. Low lines are the first refused or dropped.
+            ' Debug and Verbose lines count as low, as do lines carrying a noise tag. Low lines are
+            ' the first refused or dropped.
             Dim p As New Pending With {
                 .Line = FormatLine(stamp, level, source, tags, message, detail, actor, ref, fields),
                 .Day = stamp.Date,
                 .Background = background,
-                .Low = (CInt(level) >= CInt(AppLogLevel.Verbose)) OrElse IsNoise(tags)
+                .Low = (CInt(level) >= CInt(AppLogLevel.Debug)) OrElse IsNoise(tags)
             }
             ' Critical lines, and every line when no writer thread exists, are written on the
             ' caller's thread. If the lock is not free within 3 s, the line falls through to the

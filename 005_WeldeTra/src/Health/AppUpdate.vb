@@ -525,11 +525,13 @@ End Namespace
 Namespace AppLogging
 
     Public Enum AppLogLevel As Integer
+        Critical = -1
         [Error] = 0
         Warning = 1
-        Info = 2
-        Debug = 3
-        Verbose = 4
+        Notice = 2
+        Info = 3
+        Debug = 4
+        Verbose = 5
     End Enum
 
     Public Enum CallLogModes As Integer

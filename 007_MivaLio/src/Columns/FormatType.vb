@@ -5,6 +5,7 @@ Namespace Columns
     Public Enum FormatType
         None = 0
         Numeric = 1
+        Number = Numeric
         DateTime = 2
         Custom = 3
     End Enum

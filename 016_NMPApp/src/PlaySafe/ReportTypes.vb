@@ -7,5 +7,7 @@ Namespace PlaySafe
     ''' </summary>
     Public Enum ReportTypes
         AllAlerts = 0
+        PlaySafeAlerts = 1
+        none = 2
     End Enum
 End Namespace

@@ -8,6 +8,24 @@ Namespace Report
         PlayerAlerts = 2
         MemberSummary = 3
         AMLAlerts = 4
+        MSessWGD = 5
+        AML = 6
+        memSummary = 7
+        MemberSummaryReport = 8
+        NonMemberSessions = 9
+        SeptXAlarmlogXXX_Scheduled = 10
+        Alerts = 11
+        NM_SessionReport = 12
+        AllAlertMessages = 13
+        PlaySafeAlerts = 14
+        amlReport = 15
+        PlayerAlertReport = 16
+        DailyAlert = 17
+        AlertsFilter = 18
+        AMLD_Scheduled = 19
+        AMLD = 20
+        ScheduledReport = 21
+        AMLChange = 22
     End Enum
 End Namespace
 
@@ -23,6 +41,24 @@ Namespace Output
         JackPot_Hits = 7
         Total_Funds_Summary = 8
         Turnover_Summary = 9
+        JackpotData = 10
+        SentAMLAlert = 11
+        MachineMeters = 12
+        TestData = 13
+        SentPayerAlert = 14
+        AlertData = 15
+        AMLAlert = 16
+        PlayerAlertdata = 17
+        TrueSummaryFund = 18
+        FundsOut = 19
+        psodata = 20
+        FITSummary = 21
+        turnoversummary = 22
+        Debug = 23
+        Balance = 24
+        PlayerTrax = 25
+        MIN_JACKPOT_DEC = 26
+        SentinelMachineMeters = 27
     End Enum
 
     ''' <summary>
@@ -43,6 +79,36 @@ Namespace Output
         Wirely = 14
         Wirely_TCPIP = 15
         MemberPassThrough = 16
+        HTTP_NMPa_BLStyle = 17
+        HTTP_NoPDF = 18
+        NotifyMe = 19
+        WirelessLCD_INplay = 20
+        WirelessLCD_Txeltek = 21
+        NotifyMeTcpIp = 22
+        JsonTcpip = 23
+        NotifyMeJsonTcpip = 24
+        Neogate = 25
+        HttpConnectEachTime = 26
+        NeogateSMSModem = 27
+        CustomHTTP = 28
+        WebService = 29
+        CustomTCPIP = 30
+        JackpotsAndPSO = 31
+        AccountStmtAndExtAcc = 32
+        LiveMonitor = 33
+        NMPRaw = 34
+        GameSales = 35
+        WirelyTCPIP = 36
+        SkyCasino = 37
+        SkyCasinoV2 = 38
+        SetXmlAll = 39
+        IntermaxCsv = 40
+        WiriNotifyme = 41
+        Wiribank = 42
+        webdotconfig = 43
+        webjson = 44
+        memberViewerPassthrough = 45
+        Valuetable = 46
     End Enum
 
 End Namespace

@@ -2,6 +2,14 @@ Namespace Report
     Public Enum ActivationTypes
         OnAlert = 1
         Scheduled = 2
+        MemberSessionAlert = 3
+        ReportCoulmn = 4
+        manual = 5
+        IsNonMember = 6
+        Personal = 7
+        schedule = 8
+        scheduledReports = 9
+        onChange = 10
     End Enum
 
     ''' <summary>
@@ -10,6 +18,8 @@ Namespace Report
     Public Enum AMLReportStyles
         OldandUgly = 1
         NewMoreModern = 2
+        [New] = 3
+        AMLXPOReport = 4
     End Enum
 End Namespace
 
@@ -30,6 +40,18 @@ Namespace PlaySafe
     ''' </summary>
     ''' <remarks></remarks>
     Public Interface IEReport
+        Inherits Report.IReportProfileBase
+        Property ReportActivationType As Report.ActivationTypes
+        Property LastEndDateSent As Date
+        Property Enabled As Boolean
+        Property ReservedBool As Boolean
+        Property ActiveFilter As String
+        Property FrequencyType As ReportFrequency
+        Property FrequencyNum As Short
+        Property StartDateTime As Date
+        ReadOnly Property GetTableName As String
+        ReadOnly Property PrimaryKeyName As String
+        Shadows ReadOnly Property Interval As DateInterval
         ''' <summary>
         ''' A Usergroup 
         ''' </summary>

@@ -23,6 +23,27 @@ Namespace Tickets
         Funds_In_Member_To_EGM = 11
         Funds_Out_EGM_To_Member = 12
 
+        TicketIn = 13
+        Ticketout = 14
+        TicketOutVoid = 15
+        Insert_Ticket_In_Barcode_to_Machine = 16
+        Print_Existing_Ticket_Barcode = 17
+        InsertExactGTup = 18
+        TicketOutResponse = 19
+        TickOut = 20
+        cashablepclose = 21
+        cashableticketin = 22
+        cashableticketout = 23
+        changemade = 24
+        crosscreditticket = 25
+        egmmovement = 26
+        membercardin = 27
+        membercardout = 28
+        playermovement = 29
+        queuedforprint = 30
+        receiptcashed = 31
+        receiptprinted = 32
+        receiptscanned = 33
     End Enum
 
 End Namespace

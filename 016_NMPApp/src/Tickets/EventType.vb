@@ -10,6 +10,12 @@ Namespace Tickets
         Unknown = 0
         HasTicketingImport = 1
         NoTicketImport = 2
+        None = 3
+        AllTickets = 4
+        Importbyangel = 5
+        ImportNoTickets = 6
+        KAWGS = 7
+        nuthin = 8
     End Enum
 
 
@@ -27,6 +33,20 @@ Namespace Ebet
         Funds_Out_EGM_To_Member = 4
         Card_Out = 5
         Card_In = 6
+        CardOut = 7
+        employeeLogOut = 8
+        employeeClockOut = 9
+        employeeClockIN = 10
+        employeeLogIN = 11
+        CashoutVoucher = 12
+        CashOut = 13
+        VoucherRedeem = 14
+        AutoPlay = 15
+        FundIn = 16
+        FundOut = 17
+        MemberInTrax = 18
+        CashoutHandpay = 19
+        CashoutZeroBal = 20
     End Enum
 
     ''' <summary>
@@ -91,5 +111,18 @@ Namespace Ebet
         PromoEventDesc = 40
         ShortDesc = 41
         LongDesc = 42
+        MemberName = 43
+        EventDesc = 44
+        EventSubType = 45
+        DateTime = 46
+        TKAmount = 47
+        MachineLocation = 48
+        MeterTotBuyIn = 49
+        MeterTotPayIn = 50
+        impersonateflag = 51
+        NULL_VALUE = 52
+        DUMMY = 53
+        am_am_amt = 54
+        amount = 55
     End Enum
 End Namespace

@@ -27,7 +27,7 @@ Public Class ArchivingOledbService
     ''' Taken from AlertDataSv.Inst when this singleton is first built, so both services share the
     ''' same handler.
     ''' </summary>
-    Public EH As SQLLib.Serv.Errors.NewHopeErrorHandler = AlertDataSv.Inst.EH
+    Public EH As SQLLib.Serv.Errors.ServiceErrorHandler = AlertDataSv.Inst.EH
 
     Public Shared ReadOnly Property Inst() As ArchivingOledbService
         Get

@@ -1,6 +1,6 @@
 Imports DAL.OBJ
 Imports SQLLib
-Imports ELTENORApp
+Imports NMPApp
 
 Namespace Serv
 ''' <summary>

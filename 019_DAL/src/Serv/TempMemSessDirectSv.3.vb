@@ -1,5 +1,5 @@
-Imports ELTENORApp.Misc
-Imports ELTENORApp.MemSess
+Imports NMPApp.Misc
+Imports NMPApp.MemSess
 Imports SQLLib
 Imports SQLLib.SqlObject
 Imports DAL.OBJ

@@ -1,4 +1,4 @@
-Imports ELTENORApp
+Imports NMPApp
 Imports SQLLib
 Namespace Serv
 Public Class TempMemberSv

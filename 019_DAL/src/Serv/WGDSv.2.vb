@@ -1,8 +1,8 @@
 Imports System.ComponentModel.DataAnnotations.Schema
 Imports DAL.OBJ
 Imports CR = CodeRepository
-Imports ELTENORApp.PlaySafe
-Imports ELTENORApp.Promotions.OBJ
+Imports NMPApp.PlaySafe
+Imports NMPApp.Promotions.OBJ
 Imports SQLLib
 
 

@@ -1,6 +1,6 @@
 Imports System.ComponentModel.DataAnnotations.Schema
 Imports DAL.OBJ
-Imports ELTENORApp.PlaySafe
+Imports NMPApp.PlaySafe
 Imports SQLLib
 
 

@@ -1,6 +1,6 @@
 Imports Classes
 Imports CR
-Imports ELTENORApp.PlaySafe
+Imports NMPApp.PlaySafe
 Imports SqlLib
 
 Namespace Serv

@@ -4,9 +4,9 @@ Imports System.Runtime.CompilerServices
 Imports MivaLio
 Imports DAL.OBJ
 Imports Newtonsoft.Json
-Imports ELTENORApp
-Imports ELTENORApp.Tickets
-Imports ELTENORApp.WatchData
+Imports NMPApp
+Imports NMPApp.Tickets
+Imports NMPApp.WatchData
 Imports SQLLib
 
 Namespace OBJ

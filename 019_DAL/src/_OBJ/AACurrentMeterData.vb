@@ -1,4 +1,4 @@
-Imports ELTENORApp.Tickets
+Imports NMPApp.Tickets
 Imports SQLLib.ObjectBased
 
 Namespace OBJ

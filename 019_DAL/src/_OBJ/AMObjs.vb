@@ -1,8 +1,8 @@
 Imports SQLLib
 Imports SQLLib.ObjectBased
-Imports ELTENORApp.Trax
-Imports ELTENORApp.Ebet
-Imports ELTENORApp
+Imports NMPApp.Trax
+Imports NMPApp.Ebet
+Imports NMPApp
 
 Namespace OBJ
 ''' <summary>

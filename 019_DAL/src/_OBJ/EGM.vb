@@ -1,6 +1,6 @@
 Imports System.Collections.Generic
 Imports DAL.OBJ
-Imports ELTENORApp
+Imports NMPApp
 Imports SQLLib
 
 Namespace OBJ

@@ -4,7 +4,7 @@ Imports System.ComponentModel.DataAnnotations
 Imports DAL.Serv
 Imports SQLLib.DBFuncs
 Imports SQLLib.ObjectBased
-Imports ELTENORApp.Ebet
+Imports NMPApp.Ebet
 Imports SQLLib.DR
 Imports SQLLib.ObjectBased.Bpobject
 

@@ -1,4 +1,4 @@
-Imports ELTENORApp.Ebet
+Imports NMPApp.Ebet
 
 Namespace OBJ
 

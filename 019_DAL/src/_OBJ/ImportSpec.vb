@@ -1,4 +1,4 @@
-Imports ELTENORApp
+Imports NMPApp
 Imports SQLLib
 Imports CR
 Imports DevReportSettings

@@ -1,5 +1,5 @@
 Imports DevReportSettings
-Imports ELTENORApp
+Imports NMPApp
 Imports SQLLib
 Imports CR
 namespace OBJ

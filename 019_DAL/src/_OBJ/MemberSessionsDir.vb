@@ -1,5 +1,5 @@
-Imports ELTENORApp
-Imports ELTENORApp.MemSess
+Imports NMPApp
+Imports NMPApp.MemSess
 Imports SQLLib
 
 Namespace OBJ

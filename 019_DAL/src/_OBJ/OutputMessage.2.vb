@@ -260,7 +260,7 @@ Namespace OBJ
     ''' Same properties as OutputMessage but kept in plain fields. It does not inherit BPDRObject
     ''' and has no DB, so it cannot be saved through these helpers.
     ''' </summary>
-    Public Class OutputMessage2
+    Partial Public Class OutputMessage2
 
         ''' <summary>
         ''' Stamped with local time on creation, the same as OutputMessage.

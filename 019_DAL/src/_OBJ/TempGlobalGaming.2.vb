@@ -1,6 +1,6 @@
 Imports DAL.Serv
 Imports SQLLib.ObjectBased
-Imports ELTENORApp
+Imports NMPApp
 Imports System.ComponentModel.DataAnnotations
 Imports System.ComponentModel.DataAnnotations.Schema
 

@@ -1,6 +1,6 @@
 Imports SQLLib.ObjectBased
 Imports SQLLib.ObjectBased.Bpobject
-Imports ELTENORApp
+Imports NMPApp
 Namespace OBJ
     ''' <summary>
     ''' One ticket or movement row from TempGlobalGamings, keyed by GlobalGaming_ID. Every property

@@ -2,7 +2,7 @@ Imports Newtonsoft.Json
 Imports SQLLib.ObjectBased.Bpobject
 Imports System.ComponentModel.DataAnnotations.Schema
 Imports SQLLib.ObjectBased
-Imports ELTENORApp
+Imports NMPApp
 Namespace OBJ
 ''' <summary>
 ''' Ticket transfer record: one row per printed, queued, scanned or redeemed ticket, with links to

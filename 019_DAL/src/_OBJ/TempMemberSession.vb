@@ -1,9 +1,9 @@
 Imports System.ComponentModel.DataAnnotations.Schema
 Imports System.ComponentModel.DataAnnotations
-Imports ELTENORApp
+Imports NMPApp
 Imports SQLLib
 Imports DAL.Serv
-Imports ELTENORApp.MemSess
+Imports NMPApp.MemSess
 Imports Newtonsoft.Json
 
 Namespace OBJ

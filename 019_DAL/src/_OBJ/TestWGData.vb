@@ -1,4 +1,4 @@
-Imports ELTENORApp
+Imports NMPApp
 
 Namespace OBJ
     ''' <summary>

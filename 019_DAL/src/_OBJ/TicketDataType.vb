@@ -1,4 +1,4 @@
-Imports ELTENORApp.Promotions
+Imports NMPApp.Promotions
 
 Namespace OBJ
 

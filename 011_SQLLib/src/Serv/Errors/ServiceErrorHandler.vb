@@ -57,6 +57,12 @@ Public Class ServiceErrorHandler
     Dim _serviceTester As SQLServTesterBase
     Property ErrorState As New ErrorStatusHolder
     Property FirstSQLSuccess As Boolean = False
+    ''' <summary>When set, LogSpecial writes each SQL text it is given to the log.</summary>
+    Property ShoulLogSpecial As Boolean
+
+    Public Sub LogSpecial(sql As String)
+        LogAlways("sql: " & sql)
+    End Sub
     Dim _frmwithEx As MivaLio.DelFuncs.IFormWithEXHandler
     Dim _count As Integer
 

@@ -1,0 +1,8 @@
+namespace TComm.Sock
+{
+    public enum IPVersion
+    {
+        Version4,
+        Version6
+    }
+}
