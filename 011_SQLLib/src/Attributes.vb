@@ -17,3 +17,16 @@ Public Class ClassProperty
     Public Property PKeyProp As Boolean
 End Class
 End Namespace
+
+Namespace Attributes
+''' <summary>Describes the join behind a parent property: this key, the parent's key and the backing field.</summary>
+<AttributeUsage(AttributeTargets.Property Or AttributeTargets.Field)>
+Public Class Association
+    Inherits Attribute
+    Public Property ThisKey As String
+    Public Property OtherKey As String
+    Public Property Storage As String
+    Public Property CanBeNull As Boolean = True
+    Public Property IsForeignKey As Boolean
+End Class
+End Namespace

@@ -41,6 +41,18 @@ Public MustInherit Class SqlObject
         _TableName = tableName
     End Sub
 
+    ''' <summary>The type whose table, key and lProp this object uses (a subclass may name its base).</summary>
+    Public Overridable ReadOnly Property GetTypeLookup As Type
+        Get
+            Return Me.GetType
+        End Get
+    End Property
+
+    ''' <summary>The object a read row puts in the parent property spropname (of type stype).</summary>
+    Public Overridable Function CreatePropertyObject(spropname As String, stype As Type) As Object
+        Return Activator.CreateInstance(stype)
+    End Function
+
     Public ReadOnly Property IsNew As Boolean
         Get
             Return PrimaryKey Is Nothing OrElse IsDBNull(PrimaryKey) OrElse CLng(PrimaryKey) = 0
@@ -82,7 +94,7 @@ Public MustInherit Class SqlObject
 
     ''' <summary>Copies the stored properties and the key onto target.</summary>
     Public Sub DBCopymeToTarget(target As SqlObject)
-        For Each c In TableMap.Get(Me.GetType).Cols
+        For Each c In TableMap.Get(GetTypeLookup).Cols
             If c.PI.CanWrite Then c.PI.SetValue(target, c.PI.GetValue(Me, Nothing), Nothing)
         Next
         target.PrimaryKey = PrimaryKey
@@ -473,7 +485,7 @@ Public MustInherit Class SqlObject
                 direct.SetData(lst, dr, lst("PrimaryKey"))
             Else
                 If tb.Columns.Contains(pkcol) AndAlso Not IsDBNull(dr(pkcol)) Then obj.PrimaryKey = dr(pkcol)
-                Dim m = TableMap.Get(obj.GetType)
+                Dim m = TableMap.Get(obj.GetTypeLookup)
                 For Each c In m.Cols
                     Dim cn = ColName(prefix, c.ColName)
                     If Not tb.Columns.Contains(cn) Then Continue For
@@ -484,8 +496,10 @@ Public MustInherit Class SqlObject
                         For Each j In node.Joins
                             If String.Equals(j.ParentProp, c.PropName, StringComparison.OrdinalIgnoreCase) Then jn = j
                         Next
-                        Dim po = CType(Activator.CreateInstance(c.PI.PropertyType), SqlObject)
-                        If jn IsNot Nothing AndAlso Not IsDBNull(dr(jn.Alias & "_" & jn.PKName)) Then
+                        ' A joined parent without a row stays Nothing; one not joined gets its key only.
+                        If jn IsNot Nothing AndAlso IsDBNull(dr(jn.Alias & "_" & jn.PKName)) Then Continue For
+                        Dim po = CType(obj.CreatePropertyObject(c.PropName, c.PI.PropertyType), SqlObject)
+                        If jn IsNot Nothing Then
                             FillNode(jn, po, dr, jn.Alias)
                         Else
                             po.PrimaryKey = v
@@ -497,6 +511,14 @@ Public MustInherit Class SqlObject
                 Next
             End If
         End Sub
+
+        ''' <summary>Settings of the column lists that rows are read with.</summary>
+        Public Class ColinfoBuilderBase
+            Public Class LocalListHolder
+                ''' <summary>Set while a test screen runs.</summary>
+                Public Shared ISTEST As Boolean
+            End Class
+        End Class
 
         ''' <summary>
         ''' One column of a result row: reads it (DBNull or a missing column give the default) and

@@ -11,7 +11,7 @@ Imports TComSettings.Sock
 ''' changes the value name, and existing installations fall back to the default.
 ''' </summary>
 Public Class AmRegistry
-    Inherits CR.Reg.RegAccessLocalMachine
+    Inherits MivaLio.Reg.RegAccessLocalMachine
     Implements IServerSettings
 
     Public Shared ReadOnly Property Inst As New AmRegistry
@@ -277,7 +277,7 @@ Public Class AmRegistry
     ''' Connection settings for the main database, stored under the DataBase subkey.
     ''' </summary>
     Public Class DataBaseSettings
-        Inherits CR.Reg.RegAccessLocalMachine
+        Inherits MivaLio.Reg.RegAccessLocalMachine
         Implements IConnectionDataIndexandSQLSVName
 
         Public Shared ReadOnly Property Inst As New DataBaseSettings
@@ -383,7 +383,7 @@ Public Class AmRegistry
     ''' holder.
     ''' </summary>
     Public Class ILGASettings
-        Inherits CR.Reg.RegAccessLocalMachine
+        Inherits MivaLio.Reg.RegAccessLocalMachine
 
         Protected Overrides ReadOnly Property RegPath As String
             Get
@@ -538,7 +538,7 @@ Public Class AmRegistry
     ''' headings and file names.
     ''' </summary>
     Public Class SiteConfigSettings
-        Inherits CR.Reg.RegAccessLocalMachine
+        Inherits MivaLio.Reg.RegAccessLocalMachine
 
         Protected Overrides ReadOnly Property RegPath As String
             Get

@@ -5,7 +5,7 @@ Imports CR.Emails.EmailCreator
 ''' so a Set is seen by the next Get.
 ''' </summary>
 Public Class EmailSettings
-    Inherits CR.Reg.RegAccessLocalMachine
+    Inherits MivaLio.Reg.RegAccessLocalMachine
     Implements IEmailserverSettings
 
     Public Sub New()
@@ -50,7 +50,7 @@ Public Class EmailSettings
     End Property
 
     Property Password As String _
-        Implements IEmailserverSettings.Password
+        Implements IEmailserverSettings.DecryptedPassword
         Get
             ' The empty fallback means no password when none is stored; this value is read and
             ' written through the encrypted calls, unlike the other settings.

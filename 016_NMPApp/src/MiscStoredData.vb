@@ -2,7 +2,7 @@
 ''' Where the alert builders stopped reading: the last AMC primary key each one handled.
 ''' </summary>
 Public Class MiscStoredData
-    Inherits CR.Reg.RegAccessLocalMachine
+    Inherits MivaLio.Reg.RegAccessLocalMachine
 
     Protected Overrides ReadOnly Property RegPath As String
         Get

@@ -60,4 +60,11 @@ Public Interface IReportmaker
     Sub BuildEmailSendAsync(userlist As IList, ec As MivaLio.EmailsCreatorwitQueue, ByRef serr As String)
     Function CloneMe() As IReportmaker
     Function getFileNameNoExtension() As String
+    ReadOnly Property RPT As XtraReports.UI.XtraReport
+    ReadOnly Property ReportInfo As IReportInfoBase
+    Function Getdatasource2() As Object
+    Property WasBuilt As Boolean
+    Sub BuildEmailSend(userlist As IList, ec As MivaLio.EmailsCreatorwitQueue, ByRef serr As String)
+    Function GetReportname() As String
+    ReadOnly Property GetColumnsdataType As System.Type
 End Interface

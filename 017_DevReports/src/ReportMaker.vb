@@ -369,7 +369,7 @@ Partial Public MustInherit Class ReportMaker(Of t As XtraReports.UI.XtraReport)
         ''' <summary>
         ''' This exports whatever report the maker holds right now and does not trigger a build.
         ''' </summary>
-        Public Overridable Function GetMemoryStream() As System.IO.MemoryStream Implements CR.Emails.EmailCreator.IAttachmentCreator.GetMemoryStream
+        Public Overridable Function GetMemoryStream() As System.IO.MemoryStream
 
             Dim ms As New System.IO.MemoryStream
             _repmaker.rptInfo.Rpt.ExportToPdf(ms)

@@ -80,7 +80,7 @@ Public MustInherit Class ReportmakerGrid(Of t As XtraReports.UI.XtraReport, c As
 
                 PageHeader = rptTypeInfo.PageHeaderTable
                 If (PageHeader IsNot Nothing) Then
-                    .BuildHeader(PageHeader)
+                    .BuildPageHeader(PageHeader)
                 End If
 
                 ' 3.                Creates the columns

@@ -26,10 +26,8 @@ Namespace DXStandIn
         Public Property DropDownRows As Integer = 7
         Public Property ShowFooter As Boolean = True
         Public Property ShowHeader As Boolean = True
-        Public Property PopupSizeable As Boolean
         Public Property SelectAllItemVisible As Boolean
         Public Property ShowPopupShadow As Boolean
-        Public Property ShowPopupCloseButton As Boolean
         Public Property CheckBoxSelectorMember As String
         Public Property ShowButtons As Boolean = True
         Public Property PopupView As DevExpress.XtraGrid.Views.Grid.GridView
@@ -90,12 +88,12 @@ Namespace DXStandIn
             If _setting Then Return
             _setting = True
             Try
-                Show(_value)
+                Display(_value)
             Finally
                 _setting = False
             End Try
         End Sub
-        Protected Overridable Sub Show(v As Object)
+        Protected Overridable Sub Display(v As Object)
             If Inner IsNot Nothing Then Inner.Text = Convert.ToString(v)
         End Sub
         ''' The user changed the inner control.
@@ -333,7 +331,7 @@ Namespace DevExpress.XtraEditors
                                              tb.ReadOnly = Properties.ReadOnly
                                          End Sub
         End Sub
-        Protected Overrides Sub Show(v As Object)
+        Protected Overrides Sub Display(v As Object)
             Inner.Text = Properties.DisplayFormat.Format(v)
         End Sub
     End Class
@@ -344,7 +342,7 @@ Namespace DevExpress.XtraEditors
             SetInner(n)
             AddHandler n.ValueChanged, Sub() FromUser(n.Value)
         End Sub
-        Protected Overrides Sub Show(v As Object)
+        Protected Overrides Sub Display(v As Object)
             Dim d As Decimal
             If v IsNot Nothing AndAlso Decimal.TryParse(Convert.ToString(v), d) Then DirectCast(Inner, NumericUpDown).Value = d
         End Sub
@@ -366,7 +364,7 @@ Namespace DevExpress.XtraEditors
                 EditValue = value
             End Set
         End Property
-        Protected Overrides Sub Show(v As Object)
+        Protected Overrides Sub Display(v As Object)
             DirectCast(Inner, CheckBox).Checked = v IsNot Nothing AndAlso CBool(v)
         End Sub
         Protected Overrides Sub OnEditValueChanged(e As EventArgs)
@@ -389,7 +387,7 @@ Namespace DevExpress.XtraEditors
                 EditValue = value
             End Set
         End Property
-        Protected Overrides Sub Show(v As Object)
+        Protected Overrides Sub Display(v As Object)
             Dim d = DirectCast(Inner, DateTimePicker)
             d.Checked = TypeOf v Is Date
             If TypeOf v Is Date AndAlso CDate(v) >= DateTimePicker.MinimumDateTime Then d.Value = CDate(v)
@@ -402,7 +400,7 @@ Namespace DevExpress.XtraEditors
             SetInner(d)
             AddHandler d.ValueChanged, Sub() FromUser(d.Value)
         End Sub
-        Protected Overrides Sub Show(v As Object)
+        Protected Overrides Sub Display(v As Object)
             If TypeOf v Is Date AndAlso CDate(v) >= DateTimePicker.MinimumDateTime Then DirectCast(Inner, DateTimePicker).Value = CDate(v)
         End Sub
     End Class
@@ -425,7 +423,7 @@ Namespace DevExpress.XtraEditors
                 EditValue = value
             End Set
         End Property
-        Protected Overrides Sub Show(v As Object)
+        Protected Overrides Sub Display(v As Object)
             Inner.BackColor = If(TypeOf v Is Color, CType(v, Color), SystemColors.Control)
         End Sub
     End Class
@@ -503,9 +501,9 @@ Namespace DXStandIn
             Box.Items.Clear()
             For Each i In items : Box.Items.Add(New DXStandIn.ListEntry(i, TextOf(i))) : Next
             Box.EndUpdate()
-            Show(EditValue)
+            Display(EditValue)
         End Sub
-        Protected Overrides Sub Show(v As Object)
+        Protected Overrides Sub Display(v As Object)
             For i = 0 To Box.Items.Count - 1
                 Dim en = DirectCast(Box.Items(i), DXStandIn.ListEntry)
                 If Equals(ValueOf(en.Item), v) Then Box.SelectedIndex = i : Return

@@ -30,7 +30,10 @@ Namespace DevExpress.XtraGrid
                 Return e.TotalValue
             End If
             If SummaryType = SummaryItemType.None Then Return Nothing
-            Return Expressions.Aggregate(If(SummaryType = SummaryItemType.Average, "avg", SummaryType.ToString()), rows.Select(Function(r) RowAccess.GetValue(r, FieldName)).ToList())
+            Dim f = FieldName
+            Dim gi = TryCast(Me, GridGroupSummaryItem)
+            If String.IsNullOrEmpty(f) AndAlso gi IsNot Nothing AndAlso gi.ShowInGroupColumnFooter IsNot Nothing Then f = gi.ShowInGroupColumnFooter.FieldName
+            Return Expressions.Aggregate(If(SummaryType = SummaryItemType.Average, "avg", SummaryType.ToString()), rows.Select(Function(r) RowAccess.GetValue(r, f)).ToList())
         End Function
         Friend Function Text(v As Object) As String
             If String.IsNullOrEmpty(DisplayFormat) Then Return If(SummaryType = SummaryItemType.Custom, Convert.ToString(v), SummaryType.ToString() & "=" & Convert.ToString(v))
@@ -417,22 +420,30 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 RefreshData()
             End Set
         End Property
+        Private _groupCount As Integer
+        ''' Grouped columns: those with a GroupIndex, then the first GroupCount sort columns.
         Public Property GroupCount As Integer
             Get
-                Return Columns.Where(Function(c) c.GroupIndex >= 0).Count()
+                Return GroupColumns().Count
             End Get
             Set(value As Integer)
+                _groupCount = value
                 Dim i = 0
                 For Each c In Columns.Where(Function(x) x.GroupIndex >= 0).OrderBy(Function(x) x.GroupIndex).ToList()
                     If i >= value Then c.GroupIndex = -1
                     i += 1
                 Next
-                For Each s In SortInfo.Take(value)
-                    If s.Column.GroupIndex < 0 Then s.Column.GroupIndex = i : i += 1
-                Next
                 RefreshData()
             End Set
         End Property
+        Friend Function GroupColumns() As List(Of Columns.GridColumn)
+            Dim g = Columns.Where(Function(c) c.GroupIndex >= 0).OrderBy(Function(c) c.GroupIndex).ToList()
+            For Each si In SortInfo
+                If g.Count >= _groupCount Then Exit For
+                If si.Column IsNot Nothing AndAlso Not g.Contains(si.Column) Then g.Add(si.Column)
+            Next
+            Return g
+        End Function
 
         Public Event CellValueChanged As EventHandler(Of Base.CellValueChangedEventArgs)
         Public Event Click As EventHandler
@@ -630,8 +641,9 @@ Namespace DevExpress.XtraGrid.Views.Grid
         End Function
         Private Function SortKeys() As List(Of Tuple(Of Columns.GridColumn, Boolean))
             Dim keys As New List(Of Tuple(Of Columns.GridColumn, Boolean))
-            For Each c In Columns.Where(Function(x) x.GroupIndex >= 0).OrderBy(Function(x) x.GroupIndex)
-                keys.Add(Tuple.Create(c, c.SortOrder = ColumnSortOrder.Descending))
+            For Each c In GroupColumns()
+                Dim si = SortInfo.FirstOrDefault(Function(x) x.Column Is c)
+                keys.Add(Tuple.Create(c, If(si IsNot Nothing, si.SortOrder, c.SortOrder) = ColumnSortOrder.Descending))
             Next
             For Each s In SortInfo
                 If s.Column IsNot Nothing AndAlso Not keys.Any(Function(k) k.Item1 Is s.Column) Then keys.Add(Tuple.Create(s.Column, s.SortOrder = ColumnSortOrder.Descending))
@@ -668,7 +680,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
                     If pd.IsBrowsable Then Columns.Add(New Columns.GridColumn With {.FieldName = pd.Name, .Caption = pd.DisplayName, .Visible = True})
                 Next
             End If
-            Return Columns.Where(Function(c) c.Visible AndAlso (c.GroupIndex < 0 OrElse OptionsView.ShowGroupedColumns)).OrderBy(Function(c) c.VisibleIndex).ToList()
+            Dim grouped = GroupColumns()
+            Return Columns.Where(Function(c) c.Visible AndAlso (Not grouped.Contains(c) OrElse OptionsView.ShowGroupedColumns)).OrderBy(Function(c) c.VisibleIndex).ToList()
         End Function
         Private Sub Fill()
             Dim g = _gc.Grid
@@ -688,7 +701,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 g.ReadOnly = Not OptionsBehavior.Editable OrElse OptionsBehavior.ReadOnly
                 g.MultiSelect = OptionsSelection.MultiSelect
                 If cols.Count = 0 Then Return
-                Dim groupCols = Columns.Where(Function(c) c.GroupIndex >= 0).OrderBy(Function(c) c.GroupIndex).ToList()
+                Dim groupCols = GroupColumns()
                 AddRows(g, cols, groupCols, 0, Enumerable.Range(0, _rows.Count).ToList())
                 If OptionsView.ShowFooter AndAlso cols.Any(Function(c) c.Summary.Any(Function(s) s.SummaryType <> SummaryItemType.None)) Then
                     Dim vals = cols.Select(Function(c) CObj(String.Join(" ", c.Summary.Where(Function(s) s.SummaryType <> SummaryItemType.None).Select(Function(s) s.Text(s.Compute(Me, _rows, False, 0)))))).ToArray()
@@ -709,6 +722,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If target <> GridControl.InvalidRowHandle Then
                 FocusedRowHandle = target
             Else
+                g.ClearSelection()
                 SetFocused(GridControl.InvalidRowHandle)
             End If
         End Sub
@@ -728,7 +742,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 Dim gi As New ViewInfo.GridGroupRowInfo With {.Column = gc, .Level = level, .EditValue = RowAccess.GetValue(runRows(0), gc.FieldName), .RowHandle = -(_groups.Count + 1)}
                 gi.GroupText = gc.GetCaption() & ": " & DisplayText(gc, gi.EditValue)
                 Dim sums = GroupSummary.Where(Function(s) s.SummaryType <> SummaryItemType.None).Select(Function(s) s.Text(s.Compute(Me, runRows, True, level))).ToList()
-                If sums.Count > 0 Then gi.GroupText &= " (" & String.Join(", ", sums) & ")"
+                If sums.Count > 0 Then gi.GroupText &= " " & String.Join(" ", sums)
                 _groups.Add(gi) : _groupRows.Add(runRows)
                 Dim e As New Base.RowObjectCustomDrawEventArgs With {.RowHandle = gi.RowHandle, .Info = gi}
                 RaiseEvent CustomDrawGroupRow(Me, e)

@@ -46,7 +46,7 @@ Public Class Engine
     Public Const DateFormat As String = "yyyy-MM-dd HH:mm:ss.fff"
     Private Shared ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture
     Private Shared ReadOnly CanonicalDate As New Regex("^\d{4}-\d{2}-\d{2} \d{2}:\d{2}:\d{2}\.\d{3}$")
-    Private Shared ReadOnly PlainName As New Regex("^[A-Za-z_#@$][A-Za-z0-9_#@$ ]*$")
+    Private Shared ReadOnly PlainName As New Regex("^[A-Za-z_#$][A-Za-z0-9_#@$ ]*$")
     Private Shared _tranCounter As Long
 
     Public ReadOnly DataDir As String
@@ -97,6 +97,8 @@ Public Class Engine
         Conn.Open()
         Run("PRAGMA journal_mode=WAL")
         Run("CREATE TABLE IF NOT EXISTS __procedures (Name TEXT PRIMARY KEY COLLATE NOCASE, Params TEXT, Body TEXT)")
+        ' an IDENTITY column is SQLite's INTEGER PRIMARY KEY; its declared type (bigint, ...) is kept here
+        Run("CREATE TABLE IF NOT EXISTS __identity (TableName TEXT COLLATE NOCASE, ColumnName TEXT COLLATE NOCASE, TypeName TEXT, PRIMARY KEY (TableName, ColumnName))")
         RegisterFunctions()
     End Sub
 
@@ -246,6 +248,7 @@ Public Class Engine
                                                               Case Else : Return d.Value.Day.ToString(Inv)
                                                           End Select
                                                       End Function)
+        Conn.CreateFunction(Of Object)("T_OBJECT_ID", Function(a As Object()) ObjectId(a(0)))
         Conn.CreateFunction(Of Object)("DB_NAME", Function(a As Object()) CObj(Db))
         Conn.CreateFunction(Of Object)("NEWID", Function(a As Object()) CObj(Guid.NewGuid().ToString().ToUpperInvariant()))
         Conn.CreateFunction(Of Object)("HOST_NAME", Function(a As Object()) CObj(Environment.MachineName))
@@ -263,6 +266,28 @@ Public Class Engine
                                                             Return If(f.Exists, f.Length \ 8192, 0L)
                                                         End Function)
     End Sub
+
+    ''' <summary>OBJECT_ID: the rowid of a table, view or procedure named [db.][schema.]name, else NULL.</summary>
+    Private Function ObjectId(v As Object) As Object
+        If v Is Nothing OrElse TypeOf v Is DBNull Then Return DBNull.Value
+        Dim parts = TdsType.ToStr(v).Split("."c).Select(Function(p) p.Trim().Trim("["c, "]"c)).ToList()
+        Dim name = parts(parts.Count - 1)
+        Dim dbName = If(parts.Count >= 3, parts(0), Db)
+        Dim lookFor = Function(c As SqliteConnection, withProcs As Boolean) As Object
+                          Using cmd = c.CreateCommand()
+                              cmd.CommandText = "SELECT rowid FROM sqlite_master WHERE type IN ('table','view') AND name = @n COLLATE NOCASE" &
+                                  If(withProcs, " UNION ALL SELECT rowid FROM __procedures WHERE Name = @n", "")
+                              cmd.Parameters.AddWithValue("@n", name)
+                              Return If(cmd.ExecuteScalar(), DBNull.Value)
+                          End Using
+                      End Function
+        If String.Equals(dbName, Db, StringComparison.OrdinalIgnoreCase) Then Return lookFor(Conn, True)
+        If Not DbExists(DataDir, dbName) Then Return DBNull.Value
+        Using other As New SqliteConnection("Data Source=" & FileOf(dbName) & ";Mode=ReadOnly;Pooling=False")
+            other.Open()
+            Return lookFor(other, False)
+        End Using
+    End Function
 
     ' ------------------------------------------------------------ running batches
 
@@ -495,6 +520,26 @@ Public Class Engine
             End While
         End If
         Dim isDml = toks(0).IsW("INSERT", "UPDATE", "DELETE")
+        If toks(0).IsW("CREATE") AndAlso toks.Count > 3 AndAlso toks(1).IsW("TABLE") Then NoteIdentity(toks)
+        ' what CAST(... AS bigint) items say, since SQLite's values do not tell int from bigint
+        Dim hints As New List(Of String)
+        If toks(0).IsW("SELECT") Then
+            Dim fromAt = work.FindIndex(Function(x) x.IsW("FROM"))
+            Dim depth = 0
+            For j = 1 To work.Count - 1
+                If work(j).IsS("(") Then depth += 1
+                If work(j).IsS(")") Then depth -= 1
+                If depth = 0 AndAlso work(j).IsW("FROM", "WHERE", "ORDER", "GROUP", "UNION") Then fromAt = j : Exit For
+            Next
+            If fromAt < 0 Then fromAt = work.Count
+            For Each item In TSql.SplitCommas(work.GetRange(1, fromAt - 1))
+                Dim big = False
+                For j = 1 To item.Count - 1
+                    If item(j).IsW("bigint") AndAlso item(j - 1).IsW("AS") Then big = True
+                Next
+                hints.Add(If(big OrElse item.Any(Function(x) x.IsW("COUNT_BIG")), "bigint", Nothing))
+            Next
+        End If
         Using c = Prepare(work, scope)
             Wrap(Function()
                      Using rd = c.ExecuteReader()
@@ -514,7 +559,7 @@ Public Class Engine
                                      Next
                                  End If
                              Else
-                                 Sink.ResultSet(Describe(rd, rows), rows)
+                                 Sink.ResultSet(Describe(rd, rows, hints), rows)
                                  Sink.Done(rows.Count, True)
                              End If
                              _rowcount = rows.Count
@@ -528,9 +573,27 @@ Public Class Engine
         End Using
     End Sub
 
+    ''' <summary>Keeps the declared type of a CREATE TABLE's IDENTITY column.</summary>
+    Private Sub NoteIdentity(toks As List(Of Tok))
+        Dim open = toks.FindIndex(Function(x) x.IsS("("))
+        If open < 0 Then Return
+        Dim table = toks(open - 1).Name
+        For Each d In TSql.SplitCommas(toks.GetRange(open + 1, TSql.CloseOf(toks, open) - open - 1))
+            Dim idAt = d.FindIndex(Function(x) x.IsW("IDENTITY"))
+            If idAt < 2 Then Continue For
+            Using c = Conn.CreateCommand()
+                c.CommandText = "INSERT OR REPLACE INTO __identity (TableName, ColumnName, TypeName) VALUES (@t, @c, @y)"
+                c.Parameters.AddWithValue("@t", table)
+                c.Parameters.AddWithValue("@c", d(0).Name)
+                c.Parameters.AddWithValue("@y", d(1).Name)
+                c.ExecuteNonQuery()
+            End Using
+        Next
+    End Sub
+
     ''' <summary>The TDS columns of a result: declared types where SQLite knows them, else what
     ''' the values are. NOT NULL columns get SQL Server's fixed-length types.</summary>
-    Private Function Describe(rd As SqliteDataReader, rows As List(Of Object())) As List(Of ColumnInfo)
+    Private Function Describe(rd As SqliteDataReader, rows As List(Of Object()), hints As List(Of String)) As List(Of ColumnInfo)
         Dim schema As DataTable = Nothing
         Try : schema = rd.GetSchemaTable() : Catch : End Try
         Dim cols As New List(Of ColumnInfo)
@@ -558,12 +621,21 @@ Public Class Engine
                         tableTypes(key) = types
                     End If
                     decl = tableTypes(key).GetValueOrDefault(CStr(sr("BaseColumnName")), "")
+                    If decl = "INTEGER" Then
+                        Using c = Conn.CreateCommand()
+                            c.CommandText = "SELECT TypeName FROM [" & key.Split("."c)(0) & "].__identity WHERE TableName = @t AND ColumnName = @c"
+                            c.Parameters.AddWithValue("@t", CStr(sr("BaseTableName")))
+                            c.Parameters.AddWithValue("@c", CStr(sr("BaseColumnName")))
+                            decl = If(TryCast(c.ExecuteScalar(), String), decl)
+                        End Using
+                    End If
                 End If
                 If Not IsDBNull(sr("AllowDBNull")) Then allowNull = CBool(sr("AllowDBNull"))
             End If
             Dim values = rows.Select(Function(r) r(i)).Where(Function(v) v IsNot Nothing AndAlso Not TypeOf v Is DBNull).ToList()
             Dim anyNull = values.Count < rows.Count
             Dim nullable = allowNull OrElse anyNull OrElse decl = ""
+            If decl = "" AndAlso hints.Count = rd.FieldCount AndAlso hints(i) IsNot Nothing Then decl = hints(i)
             cols.Add(New ColumnInfo With {.Name = name, .Nullable = nullable, .Type = TypeFor(decl, values, nullable)})
         Next
         Return cols
@@ -676,6 +748,11 @@ Public Class Engine
 
     ''' <summary>EXEC [@r =] proc [@p =] value [OUTPUT], ... inside a batch.</summary>
     Private Sub ExecProcStmt(t As List(Of Tok), scope As Scope)
+        If t.Count > 0 AndAlso t(0).IsS("(") Then
+            ' EXEC (@sql): dynamic SQL runs in a scope of its own
+            RunBatch(TdsType.ToStr(Eval(t, scope)))
+            Return
+        End If
         Dim j = 0
         Dim retVar As String = Nothing
         If t.Count > 1 AndAlso t(0).Kind = TK.Var AndAlso t(1).IsS("=") Then retVar = t(0).Text : j = 2

@@ -4,6 +4,7 @@
 '   dotnet SqlServer.dll --port 14330 --data DIR --user NAME --password SECRET [--verbose]
 ' Create a database from T-SQL files (every *.sql of the folder in name order, batches split on GO):
 '   dotnet SqlServer.dll --data DIR --load ValraNia=FOLDER
+' or an empty one: --create ValraNia. Both may go with --port (loaded first, then served).
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
@@ -24,6 +25,7 @@ Module Program
                 Case "--user" : s.User = v : i += 1
                 Case "--password" : s.Password = v : i += 1
                 Case "--load" : loads.Add(v) : i += 1
+                Case "--create" : loads.Add(v & "=") : i += 1
                 Case "--verbose" : s.Verbose = True
                 Case Else
                     Console.Error.WriteLine("unknown option " & args(i))
@@ -32,7 +34,7 @@ Module Program
             i += 1
         End While
         If s.DataDir Is Nothing OrElse (s.Port = 0 AndAlso loads.Count = 0) Then
-            Console.Error.WriteLine("usage: SqlServer --data DIR [--load DB=FOLDER]... [--port N --user NAME --password SECRET] [--verbose]")
+            Console.Error.WriteLine("usage: SqlServer --data DIR [--create DB]... [--load DB=FOLDER]... [--port N --user NAME --password SECRET] [--verbose]")
             Return 2
         End If
         Directory.CreateDirectory(s.DataDir)
@@ -65,6 +67,7 @@ Module Program
         Dim e As New Engine(dataDir, sink)
         e.Open(db)
         Try
+            If folder = "" Then Return True
             For Each f In Directory.GetFiles(folder, "*.sql").OrderBy(Function(x) Path.GetFileName(x), StringComparer.OrdinalIgnoreCase)
                 Dim n = 0
                 For Each b In Regex.Split(File.ReadAllText(f), "^[ \t]*GO[ \t]*(?:--[^\r\n]*)?\r?$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)

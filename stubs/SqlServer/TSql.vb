@@ -68,7 +68,6 @@ Public Class Stmt
     Public B As Stmt
     Public Body As List(Of Stmt)
     Public Name As String
-    Public Text As String
 End Class
 
 Public Module TSql
@@ -401,14 +400,16 @@ Public Module TSql
                 Dim third = t(i + 2)
                 If third.IsName AndAlso third.Name.Equals("dbo", StringComparison.OrdinalIgnoreCase) AndAlso i + 3 < t.Count AndAlso t(i + 3).IsS(".") Then
                     If String.Equals(k.Name, dbName, StringComparison.OrdinalIgnoreCase) Then
-                        t(i + 4).Pre = k.Pre : t.RemoveRange(i, 4)
+                        If i + 4 < t.Count Then t(i + 4).Pre = k.Pre
+                        t.RemoveRange(i, 4)
                     Else
                         attach(k.Name) : t.RemoveRange(i + 2, 2)
                     End If
                     Continue While
                 ElseIf third.IsS(".") AndAlso Not k.Name.Equals("dbo", StringComparison.OrdinalIgnoreCase) Then
                     If String.Equals(k.Name, dbName, StringComparison.OrdinalIgnoreCase) Then
-                        t(i + 3).Pre = k.Pre : t.RemoveRange(i, 3)
+                        If i + 3 < t.Count Then t(i + 3).Pre = k.Pre
+                        t.RemoveRange(i, 3)
                     Else
                         attach(k.Name) : t.RemoveAt(i + 2)
                     End If
@@ -419,6 +420,14 @@ Public Module TSql
                     (i = 0 OrElse Not t(i - 1).IsS(".")) Then
                 If i + 2 < t.Count Then t(i + 2).Pre = k.Pre
                 t.RemoveRange(i, 2) : Continue While
+            End If
+            If k.IsW("INFORMATION_SCHEMA") AndAlso nx IsNot Nothing AndAlso nx.IsS(".") AndAlso i + 2 < t.Count AndAlso t(i + 2).IsW("TABLES") Then
+                t.RemoveRange(i, 3)
+                t.InsertRange(i, Tokenize("(SELECT '" & dbName & "' AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME, " &
+                    "CASE type WHEN 'view' THEN 'VIEW' ELSE 'BASE TABLE' END AS TABLE_TYPE FROM sqlite_master " &
+                    "WHERE type IN ('table','view') AND substr(name, 1, 2) <> '__' AND name NOT LIKE 'sqlite%')"))
+                t(i).Pre = k.Pre
+                Continue While
             End If
             If k.IsW("sys") AndAlso nx IsNot Nothing AndAlso nx.IsS(".") AndAlso i + 2 < t.Count AndAlso t(i + 2).IsW("database_files") Then
                 t.RemoveRange(i, 3)
@@ -468,18 +477,8 @@ Public Module TSql
                         t.Insert(i + 2, New Tok(TK.Str, "'" & fn & "'", "")) : t.Insert(i + 3, New Tok(TK.Sym, ",", ""))
                         k.Text = "T_DATEPART"
                     Case "OBJECT_ID"
-                        Dim c = CloseOf(t, i + 1)
-                        Dim nameTok = t(i + 2)
-                        If nameTok.Kind = TK.Str Then
-                            Dim nm = nameTok.StrValue
-                            nm = nm.Substring(nm.LastIndexOf("."c) + 1).Trim("["c, "]"c).Replace("'", "''")
-                            t.RemoveRange(i, c - i + 1)
-                            Dim sub1 = Tokenize("(SELECT 1 FROM (SELECT name FROM sqlite_master WHERE type IN ('table','view') UNION ALL " &
-                                "SELECT Name FROM __procedures) WHERE name = '" & nm & "' COLLATE NOCASE LIMIT 1)")
-                            sub1(0).Pre = k.Pre
-                            t.InsertRange(i, sub1)
-                            i += sub1.Count : Continue While
-                        End If
+                        ' OBJECT_ID(name[, type]): non-NULL when a table, view or procedure of that name exists
+                        k.Text = "T_OBJECT_ID"
                     Case "CAST"
                         ' CAST(x AS date|datetime) -> T_DATE(x) / T_DATETIME(x): dates are kept as canonical text.
                         Dim c = CloseOf(t, i + 1)
@@ -493,6 +492,17 @@ Public Module TSql
                         If asAt > 0 AndAlso asAt + 1 < t.Count AndAlso t(asAt + 1).Kind = TK.Word AndAlso DateTypes.Contains(t(asAt + 1).Text) Then
                             k.Text = If(t(asAt + 1).IsW("date"), "T_DATE", "T_DATETIME")
                             t.RemoveRange(asAt, c - asAt)
+                        ElseIf asAt > 0 AndAlso asAt + 4 < t.Count AndAlso t(asAt + 1).Kind = TK.Word AndAlso CharTypes.Contains(t(asAt + 1).Text) AndAlso
+                                t(asAt + 2).IsS("(") AndAlso t(asAt + 3).Kind = TK.Num AndAlso t(asAt + 3).Text <> "-1" Then
+                            ' CAST(x AS varchar(n)) cuts to n characters, as SQL Server does
+                            Dim n = t(asAt + 3).Text
+                            t.RemoveRange(asAt + 1, c - asAt - 1)
+                            t.Insert(asAt + 1, New Tok(TK.Word, "TEXT"))
+                            t.InsertRange(i, Tokenize("substr("))
+                            t(i).Pre = k.Pre : k.Pre = ""
+                            Dim close2 = CloseOf(t, i + 2)
+                            t.InsertRange(close2 + 1, Tokenize(", 1, " & n & ")"))
+                            t(close2 + 1).Pre = ""
                         End If
                     Case "CONVERT"
                         ' CONVERT(type, x[, style]) -> CAST(x AS type)
@@ -500,6 +510,7 @@ Public Module TSql
                         Dim parts = SplitCommas(t.GetRange(i + 2, c - i - 2))
                         If parts.Count >= 2 Then
                             Dim ty = parts(0)
+                            ty(0).Pre = " "
                             Dim repl As New List(Of Tok) From {New Tok(TK.Word, "CAST", k.Pre), New Tok(TK.Sym, "(", "")}
                             repl.AddRange(parts(1))
                             repl.Add(New Tok(TK.Word, "AS"))
@@ -643,14 +654,15 @@ Public Module TSql
         Dim rest As New List(Of Tok)
         ' turn "[INNER] JOIN u ON c" into "u" with c moved to WHERE
         Dim j2 = 0
+        Dim d2 = 0
         While j2 < others.Count
             Dim o = others(j2)
-            If o.IsW("INNER") Then j2 += 1 : Continue While
-            If o.IsW("JOIN") Then
+            If d2 = 0 AndAlso o.IsW("INNER") Then j2 += 1 : Continue While
+            If d2 = 0 AndAlso o.IsW("JOIN") Then
                 If rest.Count > 0 Then rest.Add(New Tok(TK.Sym, ",", ""))
                 j2 += 1 : Continue While
             End If
-            If o.IsW("ON") Then
+            If d2 = 0 AndAlso o.IsW("ON") Then
                 depth = 0
                 Dim e = j2 + 1
                 While e < others.Count
@@ -663,10 +675,25 @@ Public Module TSql
                 conds.Add(New Tok(TK.Sym, "(")) : conds.AddRange(others.GetRange(j2 + 1, e - j2 - 1)) : conds.Add(New Tok(TK.Sym, ")"))
                 j2 = e : Continue While
             End If
+            If o.IsS("(") Then d2 += 1
+            If o.IsS(")") Then d2 -= 1
             rest.Add(o) : j2 += 1
         End While
+        ' SET alias.col = ... : SQLite names the column alone
+        Dim sets = t.GetRange(2, fromAt - 2)
+        depth = 0
+        Dim q = 0
+        While q < sets.Count
+            If sets(q).IsS("(") Then depth += 1
+            If sets(q).IsS(")") Then depth -= 1
+            If depth = 0 AndAlso q + 2 < sets.Count AndAlso (sets(q).IsW("SET") OrElse sets(q).IsS(",")) AndAlso sets(q + 1).IsName AndAlso sets(q + 2).IsS(".") Then
+                If q + 3 < sets.Count Then sets(q + 3).Pre = sets(q + 1).Pre
+                sets.RemoveRange(q + 1, 2)
+            End If
+            q += 1
+        End While
         Dim r As New List(Of Tok) From {New Tok(TK.Word, "UPDATE", ""), srcName, New Tok(TK.Word, "AS"), New Tok(TK.Ident, "[" & srcAlias & "]")}
-        r.AddRange(t.GetRange(2, fromAt - 2))
+        r.AddRange(sets)
         If whereList.Count > 0 Then
             If conds.Count > 0 Then conds.Add(New Tok(TK.Word, "AND"))
             conds.Add(New Tok(TK.Sym, "(")) : conds.AddRange(whereList) : conds.Add(New Tok(TK.Sym, ")"))

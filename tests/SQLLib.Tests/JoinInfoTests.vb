@@ -13,8 +13,8 @@ Public Class JoinInfoTests
         j.OrderDescending(TMachine.Prop.PrimaryKey)
         Dim sql = j.GetMe.GetSQL
         Assert.StartsWith("SELECT TOP 5 tab0.*, tb2.[MachineGroup_ID] AS [tb2_MachineGroup_ID]", sql)
-        Assert.Contains(" FROM [EGMs] tab0 INNER JOIN [MachineGroups] tb2 ON tb2.[MachineGroup_ID] = tab0.[MachineGroup_ID]" &
-                        " LEFT OUTER JOIN [Sites] tb3 ON tb3.[Site_ID] = tb2.[Site_ID]", sql)
+        Assert.Contains(" FROM [TMachines] tab0 INNER JOIN [TGroups] tb2 ON tb2.[MachineGroup_ID] = tab0.[MachineGroup_ID]" &
+                        " LEFT OUTER JOIN [TSites] tb3 ON tb3.[Site_ID] = tb2.[Site_ID]", sql)
         Assert.EndsWith(" WHERE tb3.[VenueId] = @p0 AND tab0.[updatedTime] >= @p1 AND (tb2.GroupName is not null) ORDER BY tab0.[EGM_ID] DESC", sql)
         Assert.Equal(New Object() {"V1", #1/2/2020#}, Params(j.GetCommand(sql)).ToArray)
     End Sub
@@ -39,13 +39,13 @@ Public Class JoinInfoTests
         j.InnerJoin(TMachine.Prop.MachineGroup_Parent).Where(TGroup.Prop.GroupName, "G")
         j.AddUpdate(TMachine.Prop.Kind, TKind.Two)
         j.AddUpdate("MachineID = 'x'")
-        Assert.Equal("UPDATE [EGMs] SET [Kind] = @p1, MachineID = 'x' WHERE [EGM_ID] IN (SELECT tab0.[EGM_ID] FROM [EGMs] tab0" &
-                     " INNER JOIN [MachineGroups] tb2 ON tb2.[MachineGroup_ID] = tab0.[MachineGroup_ID] WHERE tb2.[GroupName] = @p0)",
+        Assert.Equal("UPDATE [TMachines] SET [Kind] = @p1, MachineID = 'x' WHERE [EGM_ID] IN (SELECT tab0.[EGM_ID] FROM [TMachines] tab0" &
+                     " INNER JOIN [TGroups] tb2 ON tb2.[MachineGroup_ID] = tab0.[MachineGroup_ID] WHERE tb2.[GroupName] = @p0)",
                      j.GetActionSQL(SqlObject.JoinInfo.queryTypes.Update))
         Dim raw As New SqlObject.JoinInfo(Of TMachine)
         raw.AddUpdate("Site_Id = 5 where Site_ID Is NULL")
-        Assert.Equal("UPDATE [EGMs] SET Site_Id = 5 where Site_ID Is NULL", raw.GetActionSQL(SqlObject.JoinInfo.queryTypes.Action_Update))
-        Assert.Equal("DELETE FROM [EGMs]", New SqlObject.JoinInfo(Of TMachine)().GetActionSQL(SqlObject.JoinInfo.queryTypes.QueryDelete))
+        Assert.Equal("UPDATE [TMachines] SET Site_Id = 5 where Site_ID Is NULL", raw.GetActionSQL(SqlObject.JoinInfo.queryTypes.Action_Update))
+        Assert.Equal("DELETE FROM [TMachines]", New SqlObject.JoinInfo(Of TMachine)().GetActionSQL(SqlObject.JoinInfo.queryTypes.QueryDelete))
     End Sub
 End Class
 
@@ -55,14 +55,34 @@ Public Class SQLServiceTests
         Dim sv As New TMachineSv
         Dim m As New TMachine With {.MachineID = "M1", .Kind = TKind.Two, .MachineGroup_Parent = New TGroup With {.PrimaryKey = 3}}
         Assert.True(sv.SaveObject(m))
-        Assert.Equal("INSERT INTO [EGMs] ([MachineID], [Kind], [updatedTime], [MachineGroup_ID]) VALUES (@p0, @p1, @p2, @p3); SELECT SCOPE_IDENTITY()",
+        Assert.Equal("INSERT INTO [TMachines] ([MachineID], [Kind], [updatedTime], [MachineGroup_ID]) VALUES (@p0, @p1, @p2, @p3); SELECT SCOPE_IDENTITY()",
                      sv.Commands(0).CommandText)
         Assert.Equal(3, sv.Commands(0).Parameters(3).Value)
         Assert.Equal(41L, CLng(m.PrimaryKey))
         m.MachineID = "M2"
         Assert.True(sv.SaveObjectOneProperty(m, TMachine.Prop.MachineID))
-        Assert.Equal("UPDATE [EGMs] SET [MachineID] = @p0 WHERE [EGM_ID] = @pk", sv.Commands(1).CommandText)
+        Assert.Equal("UPDATE [TMachines] SET [MachineID] = @p0 WHERE [EGM_ID] = @pk", sv.Commands(1).CommandText)
         Assert.Equal(41L, CLng(sv.Commands(1).Parameters("@pk").Value))
+    End Sub
+
+    <Fact>
+    Public Sub RowBackedObjectsReadAndWriteTheirRow()
+        Dim sv As New TDirectSv
+        Dim dt As New DataTable
+        dt.Columns.Add("EGM_ID", GetType(Integer))
+        dt.Columns.Add("MachineID", GetType(String))
+        dt.Columns.Add("Kind", GetType(Integer))
+        dt.Rows.Add(12, "D1", DBNull.Value)
+        sv.Rows = dt
+        Dim d = sv.GetOne(sv.GetNewJoin())
+        Assert.Equal(12, d.PrimaryKey)
+        Assert.Equal("D1", d.MachineID)
+        Assert.Equal(0, d.Kind)
+        d.Kind = 2
+        Assert.Equal(2, dt.Rows(0)("Kind"))
+        Assert.True(sv.SaveObjectOneProperty(d, TDirectMachine.Prop.Kind))
+        Assert.Equal("UPDATE [TMachines] SET [Kind] = @p0 WHERE [EGM_ID] = @pk", sv.Commands(0).CommandText)
+        Assert.Equal(12, sv.Commands(0).Parameters("@pk").Value)
     End Sub
 
     <Fact>
@@ -92,7 +112,10 @@ Public Class SQLServiceTests
         Assert.Equal("G9", lst(0).MachineGroup_Parent.GroupName)
         Assert.Equal(1, lst(0).MachineGroup_Parent.Site_Parent.PrimaryKey)
         Assert.Equal(#1/1/1900#, lst(1).updatedTime)
-        Assert.Equal(8, lst(1).MachineGroup_Parent.PrimaryKey)
-        Assert.Equal("", lst(1).MachineGroup_Parent.GroupName)
+        ' An outer-joined parent without a row stays Nothing; a parent not joined gets its key only.
+        Assert.Null(lst(1).MachineGroup_Parent)
+        Dim plain = sv.GetListFromQuery(sv.GetNewJoin())
+        Assert.Equal(8, plain(1).MachineGroup_Parent.PrimaryKey)
+        Assert.Equal("", plain(0).MachineGroup_Parent.GroupName)
     End Sub
 End Class

@@ -16,7 +16,7 @@ Public Class TSite
     End Class
     Public Overrides ReadOnly Property GetTableName As String
         Get
-            Return "Sites"
+            Return "TSites"
         End Get
     End Property
     Public Overrides ReadOnly Property PrimaryKeyName As String
@@ -43,7 +43,7 @@ Public Class TGroup
     End Class
     Public Overrides ReadOnly Property GetTableName As String
         Get
-            Return "MachineGroups"
+            Return "TGroups"
         End Get
     End Property
     Public Overrides ReadOnly Property PrimaryKeyName As String
@@ -78,7 +78,7 @@ Public Class TMachine
     End Class
     Public Overrides ReadOnly Property GetTableName As String
         Get
-            Return "EGMs"
+            Return "TMachines"
         End Get
     End Property
     Public Overrides ReadOnly Property PrimaryKeyName As String
@@ -113,6 +113,64 @@ Public Class TMachineSv
     End Function
     Protected Overrides Function GetDataTableWithErr(sqldata As SqlObject.JoinInfo) As DataTable
         Commands.Add(sqldata.GetCommand(sqldata.GetSQL))
+        Return Rows
+    End Function
+End Class
+
+''' <summary>A row-backed (SQlDirectObject) machine over the same table.</summary>
+Public Class TDirectMachine
+    Inherits SQlDirectObject
+    Private Shared _prop As New lProp
+    Public Shared ReadOnly Property Prop As lProp
+        Get
+            Return _prop
+        End Get
+    End Property
+    Public Class lProp
+        Inherits PropListBase
+        Public MachineID As String = "MachineID"
+        Public Kind As String = "Kind"
+    End Class
+    Public Overrides ReadOnly Property GetTableName As String
+        Get
+            Return "TMachines"
+        End Get
+    End Property
+    Public Overrides ReadOnly Property PrimaryKeyName As String
+        Get
+            Return "EGM_ID"
+        End Get
+    End Property
+    Public Property MachineID As String
+        Get
+            Return GetValue("")
+        End Get
+        Set(value As String)
+            SetValue(value)
+        End Set
+    End Property
+    Public Property Kind As Integer
+        Get
+            Return GetValue(0)
+        End Get
+        Set(value As Integer)
+            SetValue(value)
+        End Set
+    End Property
+End Class
+
+Public Class TDirectSv
+    Inherits SQLLib.Serv.SQLService(Of TDirectMachine)
+    Public Commands As New List(Of SqlCommand)
+    Public Rows As DataTable
+    Public Overrides Function GetCondata() As CR.Connections.IConnectionData
+        Return Nothing
+    End Function
+    Public Overrides Function ExecuteCommand(cmd As SqlCommand, Optional ByRef ex As Exception = Nothing) As Integer
+        Commands.Add(cmd)
+        Return 1
+    End Function
+    Protected Overrides Function GetDataTableWithErr(sqldata As SqlObject.JoinInfo) As DataTable
         Return Rows
     End Function
 End Class

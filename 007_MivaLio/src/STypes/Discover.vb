@@ -182,7 +182,7 @@ Namespace STypes
         ''' Stops at the first name missing on Target, leaving earlier names already copied.
         ''' </summary>
         Public Sub Copy(lstprop As IEnumerable(Of String), Source As Object, Target As Object)
-            For Each str In lstprop
+            For Each str As String In lstprop
                 SetValue(str, Target, GetValue(str, Source))
             Next
 

@@ -358,8 +358,6 @@ Public MustInherit Class BPDRObject
     Private _holder As BPHolder
     Private ReadOnly _values As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 
-    Public Property Enabled As Boolean = True
-
     ''' <summary>The row the object was read from (empty for a new object).</summary>
     Protected ReadOnly Property Dr As DRHolder
         Get

@@ -164,7 +164,7 @@ Public MustInherit Class SQLService(Of T As {New, SqlObject})
 
     Public Function SaveObjectExcludingOneProperty(obj As T, sprop As String) As Boolean
         Dim lst As New List(Of String)
-        For Each c In TableMap.Get(obj.GetType).Cols
+        For Each c In TableMap.Get(obj.GetTypeLookup).Cols
             If Not String.Equals(c.PropName, sprop, StringComparison.OrdinalIgnoreCase) Then lst.Add(c.PropName)
         Next
         Return SaveColumns(obj, lst)
@@ -175,7 +175,7 @@ Public MustInherit Class SQLService(Of T As {New, SqlObject})
     ''' UPDATE by key of the columns in sprops (all when Nothing).
     ''' </summary>
     Protected Function SaveColumns(obj As SqlObject, sprops As IEnumerable(Of String)) As Boolean
-        Dim m = TableMap.Get(obj.GetType)
+        Dim m = TableMap.Get(obj.GetTypeLookup)
         Dim tb = "[" & obj.GetTableName & "]"
         Dim cmd As New SqlCommand
         Dim cols As New List(Of String), vals As New List(Of String)
@@ -201,7 +201,7 @@ Public MustInherit Class SQLService(Of T As {New, SqlObject})
             sets.Add(cols(i) & " = " & vals(i))
         Next
         cmd.Parameters.Add(New SqlParameter("@pk", ToDbValue(obj.PrimaryKey)))
-        cmd.CommandText = "UPDATE " & tb & " SET " & String.Join(", ", sets) & " WHERE [" & m.PKName & "] = @pk"
+        cmd.CommandText = "UPDATE " & tb & " SET " & String.Join(", ", sets) & " WHERE [" & obj.PrimaryKeyName & "] = @pk"
         Return ExecuteCommand(cmd, ex) >= 0
     End Function
 
@@ -211,7 +211,7 @@ Public MustInherit Class SQLService(Of T As {New, SqlObject})
     End Function
 
     Public Overridable Function Delete(obj As T) As Boolean
-        Dim j = GetNewJoin()
+        Dim j = obj.SqlData(Of T)()
         j.Where("PrimaryKey", obj.PrimaryKey)
         Return PerformActionQuery(j, JoinInfo.queryTypes.Delete) >= 0
     End Function

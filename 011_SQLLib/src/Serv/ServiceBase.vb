@@ -44,8 +44,9 @@ Public MustInherit Class ServiceBase
         End Get
     End Property
 
+    ''' <summary>Whether a connection opens with condata (this service's own when Nothing).</summary>
     Public Function TestConnection(condata As CR.Connections.IConnectionData, ByRef serr As String) As Boolean
-        Return New ServiceConTester().TestConnection(condata, serr)
+        Return New ServiceConTester().TestConnection(If(condata, GetCondata()), serr)
     End Function
 
     Public Function TestConnection(ByRef serr As String) As Boolean
@@ -87,6 +88,10 @@ Public MustInherit Class ServiceBase
                 cmd.Connection = Nothing
             End Try
         End Using
+    End Function
+
+    Public Function GetDataTableFromCommand(cmd As SqlCommand) As DataTable
+        Return GetDataTable(cmd, Nothing)
     End Function
 
     Public Function GetDataTableFromsql(sql As String, Optional timeout As Integer = -1) As DataTable

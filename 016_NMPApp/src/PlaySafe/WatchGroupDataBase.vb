@@ -14,6 +14,9 @@ Namespace PlaySafe
 
         Property Site_ID As Integer
         ReadOnly Property VenueId As String
+        Property ID As Integer
+        Property SiteID As Integer
+        ReadOnly Property MachineTypeString As String
 
     End Interface
 

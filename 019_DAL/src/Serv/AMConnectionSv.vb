@@ -65,7 +65,7 @@ Public Class AMConnectionSv : Inherits BaseService(Of AMConnection) : Implements
     ''' Persentec connections are always included, and File connections only when bincludefiles is
     ''' True. Every returned connection gets a file mapping if it has none.
     ''' </summary>
-    Public Function GetConnections(Optional bincludefiles As Boolean = False) As IList
+    Public Function GetConnections(Optional bincludefiles As Boolean = False) As IList Implements DecodeSettings.IConnectionServ.GetConnections
         Dim lsttypes As New List(Of ConnectionTypes)
         lsttypes.Add(ConnectionTypes.Persentec)
         If bincludefiles Then lsttypes.Add(ConnectionTypes.File)

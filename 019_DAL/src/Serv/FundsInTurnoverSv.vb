@@ -70,7 +70,7 @@ Public Class FundsInTurnoverSv
         Dim dt0 = Now.AddDays(-nDaycount)
         Dim jn = GetNewJoin()
         jn.InnerJoin(prop.MachineGroup_Parent). _
-            WhereNotEqual(prop.MachineType, ELTENORApp.MachineTypes.JackpotLink)
+            WhereNotEqual(prop.MachineType, NMPApp.MachineTypes.JackpotLink)
         jn.InnerJoin(prop.Site_Parent)
         jn.OrderAscending(prop.PrimaryKey)
         If nDaycount > -1 Then
@@ -126,7 +126,7 @@ Public Class FundsInTurnoverSv
     ''' <summary>
     ''' Same trimming as the machine-group overload, but across every row of this machine type.
     ''' </summary>
-    Public Function ZGetTop(mtype As ELTENORApp.MachineTypes, nMaxcount As Integer) As List(Of OBJ.FundsInTurnover)
+    Public Function ZGetTop(mtype As NMPApp.MachineTypes, nMaxcount As Integer) As List(Of OBJ.FundsInTurnover)
         Dim result As List(Of OBJ.FundsInTurnover), n As Integer
         With GetNewJoin()
             .OrderDescending(prop.PrimaryKey)

@@ -24,7 +24,7 @@ Public Class GeneralService
     ''' A new settings object is made on every call.
     ''' </summary>
     Public Overrides Function GetCondata() As CR.Connections.IConnectionData
-        Return New ELTENORApp.AmRegistry.DataBaseSettings
+        Return New NMPApp.AmRegistry.DataBaseSettings
     End Function
 
     Public Sub DeleteOldData(fromDate As Date)

@@ -55,7 +55,7 @@ Public Class MapItemSv
     ''' True when any item's PartName equals the value held in creationtime. All matches are loaded
     ''' just to count them.
     ''' </summary>
-    Public Function HasCreationTime() As Boolean
+    Public Function HasCreationTime() As Boolean Implements DecodeSettings.IServ.HasCreationTime
         Dim creationtime As Integer = 8
         Dim jn = GetNewJoin()
         jn.Where(prop.PartName, creationtime)

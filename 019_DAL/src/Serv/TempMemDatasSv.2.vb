@@ -49,10 +49,10 @@ Public Class TempMemDatasSv
     ''' GetHalfAfterlastSession to LastUpdate. Otherwise it runs from FirstUpdate to
     ''' GetHalfWayBeforenextsession(dtnow).
     ''' </summary>
-    Public Sub UpdateSessionId(sess As OBJ.TempSesDirect, timdelaySecs As Integer, dtnow As Date, ntype As ELTENORApp.NotifyTypes)
+    Public Sub UpdateSessionId(sess As OBJ.TempSesDirect, timdelaySecs As Integer, dtnow As Date, ntype As NMPApp.NotifyTypes)
         Dim join = GetNewJoin()
         join.AddUpdate(prop.Session_ID, sess.Session_ID)
-        If ntype = ELTENORApp.NotifyTypes.Sessionstart Then
+        If ntype = NMPApp.NotifyTypes.Sessionstart Then
             join.WhereGreaterorEqual(prop.ReadTime, sess.GetHalfAfterlastSession().AddSeconds(-timdelaySecs))
             join.WhereLessorEqual(prop.ReadTime, sess.LastUpdate.AddSeconds(-timdelaySecs))
         Else

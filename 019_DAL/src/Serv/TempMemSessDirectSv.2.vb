@@ -505,7 +505,7 @@ Public Class TempMemSessDirectSv
     ''' Returns the member's sessions from startdate up to and including the key of tms, so tms
     ''' itself is included when its start falls in range. The result is typed as an IList.
     ''' </summary>
-    Public Function ZGetAfterUptoTms(tms As ELTENORApp.MemSess.IMemberSession, startdate As DateTime) As IList
+    Public Function ZGetAfterUptoTms(tms As NMPApp.MemSess.IMemberSession, startdate As DateTime) As IList
         Dim seldata As SqlObject.JoinInfo = GetNewJoin()
         seldata.Where(prop.TempMember_ID, tms.TempMember_ID)
         seldata.WhereGreaterorEqual(prop.CardTimeStart, startdate)
@@ -518,7 +518,7 @@ Public Class TempMemSessDirectSv
     ''' <summary>
     ''' Same query as ZGetAfterUptoTms, returned as a typed list.
     ''' </summary>
-    Public Function ZGetAfterUptoTms2(tms As ELTENORApp.MemSess.IMemberSession, startdate As DateTime) As List(Of TempMemSessDirect)
+    Public Function ZGetAfterUptoTms2(tms As NMPApp.MemSess.IMemberSession, startdate As DateTime) As List(Of TempMemSessDirect)
         Dim seldata As SqlObject.JoinInfo = GetNewJoin()
         seldata.Where(prop.TempMember_ID, tms.TempMember_ID)
         seldata.WhereGreaterorEqual(prop.CardTimeStart, startdate)

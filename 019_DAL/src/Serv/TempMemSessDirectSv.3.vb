@@ -183,7 +183,7 @@ Public Class TempMemSessDirectSv
         ' The descending start-time order is required. The first row seen for a machine is kept,
         ' so later (older) rows for the same EGM are skipped.
         sd.OrderDescending(prop.CardTimeStart)
-        sd.Where(prop.MovementStatus, ELTENORApp.Misc.CardInOutStatus.Carded)
+        sd.Where(prop.MovementStatus, NMPApp.Misc.CardInOutStatus.Carded)
         Dim lst = GetListFromQuery(Of t)(sd.GetMe)
         Dim dict As New Dictionary(Of Integer, t)
         For Each tms As t In lst
@@ -205,7 +205,7 @@ Public Class TempMemSessDirectSv
         sqltext += " GROUP BY EGM_ID, MovementStatus"
         ' The rows are grouped by status as well, so this HAVING clause leaves only the Carded
         ' group for each EGM.
-        sqltext += " HAVING    (MovementStatus = " & CInt(ELTENORApp.Misc.CardInOutStatus.Carded) & ")"
+        sqltext += " HAVING    (MovementStatus = " & CInt(NMPApp.Misc.CardInOutStatus.Carded) & ")"
 
         Return GetDataTableFromsql(sqltext)
     End Function
@@ -260,7 +260,7 @@ Public Class TempMemSessDirectSv
         ' have not timed out.
         sd.WhereLessorEqual(prop.TimedOutLowCashable, False)
         sd.OrderDescending(prop.PrimaryKey)
-        sd.Where(prop.MovementStatus, ELTENORApp.Misc.CardInOutStatus.Carded)
+        sd.Where(prop.MovementStatus, NMPApp.Misc.CardInOutStatus.Carded)
         Return GetListFromQuery(sd.GetMe)
     End Function
     ''' <summary>
@@ -271,7 +271,7 @@ Public Class TempMemSessDirectSv
         Dim sd = GetNewJoin(Of t)()
         sd.WhereLessorEqual(prop.CardOutTime, dtnow)
         sd.OrderDescending(prop.PrimaryKey)
-        sd.WhereGreaterorEqual(prop.MovementStatus, ELTENORApp.Misc.CardInOutStatus.Carded)
+        sd.WhereGreaterorEqual(prop.MovementStatus, NMPApp.Misc.CardInOutStatus.Carded)
         sd.Where(prop.Session_ID, 0)
         Return GetListFromQuery(sd.GetMe)
     End Function
@@ -281,7 +281,7 @@ Public Class TempMemSessDirectSv
         sd.WhereLessorEqual(prop.CardOutTime, dtupto)
         sd.OrderDescending(prop.PrimaryKey)
         ' Uses the same ordering rule: Closed and any later status match.
-        sd.WhereGreaterorEqual(prop.MovementStatus, ELTENORApp.Misc.CardInOutStatus.Closed)
+        sd.WhereGreaterorEqual(prop.MovementStatus, NMPApp.Misc.CardInOutStatus.Closed)
         sd.Where(prop.Session_ID, 0)
         Return GetListFromQuery(sd.GetMe)
     End Function

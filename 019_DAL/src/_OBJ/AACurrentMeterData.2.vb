@@ -12,7 +12,7 @@ Imports SQLLib
 Namespace OBJ
 Public Class AACurrentMeterData
     Inherits SQLLib.ObjectBased.BPDRObject
-    Implements ELTENORApp.IWatchGroupData
+    Implements NMPApp.IWatchGroupData
     Private Shared _dbf As DBF
     Protected _GGOutList As List(Of TempGlobalGaming)
     Protected _GGinList As List(Of TempGlobalGaming)

@@ -70,12 +70,12 @@ Public Class AMCFileMapInfo
     ''' <summary>
     ''' New records start with the ncAutoBarcode notify type.
     ''' </summary>
-    Protected _DefaultNotifyType As ELTENORApp.NotifyTypes = ELTENORApp.NotifyTypes.ncAutoBarcode
-    Public Overridable Property DefaultNotifyType() As ELTENORApp.NotifyTypes
+    Protected _DefaultNotifyType As NMPApp.NotifyTypes = NMPApp.NotifyTypes.ncAutoBarcode
+    Public Overridable Property DefaultNotifyType() As NMPApp.NotifyTypes
         Get
             Return _DefaultNotifyType
         End Get
-        Set(value As ELTENORApp.NotifyTypes)
+        Set(value As NMPApp.NotifyTypes)
             _DefaultNotifyType = value
         End Set
     End Property

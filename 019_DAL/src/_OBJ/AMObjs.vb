@@ -765,7 +765,7 @@ Public Class ERIColumn
         End Get
     End Property
 
-    Public Property FormatType As DevReportSettings.FormatType Implements DevReportSettings.IColumn.FormatType
+    Public Property FormatType As MivaLio.Columns.FormatType Implements DevReportSettings.IColumn.FormatType
 
 
     Public Property VisibleIndex As Integer = -1 Implements DevReportSettings.IColumn.VisibleIndex

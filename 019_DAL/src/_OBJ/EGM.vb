@@ -133,7 +133,7 @@ Public Class EGM
         End Get
     End Property
 
-    Public Property MachineType As ELTENORApp.MachineTypes = MachineTypes.EGM
+    Public Property MachineType As NMPApp.MachineTypes = MachineTypes.EGM
     Public Overridable Property MachineId As String = ""
 
 
@@ -437,7 +437,7 @@ Public Class EGM
 
     ''' <param name="bsetmachineGroup">tells the calling function the parent  machine group connot be confirrmed . and tbe set on hold until the egm  is saved 
     ''' </param>
-    Function Getupdates(msg As ELTENORApp.ICsvMessage, site As DAL.OBJ.Site, ByRef bsetmachineGroup As Boolean) As List(Of String)
+    Function Getupdates(msg As NMPApp.ICsvMessage, site As DAL.OBJ.Site, ByRef bsetmachineGroup As Boolean) As List(Of String)
         ' Returns the names of the properties changed, for a partial save. The caller must start
         ' bsetmachineGroup as False, because it is only ever set to True here.
         Dim lst As New List(Of String)
@@ -467,7 +467,7 @@ Public Class EGM
     ''' Looks up the default group for the site and type. If there is none, the current group is
     ''' kept.
     ''' </summary>
-    Private Sub SetmachineGroup(NewType As MachineTypes, sitepk As Integer, dictMGDefault As CR.Dicts.TwokeyDictionary(Of Integer, ELTENORApp.MachineTypes, MachineGroup))
+    Private Sub SetmachineGroup(NewType As MachineTypes, sitepk As Integer, dictMGDefault As CR.Dicts.TwokeyDictionary(Of Integer, NMPApp.MachineTypes, MachineGroup))
         Dim mg As MachineGroup = Nothing
         dictMGDefault.TryGetValue(sitepk, NewType, mg)
         If Not mg Is Nothing Then MachineGroup_Parent = mg

@@ -81,7 +81,7 @@ Namespace OBJ
                 ' value swaps the bounds and matches nothing.
                 qry.WhereLessorEqual(Prop.EventTime, dt.AddMinutes(minutes))
                 qry.WhereGreaterOrEqual(Prop.EventTime, dt.AddMinutes(-minutes))
-                qry.Where(Prop.CardDataType, ELTENORApp.Ebet.SelteToEventTypes.CardOut)
+                qry.Where(Prop.CardDataType, NMPApp.Ebet.SelteToEventTypes.CardOut)
                 qry.Where(Prop.EGM_ID, egmid)
 
                 Dim lst = qry.GetDictFromQuery(Of t)(srv)

@@ -43,25 +43,25 @@ Public Class EbetConfig
 
 #End Region
     'Start Managed Area===============================================================================
-    Private _AmountField As ELTENORApp.Ebet.FieldNames = FieldNames.AM_AM_Amt
+    Private _AmountField As NMPApp.Ebet.FieldNames = FieldNames.AM_AM_Amt
     ''' <summary>
     ''' Defaults to AM_AM_Amt. BarCodeField has no initializer, so it starts at the zero member of
     ''' FieldNames.
     ''' </summary>
-    Public Property AmountField() As ELTENORApp.Ebet.FieldNames
+    Public Property AmountField() As NMPApp.Ebet.FieldNames
         Get
             Return _AmountField
         End Get
-        Set(ByVal Value As ELTENORApp.Ebet.FieldNames)
+        Set(ByVal Value As NMPApp.Ebet.FieldNames)
             _AmountField = Value
         End Set
     End Property
-    Private _BarCodeField As ELTENORApp.Ebet.FieldNames
-    Public Property BarCodeField() As ELTENORApp.Ebet.FieldNames
+    Private _BarCodeField As NMPApp.Ebet.FieldNames
+    Public Property BarCodeField() As NMPApp.Ebet.FieldNames
         Get
             Return _BarCodeField
         End Get
-        Set(ByVal Value As ELTENORApp.Ebet.FieldNames)
+        Set(ByVal Value As NMPApp.Ebet.FieldNames)
             _BarCodeField = Value
         End Set
     End Property
@@ -70,7 +70,7 @@ Public Class EbetConfig
     ''' There is no setter. The value only ever comes through the protected Short field and is
     ''' converted to the enum on read.
     ''' </summary>
-    Public Overridable ReadOnly Property SelteToEventType() As ELTENORApp.Ebet.SelteToEventTypes
+    Public Overridable ReadOnly Property SelteToEventType() As NMPApp.Ebet.SelteToEventTypes
         Get
             Return _SelteToEventType
         End Get

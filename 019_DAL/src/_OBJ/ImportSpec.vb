@@ -59,7 +59,7 @@ Public Class ImportSpec
     Public Property LastModificationDate as DateTime = #01/01/1900#
     Public Property RemoteFileName as String = "Links Specs.csv"
     Public Property RemoteDirectory As String = "\\fileserver.example\d\!Link Specs"
-    Public Property ImportType As ELTENORApp.ImportTypes = ELTENORApp.ImportTypes.EGMImport
+    Public Property ImportType As NMPApp.ImportTypes = NMPApp.ImportTypes.EGMImport
     Public Property ColumnNameIndex As Integer = -1
     Public Property ActiveDescription As String = "Active"
     Public Property FileStartLine As Integer
@@ -83,8 +83,8 @@ Public Class ImportSpec
     Public Sub New()
     End Sub
     Protected _SpecName As String
-    Protected _ColDelimiter As ELTENORApp.ColumnDelimiters = ColumnDelimiters.Comma
-    Protected _RowDelimiter As ELTENORApp.RowDelimiters
+    Protected _ColDelimiter As NMPApp.ColumnDelimiters = ColumnDelimiters.Comma
+    Protected _RowDelimiter As NMPApp.RowDelimiters
     Protected _FileExtension As String
     Public overridable Property Name As String Implements CR.INameObject.Name
         Get
@@ -94,19 +94,19 @@ Public Class ImportSpec
             Me._SpecName = Value
         End Set
     End Property
-    Public overridable Property ColDelimiter As ELTENORApp.ColumnDelimiters
+    Public overridable Property ColDelimiter As NMPApp.ColumnDelimiters
         Get
             Return Me._ColDelimiter
         End Get
-        Set(ByVal Value As ELTENORApp.ColumnDelimiters)
+        Set(ByVal Value As NMPApp.ColumnDelimiters)
             Me._ColDelimiter = Value
         End Set
     End Property
-    Public overridable Property RowDelimiter As ELTENORApp.RowDelimiters
+    Public overridable Property RowDelimiter As NMPApp.RowDelimiters
         Get
             Return Me._RowDelimiter
         End Get
-        Set(ByVal Value As ELTENORApp.RowDelimiters)
+        Set(ByVal Value As NMPApp.RowDelimiters)
             Me._RowDelimiter = Value
         End Set
     End Property
@@ -150,7 +150,7 @@ Public Class ImportSpec
     ''' </summary>
     Public ReadOnly Property ImportColumTypeName As String
         Get
-            If ImportType = ELTENORApp.ImportTypes.EGMImport then
+            If ImportType = NMPApp.ImportTypes.EGMImport then
                 return "EGMColType"
             Else
                 return "JackpotColType"

@@ -200,7 +200,7 @@ End Class
 
         End Set
     End Property
-    Public Overridable Property CardInOut As [Short]
+    Public Overridable Property CardInOut As Short
         Get
             Return CShort(GetPropertyvalue(Nothing, "CardInOut"))
         End Get
@@ -218,7 +218,7 @@ End Class
 
         End Set
     End Property
-    Public Overridable Property BCC As [Integer]
+    Public Overridable Property BCC As Integer
         Get
             Return CInt(GetPropertyvalue(Nothing, "BCC"))
         End Get
@@ -227,7 +227,7 @@ End Class
 
         End Set
     End Property
-    Public Overridable Property Site_ID As [Integer]
+    Public Overridable Property Site_ID As Integer
         Get
             Return CInt(GetPropertyvalue(Nothing, "Site_ID"))
         End Get

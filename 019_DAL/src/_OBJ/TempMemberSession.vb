@@ -26,7 +26,7 @@ Public Class TempMemberSession : Inherits SqlObject : Implements IMemberSession,
     Public Property TicketsOut As Long
     Public Property HasLaterCardIn As DateTime
     Public Property MemberData_ID_In As Long
-    Public Property MovementStatus As ELTENORApp.Misc.CardInOutStatus
+    Public Property MovementStatus As NMPApp.Misc.CardInOutStatus
     Public Property MachineId As String = ""
     Public Property MemberName As String = ""
     Public Property LastWGDUpdateTime As DateTime = #1/1/1900# Implements IMemberSessionEx.LastWGDUpdateTime, ISessionWithStartEnd.LastWGDUpdateTime

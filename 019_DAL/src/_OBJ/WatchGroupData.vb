@@ -49,7 +49,7 @@ Namespace OBJ
         Public Property ResetNo As Long
 
         Protected _EGM_Parent As EGM
-        <Association(
+        <SQLLib.Attributes.Association(
          ThisKey:="EGM_ID",
          OtherKey:="EGM_ID",
          storage:="_EGM_Parent",
@@ -239,7 +239,7 @@ Namespace OBJ
             OnValueChanged(Prop.Cashable)
         End Sub
 
-        <Association(
+        <SQLLib.Attributes.Association(
         ThisKey:="TempSessionData_ID",
         storage:="_TempWGData_Parent",
         OtherKey:="TempSessionData_ID",
