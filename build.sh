@@ -26,11 +26,16 @@ pids=()
 cleanup() { for p in "${pids[@]}"; do kill "$p" 2>/dev/null; done; }
 trap cleanup EXIT
 free_port() { /usr/bin/python3 -c 'import socket;s=socket.socket();s.bind(("127.0.0.1",0));print(s.getsockname()[1])'; }
-if [ -f stubs/SqlServer/start.sh ]; then
-  export BACKEND_SQL_PORT=$(free_port)
-  bash stubs/SqlServer/start.sh "$BACKEND_SQL_PORT" "$run/sqldata" > "$run/sqlserver.log" 2>&1 &
+sqlstub=stubs/SqlServer/bin/Debug/SqlServer.dll
+if [ -f "$sqlstub" ]; then
+  export BACKEND_SQL_PORT=$(free_port) BACKEND_SQL_USER=sa BACKEND_SQL_PASSWORD='StandIn#1'
+  dbs=(--create ValraNia)
+  [ -d 019_DAL/Schema ] && dbs=(--load ValraNia=019_DAL/Schema --load NMTest_ClientLog=019_DAL/Schema)
+  dotnet "$sqlstub" --port "$BACKEND_SQL_PORT" --data "$run/sqldata" --user sa --password "$BACKEND_SQL_PASSWORD" \
+    "${dbs[@]}" > "$run/sqlserver.log" 2>&1 &
   pids+=($!)
-  for i in $(seq 1 100); do (exec 3<>/dev/tcp/127.0.0.1/$BACKEND_SQL_PORT) 2>/dev/null && break; sleep 0.2; done
+  for i in $(seq 1 150); do grep -q "listening" "$run/sqlserver.log" && break; sleep 0.2; done
+  grep -q "listening" "$run/sqlserver.log" || { echo "the SQL Server stand-in did not start:"; tail -20 "$run/sqlserver.log"; }
 fi
 export BACKEND_SMTP_PORT=$(free_port)
 export BACKEND_SMTP_DIR="$run/mail"  # messages land in $BACKEND_SMTP_DIR/box/new

@@ -16,7 +16,8 @@ End Class
 ''' <summary>Where the results of a batch go: the TDS session, or the schema loader.</summary>
 Public Interface IResultSink
     Sub ResultSet(cols As List(Of ColumnInfo), rows As List(Of Object()))
-    Sub Done(count As Long, hasCount As Boolean)
+    ''' <summary>A statement ended; curCmd is TDS's SELECT/INSERT/DELETE/UPDATE code (C1/C3/C4/C5).</summary>
+    Sub Done(count As Long, curCmd As Integer)
     Sub TranChanged(kind As Integer, descriptor As Long)
     Sub DbChanged(oldDb As String, newDb As String)
 End Interface
@@ -560,12 +561,12 @@ Public Class Engine
                                  End If
                              Else
                                  Sink.ResultSet(Describe(rd, rows, hints), rows)
-                                 Sink.Done(rows.Count, True)
+                                 Sink.Done(rows.Count, &HC1)
                              End If
                              _rowcount = rows.Count
                          Else
                              _rowcount = Math.Max(0, rd.RecordsAffected)
-                             If isDml Then Sink.Done(_rowcount, True)
+                             If isDml Then Sink.Done(_rowcount, If(toks(0).IsW("INSERT"), &HC3, If(toks(0).IsW("DELETE"), &HC4, &HC5)))
                          End If
                      End Using
                      Return 0

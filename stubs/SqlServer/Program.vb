@@ -93,7 +93,7 @@ Module Program
         Implements IResultSink
         Public Sub ResultSet(cols As List(Of ColumnInfo), rows As List(Of Object())) Implements IResultSink.ResultSet
         End Sub
-        Public Sub Done(count As Long, hasCount As Boolean) Implements IResultSink.Done
+        Public Sub Done(count As Long, curCmd As Integer) Implements IResultSink.Done
         End Sub
         Public Sub TranChanged(kind As Integer, descriptor As Long) Implements IResultSink.TranChanged
         End Sub

@@ -26,6 +26,7 @@ Public Class TdsSession
     Private _pendTok As Integer
     Private _pendStatus As Integer
     Private _pendCount As Long
+    Private _pendCmd As Integer
 
     Public Sub New(client As TcpClient, settings As Settings)
         _client = client
@@ -298,11 +299,11 @@ Public Class TdsSession
         If _pendTok = 0 Then Return
         Dim tok = _pendTok
         _pendTok = 0
-        WriteDone(tok, _pendStatus Or If(final, 0, 1), _pendCount)
+        WriteDone(tok, _pendStatus Or If(final, 0, 1), _pendCount, _pendCmd)
     End Sub
 
-    Private Sub WriteDone(token As Integer, status As Integer, count As Long)
-        _w.U8(token) : _w.U16(status) : _w.U16(0) : _w.I64(count)
+    Private Sub WriteDone(token As Integer, status As Integer, count As Long, Optional curCmd As Integer = 0)
+        _w.U8(token) : _w.U16(status) : _w.U16(curCmd) : _w.I64(count)
     End Sub
 
     Private Sub WriteError(e As TSqlError)
@@ -342,10 +343,11 @@ Public Class TdsSession
         Next
     End Sub
 
-    Public Sub Done(count As Long, hasCount As Boolean) Implements IResultSink.Done
+    Public Sub Done(count As Long, curCmd As Integer) Implements IResultSink.Done
         FlushPending(False)
         _pendTok = If(_inRpc OrElse _engine.ProcDepth > 0, &HFF, &HFD)
-        _pendStatus = If(hasCount, &H10, 0)
+        _pendStatus = &H10
+        _pendCmd = curCmd
         _pendCount = count
     End Sub
 

@@ -1,6 +1,6 @@
-' The launcher's own SQL (SqlReleaseSource, ClientRecorder) against the SQL Server stand-in.
-' .ci/run starts the stand-in and gives its port in BACKEND_SQL_PORT (login BACKEND_SQL_USER /
-' BACKEND_SQL_PASSWORD, by default sa / StandIn#1, database ValraNia).
+' The launcher's own SQL (SqlReleaseSource, ClientRecorder) against the SQL Server stand-in and the
+' project's schema (019_DAL/Schema). stubs/SqlServer/start.sh, which build.sh runs, gives its port in
+' BACKEND_SQL_PORT (login BACKEND_SQL_USER / BACKEND_SQL_PASSWORD, by default sa / StandIn#1, database ValraNia).
 Public Class LauncherSqlTests
     Private Shared ReadOnly Port As String = Environment.GetEnvironmentVariable("BACKEND_SQL_PORT")
     Private Shared ReadOnly User As String = If(Environment.GetEnvironmentVariable("BACKEND_SQL_USER"), "sa")
@@ -12,19 +12,6 @@ Public Class LauncherSqlTests
         Assert.False(String.IsNullOrEmpty(Port), "BACKEND_SQL_PORT is not set: start stubs/SqlServer first")
         Return ServerLocator.BuildConnectionString("127.0.0.1," & Port, database, User, If(pw, Password))
     End Function
-
-    Public Sub New()
-        ' The tables the launcher reads, where the schema has not made them yet.
-        Exec("IF OBJECT_ID('dbo.FileStoreReleases') IS NULL CREATE TABLE dbo.FileStoreReleases (ReleaseId int IDENTITY(1,1) NOT NULL PRIMARY KEY, " &
-             "Component varchar(50) NOT NULL, Version varchar(50) NOT NULL, State varchar(20) NOT NULL, ListText nvarchar(max) NULL, " &
-             "ListSha256 char(64) NULL, CreatedUtc datetime NOT NULL, PublishedUtc datetime NULL, PublishedBy varchar(300) NULL)")
-        Exec("IF OBJECT_ID('dbo.FileStoreBlobs') IS NULL CREATE TABLE dbo.FileStoreBlobs (Sha256 char(64) NOT NULL PRIMARY KEY, " &
-             "Length bigint NOT NULL, ChunkCount int NOT NULL, CompletedUtc datetime NOT NULL)")
-        Exec("IF OBJECT_ID('dbo.FileStoreChunks') IS NULL CREATE TABLE dbo.FileStoreChunks (Sha256 char(64) NOT NULL, " &
-             "ChunkNo int NOT NULL, Data varbinary(max) NOT NULL, PRIMARY KEY (Sha256, ChunkNo))")
-        Exec("IF OBJECT_ID('dbo.SUpdateClients') IS NULL CREATE TABLE dbo.SUpdateClients (SUpdateClient_ID int IDENTITY(1,1) NOT NULL PRIMARY KEY, " &
-             "ComputerName varchar(300) NULL, AppType varchar(50) NULL, LastUpdateVersion varchar(50) NULL, LastUpdateDate datetime NULL)")
-    End Sub
 
     Private Shared Function Exec(sql As String, ParamArray values As Object()) As Object
         Using con As New SqlConnection(Cs())

@@ -76,6 +76,12 @@ Public MustInherit Class Bpobject
             Return DBNull.Value
         End Function
 
+        Public ReadOnly Property PropNamewithBrackets As String
+            Get
+                Return "[" & PropName & "]"
+            End Get
+        End Property
+
         Public Overrides Function ToString() As String
             Return PropName
         End Function

@@ -59,77 +59,42 @@ Public MustInherit Class DBFuncs
     Public Function ExecuteDelete(q As DeleteQuery, Optional ByRef ex As Exception = Nothing) As Integer
         Return srv.ExecuteCommand(q.GetComand, ex)
     End Function
-End Class
 
-''' <summary>
-''' Queries and saves of one row-backed type t. Saving inserts when the object ShouldInsert (the
-''' new identity comes back into PrimaryKey unless IncludePKInInsert) and otherwise updates by key
-''' the columns given (all when none are given).
-''' </summary>
-Public MustInherit Class DBFGen(Of t As {New, Bpobject})
-    Inherits DBFuncs
-
-    Public Function GetNewSelectquery() As SelectQuery
-        Return BPQuery.GetNewSelectquery(Of t)()
+    ''' <summary>
+    ''' Inserts when the object ShouldInsert (the new identity comes back into PrimaryKey unless
+    ''' IncludePKInInsert), else updates by key the columns given (all when none are given).
+    ''' </summary>
+    Public Function SaveObject(obj As Bpobject, Optional sprops As IEnumerable(Of BuilderProp) = Nothing, Optional ByRef ex As Exception = Nothing) As Boolean
+        Return SaveBP(CType(obj, BPDRObject), sprops, ex)
     End Function
 
-    Public Function GetNewUpdatequery() As Updatequery
-        Return BPQuery.GetNewUpdatequery(Of t)()
-    End Function
-
-    Public Function GetNewDeletequery() As DeleteQuery
-        Return BPQuery.GetNewdeletequery(Of t)()
-    End Function
-
-    Public Function GetDictAll(Of g As {New, t})() As Dictionary(Of Object, g)
-        Return BPQuery.GetNewSelectquery(Of g)().GetDictFromQuery(Of g)(srv)
-    End Function
-
-    Public Function GetOneByPk(Of g As {New, t})(pk As Object) As g
-        Dim q = BPQuery.GetNewSelectquery(Of g)()
-        q.Where(New BuilderProp("PrimaryKey"), pk)
-        Return q.GetListFromQuery(Of g)(srv).FirstOrDefault
-    End Function
-
-    ''' <summary>All rows ordered by the column the type names in NameProperty (else by key).</summary>
-    Public Function GetAllByNameOf(Of g As {New, t})() As List(Of g)
-        Dim q = BPQuery.GetNewSelectquery(Of g)()
-        Dim pi = GetType(g).GetProperty("NameProperty")
-        q.OrderAscending(New BuilderProp(If(pi IsNot Nothing AndAlso pi.PropertyType Is GetType(String), CStr(pi.GetValue(New g, Nothing)), "PrimaryKey")))
-        Return q.GetListFromQuery(Of g)(srv)
-    End Function
-
-    Public Function SaveObject(obj As t, Optional sprops As IEnumerable(Of BuilderProp) = Nothing) As Boolean
-        Return SaveBP(CType(CObj(obj), BPDRObject), sprops)
-    End Function
-
-    Public Function SaveOneproperty(obj As t, sprop As BuilderProp) As Boolean
+    Public Function SaveOneproperty(obj As Bpobject, sprop As BuilderProp) As Boolean
         Return SaveObject(obj, {sprop})
     End Function
 
-    Public Function SaveObjectTwoProperties(obj As t, sprop1 As BuilderProp, sprop2 As BuilderProp) As Boolean
+    Public Function SaveObjectTwoProperties(obj As Bpobject, sprop1 As BuilderProp, sprop2 As BuilderProp) As Boolean
         Return SaveObject(obj, {sprop1, sprop2})
     End Function
 
-    Public Function SaveObjectThreeProperties(obj As t, sprop1 As BuilderProp, sprop2 As BuilderProp, sprop3 As BuilderProp) As Boolean
+    Public Function SaveObjectThreeProperties(obj As Bpobject, sprop1 As BuilderProp, sprop2 As BuilderProp, sprop3 As BuilderProp) As Boolean
         Return SaveObject(obj, {sprop1, sprop2, sprop3})
     End Function
 
-    Public Function SaveObjectwithProps(obj As t, sprops As IEnumerable(Of BuilderProp)) As Boolean
+    Public Function SaveObjectwithProps(obj As Bpobject, sprops As IEnumerable(Of BuilderProp)) As Boolean
         Return SaveObject(obj, sprops)
     End Function
 
-    Public Function SaveWithProperties(obj As t, ParamArray sprops() As BuilderProp) As Boolean
+    Public Function SaveWithProperties(obj As Bpobject, ParamArray sprops() As BuilderProp) As Boolean
         Return SaveObject(obj, sprops)
     End Function
 
-    Public Function Delete(obj As t) As Boolean
-        Dim q = GetNewDeletequery()
-        q.Where(New BuilderProp("PrimaryKey"), obj.PrimaryKey)
-        Return ExecuteDelete(q) >= 0
+    Public Function Delete(obj As Bpobject) As Boolean
+        Dim cmd As New SqlCommand("DELETE FROM [" & obj.GetTableName & "] WHERE [" & obj.PrimaryKeyName & "] = @pk")
+        cmd.Parameters.Add(New SqlParameter("@pk", SqlObject.ToDbValue(obj.PrimaryKey)))
+        Return srv.ExecuteCommand(cmd) >= 0
     End Function
 
-    Private Function SaveBP(obj As BPDRObject, sprops As IEnumerable(Of BuilderProp)) As Boolean
+    Private Function SaveBP(obj As BPDRObject, sprops As IEnumerable(Of BuilderProp), ByRef ex As Exception) As Boolean
         Dim holder = obj.PropHolder
         Dim cmd As New SqlCommand
         Dim cols As New List(Of String), vals As New List(Of String)
@@ -142,7 +107,6 @@ Public MustInherit Class DBFGen(Of t As {New, Bpobject})
             cols.Add("[" & bp.PropName & "]")
             vals.Add(pname)
         Next
-        Dim ex As Exception = Nothing
         If isinsert Then
             If obj.IncludePKInInsert Then
                 cmd.Parameters.Add(New SqlParameter("@pk", SqlObject.ToDbValue(obj.PrimaryKey)))
@@ -168,6 +132,50 @@ Public MustInherit Class DBFGen(Of t As {New, Bpobject})
         cmd.CommandText = "UPDATE [" & obj.GetTableName & "] SET " & String.Join(", ", sets) & " WHERE [" & obj.PrimaryKeyName & "] = @pk"
         Return srv.ExecuteCommand(cmd, ex) >= 0
     End Function
+End Class
+
+''' <summary>
+''' Queries and saves of one row-backed type t. Saving inserts when the object ShouldInsert (the
+''' new identity comes back into PrimaryKey unless IncludePKInInsert) and otherwise updates by key
+''' the columns given (all when none are given).
+''' </summary>
+Public MustInherit Class DBFGen(Of t As {New, Bpobject})
+    Inherits DBFuncs
+
+    Public Function GetNewSelectquery() As SelectQuery
+        Return BPQuery.GetNewSelectquery(Of t)()
+    End Function
+
+    Public Function GetNewUpdatequery() As Updatequery
+        Return BPQuery.GetNewUpdatequery(Of t)()
+    End Function
+
+    Public Function GetNewDeletequery() As DeleteQuery
+        Return BPQuery.GetNewdeletequery(Of t)()
+    End Function
+
+    Public Function GetOneOf(Of g As {New, t})(q As BPQuery) As g
+        Return q.GetListFromQuery(Of g)(srv).FirstOrDefault
+    End Function
+
+    Public Function GetDictAll(Of g As {New, t})() As Dictionary(Of Object, g)
+        Return BPQuery.GetNewSelectquery(Of g)().GetDictFromQuery(Of g)(srv)
+    End Function
+
+    Public Function GetOneByPk(Of g As {New, t})(pk As Object) As g
+        Dim q = BPQuery.GetNewSelectquery(Of g)()
+        q.Where(New BuilderProp("PrimaryKey"), pk)
+        Return q.GetListFromQuery(Of g)(srv).FirstOrDefault
+    End Function
+
+    ''' <summary>All rows ordered by the column the type names in NameProperty (else by key).</summary>
+    Public Function GetAllByNameOf(Of g As {New, t})() As List(Of g)
+        Dim q = BPQuery.GetNewSelectquery(Of g)()
+        Dim pi = GetType(g).GetProperty("NameProperty")
+        q.OrderAscending(New BuilderProp(If(pi IsNot Nothing AndAlso pi.PropertyType Is GetType(String), CStr(pi.GetValue(New g, Nothing)), "PrimaryKey")))
+        Return q.GetListFromQuery(Of g)(srv)
+    End Function
+
 End Class
 End Namespace
 

@@ -18,6 +18,11 @@ Public MustInherit Class SQLService(Of T As {New, SqlObject})
         Return New JoinInfo(Of g)
     End Function
 
+    ''' <summary>A query over this service's table (not g's), read as objects of type g.</summary>
+    Public Function GetNonInheritedJoin(Of g As {New, SqlObject})() As JoinInfo(Of g)
+        Return New T().SqlData(Of g)()
+    End Function
+
     Protected Overridable Function GetCommandwitherr(con As SqlConnection, sqldata As JoinInfo) As SqlCommand
         If con.State <> ConnectionState.Open AndAlso Not GetConnectionOpen(con, sqldata.Ex) Then Return Nothing
         Dim cmd = sqldata.GetCommand(sqldata.GetSQL)
@@ -37,12 +42,17 @@ Public MustInherit Class SQLService(Of T As {New, SqlObject})
         Return GetdtfromCommandHandleerr(sqldata.GetCommand(sqldata.GetSQL), sqldata)
     End Function
 
-    Public Overridable Function GetListFromQuery(Of g As {New, SqlObject})(sqldata As JoinInfo) As List(Of g)
+    ''' <summary>
+    ''' The rows as objects of type g; for an interface or abstract g, as objects of the query's
+    ''' type.
+    ''' </summary>
+    Public Overridable Function GetListFromQuery(Of g)(sqldata As JoinInfo) As List(Of g)
         Dim lst As New List(Of g)
         Dim dt = GetDataTableWithErr(sqldata.GetMe)
         If dt Is Nothing Then Return lst
+        Dim ot = If(GetType(g).IsInterface OrElse GetType(g).IsAbstract, sqldata.GetMe.ObjectType, GetType(g))
         For Each dr As DataRow In dt.Rows
-            lst.Add(CType(sqldata.GetMe.Fill(New g, dr), g))
+            lst.Add(CType(CObj(sqldata.GetMe.Fill(CType(Activator.CreateInstance(ot), SqlObject), dr)), g))
         Next
         Return lst
     End Function
