@@ -29,10 +29,7 @@ free_port() { /usr/bin/python3 -c 'import socket;s=socket.socket();s.bind(("127.
 sqlstub=stubs/SqlServer/bin/Debug/SqlServer.dll
 if [ -f "$sqlstub" ]; then
   export BACKEND_SQL_PORT=$(free_port) BACKEND_SQL_USER=sa BACKEND_SQL_PASSWORD='StandIn#1'
-  dbs=(--create ValraNia)
-  [ -d 019_DAL/Schema ] && dbs=(--load ValraNia=019_DAL/Schema --load NMTest_ClientLog=019_DAL/Schema)
-  dotnet "$sqlstub" --port "$BACKEND_SQL_PORT" --data "$run/sqldata" --user sa --password "$BACKEND_SQL_PASSWORD" \
-    "${dbs[@]}" > "$run/sqlserver.log" 2>&1 &
+  bash stubs/SqlServer/start.sh "$BACKEND_SQL_PORT" "$run/sqldata" > "$run/sqlserver.log" 2>&1 &
   pids+=($!)
   for i in $(seq 1 150); do grep -q "listening" "$run/sqlserver.log" && break; sleep 0.2; done
   grep -q "listening" "$run/sqlserver.log" || { echo "the SQL Server stand-in did not start:"; tail -20 "$run/sqlserver.log"; }

@@ -297,7 +297,7 @@ Namespace Serv
 
         End Sub
 
-        Function SampleFunction() As List(Of DAL.OBJ.TempGlobalGaming)
+        Function SampleFunction() As List(Of DAL.OBJ.tgg)
             Dim jn = GetNewJoin()
 
             Return GetListFromQuery(jn.GetMe)

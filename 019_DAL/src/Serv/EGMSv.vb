@@ -390,7 +390,7 @@ Public Class EGMSv
         ams.OrderAscending(prop.egmElectronicId)
         Dim macheliid As Long
         For Each es As OBJ.EGM In GetListFromQuery(ams.GetMe)
-            macheliid = Math.Max(macheliid, es.egmElectronicId)
+            macheliid = Math.Max(macheliid, CLng(es.egmElectronicId))
         Next
 
         macheliid += 195

@@ -26,7 +26,7 @@ Public Class MemSessionDataDirSv
     ''' Despite its name, enddate is an inclusive lower bound on UpdateTime. Only sessions listed in
     ''' sesspklst are considered.
     ''' </summary>
-    Public Function Getsessions(sesspklst As List(Of Long), enddate As Date) As List(Of OBJ.MemberSessionsDir)
+    Public Function Getsessions(sesspklst As List(Of Long), enddate As Date) As List(Of OBJ.MemSessionDataDir)
         Dim jn = GetNewJoin()
         jn.WhereIn(prop.MemberSession_ID, sesspklst)
         jn.WhereGreaterorEqual(prop.UpdateTime, enddate)

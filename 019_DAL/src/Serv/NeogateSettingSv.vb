@@ -48,7 +48,7 @@ Public Class NeogateSettingSv
         jn.OuterJoin(prop.AMConnection_Parent)
         Dim l As List(Of NeogateSetting) = Me.GetListFromQuery(jn.GetMe)
         Dim lr As New List(Of NeogateSetting)
-        For Each obj In l
+        For Each obj As NeogateSetting In l
             If obj.AMConnection_Parent Is Nothing Then
                 lr.Add(obj)
             End If

@@ -51,7 +51,7 @@ Public Class TempMemSessDirectSv
     ''' </summary>
     Public Function Get1stsession(Of t As {New, TempMemSessDirect})(dt As Date, egm As EGM) As t
         Dim j = GetNewJoin(Of t)()
-        Dim stg = "(" & prop.CardTimeFinish & " >= " & DAL.OBJ.DateExtensions.Sqlstring(dt.AddMinutes(1)) & " or "
+        Dim stg = "(" & prop.CardTimeFinish & " >= " & DAL.DateExtensions.Sqlstring(dt.AddMinutes(1)) & " or "
         stg &= prop.CardTimeFinish & " = " & "'1900-01-01 00:00:00.000')"
         j.Where(stg)
         j.WhereGreaterorEqual(prop.CardTimeStart, dt.AddMinutes(-1))
@@ -201,10 +201,10 @@ Public Class TempMemSessDirectSv
             j.WhereLessorEqual(prop.EGM_ID, MaxEgmid)
         End If
         Dim stg = "((" & prop.MovementStatus & " = " & CInt(CardInOutStatus.moneyblocked6)
-        stg &= " or " & prop.LastWGDUpdateTime & " >= " & DAL.OBJ.DateExtensions.Sqlstring(dtlastcardfinish)
-        stg &= " or " & prop.CardTimeFinish & " >= " & DAL.OBJ.DateExtensions.Sqlstring(dtlastcardfinish)
+        stg &= " or " & prop.LastWGDUpdateTime & " >= " & DAL.DateExtensions.Sqlstring(dtlastcardfinish)
+        stg &= " or " & prop.CardTimeFinish & " >= " & DAL.DateExtensions.Sqlstring(dtlastcardfinish)
         stg &= " or " & prop.CardTimeFinish & " = " & "'1900-01-01 00:00:00.000')"
-        stg &= " or (CardTimeStart >= " & DAL.OBJ.DateExtensions.Sqlstring(dtlastcardfinish.AddMinutes(-60)) & " and  " &
+        stg &= " or (CardTimeStart >= " & DAL.DateExtensions.Sqlstring(dtlastcardfinish.AddMinutes(-60)) & " and  " &
                     "LastWGDUpdateTime = '1900-01-01 00:00:00.000'))"
         j.Where(stg)
 
@@ -239,7 +239,7 @@ Public Class TempMemSessDirectSv
     Public Function GetAllLatestCardIns(lastupdatetimePlus As Date) As DataTable
         Dim sss As String = "SELECT        MAX(MemberSession_ID) AS MemberSession_ID, EGM_ID, MovementStatus " &
                 "FROM TempMemberSessions "
-        sss &= " WHERE(LastWGDUpdateTime < " & OBJ.DateExtensions.Sqlstring(lastupdatetimePlus) & ")"
+        sss &= " WHERE(LastWGDUpdateTime < " & DAL.DateExtensions.Sqlstring(lastupdatetimePlus) & ")"
         sss &= " GROUP BY EGM_ID, MovementStatus"
         sss &= " HAVING    (MovementStatus = 6)"
         Return GetDataTableFromsql(sss, 30)
@@ -386,10 +386,10 @@ Public Class TempMemSessDirectSv
     Public Function ZGetview(Of t As {New, TempMemSessDirect})(startTime As Date, endtime As Date) As List(Of t)
         Dim j = GetNewJoin(Of t)()
 
-        Dim stg = "( " & prop.CardTimeFinish & " > " & DAL.OBJ.DateExtensions.Sqlstring(startTime)
-        stg &= " and " & prop.CardTimeFinish & " < " & DAL.OBJ.DateExtensions.Sqlstring(endtime) & " )"
-        stg &= " Or ( " & prop.CardTimeStart & " > " & DAL.OBJ.DateExtensions.Sqlstring(startTime)
-        stg &= "and " & prop.CardTimeStart & " < " & DAL.OBJ.DateExtensions.Sqlstring(endtime) & " )"
+        Dim stg = "( " & prop.CardTimeFinish & " > " & DAL.DateExtensions.Sqlstring(startTime)
+        stg &= " and " & prop.CardTimeFinish & " < " & DAL.DateExtensions.Sqlstring(endtime) & " )"
+        stg &= " Or ( " & prop.CardTimeStart & " > " & DAL.DateExtensions.Sqlstring(startTime)
+        stg &= "and " & prop.CardTimeStart & " < " & DAL.DateExtensions.Sqlstring(endtime) & " )"
         j.Where(stg)
         j.OrderDescending(prop.PrimaryKey)
 
@@ -406,7 +406,7 @@ Public Class TempMemSessDirectSv
         Dim j = GetNewJoin()
         j.Top(1)
         j.WhereGreaterorEqual(prop.CardTimeStart, fromdate)
-        Dim stg = "(" & prop.CardTimeFinish & " > " & DAL.OBJ.DateExtensions.Sqlstring(enddate)
+        Dim stg = "(" & prop.CardTimeFinish & " > " & DAL.DateExtensions.Sqlstring(enddate)
         stg &= " or " & prop.CardTimeFinish & " = " & "'1900-01-01 00:00:00.000')"
         j.Where(stg)
         Return GetOne(j.GetMe)
@@ -420,9 +420,9 @@ Public Class TempMemSessDirectSv
         Dim j = GetNewJoin(Of t)()
         Dim stg As String
         Dim mvst As CardInOutStatus = CardInOutStatus.moneyblocked6
-        stg = "(" & prop.CardTimeStart & " <= " & DAL.OBJ.DateExtensions.Sqlstring(amc.UpdateTimeMinus)
+        stg = "(" & prop.CardTimeStart & " <= " & DAL.DateExtensions.Sqlstring(amc.UpdateTimeMinus)
         stg &= " and " & prop.MovementStatus & " >= " & CInt(mvst) & ") and  "
-        stg &= "(" & prop.CardTimeFinish & " > " & DAL.OBJ.DateExtensions.Sqlstring(amc.UpdateTimeMinus)
+        stg &= "(" & prop.CardTimeFinish & " > " & DAL.DateExtensions.Sqlstring(amc.UpdateTimeMinus)
         stg &= " or " & prop.CardTimeFinish & " = '1900-01-01 00:00:00.000')"
         j.Where(stg)
         j.Where(prop.EGM_ID, amc.EGM_ID)

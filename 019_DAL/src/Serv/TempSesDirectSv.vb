@@ -170,7 +170,7 @@ Public Class TempSesDirectSv
         Return Me.GetOne(jn.GetMe)
     End Function
 #End Region
-    Public Function GetFromEgmids(lst As List(Of Int32)) As List(Of DAL.OBJ.TempMemData)
+    Public Function GetFromEgmids(lst As List(Of Int32)) As List(Of DAL.OBJ.TempSesDirect)
         Dim jn As SQLLib.SqlObject.JoinInfo = Me.GetNewJoin
         jn.WhereIn(prop.EGM_ID, lst)
         Return Me.GetListFromQuery(jn.GetMe)

@@ -289,7 +289,7 @@ Public Class AMConnection
         End Get
 
         Set(value As String)
-            Dim ese As Encryption.SiteEncrypter = SiteConfigSetting.SiteEncrypter
+            Dim ese As MivaLio.Encryption.SiteEncrypter = SiteConfigSetting.SiteEncrypter
             Me.Password = ese.EncryptAsBytes(value)
         End Set
     End Property

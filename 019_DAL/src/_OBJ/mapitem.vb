@@ -375,6 +375,33 @@ Partial Public Class MapItem
     End Function
 
     ''' <summary>
+    ''' The serialisable copy of this item (its key goes into PrimaryKey); GetmeFromSerial reverses it.
+    ''' </summary>
+    Public Function GetSerialObject() As MapItemX
+        Return New MapItemX With {
+            .PrimaryKey = CInt(PrimaryKey),
+            .MapParent_ID = MapParent_ID,
+            .Delimiter = Delimiter,
+            .DelimitedFixed = DelimitedFixed,
+            .Expectedlength = Expectedlength,
+            .GeneralPartName = GeneralPartName,
+            .MessageLen = MessageLen,
+            .MessageStart = MessageStart,
+            .TrimStartChar = TrimStartChar,
+            .TrimEndChar = TrimEndChar,
+            .PartName = PartName,
+            .Orientation = Orientation,
+            .CanEdit = CanEdit,
+            .ItemIndex = ItemIndex,
+            .DBColumnName = DBColumnName,
+            .FillStartChars = FillStartChars,
+            .FillEndChars = FillEndChars,
+            .SeperationString = SeperationString,
+            .MultiMessage = MultiMessage
+            }
+    End Function
+
+    ''' <summary>
     ''' Keeps the input order. A Nothing list throws.
     ''' </summary>
     Public Shared Function GetSerialList(lst As List(Of MapItem)) As List(Of MapItemX)
