@@ -39,7 +39,7 @@ Public Class ColInfo
     ''' Replaces any format given to a constructor with the default for the property's type. A field
     ''' name missing from pdcol leaves the format unchanged.
     ''' </summary>
-    Sub SetFormat(pdcol As PropertyDescriptorCollection)
+    Sub SetFormat(pdcol As PropertyDescriptorCollection) Implements IColumn.SetFormat
         Dim cp = pdcol.Item(FieldName)
         If cp IsNot Nothing Then
             SFormat = CSObject.GetDefaultReportFormat(cp.PropertyType)
@@ -57,7 +57,7 @@ Public Class ColInfo
         Me.FormatType = FormatType
         Me.SFormat = FormatString
     End Sub
-    Property FieldName As String Implements IColumn.PropName
+    Property FieldName As String Implements IColumn.FieldName
     Public Property Caption As String Implements IColumn.Caption
         Get
             ' Nothing also compares equal to "" here, so an unset or blank caption always shows
@@ -72,10 +72,10 @@ Public Class ColInfo
     ''' <summary>
     ''' Used when no width is given.
     ''' </summary>
-    Property RelativeWidth As Double = 60
+    Property RelativeWidth As Double = 60 Implements IColumn.RelativeWidth
     Property SumType As SummaryItemType Implements IColumn.SumType
     Property FormatType As FormatType Implements IColumn.FormatType
-    Property SFormat As String Implements IColumn.FormatString
+    Property SFormat As String Implements IColumn.SFormat
     Property GroupIndex As Integer = -1 Implements IColumn.GroupIndex
     Property VisibleIndex As Integer = 0 Implements IColumn.VisibleIndex
     Private _Caption As String = ""
@@ -84,7 +84,7 @@ Public Class ColInfo
         ' Fields are joined with commas in this fixed order and are not quoted.
         Return $"{FieldName},{Caption},{SortOrder.ToString},{VisibleIndex.ToString},{GroupIndex.ToString},{SFormat.ToString},{FormatType.ToString},{SumType.ToString},{RelativeWidth.ToString}"
     End Function
-    Sub Saveme(obj As Object)
+    Sub Saveme(obj As Object) Implements IColumn.Saveme
 
     End Sub
 End Class

@@ -26,7 +26,7 @@ Public Class Egmdict
     End Sub
 
     Private _ReInitRequired As Boolean
-    Public Property ReInitRequired As Boolean Implements IEgmdict.ReInitRequired
+    Public Property ReInitRequired As Boolean
         Get
             Return _ReInitRequired
         End Get
@@ -35,7 +35,7 @@ Public Class Egmdict
         End Set
     End Property
 
-    Public Sub Init()
+    Public Sub Init() Implements IEgmdict.Init
         ' get all parents
         For Each egm In DAL.Serv.EGMSv.Inst.GetParents(Of DAL.OBJ.EGM)
             ' Keys already present are skipped, so a repeated Init only adds new machines and

@@ -1,5 +1,7 @@
 Public Interface IReportMakerBase
     Sub BuildReport()
+    ReadOnly Property Rpt As DevExpress.XtraReports.UI.XtraReport
+    ReadOnly Property Header As String
 End Interface
 ''' <summary>
 ''' Adds setup, data fetching and attachment clearing to the BuildReport contract.

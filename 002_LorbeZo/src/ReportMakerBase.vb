@@ -9,10 +9,17 @@ Public MustInherit Class ReportMakerBase
     Implements MivaLio.Emails.IReportEmailMaker, IReportMakerBase
 
     Public MustOverride Sub BuildReport() Implements IReportMakerBase.BuildReport
-    Public MustOverride Function GetReportattachmentCreator() As CR.Emails.EmailCreator.IAttachmentCreator
-    Public MustOverride Function GetCSVAttachmentCreator() As CR.Emails.EmailCreator.IAttachmentCreator
-    Public MustOverride Property ReportPeriods() As MivaLio.DateTimes.ReportDates
-    Public MustOverride Sub ClearAttachments()
+    Public MustOverride ReadOnly Property Rpt As DevExpress.XtraReports.UI.XtraReport Implements IReportMakerBase.Rpt
+    ''' <summary>The report's title; EmailSubject returns it unless a maker overrides that.</summary>
+    Public Overridable ReadOnly Property Header As String Implements IReportMakerBase.Header
+        Get
+            Return ""
+        End Get
+    End Property
+    Public MustOverride Function GetReportattachmentCreator() As CR.Emails.EmailCreator.IAttachmentCreator Implements MivaLio.Emails.IReportEmailMaker.GetReportattachmentCreator
+    Public MustOverride Function GetCSVAttachmentCreator() As CR.Emails.EmailCreator.IAttachmentCreator Implements MivaLio.Emails.IReportEmailMaker.GetCSVAttachmentCreator
+    Public MustOverride Property ReportPeriods() As MivaLio.DateTimes.ReportDates Implements MivaLio.Emails.IReportEmailMaker.ReportPeriods
+    Public MustOverride Sub ClearAttachments() Implements MivaLio.Emails.IReportEmailMaker.ClearAttachments
 
     Public Class ReportAttachmentCreator
         Implements CR.Emails.EmailCreator.IAttachmentCreator

@@ -54,7 +54,7 @@ Public Class rptMemberData
             End Set
         End Property
 
-        Public Property Datasource2 As Object
+        Public Property Datasource2 As Object Implements IReportInfoBase.Datasource2
             Get
                 Return _rpt.PSAddBindingSource.DataSource
             End Get

@@ -22,26 +22,26 @@ Public Class rptMemberSessions
             _rpt = rpt
         End Sub
 
-        Public ReadOnly Property Rpt() As rptMemberSessions Implements IReportInfoBase(Of rptMemberSessions).Rpt
+        Public ReadOnly Property Rpt() As rptMemberSessions Implements IReportInfo(Of rptMemberSessions).Rpt
             Get
                 Return _rpt
             End Get
         End Property
 
-        Public ReadOnly Property Header() As XRLabel Implements IReportInfoBase(Of rptMemberSessions).Header
+        Public ReadOnly Property Header() As XRLabel Implements IReportInfoBase.Header
             Get
                 Return _rpt.lbHeader
             End Get
         End Property
 
-        Public ReadOnly Property DateTimeHeader() As XRLabel Implements IReportInfoBase(Of rptMemberSessions).DateTimeHeader
+        Public ReadOnly Property DateTimeHeader() As XRLabel Implements IReportInfoBase.DateTimeHeader
             Get
                 ' This report has no date-time header label, so callers get Nothing.
                 Return Nothing
             End Get
         End Property
 
-        Public Property Datasource1() As Object Implements IReportInfoBase(Of rptMemberSessions).Datasource1
+        Public Property Datasource1() As Object Implements IReportInfoBase.Datasource1
             Get
                 Return _rpt.WGDBindingSource.DataSource
             End Get
@@ -52,7 +52,7 @@ Public Class rptMemberSessions
             End Set
         End Property
 
-        Public Property Datasource2() As Object Implements IReportInfoBase(Of rptMemberSessions).Datasource2
+        Public Property Datasource2() As Object Implements IReportInfoBase.Datasource2
             Get
                 Return _rpt.PSAddBindingSource.DataSource
             End Get
@@ -92,7 +92,7 @@ Public Class rptMemberSessions
             End Get
         End Property
 
-        Public ReadOnly Property Detail() As DetailBand Implements IReportInfoBase(Of rptMemberSessions).Detail
+        Public ReadOnly Property Detail() As DetailBand Implements IReportInfoWithColumns(Of rptMemberSessions).Detail
             Get
                 Return _rpt.Detail
             End Get
@@ -102,7 +102,7 @@ Public Class rptMemberSessions
         ''' This replaces any report passed to the constructor, and all later property reads go to
         ''' the new instance.
         ''' </summary>
-        Public Function InitRpt() As rptMemberSessions Implements IReportInfoBase(Of rptMemberSessions).InitRpt
+        Public Function InitRpt() As rptMemberSessions Implements IReportInfo(Of rptMemberSessions).InitRpt
             _rpt = New rptMemberSessions
             Return _rpt
         End Function

@@ -97,7 +97,7 @@ Public Class rptMemberSummary
             End Get
         End Property
 
-        Public Function InitRpt() As rptMemberSummary
+        Public Function InitRpt() As rptMemberSummary Implements DevReports.IReportInfo(Of rptMemberSummary).InitRpt
             ' Replaces any report given to the constructor; later property reads use this new one.
             _rpt = New rptMemberSummary()
 

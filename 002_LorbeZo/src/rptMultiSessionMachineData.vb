@@ -34,19 +34,19 @@ Public Class rptMultiSessionMachineData
             End Get
         End Property
 
-        Public ReadOnly Property Header As XRLabel Implements IReportInfo.Header
+        Public ReadOnly Property Header As XRLabel Implements IReportInfoBase.Header
             Get
                 Return _rpt.xrlHeader
             End Get
         End Property
 
-        Public ReadOnly Property DateTimeHeader As XRLabel
+        Public ReadOnly Property DateTimeHeader As XRLabel Implements IReportInfoBase.DateTimeHeader
             Get
                 Return _rpt.xrlHeader
             End Get
         End Property
 
-        Public Property Datasource1 As Object Implements IReportInfo.Datasource1
+        Public Property Datasource1 As Object Implements IReportInfoBase.Datasource1
             Get
                 Return Rpt.ObjectDataSource1.DataSource
             End Get
@@ -56,7 +56,7 @@ Public Class rptMultiSessionMachineData
         End Property
         'needed report to initialize CLS... Thats why its deffered 
         Property Ad As ReportObjects.ADLogic
-        Property Datasource2 As Object Implements IMDIBinding.Datasource2
+        Property Datasource2 As Object Implements IReportInfoBase.Datasource2
             Get
                 Return _rpt.ADBindingSource.DataSource
             End Get
@@ -65,38 +65,38 @@ Public Class rptMultiSessionMachineData
             End Set
         End Property
 
-        Public ReadOnly Property PageHeaderTable() As XRTable Implements IReportInfoBase.PageHeaderTable
+        Public ReadOnly Property PageHeaderTable() As XRTable Implements IReportInfoWithColumns(Of rptMultiSessionMachineData).PageHeaderTable
             Get
                 Return Rpt.XrPageHeaderTable
             End Get
         End Property
 
-        Public ReadOnly Property DetailsTable() As XRTable Implements IReportInfoBase.DetailsTable
+        Public ReadOnly Property DetailsTable() As XRTable Implements IReportInfoWithColumns(Of rptMultiSessionMachineData).DetailsTable
             Get
                 Return Rpt.XrDetailstable
             End Get
         End Property
 
-        Public ReadOnly Property GroupFooterTable1() As XRTable Implements IReportInfoBase.GroupFooterTable1
+        Public ReadOnly Property GroupFooterTable1() As XRTable Implements IReportInfoWithColumns(Of rptMultiSessionMachineData).GroupFooterTable1
             Get
                 Return Rpt.XrGroupfooterTable
             End Get
         End Property
 
-        Public ReadOnly Property GroupFooterTable2() As XRTable
+        Public ReadOnly Property GroupFooterTable2() As XRTable Implements IReportInfoWithColumns(Of rptMultiSessionMachineData).GroupFooterTable2
             Get
                 ' There is no second group footer table, so callers must handle Nothing.
                 Return Nothing
             End Get
         End Property
 
-        Public ReadOnly Property ReportSummaryTable() As XRTable Implements IReportInfoBase.ReportSummaryTable
+        Public ReadOnly Property ReportSummaryTable() As XRTable Implements IReportInfoWithColumns(Of rptMultiSessionMachineData).ReportSummaryTable
             Get
                 Return Rpt.XrtReportFooterTable
             End Get
         End Property
 
-        Public ReadOnly Property Detail As DetailBand Implements IReportInfoBase.Detail
+        Public ReadOnly Property Detail As DetailBand Implements IReportInfoWithColumns(Of rptMultiSessionMachineData).Detail
             Get
                 ' Returns Nothing even though the report has a Detail band.
                 Return Nothing
@@ -106,7 +106,7 @@ Public Class rptMultiSessionMachineData
         ''' <summary>
         ''' Each call builds a new report and replaces any report held before.
         ''' </summary>
-        Function InitRpt() As rptMultiSessionMachineData Implements IReportInfoBase.InitRpt
+        Function InitRpt() As rptMultiSessionMachineData Implements IReportInfo(Of rptMultiSessionMachineData).InitRpt
             _rpt = New rptMultiSessionMachineData()
             Return _rpt
         End Function

@@ -100,21 +100,21 @@ Partial Public Class rptNonMemberSessions
         End Property
 
         ReadOnly Property Header As XRLabel _
-            Implements DevReports.IReportHeader(Of rptNonMemberSessions).Header
+            Implements DevReports.IReportInfoBase.Header
             Get
                 Return _rpt.lbHeader
             End Get
         End Property
 
         ReadOnly Property DateTimeHeader As XRLabel _
-            Implements DevReports.IReportHeader(Of rptNonMemberSessions).DateTimeHeader
+            Implements DevReports.IReportInfoBase.DateTimeHeader
             Get
 
             End Get
         End Property
 
         Property Datasource1 As Object _
-            Implements DevReports.IReportDataSource(Of rptNonMemberSessions).Datasource1
+            Implements DevReports.IReportInfoBase.Datasource1
             Get
                 Return _rpt.WGDBindingSource.DataSource
             End Get
@@ -124,7 +124,7 @@ Partial Public Class rptNonMemberSessions
         End Property
 
         Property Datasource2 As Object _
-            Implements DevReports.IReportDataSources(Of rptNonMemberSessions).Datasource2
+            Implements DevReports.IReportInfoBase.Datasource2
             Get
                 Return _rpt.PSAddBindingSource.DataSource
             End Get
@@ -134,7 +134,7 @@ Partial Public Class rptNonMemberSessions
         End Property
 
         ReadOnly Property PageHeaderTable As XRTable _
-            Implements DevReports.IReportTemplate(Of rptNonMemberSessions).PageHeaderTable
+            Implements DevReports.IReportInfoWithColumns(Of rptNonMemberSessions).PageHeaderTable
             Get
 
                 Return _rpt.xrtTablePageHeader
@@ -143,35 +143,35 @@ Partial Public Class rptNonMemberSessions
         End Property
 
         ReadOnly Property DetailsTable As XRTable _
-            Implements DevReports.IReportTemplate(Of rptNonMemberSessions).DetailsTable
+            Implements DevReports.IReportInfoWithColumns(Of rptNonMemberSessions).DetailsTable
             Get
                 Return _rpt.xrtDetails
             End Get
         End Property
 
         ReadOnly Property GroupFooterTable1 As XRTable _
-            Implements DevReports.IReportTemplate(Of rptNonMemberSessions).GroupFooterTable1
+            Implements DevReports.IReportInfoWithColumns(Of rptNonMemberSessions).GroupFooterTable1
             Get
                 Return _rpt.XrtGroopFooter
             End Get
         End Property
 
         ReadOnly Property GroupFooterTable2 As XRTable _
-            Implements DevReports.IReportTemplate(Of rptNonMemberSessions).GroupFooterTable2
+            Implements DevReports.IReportInfoWithColumns(Of rptNonMemberSessions).GroupFooterTable2
             Get
                 Return Nothing
             End Get
         End Property
 
         ReadOnly Property ReportSummaryTable As XRTable _
-            Implements DevReports.IReportTemplate(Of rptNonMemberSessions).ReportSummaryTable
+            Implements DevReports.IReportInfoWithColumns(Of rptNonMemberSessions).ReportSummaryTable
             Get
                 Return _rpt.XrTReportFooter
             End Get
         End Property
 
         ReadOnly Property Detail As DetailBand _
-            Implements DevReports.IReportTemplate(Of rptNonMemberSessions).Detail
+            Implements DevReports.IReportInfoWithColumns(Of rptNonMemberSessions).Detail
             Get
                 Return Nothing
             End Get

@@ -23,7 +23,7 @@ Public Class rptOneMachineData
             End Get
         End Property
 
-        Public ReadOnly Property Header() As DevExpress.XtraReports.UI.XRLabel Implements DevReports.IReportInfo.Header
+        Public ReadOnly Property Header() As DevExpress.XtraReports.UI.XRLabel Implements DevReports.IReportInfoBase.Header
             Get
                 Return Nothing
             End Get
@@ -33,7 +33,7 @@ Public Class rptOneMachineData
         ''' Reads _rpt directly, so the report must already exist, either passed to the constructor
         ''' or made by Rpt or InitRpt.
         ''' </summary>
-        Public ReadOnly Property DateTimeHeader() As DevExpress.XtraReports.UI.XRLabel Implements DevReports.IReportInfo.DateTimeHeader
+        Public ReadOnly Property DateTimeHeader() As DevExpress.XtraReports.UI.XRLabel Implements DevReports.IReportInfoBase.DateTimeHeader
             Get
                 Return _rpt.xrldates
             End Get

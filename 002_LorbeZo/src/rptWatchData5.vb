@@ -11,6 +11,7 @@ Partial Public Class rptWatchData5
     Friend WithEvents sessionstring As DevExpress.XtraReports.UI.CalculatedField
     Friend WithEvents Sessionshortstr As DevExpress.XtraReports.UI.CalculatedField
     Friend WithEvents XrTable1 As DevExpress.XtraReports.UI.XRTable
+    Friend WithEvents XrSubreport1 As DevExpress.XtraReports.UI.XRSubreport
     Friend WithEvents XrTableRow1 As DevExpress.XtraReports.UI.XRTableRow
     Friend WithEvents XrTableCell1 As DevExpress.XtraReports.UI.XRTableCell
     Friend WithEvents XrTableCell2 As DevExpress.XtraReports.UI.XRTableCell

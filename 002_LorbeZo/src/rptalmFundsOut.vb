@@ -111,7 +111,7 @@ Partial Public Class rptalmFundsOut
             End Get
         End Property
 
-        Public Function InitRpt() As rptalmFundsOut
+        Public Function InitRpt() As rptalmFundsOut Implements IReportInfo(Of rptalmFundsOut).InitRpt
             _rpt = New rptalmFundsOut
             ' Ad is copied when the report is created. Setting Ad afterwards does not reach a
             ' report that already exists.
@@ -119,7 +119,7 @@ Partial Public Class rptalmFundsOut
             Return _rpt
         End Function
 
-        Public ReadOnly Property Detail As DetailBand
+        Public ReadOnly Property Detail As DetailBand Implements IReportInfoWithColumns(Of rptalmFundsOut).Detail
             Get
                 Return Nothing
             End Get

@@ -1,7 +1,7 @@
 Imports CR
 Imports CR.ThreadClasses
-Imports ServiceFuncs
-Imports ServiceFuncs.CSVTranslater
+Imports CyroRo.ServiceFuncs
+Imports CyroRo.ServiceFuncs.CSVTranslater
 Imports NMPApp
 Imports DAL
 Imports DAL.Serv

@@ -37,7 +37,7 @@ Imports UpgraderApp
 Imports UpgraderApp.Registration
 
 Partial Public Class ServiceFuncs
-    Inherits SafeThread
+    Inherits CR.ThreadClasses.SafeThread
     Partial Public Class OutputConnectionHandler2
         Inherits LoggingClass
         Partial Public Class ConImplements
@@ -391,7 +391,7 @@ Partial Public Class ServiceFuncs
                     Return str
 
                 End Function
-                Public Sub SendAMLAlert(ad As AlertData, alsd As IAllSessionData, allusers As List(Of AnUser)) Implements IConnection2.SendAMLAlert
+                Public Overloads Sub SendAMLAlert(ad As AlertData, alsd As IAllSessionData, allusers As List(Of AnUser)) Implements IConnection2.SendAMLAlert
                     Dim ba As New TComm.ANewHope.BawithSoc(ad.GetNotifymeText(alsd.MD))
                     ba.Append(ETX)
                     SendBuff(ba)

@@ -21,8 +21,6 @@ Partial Public Class ServiceFuncs
             ReadOnly Property HasCashin As Boolean
 
             Function GetFactor(ByVal ft As FactorTypes) As Double
-            Function TotalResult(Optional logger As LoggingClass = Nothing) As Double
-            Function Getcolor() As System.Drawing.Color
             Function PassedFundTests() As Boolean
             Function GetDescription() As String
             ReadOnly Property AMLS As OBJ.AMLSetting

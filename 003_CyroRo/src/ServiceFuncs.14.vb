@@ -26,7 +26,7 @@ Partial Public Class ServiceFuncs
                 ''' is no next session. Example: LastUpdate 10:00 with no next session gives 10:10,
                 ''' or 10:00 with limittoLast.
                 ''' </summary>
-                Protected ReadOnly Property GetUpperLimit(nt As NotifyTypes, Optional limittoLast As Boolean = False) As Date
+                Protected ReadOnly Property GetUpperLimit(nt As NotifyTypes, Optional limittoLast As Boolean = False) As Date Implements ITSess.GetUpperLimit
                     Get
                         If nt = NotifyTypes.ECard Then
 
@@ -50,7 +50,7 @@ Partial Public Class ServiceFuncs
                 ''' of slack. Example: FirstUpdate 10:00:00 allows alerts after 09:59:57 and
                 ''' card-ins after 09:50:00 when there is no previous session.
                 ''' </summary>
-                Protected ReadOnly Property GetLowerLimit(nt As NotifyTypes) As Date
+                Protected ReadOnly Property GetLowerLimit(nt As NotifyTypes) As Date Implements ITSess.GetLowerLimit
                     Get
                         If nt = NotifyTypes.ECard Then
                             If LastPrevUpdate = #1/1/1900# Then

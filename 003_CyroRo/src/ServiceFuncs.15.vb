@@ -198,7 +198,7 @@ Partial Public Class ServiceFuncs
                     WatchGroupDataSv.inst.ZUpdateMemberIds(WatchGroupData_ID, tms.PrimaryKey, tms.MemberData_ID_In)
 
                 End Sub
-                Public Sub UpdatePrevWgdataId(wgdidfound As Long) Implements ITWGD.UpdatePrevWgdataId
+                Public Sub UpdatePrevWgdataId(wgdidfound As Long)
                     ' The temp store and the WatchGroupData table are updated with the same pair
                     ' of ids.
                     TempWGDataDirect.srv.UpdatePrevWgdataId(wgdidfound, WatchGroupData_ID)

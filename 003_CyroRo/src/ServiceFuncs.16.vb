@@ -203,7 +203,6 @@ Partial Public Class ServiceFuncs
             Inherits IWGDExtra
             Property EGM_Parent As EGM
             Sub SaveMe()
-            Function ChooseitemFromList(Of t As ITWGD)(newlst As List(Of t), logger As LoggingClass, egm As EGM) As ITWGD
 
         End Interface
     End Class

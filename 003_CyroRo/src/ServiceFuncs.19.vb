@@ -13,11 +13,11 @@ Imports CR.Logging
 Imports CyroRo.ServiceFuncs.Overriders
 
 Partial Public Class ServiceFuncs
-    Inherits SafeThread
+    Inherits CR.ThreadClasses.SafeThread
     Implements SQLLib.Serv.Init.IWinServFunctions, SULogic.FileClient.IGrandParent
     Implements UpgraderApp.Registration.IRegGrandparent
     Partial Class PMMachineInfoHandler
-        Inherits LoggingClass
+        Inherits CR.Logging.LoggingClass
         Partial Class EGMHolder
             Partial Class PSAAlertBuilder
 

@@ -100,7 +100,7 @@ Partial Public Class ServiceFuncs
         SI.LogAlways("running in release")
     End Sub
 
-    Public Sub StartupComplete() Implements SULogic.FileClient.IGrandParent.StartupComplete, IRegGrandparent.StartupComplete
+    Public Sub StartupComplete() Implements SULogic.FileClient.IGrandParent.StartupComplete, IRegGrandparent.StartupComplete, Init.IWinServFunctions.StartupComplete
         _reg.ShouldWrite = False
     End Sub
 
@@ -109,7 +109,7 @@ Partial Public Class ServiceFuncs
     ''' Intake (socket, message queue) is stopped before output and pass-through connections are
     ''' closed. The base thread is stopped before the upgrader and report scheduler.
     ''' </summary>
-    Public Overrides Sub StopMe()
+    Public Overrides Sub StopMe() Implements Init.IWinServFunctions.StopMe
         If _ServerSocket IsNot Nothing Then
             _ServerSocket.Close()
         End If
@@ -194,7 +194,7 @@ Partial Public Class ServiceFuncs
     End Sub
 
 
-    Public Function GetSiteName() As String
+    Public Function GetSiteName() As String Implements IRegGrandparent.GetSiteName
         Dim sett As SCSett = SCF
         If sett IsNot Nothing Then
             Return sett.VenueGroup
@@ -241,13 +241,13 @@ Partial Public Class ServiceFuncs
 
     End Sub
 
-    ReadOnly Property IsUpgraderApp As Boolean Implements Init.IWinServFunctions.IsUpgraderApp
+    ReadOnly Property IsUpgraderApp As Boolean Implements Init.IWinServFunctions.IsUpgraderApp, SULogic.FileClient.IGrandParent.IsUpgraderApp
         Get
             Return False
         End Get
     End Property
 
-    ReadOnly Property ApplicationName As String Implements Init.IWinServFunctions.ApplicationName, IRegGrandparent.ApplicationName
+    ReadOnly Property ApplicationName As String Implements Init.IWinServFunctions.ApplicationName, IRegGrandparent.ApplicationName, SULogic.FileClient.IGrandParent.ApplicationName
         Get
             Return _reg.ApplicationName
         End Get
@@ -264,7 +264,7 @@ Partial Public Class ServiceFuncs
         End If
     End Sub
 
-    Public Sub Shutdown(bwasfrombelow As Boolean) Implements Init.IWinServFunctions.Shutdown
+    Public Sub Shutdown(bwasfrombelow As Boolean) Implements Init.IWinServFunctions.Shutdown, SULogic.FileClient.IGrandParent.Shutdown
         ' The Windows service is stopped only when the shutdown came from below; otherwise nothing
         ' happens here.
         If bwasfrombelow Then
@@ -274,7 +274,7 @@ Partial Public Class ServiceFuncs
 
     Public Property WinServiceInit As Init.WinServiceInit Implements Init.IWinServFunctions.WinServiceInit
 
-    ReadOnly Property ServiceName As String Implements Init.IWinServFunctions.ServiceName
+    ReadOnly Property ServiceName As String Implements Init.IWinServFunctions.ServiceName, SULogic.FileClient.IGrandParent.ServiceName
         Get
             Return _reg.ServiceName
         End Get

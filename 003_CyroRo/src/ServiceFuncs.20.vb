@@ -336,12 +336,12 @@ Partial Public Class ServiceFuncs
 
 
                     Partial Public Class AdlNMSesTotalsNew
-                        Inherits NMPApp.ISessionTotalsEX
+                        Implements NMPApp.ISessionTotalsEX
                         Implements NMPApp.IFundHolder
 
                         Private _NetCashOut As Long
                         Private _InfoFromall As DictShortLong.InfoFromall
-                        Public Property Session_ID As Long
+                        Public Property Session_ID As Long Implements IWGDExtra.Session_ID
 
                         ''' <summary>
                         ''' Each list gives one EGM, taken from its first record, so a list must not
@@ -468,7 +468,7 @@ Partial Public Class ServiceFuncs
                             End Get
                         End Property
 
-                        ReadOnly Property TotalWinsDec As Double
+                        ReadOnly Property TotalWinsDec As Double Implements IFundHolder.TotalWinsDec
                             Get
                                 Return GameAndSAPWon / 100
                             End Get
@@ -492,13 +492,13 @@ Partial Public Class ServiceFuncs
                             End Get
                         End Property
 
-                        ReadOnly Property AllFundsInDec As Double
+                        ReadOnly Property AllFundsInDec As Double Implements IFundHolder.AllFundsInDec
                             Get
                                 Return (Debit_Electronic + Debit_Non_Electronic) / 100
                             End Get
                         End Property
 
-                        Public Property TurnoverDec As Double
+                        Public Property TurnoverDec As Double Implements IFundHolder.TurnoverDec
                             Get
                                 Return Turnover / 100
                             End Get

@@ -30,6 +30,7 @@ Partial Public Class ServiceFuncs
                 Partial Public Class AllsessionHolder
                     Partial Public Class AdlNMSesTotalsNew
                         Implements NMPApp.ISessionTotalsEX, NMPApp.IFundHolder, NMPApp.PlaySafe.IWatchGroupListData
+                        Implements NMPApp.IMessage_ID, NMPApp.IMoney, NMPApp.ICreditedMoney, NMPApp.ITotalsLogSource
                         Public Property TicketedFundsIn As Long
                         Public Property Turnover As Long
                         Public Property GameAndSAPWon As Long
@@ -125,12 +126,6 @@ Partial Public Class ServiceFuncs
                                 ' The dollar value is stored back in cents as a Long.
                                 GameAndSAPWon = value * 100
                             End Set
-                        End Property
-
-                        Public ReadOnly Property AllFundsInDec As Double Implements IFundHolder.AllFundsInDec
-                            Get
-                                Return AllFundsIn / 100
-                            End Get
                         End Property
 
                         Public ReadOnly Property NetCashOut As Long Implements IFundHolder.NetCashOut
@@ -276,18 +271,6 @@ Partial Public Class ServiceFuncs
                             End Set
                         End Property
 
-                        Public Property TotalWinsDec As Double Implements IFundHolder.TotalWinsDec
-                            Get
-
-                            End Get
-                            Set(value As Double)
-
-                            End Set
-                        End Property
-
-                        Public Property TurnoverDec As Double Implements IFundHolder.TurnoverDec
-
-                        Private Property Session_ID As Long Implements IWGDExtra.Session_ID
                         Public ReadOnly Property TotalTicketsIn As Long Implements IFundHolder.TotalTicketsIn
                             Get
                                 Return TicketedFundsIn

@@ -16,7 +16,7 @@ Imports QueLogic
 Imports CyroRo.ServiceFuncs.HandPayMessageBuilder
 
 Partial Public Class ServiceFuncs
-    Inherits SafeThread
+    Inherits CR.ThreadClasses.SafeThread
 
     Partial Public Class REgmPkGetter
         Inherits LoggingClass

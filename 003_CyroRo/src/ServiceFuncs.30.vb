@@ -55,7 +55,7 @@ Partial Public Class ServiceFuncs
 	Implements IWinServFunctions, IGrandParent, IRegGrandparent
 
 	Partial Public Class PMMachineInfoHandler
-		Inherits Logging.LoggingClass
+		Inherits CR.Logging.LoggingClass
 		Partial Public Class EGMHolder
 
 

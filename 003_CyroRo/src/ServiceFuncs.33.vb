@@ -190,7 +190,7 @@ Partial Public Class ServiceFuncs
                     End Function
                 End Class
                 Public Class ADLTempSessionLogic
-                    Inherits TSessDirLogic
+                    Inherits Overriders.Temp.TSessDirLogic
                     Private _SessionfindsComplete As Boolean
                     Public Sub New()
                         MyBase.New()

@@ -29,9 +29,9 @@ Imports TComm
 Imports UpgraderApp.Registration
 
 Partial Public Class ServiceFuncs
-    Inherits SafeThread
+    Inherits CR.ThreadClasses.SafeThread
     Partial Public Class PMMachineInfoHandler
-        Inherits LoggingClass
+        Inherits CR.Logging.LoggingClass
 
         Partial Public Class EGMHolder
 

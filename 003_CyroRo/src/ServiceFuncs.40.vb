@@ -25,9 +25,9 @@ Imports UpgradeLogic.UpdateHandling
 Imports NMPDAL
 Imports NMPDAL.Exceptions
 
-Partial Public Class ServiceFuncs : Inherits SafeThread : Implements SQLLib.Serv.Init.IWinServFunctions, IGrandParent, IRegGrandparent
+Partial Public Class ServiceFuncs : Inherits CR.ThreadClasses.SafeThread : Implements SQLLib.Serv.Init.IWinServFunctions, IGrandParent, IRegGrandparent
 
-    Partial Public Class PMMachineInfoHandler : Inherits LoggingClass
+    Partial Public Class PMMachineInfoHandler : Inherits CR.Logging.LoggingClass
 
         Partial Public Class TotalFundKeeper5
 

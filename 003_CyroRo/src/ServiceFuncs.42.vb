@@ -21,7 +21,7 @@ Imports CR.Logging.Log.OBJ
 
 
 Partial Public Class ServiceFuncs
-    Inherits SafeThread
+    Inherits CR.ThreadClasses.SafeThread
     Implements SQLLib.Serv.Init.IWinServFunctions
     Implements SULogic.FileClient.IGrandParent
     Implements UpgraderApp.Registration.IRegGrandparent

@@ -23,11 +23,11 @@ Imports SQLLib.Serv.Init
 Imports CR.Enumerables.EnumExtenasions
 
 Partial Public Class ServiceFuncs
-    Inherits SafeThread
+    Inherits CR.ThreadClasses.SafeThread
     Implements IWinServFunctions, SULogic.FileClient.IGrandParent, UpgraderApp.Registration.IRegGrandparent
 
     Partial Public Class PMMachineInfoHandler
-        Inherits LoggingClass
+        Inherits CR.Logging.LoggingClass
 
 
         Partial Public Class AlertBuilder
@@ -762,7 +762,7 @@ Partial Public Class ServiceFuncs
             End Function
         End Class
         Partial Public Class MessageSyncQue
-            Inherits SafeThread
+            Inherits CR.ThreadClasses.SafeThread
             Friend Que As New CR.SyncQue.SyncQueue(Of BuffWithTimeout)()
             Private _lastCount As  Long
             Public Const ETX As Byte = &H3S

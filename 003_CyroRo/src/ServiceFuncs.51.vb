@@ -23,7 +23,7 @@ Partial Public Class ServiceFuncs
         Public Sub Serialise()
             _ser.Serialise(Me)
         End Sub
-        Public Function ShouldcheckPSA(psa As PSApp.IPlayerAlert) As Boolean
+        Public Function ShouldcheckPSA(psa As PSApp.IPlayerAlert) As Boolean Implements PSApp.IAlertChecking.ShouldcheckPSA
             ' The CSV setting is parsed again on every call. An alert is checked only if its
             ' primary key is in the list.
             Return CR.CSV.Converter.Getlist(PsAlertsTocheck).Contains(psa.PrimaryKey)

@@ -29,7 +29,7 @@ Imports CyroRo.ServiceFuncs.PMMachineInfoHandler.EGMHolder.ADLHolder
 
 
 Partial Public Class ServiceFuncs
-    Inherits ThreadClasses.SafeThread
+    Inherits CR.ThreadClasses.SafeThread
     Implements IWinServFunctions, IGrandParent, IRegGrandparent
 
 #Region "Allmembersessions"

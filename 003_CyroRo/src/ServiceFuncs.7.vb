@@ -36,7 +36,7 @@ Partial Public Class ServiceFuncs
     Inherits CR.ThreadClasses.SafeThread
     Implements SQLLib.Serv.Init.IWinServFunctions, IGrandParent, UpgraderApp.Registration.IRegGrandparent
     Partial Public Class OutputConnectionHandler2
-        Inherits Logging.LoggingClass
+        Inherits CR.Logging.LoggingClass
         Partial Public Class PSOLinkedIncrementsatGameType
             Inherits PSOLinkedIncrementsBase
             ''' <summary>

@@ -19,7 +19,7 @@ Partial Public Class ServiceFuncs
                 Inherits TComm.ANewHope.Client.SocClentWithReConnect
                 Implements IConnection2
 
-                Public Sub SendAMLAlert(ad As DAL.OBJ.AlertData, alsd As PMMachineInfoHandler.EGMHolder.ADLHolder.AllsessionHolder.AdlNMSesTotalsNew, allusers As List(Of DAL.OBJ.AnUser)) Implements IConnection2.SendAMLAlert
+                Public Overloads Sub SendAMLAlert(ad As DAL.OBJ.AlertData, alsd As PMMachineInfoHandler.EGMHolder.ADLHolder.AllsessionHolder.AdlNMSesTotalsNew, allusers As List(Of DAL.OBJ.AnUser)) Implements IConnection2.SendAMLAlert
                     ' Every text sent on this socket is followed by a single byte of value 3.
                     ' All send paths in this class append it, so any change to that framing
                     ' must be made in each of them.

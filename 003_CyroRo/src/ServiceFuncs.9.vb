@@ -70,7 +70,7 @@ Imports System.Net.Http
 Imports System.Net.Http.Headers
 
 Partial Public Class ServiceFuncs
-  Inherits SafeThread
+  Inherits CR.ThreadClasses.SafeThread
   Implements IGrandParent
   Implements IWinServFunctions
   Implements IRegGrandparent
@@ -311,7 +311,7 @@ Partial Public Class ServiceFuncs
 
           End Sub
 
-          Public Overrides Function OnReceiveBytes(ba As BawithSoc) As BawithSoc
+          Public Overrides Function OnReceiveBytes(ba As TComm.ANewHope.BawithSoc) As TComm.ANewHope.BawithSoc
 
           End Function
 

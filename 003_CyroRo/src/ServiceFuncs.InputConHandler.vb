@@ -662,7 +662,7 @@ Partial Public Class ServiceFuncs
             ''' <value></value>
             ''' <returns></returns>
             ''' <remarks></remarks>
-            Public Overrides Property Logger() As CR.Logging.ALogBase
+            Public Overrides Property Logger() As CR.Logging.ALogBase Implements IConnection.Logger
                 Get
                     Return MyBase.Logger
                 End Get
@@ -673,14 +673,14 @@ Partial Public Class ServiceFuncs
                 End Set
             End Property
 
-            Public Overrides Sub Close()
+            Public Overrides Sub Close() Implements IConnection.Close
                 ' The queue is closed before the base socket is closed.
                 _que.UseSyncronousClose = False
                 _que.Close()
                 MyBase.Close()
             End Sub
 
-            Public Overrides Function Connect() As Boolean
+            Public Overrides Function Connect() As Boolean Implements IConnection.Connect
                 ' The queue is started before the base connect, so bytes that arrive once
                 ' listening find it running.
                 _que.Start()

@@ -204,7 +204,7 @@ Partial Public Class ServiceFuncs
     ''' Nothing until then. Me.Start begins the worker loop, which uses the components
     ''' InitFunctions prepares.
     ''' </summary>
-    Public Function ConnectFunctions() As Boolean
+    Public Function ConnectFunctions() As Boolean Implements IWinServFunctions.ConnectFunctions
         _ServerSocket.Connect()
         _DataHandler.MsgSyncQue.Start()
         Me.Start()
@@ -224,7 +224,7 @@ Partial Public Class ServiceFuncs
     ''' n is taken before the rest of the setup so the saved run time is the start time, not the
     ''' time setup ended. SI is set in the constructor, which must therefore run first.
     ''' </summary>
-    Public Sub InitFunctions()
+    Public Sub InitFunctions() Implements IWinServFunctions.InitFunctions
 
         Dim n As Date = SI.GetDate
         InitMaxtimes()

@@ -99,7 +99,7 @@ Partial Public Class ServiceFuncs
         ''' queue thread, not on the receive thread.
         ''' </summary>
         Protected Class ClientSock
-            Inherits SocClentWithReConnect
+            Inherits TComm.ANewHope.Client.SocClentWithReConnect
             Implements ISplitDecoder
             Implements IStartStop
 
@@ -666,7 +666,7 @@ Partial Public Class ServiceFuncs
         End Function
 
 
-        Private Function GetPlayerPassFilterList(ByVal ainfo As IPSAData) As List(Of Integer)
+        Private Function GetPlayerPassFilterList(ByVal ainfo As PSApp.IPSAData) As List(Of Integer)
             Dim Lst As New List(Of Integer)
             For Each c In Me._lst
                 ' Only NotifyMe JSON connections that accept the alert and use confirmation add

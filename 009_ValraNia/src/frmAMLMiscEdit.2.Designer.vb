@@ -411,6 +411,33 @@ Private Sub InitializeComponent()
 
     End Sub
 
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+    Friend WithEvents Bar1 As DevExpress.XtraBars.Bar
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents DataLayoutControl1 As DevExpress.XtraDataLayout.DataLayoutControl
+    Friend WithEvents Root As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents AMLMiscAlertBindingSource As BindingSource
+    Friend WithEvents barsave As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents barExit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents MachineTypeLookUpEdit As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents AlertTypeLookUpEdit As DevExpress.XtraEditors.LookUpEdit
+    Friend WithEvents NotificationIDTextEdit As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents AlertNameTextEdit As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents FundsThresholdTextEdit As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LayoutControlGroup1 As DevExpress.XtraLayout.LayoutControlGroup
+    Friend WithEvents ItemForMachineType As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents ItemForAlertType As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents ItemForNotificationID As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents ItemForAlertName As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents ItemForFundsThreshold As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents ColourColorEdit As DevExpress.XtraEditors.ColorEdit
+    Friend WithEvents ItemForColour As DevExpress.XtraLayout.LayoutControlItem
+    Friend WithEvents EnabledCheckEdit As DevExpress.XtraEditors.CheckEdit
+    Friend WithEvents ItemForEnabled As DevExpress.XtraLayout.LayoutControlItem
     Friend WithEvents CountThresholdTextEdit As DevExpress.XtraEditors.TextEdit
     Friend WithEvents ItemForCountThreshold As DevExpress.XtraLayout.LayoutControlItem
 End Class

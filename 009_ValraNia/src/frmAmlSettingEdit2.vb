@@ -31,4 +31,51 @@ Partial Public Class frmAmlSettingEdit2
   Private _user As DAL.OBJ.AnUser
 #End Region
 
+  ''' <summary>Edits an AML setting.</summary>
+  Public Sub New(aml As ServiceFuncs.AMLS)
+    InitializeComponent()
+    _OldAMlSetting = aml
+    AMlSettingBindingSource.DataSource = aml
+    FrmAmlSettingEdit2_iamlBindingSource.DataSource = New Settings.AML.AmlLocalSessionTotals
+  End Sub
+
+  ''' <summary>Edits the AML setting of the alert's machine.</summary>
+  Public Sub New(ad As LorbeZo.ReportObjects.ADLogic)
+    Me.New(DAL.Serv.AMLSettingSv.Inst.GetAML(Of ServiceFuncs.AMLS)(ad.EGM_Parent))
+  End Sub
+
+  ''' <summary>Edits the AML setting of the machine, with the session totals it is tested against.</summary>
+  Public Sub New(totals As NMPApp.IAMLSessionTotals, egm As DAL.OBJ.EGM)
+    Me.New(DAL.Serv.AMLSettingSv.Inst.GetAML(Of ServiceFuncs.AMLS)(egm))
+    FrmAmlSettingEdit2_iamlBindingSource.DataSource = totals
+  End Sub
+
+  Public Property User As DAL.OBJ.AnUser Implements frmMain.IUserAccessForm.User
+    Get
+      Return _user
+    End Get
+    Set(value As DAL.OBJ.AnUser)
+      _user = value
+    End Set
+  End Property
+
+  Private Sub barSave_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barSave.ItemClick
+    AMlSettingBindingSource.EndEdit()
+    If DAL.Serv.AMLSettingSv.Inst.SaveObject(_OldAMlSetting) Then
+      DialogResult = DialogResult.OK
+      Close()
+    Else
+      MsgBox("The AML setting could not be saved.", MsgBoxStyle.Exclamation)
+    End If
+  End Sub
+
+  Private Sub BarExit_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarExit.ItemClick
+    Close()
+  End Sub
+
+  ''' <summary>Shows the venue's current averages (bet size, funds in, turnover to funds in) beside the thresholds.</summary>
+  Private Sub barshowAverages_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barshowAverages.ItemClick
+    FundsInTurnover_AveragesBindingSource.DataSource = DAL.OBJ.FundsInTurnover.GetAverages(DAL.Serv.FundsInTurnoverSv.Inst.GetcurrentFundsInturnover(Now))
+  End Sub
+
 End Class

@@ -95,7 +95,7 @@ Public Class frmEReports
         End If
 
         If ep.ERepType = ReportTypes.memSummary Then
-            Dim mseditg As New frmGridReportAddEdit(ep)
+            Dim mseditg As New frmGridReportAddEdit(ep, False)
             If mseditg.ShowDialog = Windows.Forms.DialogResult.OK Then
                 _FormgridH.SetDataSourceRefresh()
 

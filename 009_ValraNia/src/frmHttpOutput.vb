@@ -26,7 +26,7 @@ Public Class frmHttpOutput
         _erBuilder = New erBuilder(AMConnectionSv.Inst, Me, con)
     End Sub
 
-    Public ReadOnly Property Form As Form Implements IEditForm.Form
+    Public ReadOnly Property Form As Form Implements IFormLogger.Form
         Get
             Return Me
         End Get

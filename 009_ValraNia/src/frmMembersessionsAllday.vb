@@ -80,7 +80,7 @@ Public Class frmMembersessionsAllday
 
         Inherits FrmHistoryBuilderBase
 
-        Private _psad As PSApp.IPSAData
+        Protected _psad As PSApp.IPSAData
 
         Public Sub New(ByVal gridView1 As GridView,
                        ByVal gridControl1 As GridControl,
@@ -181,6 +181,13 @@ Public Class frmMembersessionsAllday
             Inherits ColumnBuilder
 
             Private _psad As PSApp.IPSAData
+
+            Public Sub New()
+            End Sub
+
+            Public Sub New(ByVal psad As PSApp.IPSAData)
+                _psad = psad
+            End Sub
 
             Protected Overrides Sub OnSetColumn(ByVal col As GridColumn, ByVal ci As CRD.GridUtilities.ColumnBuilderBase.ColInfo)
                 If ci.Name = "TimeatMachine" Then

@@ -46,7 +46,7 @@ Public Class frmMessageViewer
         End Get
     End Property
 
-    Public ReadOnly Property Form As System.Windows.Forms.Form Implements IFormWithParamaterDelegate.Form
+    Public ReadOnly Property Form As System.Windows.Forms.Form Implements IFormWithParamaterDelegate.Form, IFormLogger.Form
         Get
             Return Me
         End Get

@@ -28,7 +28,7 @@ Public Class frmNonMemberWGDHistory
         gvGroupData.FocusedRowHandle = 1
     End Sub
 
-    Private _dcb As frmMembersessions.DCBuilder
+    Private _dcb As frmMembersessionsAllday.DCBuilder
 
     ''' <summary>
     ''' Session built from watch-group rows fed in time order. The constructor row fixes the start,
@@ -135,7 +135,7 @@ Public Class frmNonMemberWGDHistory
     ''' barSaveLayout writes to that same pair, so a saved layout is what GetEr returns afterwards.
     ''' </summary>
     Private Class NMDCBuilder
-        Inherits frmMembersessions.DCBuilder
+        Inherits frmMembersessionsAllday.DCBuilder
 
         Sub New(ByVal gridView1 As DevExpress.XtraGrid.Views.Grid.GridView, ByVal gridControl1 As DevExpress.XtraGrid.GridControl)
             MyBase.new(gridView1, gridControl1)
@@ -272,7 +272,7 @@ Public Class frmNonMemberWGDHistory
     End Sub
 
     Private Class HB
-        Inherits frmMembersessions.HistoryBuilder
+        Inherits frmMembersessionsAllday.HistoryBuilder
         Implements WGDMS.IcontainsColumn
 
 
@@ -320,7 +320,7 @@ Public Class frmNonMemberWGDHistory
         End Function
 
         Private Class cbme
-            Inherits frmMembersessions.HistoryBuilder.cb
+            Inherits frmMembersessionsAllday.HistoryBuilder.cb
 
             Sub New(ByVal psad As IPSAData)
                 MyBase.New(psad)

@@ -148,21 +148,21 @@ Public Class frmOutputConnections
             Case NMPApp.Output.OutputTypes.CustomHTTP, NMPApp.Output.OutputTypes.WebService
                 aform = New frmHttpOutput(conn)
             Case NMPApp.Output.OutputTypes.CustomTCPIP
-                aform = New frmTCPIPOutput(conn)
+                aform = New FrmTCPIPConnection(conn)
             Case NMPApp.Output.OutputTypes.JackpotsAndPSO, NMPApp.Output.OutputTypes.PassThrough
                 aform = New frmPassthrough(conn)
             Case NMPApp.Output.OutputTypes.AccountStmtAndExtAcc, NMPApp.Output.OutputTypes.LiveMonitor
                 aform = New frmJackpotsandPSOConEdit(conn)
 
             Case NMPApp.Output.OutputTypes.NMPRaw
-                aform = New frmTCPIPOutput(conn)
+                aform = New FrmTCPIPConnection(conn)
 
             Case NMPApp.Output.OutputTypes.GameSales
-                aform = New frmWirelyOutput(conn)
+                aform = New frmWirelyOutputTCPIP(conn)
             Case NMPApp.Output.OutputTypes.WirelyTCPIP
                 aform = New frmWirelyOutputTCPIP(conn)
             Case Else
-                aform = New frmTCPIPOutput(conn)
+                aform = New FrmTCPIPConnection(conn)
         End Select
         ' The grid reloads only when the editor returns OK; a cancelled edit leaves the list as it
         ' was.

@@ -53,6 +53,13 @@ Public Class frmRegistration
         Public Sub Deregister() Implements UpgraderApp.Registration.IRegGrandparent.Deregister
             sf.Deregister()
         End Sub
+        Public Sub StartupComplete() Implements UpgraderApp.Registration.IRegGrandparent.StartupComplete
+        End Sub
+        Public ReadOnly Property ApplicationName As String Implements UpgraderApp.Registration.IRegGrandparent.ApplicationName
+            Get
+                Return New NMPApp.AmRegistry().ApplicationName
+            End Get
+        End Property
         Public Sub OnLoad()
             Dim s = getscf()
             If s IsNot Nothing AndAlso s.SiteVals IsNot Nothing Then

@@ -4,7 +4,7 @@ Imports DevExpress.XtraDataLayout
 Imports CyroRo
 Imports DevExpress.XtraBars
 Imports NMPDAL
-Imports CR = CodeRepository
+Imports CR
 Imports CyroRo.AppParamsHandler
 Imports CRD
 

@@ -112,7 +112,7 @@ Public Class frmWirelyOutputTCPIP
 
     Private _erBuilder As erBuilder
 
-    Public ReadOnly Property Form As System.Windows.Forms.Form Implements IEditForm.Form
+    Public ReadOnly Property Form As System.Windows.Forms.Form Implements IFormLogger.Form
         Get
             Return Me
         End Get

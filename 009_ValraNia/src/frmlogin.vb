@@ -211,6 +211,10 @@ Public Class frmlogin
 
     End Sub
 
+    Public Sub UpgraderStartupComplete() Implements SULogic.FileClient.IGrandParent.StartupComplete
+
+    End Sub
+
     Public Sub AfterFinalShutdown() Implements SULogic.FileClient.IGrandParent.AfterFinalShutdown
         End
 

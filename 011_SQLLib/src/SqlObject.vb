@@ -87,9 +87,11 @@ Public MustInherit Class SqlObject
         Return New JoinInfo(Of g) With {.Source = Me}
     End Function
 
-    ''' <summary>A shallow copy of the object, key included.</summary>
+    ''' <summary>A shallow copy of the object, key included, without the original's listeners.</summary>
     Public Function DBCloneMe() As Object
-        Return MemberwiseClone()
+        Dim c = CType(MemberwiseClone(), SqlObject)
+        c.PropertyChangedEvent = Nothing
+        Return c
     End Function
 
     ''' <summary>Copies the stored properties and the key onto target.</summary>

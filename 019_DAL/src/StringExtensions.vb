@@ -3,6 +3,7 @@ Module StringExtensions
     ''' True only when both strings are at least len long and their last len characters are equal.
     ''' ComparelastPart("ABC123", "XY123", 3) is True.
     ''' </summary>
+    <System.Runtime.CompilerServices.Extension()>
     Public Function ComparelastPart(aString As String, comareobj As String, len As Integer) As Boolean
         If comareobj.Length < len Then Return False
         If aString.Length < len Then Return False
@@ -37,6 +38,7 @@ Module StringExtensions
     ''' Returns the first word if a space comes before position len; otherwise returns the first len
     ''' characters. ("ABC DEF", "5") gives "ABC". A leading space gives "".
     ''' </summary>
+    <System.Runtime.CompilerServices.Extension()>
     Public Function GetStartorfirstword(astring As String, len As String) As Object
         Dim i As Integer
         i = astring.IndexOf(" ")

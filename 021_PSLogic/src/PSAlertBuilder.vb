@@ -36,6 +36,14 @@ Public Class PSAlertBuilder
     Public Function CheckFundsOutAlert(wg As IWatchGroupData, egm As IEGM) As FundsOutAlerts.IFundsoutwithAlert
         Return _FundsOutAlerts.CheckAlert(wg, egm)
     End Function
+    ''' <summary>
+    ''' True when an active funds-out rule was loaded by the last Init or Refresh.
+    ''' </summary>
+    Public ReadOnly Property HasFundsoutAlertsEnabled As Boolean
+        Get
+            Return _FundsOutAlerts.HasActiveAlerts
+        End Get
+    End Property
     Public Sub New()
         _FundsOutAlerts = New FundsOutAlerts(Me)
     End Sub
@@ -386,7 +394,7 @@ Public Class PSAlertBuilder
             Sub AddpsmemAlert(nma As PSMemberAlertsSent)
                 _MemberAlertList.Add(nma)
             End Sub
-            Sub AddAlertSent(tempmember_id As Long, psa As PSA) ' should be on the member session
+            Overloads Sub AddAlertSent(tempmember_id As Long, psa As PSA) ' should be on the member session
                 _MemberAlertList.AddAlertSent(psa, tempmember_id)
             End Sub
             Function CheckTempmeberidShouldSend(TempMember_ID As Long, psa As PSA)
@@ -399,7 +407,7 @@ Public Class PSAlertBuilder
             Public Overrides Function Shouldsend(mld As _InputDataBase, psa As PSA) As Boolean
                 Return _MemberAlertList.ShouldSend(psa, mld.tms.TempMember_ID)
             End Function
-            Sub AddMemberAlertSent(TempMember_ID As Long, psa As PSA) ' should be on the member session
+            Overloads Sub AddMemberAlertSent(TempMember_ID As Long, psa As PSA) ' should be on the member session
                 _MemberAlertList.AddAlertSent(psa, TempMember_ID)
             End Sub
             Public Overrides Sub AddMemberAlertSent(tms As IMemberSession, psa As PSA) ' should be on the member session
@@ -671,6 +679,11 @@ Public Class PSAlertBuilder
         Sub InitRefresh()
             _lst = PSAlertSv.Inst.GetAllbyOneType(Of PSALogic)(NMPApp.PlaySafe.AlertTypes.FundsOut)
         End Sub
+        Friend ReadOnly Property HasActiveAlerts As Boolean
+            Get
+                Return _lst.Exists(Function(x) x.Active)
+            End Get
+        End Property
         Friend Function CheckAlert(wg As IWatchGroupData, egm As IEGM) As IFundsoutwithAlert
             For Each item In _lst
                 Dim b = False

@@ -30,6 +30,10 @@ Public Class EditorBuilder
         _service = TryCast(service, CR.IGetAllerByName)
     End Sub
 
+    Public Sub SetService(Of t)(service As t)
+        SetService(CObj(service))
+    End Sub
+
     ''' <summary>
     ''' A list for one property, or Nothing to build it from the property's type.
     ''' </summary>

@@ -10,4 +10,8 @@ Public Interface IPlayerAlert
     ''' The rule's key; user and output filters hold these keys as CSV lists.
     ''' </summary>
     Property PrimaryKey As Object
+    ''' <summary>
+    ''' The rule's threshold as text (the JSON player alert output sends it).
+    ''' </summary>
+    ReadOnly Property Threshhold As String
 End Interface

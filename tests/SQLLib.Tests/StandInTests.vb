@@ -1,7 +1,7 @@
 ' SQLLib against the SQL Server stand-in (stubs/SqlServer): .ci/run gives its port in BACKEND_SQL_PORT
 ' (login BACKEND_SQL_USER / BACKEND_SQL_PASSWORD, by default sa / StandIn#1, database ValraNia).
 Public Class StandInTests
-    Private Class Condata
+    Friend Class Condata
         Implements CR.Connections.IConnectionData
         Public Property ServerName As String Implements CR.Connections.IConnectionData.ServerName
         Public Property Database As String = "ValraNia" Implements CR.Connections.IConnectionData.Database
@@ -11,7 +11,7 @@ Public Class StandInTests
         Public Property DSN As String = "" Implements CR.Connections.IConnectionData.DSN
     End Class
 
-    Private Class LiveSv(Of T As {New, SqlObject})
+    Friend Class LiveSv(Of T As {New, SqlObject})
         Inherits SQLLib.Serv.SQLService(Of T)
         Public Overrides Function GetCondata() As CR.Connections.IConnectionData
             Dim port = Environment.GetEnvironmentVariable("BACKEND_SQL_PORT")

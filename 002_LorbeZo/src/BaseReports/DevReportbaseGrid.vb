@@ -46,7 +46,7 @@ Public MustInherit Class DevReportbaseGrid(Of t As XtraReport, c As Class)
     ''' With a report definition present, the filter is read from and written to it. The local copy
     ''' and builder are updated on every set.
     ''' </summary>
-    Public Overrides Property Activefilter As String
+    Public Overrides Property Filter As String
         Get
             If _ri IsNot Nothing Then
                 Return _ri.ActiveFilter

@@ -7,10 +7,10 @@ Imports DevExpress.Utils
 Namespace Columm
 Public Class ColInfo : Implements IColumn
     Private _VisibleIndex As Integer = 0
-    Public Property FieldName As String
+    Public Property FieldName As String Implements IColumn.FieldName
 
     Private _Caption As String = ""
-    Public Property Caption As String
+    Public Property Caption As String Implements IColumn.Caption
         Get
             ' An empty caption falls back to FieldName, so assigning "" restores the default
             ' heading.
@@ -24,11 +24,11 @@ Public Class ColInfo : Implements IColumn
             _Caption = Value
         End Set
     End Property
-    Public Property RelativeWidth As Double = 60
-    Public Property SumType As DevReportSettings.SummaryItemType
+    Public Property RelativeWidth As Double = 60 Implements IColumn.RelativeWidth
+    Public Property SumType As DevReportSettings.SummaryItemType Implements IColumn.SumType
     Public Property GroupIndex As Integer = -1 Implements IColumn.GroupIndex
-    Public Property SFormat As String
-    Public Property FormatType As DevReportSettings.FormatType
+    Public Property SFormat As String Implements IColumn.SFormat
+    Public Property FormatType As MivaLio.Columns.FormatType Implements IColumn.FormatType
     Public Property SortOrder As ColSortOrder = ColSortOrder.UnSorted Implements IColumn.SortOrder
     Public Sub New()
 
@@ -48,7 +48,7 @@ Public Class ColInfo : Implements IColumn
         RelativeWidth = width
         FieldName = name
     End Sub
-    Public Sub SetFormatType(pdcol As ComponentModel.PropertyDescriptorCollection)
+    Public Sub SetFormatType(pdcol As ComponentModel.PropertyDescriptorCollection) Implements IColumn.SetFormat
         Dim pd1 = pdcol(FieldName)
         ' Fields the type doesn't expose are left unchanged.
         If Not pd1 Is Nothing Then
@@ -100,7 +100,7 @@ Public Class ColInfo : Implements IColumn
 
         Return ret
     End Function
-    Public Sub Saveme(obj As Object)
+    Public Sub Saveme(obj As Object) Implements IColumn.Saveme
     End Sub
 End Class
 Public Class DefaultOnesessionPlayerColBuilder : Inherits DefaultWGColumnBuilder

@@ -20,6 +20,23 @@ Public Class WGD
     Private _GamesPlayedInc As Long
     Public Shared Colours() As System.Drawing.Color = New System.Drawing.Color() {System.Drawing.Color.FromArgb(150, 200, 255), System.Drawing.Color.FromArgb(255, 200, 120), System.Drawing.Color.FromArgb(200, 150, 255), System.Drawing.Color.FromArgb(255, 150, 150), System.Drawing.Color.FromArgb(150, 255, 255), System.Drawing.Color.FromArgb(255, 150, 255), System.Drawing.Color.FromArgb(255, 255, 150), System.Drawing.Color.FromArgb(255, 220, 190), System.Drawing.Color.FromArgb(150, 255, 150)}
     Public Shared Unmatchedcolour As Color = Color.FromArgb(220, 220, 220)
+    ''' <summary>The report names of the FundsOut and GamesPlayed columns (Funds_Out, Games_Played).</summary>
+    Public Overridable Property Funds_Out As Long
+        Get
+            Return FundsOut
+        End Get
+        Set(value As Long)
+            FundsOut = value
+        End Set
+    End Property
+    Public Overridable Property Games_Played As Long
+        Get
+            Return GamesPlayed
+        End Get
+        Set(value As Long)
+            GamesPlayed = value
+        End Set
+    End Property
     Public Overridable ReadOnly Property IssObject As ISessionObject
         Get
             Return Session

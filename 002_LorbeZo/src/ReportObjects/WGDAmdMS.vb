@@ -7,13 +7,13 @@ Namespace ReportObjects
 ''' </summary>
 Public Class WGDAmdMS
     Inherits LorbeZo.ReportObjects.MemberSessions.WGDMS
-    Implements WgdAllGetter.IOverridesCashAndFundsOut
+    Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut
     Dim aprop As AACurrentMeterData.lProp = AACurrentMeterData.Prop
     Public Overrides Function ToString() As String
         Return MyBase.ToString()
     End Function
 
-    Public Overrides Property Cash_In() As Long
+    Public Overrides Property Cash_In() As Long Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.Cash_In
         Get
             ' Cash in is non-electronic debit less ticketed funds in, which falls back to
             ' Tickets_In when TicketedFundsIn reads zero. For example, 5000 debit, 0 ticketed and
@@ -28,13 +28,13 @@ Public Class WGDAmdMS
         End Set
     End Property
 
-    Public Overrides ReadOnly Property ElectronicFundsInDec() As Double
+    Public Overrides ReadOnly Property ElectronicFundsInDec() As Double Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.ElectronicFundsInDec
         Get
             Return GetValue(0, "Debit_Electronic") / 100
         End Get
     End Property
 
-    Public Overrides ReadOnly Property TicketedFundsInDec() As Double
+    Public Overrides ReadOnly Property TicketedFundsInDec() As Double Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.TicketedFundsInDec
         Get
             ' Same fallback as Cash_In, so both properties always subtract or report the same
             ' ticket figure.
@@ -45,7 +45,7 @@ Public Class WGDAmdMS
     End Property
 
 
-    Public Overrides ReadOnly Property FundWithdrawnDec() As Double
+    Public Overrides ReadOnly Property FundWithdrawnDec() As Double Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.FundWithdrawnDec
         Get
             ' Withdrawn funds exclude tickets out from the summed Funds_Out before scaling cents
             ' to units.
@@ -53,7 +53,7 @@ Public Class WGDAmdMS
         End Get
     End Property
 
-    Public Overrides Property Games_Played() As Long
+    Public Overrides Property Games_Played() As Long Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.Games_Played
         Get
             Dim ei As Object = GetValue(0, "GamesPlayed")
             'The labeling for this has changed.
@@ -64,13 +64,13 @@ Public Class WGDAmdMS
         End Set
     End Property
 
-    Public Overrides ReadOnly Property Cash_InDec() As Double
+    Public Overrides ReadOnly Property Cash_InDec() As Double Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.Cash_InDec
         Get
             Return Cash_In / 100
         End Get
     End Property
 
-    Public Overrides Property Funds_Out() As Long
+    Public Overrides Property Funds_Out() As Long Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.Funds_Out
         Get
             ' Column names come from the property names of the shared AACurrentMeterData property
             ' set. Electronic credit, cash credit and handpay-plus-voucher are added, so 200 + 300
@@ -86,7 +86,7 @@ Public Class WGDAmdMS
         End Set
     End Property
 
-    Public Overrides ReadOnly Property Funds_OutDec() As Double
+    Public Overrides ReadOnly Property Funds_OutDec() As Double Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.Funds_OutDec
         Get
             Return Funds_Out / 100
         End Get

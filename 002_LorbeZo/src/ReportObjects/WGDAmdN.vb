@@ -4,7 +4,7 @@ Namespace ReportObjects
 ''' </summary>
 Public Class WGDAmdN
     Inherits WGD
-    Implements WgdAllGetter.IOverridesCashAndFundsOut
+    Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut
     ''' <summary>
     ''' Supplies the meter column names used by Funds_Out.
     ''' </summary>
@@ -25,7 +25,7 @@ Public Class WGDAmdN
     ''' <summary>
     ''' The getter reads meter columns and never the Cash_In value the setter writes.
     ''' </summary>
-    Public Overrides Property Cash_In As Long Implements WgdAllGetter.IOverridesCashAndFundsOut.Cash_In
+    Public Overrides Property Cash_In As Long Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.Cash_In
         Set(value As Long)
             MyBase.SetValue(value, "Cash_In")
         End Set
@@ -41,13 +41,13 @@ Public Class WGDAmdN
         End Get
     End Property
 
-    Public Overrides ReadOnly Property ElectronicFundsInDec As Double
+    Public Overrides ReadOnly Property ElectronicFundsInDec As Double Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.ElectronicFundsInDec
         Get
             Return GetValue(0, "Debit_Electronic") / 100
         End Get
 
     End Property
-    Public Overrides ReadOnly Property TicketedFundsInDec As Double Implements WgdAllGetter.IOverridesCashAndFundsOut.TicketedFundsInDec
+    Public Overrides ReadOnly Property TicketedFundsInDec As Double Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.TicketedFundsInDec
         Get
             Dim tic As Object = GetValue(0, "TicketedFundsIn")
             ' Same fallback as Cash_In, so the two values stay consistent.
@@ -58,7 +58,7 @@ Public Class WGDAmdN
         End Get
     End Property
 
-    Public Overrides ReadOnly Property FundWithdrawnDec As Double Implements WgdAllGetter.IOverridesCashAndFundsOut.FundWithdrawnDec
+    Public Overrides ReadOnly Property FundWithdrawnDec As Double Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.FundWithdrawnDec
         Get
             ' Withdrawals are funds out that were not paid as tickets. For example, Funds_Out 3000
             ' with TicketsOut 1000 gives 20.00.
@@ -66,7 +66,7 @@ Public Class WGDAmdN
         End Get
     End Property
 
-    Public Overrides Property Games_Played As Long
+    Public Overrides Property Games_Played As Long Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.Games_Played
         Set(value As Long)
             MyBase.SetValue(value, "Games_Played")
         End Set
@@ -75,12 +75,12 @@ Public Class WGDAmdN
             Return GetValue(0, "GamesPlayed")
         End Get
     End Property
-    Public Overrides ReadOnly Property Cash_InDec As Double
+    Public Overrides ReadOnly Property Cash_InDec As Double Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.Cash_InDec
         Get
             Return Cash_In / 100
         End Get
     End Property
-    Public Overrides Property Funds_Out As Long Implements WgdAllGetter.IOverridesCashAndFundsOut.Funds_Out
+    Public Overrides Property Funds_Out As Long Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.Funds_Out
         Set(value As Long)
             MyBase.SetValue(value, "Funds_Out")
         End Set
@@ -93,7 +93,7 @@ Public Class WGDAmdN
             Return ce + cc + cx
         End Get
     End Property
-    Public Overrides ReadOnly Property Funds_OutDec As Double Implements WgdAllGetter.IOverridesCashAndFundsOut.Funds_OutDec
+    Public Overrides ReadOnly Property Funds_OutDec As Double Implements LorbeZo.WgdAllGetter.IOverridesCashAndFundsOut.Funds_OutDec
         Get
             Return Funds_Out / 100
         End Get

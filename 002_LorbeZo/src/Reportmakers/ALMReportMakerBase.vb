@@ -414,7 +414,7 @@ Namespace Reportmakers
             ''' capped at 1, and 400/200 = 2 (above 1.5) is reported as 0. Zero funds in reports 1,
             ''' and a net win passes through as a negative value.
             ''' </summary>
-            Public ReadOnly Property LossPercentage As Single Implements IAlertSourceType.LossPercentage
+            Public ReadOnly Property LossPercentage As Single
                 Get
                     If Fundsin <> 0 Then
                         Dim pct As Single = CSng(NetLoss / Fundsin)
@@ -463,7 +463,7 @@ Namespace Reportmakers
             ''' Does not load _tms itself, so this stays empty until Getdatasource or Memberid has
             ''' loaded it.
             ''' </summary>
-            Public ReadOnly Property MemberName As String Implements IAlertSourceType.MemberName
+            Public ReadOnly Property MemberName As String
                 Get
                     If _tms IsNot Nothing Then
                         Return _tms.MemberName
@@ -525,7 +525,7 @@ Namespace Reportmakers
             ''' update time. For example, 14:00 to 15:30 gives 90 minutes. This needs _ad set
             ''' whenever rows exist.
             ''' </summary>
-            Public Overridable ReadOnly Property TimeAtMachine As TimeSpan Implements IAlertSourceType.TimeAtMachine
+            Public Overridable ReadOnly Property TimeAtMachine As TimeSpan
                 Get
                     If _tms Is Nothing Then
                         Dim firsttime As Date = New Date
@@ -679,7 +679,7 @@ Namespace Reportmakers
                 End Get
             End Property
 
-            Public ReadOnly Property HasLosssPercentage As Boolean Implements IAlertSourceType.HasLosssPercentage
+            Public ReadOnly Property HasLosssPercentage As Boolean
                 Get
                     Return True
                 End Get

@@ -113,19 +113,19 @@ Public Class AMLReportMaker
         End Get
     End Property
 
-    Public ReadOnly Property Header As String Implements IReportmaker.Header
+    Public ReadOnly Property Header As String Implements IReportMakerBase.Header
         Get
             Return EmailSubject
         End Get
     End Property
 
-    Public Overrides ReadOnly Property RPT As DevExpress.XtraReports.UI.XtraReport
+    Public Overrides ReadOnly Property RPT As DevExpress.XtraReports.UI.XtraReport Implements IReportMakerBase.Rpt
         Get
             Return MyBase.RPT
         End Get
     End Property
 
-    Public Overrides Sub Init()
+    Public Overrides Sub Init() Implements IReportMakerBasewithInit.Init
         Egmdict.Inst.Init()
 
         Dim AMLreport As EReport = Nothing
@@ -164,18 +164,18 @@ Public Class AMLReportMaker
         rpt.Ad = _ad
         Return rpt
     End Function
-    Public Function Getdatasource() As IList
+    Public Function Getdatasource() As IList Implements IReportMakerBasewithInit.Getdatasource
         Return Getdatasource1()
     End Function
 
-    Public Overrides Sub ClearAttachments()
+    Public Overrides Sub ClearAttachments() Implements IReportMakerBasewithInit.ClearAttachments
         If _rptInfo IsNot Nothing Then
             _rptInfo.Rpt.Dispose()
             _rptInfo = Nothing
         End If
     End Sub
 
-    Public Overrides Sub BuildReport()
+    Public Overrides Sub BuildReport() Implements IReportMakerBase.BuildReport
         _rptInfo = GetNewRptInfo()
         _rptInfo.InitRpt()
         If _tcb IsNot Nothing Then
@@ -188,8 +188,8 @@ Public Class AMLReportMaker
             Init()
             _wasIitialised = True
         End If
-        If Activefilter <> "" Then
-            _rptInfo.Rpt.FilterString = Activefilter
+        If Filter <> "" Then
+            _rptInfo.Rpt.FilterString = Filter
         End If
 
         ' Rows must be set before setDS and the subreport step, because GetsubReportdata reads

@@ -107,19 +107,19 @@ Public Class FundsoutReportMakerALM
     End Property
 
 
-    ReadOnly Property Header As String Implements IReportmaker.Header
+    ReadOnly Property Header As String Implements IReportMakerBase.Header
         Get
             Return EmailSubject
         End Get
     End Property
 
-    Public Overrides ReadOnly Property RPT As DevExpress.XtraReports.UI.XtraReport
+    Public Overrides ReadOnly Property RPT As DevExpress.XtraReports.UI.XtraReport Implements IReportMakerBase.Rpt
         Get
             Return MyBase.RPT
         End Get
     End Property
 
-    Public Overrides Sub Init()
+    Public Overrides Sub Init() Implements IReportMakerBasewithInit.Init
         ' Fills the EGM dictionary that Getdatasource1 uses to attach parents to the rows.
         Egmdict.Inst.Init()
     End Sub
@@ -141,11 +141,11 @@ Public Class FundsoutReportMakerALM
         rpt.Ad = _ad
         Return rpt
     End Function
-    Public Function Getdatasource() As IList
+    Public Function Getdatasource() As IList Implements IReportMakerBasewithInit.Getdatasource
         Return Getdatasource1()
     End Function
 
-    Public Overrides Sub ClearAttachments()
+    Public Overrides Sub ClearAttachments() Implements IReportMakerBasewithInit.ClearAttachments
         ' Disposes the built report and drops its info, so the next build starts fresh.
         If _rptInfo IsNot Nothing Then
             _rptInfo.Rpt.Dispose()
@@ -154,7 +154,7 @@ Public Class FundsoutReportMakerALM
     End Sub
 
 
-    Public Overrides Sub BuildReport()
+    Public Overrides Sub BuildReport() Implements IReportMakerBase.BuildReport
         MyBase.BuildReport()
     End Sub
 

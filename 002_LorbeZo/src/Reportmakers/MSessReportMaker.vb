@@ -2,7 +2,7 @@ Imports LorbeZo.ReportObjects
 Imports LorbeZo.ReportObjects.MemberSessions
 Imports LorbeZo.Reportmakers.BaseERReport
 Imports LorbeZo.TempMainArchived
-Imports CR = CodeRepository
+Imports CR
 Imports NMPApp
 
 Imports DAL.OBJ
@@ -263,7 +263,7 @@ Namespace Reportmakers
                 Return lst
 
             End Function
-            Private _dictmso As New Dictionary(Of Long, MemberSessions.MSObject)
+            Private _dictmso As New Dictionary(Of Long, ReportObjects.MemberSessions.MSObject)
             Public Function Getdatasource() As List(Of WGDMS)
 
                 ' Cleared so that a repeated call does not keep sessions from the previous build.
@@ -282,18 +282,18 @@ Namespace Reportmakers
                 ' throw.
                 For Each tm In tmLst
                     If Not _dictmso.ContainsKey(tm.MemberSession_ID) Then
-                        _dictmso.Add(tm.MemberSession_ID, New MemberSessions.MSObject(tm))
+                        _dictmso.Add(tm.MemberSession_ID, New ReportObjects.MemberSessions.MSObject(tm))
                     End If
                 Next
 
                 For Each m In MemberSessionsDirSv.Inst.ZGetfromPKs(tempmemberPks)
                     If Not _dictmso.ContainsKey(m.MemberSession_ID) Then
-                        _dictmso.Add(m.MemberSession_ID, New MemberSessions.MSObject(m))
+                        _dictmso.Add(m.MemberSession_ID, New ReportObjects.MemberSessions.MSObject(m))
                     End If
                 Next
 
                 ' Session totals are computed over the merged set before any rows are attached.
-                MemberSessions.MSObject.SetSessionTotals(_dictmso)
+                ReportObjects.MemberSessions.MSObject.SetSessionTotals(_dictmso)
 
 
                 If _dictmso.Count > 0 Then

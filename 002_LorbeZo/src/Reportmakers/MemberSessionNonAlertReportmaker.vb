@@ -96,7 +96,7 @@ Public Class MemberTransReportMaker
 			dict.Add(ms.MemberSession_ID, New ReportObjects.MemberSessions.MSObject(ms))
 		Next
 
-		Dim lstret As List(Of ReportObjects.WGD) = ReportObjects.WgdAllGetter.Inst.GetAllfromSessions(Of ReportObjects.MemberSessions.WGDMS, ReportObjects.WGDAmdMS)(msessionids, rd.ReportStartDate, rd.ReportEndDate, "MemberSession_ID")
+		Dim lstret As List(Of ReportObjects.WGD) = LorbeZo.WgdAllGetter.Inst.GetAllfromSessions(Of ReportObjects.MemberSessions.WGDMS, ReportObjects.WGDAmdMS)(msessionids, rd.ReportStartDate, rd.ReportEndDate, "MemberSession_ID")
 		' Every returned element must be a WGDMS, or the loop's conversion throws.
 		For Each wd As ReportObjects.MemberSessions.WGDMS In lstret
 			' Rows whose session or EGM is not found keep MSObject or EGM_Parent unset.
@@ -256,8 +256,8 @@ Public Class MemberSessionNonAlert_Reportmaker
 
 	Public Overrides Sub Init()
 		If _egmdict Is Nothing Then
-			CR.Egmdict.Inst.Init()
-			_egmdict = CR.Egmdict.Inst
+			Egmdict.Inst.Init()
+			_egmdict = Egmdict.Inst
 		End If
 	End Sub
 

@@ -26,7 +26,7 @@ Public Class MemberSummaryReportmaker
 		Return New tcb(Me)
 	End Function
 
-	Public Sub New(ri As DAL.OBJ.EReport, dict As CR.Egmdict)
+	Public Sub New(ri As DAL.OBJ.EReport, dict As Egmdict)
 		MyBase.New(ri, dict)
 	End Sub
 
@@ -60,8 +60,8 @@ Public Class MemberSummaryReportmaker
 		' Getdatasource1 calls _egmdict.GetEgm, so this must run before the data is read. A
 		' supplied dictionary is only initialised if it needs it.
 		If _egmdict Is Nothing Then
-			CR.Egmdict.Inst.Init()
-			_egmdict = CR.Egmdict.Inst
+			Egmdict.Inst.Init()
+			_egmdict = Egmdict.Inst
 		Else
 			_egmdict.InitifRequired()
 		End If
@@ -189,7 +189,7 @@ Public Class MemberSummaryReportmaker
 			Return str
 		End Function
 
-		Protected Overrides Function GetnewcolHolder(Of t As {Class, IColumn})(col As t) As TableColumnBuilder.ColHolder
+		Protected Overrides Function GetnewcolHolder(Of t As IColumn)(col As t) As TableColumnBuilder.ColHolder
 			' Only this exact field name gets the millisecond holder, and the string match is
 			' case-sensitive.
 			If col.FieldName = "TimeatMachine" Then

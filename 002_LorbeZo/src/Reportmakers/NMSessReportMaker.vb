@@ -34,13 +34,13 @@ Public Class NMSessReportMaker
         _egmdict = egmdict
     End Sub
 
-    Protected Overrides ReadOnly Property GroupHeaderborder As BorderSide
+    Protected ReadOnly Property GroupHeaderborder As BorderSide
         Get
             Return BorderSide.None
         End Get
     End Property
 
-    Protected Overrides ReadOnly Property ReportFooterborder As BorderSide
+    Protected ReadOnly Property ReportFooterborder As BorderSide
         Get
             Return BorderSide.Top
         End Get

@@ -1,5 +1,5 @@
 Imports LorbeZo.ReportObjects.MemberSessions
-Imports CR = CodeRepository
+Imports CR
 Imports NMPApp
 
 
@@ -83,7 +83,7 @@ Namespace Reportmakers
             ''' <summary>
             ''' Not part of IMemberSessionEx, so it can only be reached through Mss.
             ''' </summary>
-            Public Property FundsOut As Long
+            Public Property FundsOut As Long Implements NMPApp.MemSess.IMemberSessionEx.FundsOut
                 Get
                     Return _Funds_Out
                 End Get

@@ -132,24 +132,24 @@ Namespace Reportmakers
 
             Public Property CardTimeFinish As Date Implements NMPApp.MemSess.IMemberSessionBase.CardTimeFinish
 
-            Public Property MemberId As String Implements NMPApp.MemSess.IMemberSessionBase.MemberId
+            Public Property MemberId As String Implements NMPApp.MemSess.IMemberSessionEx.MemberId
 
-            Public Property CardOutTime As Date Implements NMPApp.MemSess.IMemberSessionBase.CardOutTime
+            Public Property CardOutTime As Date Implements NMPApp.MemSess.IMemberSessionEx.CardOutTime
 
-            Public Property NetTotalFundsInd As Double Implements NMPApp.MemSess.IMemberSessionBase.NetTotalFundsInd
+            Public Property NetTotalFundsInd As Double Implements NMPApp.MemSess.IMemberSessionEx.NetTotalFundsInd
 
-            Public ReadOnly Property NetWinLoss As Long Implements NMPApp.MemSess.IMemberSessionBase.NetWinLoss
+            Public ReadOnly Property NetWinLoss As Long Implements NMPApp.MemSess.IMemberSessionEx.NetWinLoss
 
             ''' <summary>
             ''' Funds in is always 0 for this session type.
             ''' </summary>
-            Public ReadOnly Property TotaFundsIn As Long Implements NMPApp.MemSess.IMemberSessionBase.TotaFundsIn
+            Public ReadOnly Property TotaFundsIn As Long Implements NMPApp.MemSess.IMemberSessionEx.TotaFundsIn
                 Get
                     Return (0)
                 End Get
             End Property
 
-            Public Property FundsOut As Long Implements NMPApp.MemSess.IMemberSessionBase.FundsOut
+            Public Property FundsOut As Long Implements NMPApp.MemSess.IMemberSessionEx.FundsOut
 
             Public Property TempMember_ID As Long Implements NMPApp.MemSess.IMemberSessionBase.TempMember_ID
 
@@ -259,19 +259,19 @@ Namespace Reportmakers
 
             Public Property MemberName As String Implements NMPApp.MemSess.IMemberSessionEx.MemberName
 
-            Public Property MemberId As String Implements NMPApp.MemSess.IMemberSessionBase.MemberId
+            Public Property MemberId As String Implements NMPApp.MemSess.IMemberSessionEx.MemberId
 
-            Public Property CardOutTime As Date Implements NMPApp.MemSess.IMemberSessionBase.CardOutTime
+            Public Property CardOutTime As Date Implements NMPApp.MemSess.IMemberSessionEx.CardOutTime
 
-            Public Property NetTotalFundsInd As Double Implements NMPApp.MemSess.IMemberSessionBase.NetTotalFundsInd
+            Public Property NetTotalFundsInd As Double Implements NMPApp.MemSess.IMemberSessionEx.NetTotalFundsInd
 
-            Public ReadOnly Property NetWinLoss As Long Implements NMPApp.MemSess.IMemberSessionBase.NetWinLoss
+            Public ReadOnly Property NetWinLoss As Long Implements NMPApp.MemSess.IMemberSessionEx.NetWinLoss
                 Get
                     Return (0)
                 End Get
             End Property
 
-            Public ReadOnly Property TotaFundsIn As Long Implements NMPApp.MemSess.IMemberSessionBase.TotaFundsIn
+            Public ReadOnly Property TotaFundsIn As Long Implements NMPApp.MemSess.IMemberSessionEx.TotaFundsIn
                 Get
                     Dim rv As Long
                     For Each itm In _lst
@@ -284,7 +284,7 @@ Namespace Reportmakers
             ''' <summary>
             ''' The value is always the sum of the stored rows; the setter does nothing.
             ''' </summary>
-            Public Property FundsOut As Long Implements NMPApp.MemSess.IMemberSessionBase.FundsOut
+            Public Property FundsOut As Long Implements NMPApp.MemSess.IMemberSessionEx.FundsOut
                 Get
                     Dim rv As Long
                     For Each itm In _lst

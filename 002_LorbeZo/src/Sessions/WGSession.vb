@@ -167,7 +167,7 @@ Public Class WGSession
             End Get
         End Property
 
-        Public Property FundsOutDec As Double Implements IFundHolder.FundsOutDec
+        Public Property FundsOutDec As Double Implements ISessionTotals.FundsOutDec
             Get
                 Return FundsOut / 100
             End Get
@@ -176,7 +176,7 @@ Public Class WGSession
             End Set
         End Property
 
-        Public ReadOnly Property TotalWins As Long Implements IFundHolder.TotalWins
+        Public ReadOnly Property TotalWins As Long Implements ISessionTotals.TotalWins
             Get
                 Return GameAndSAPWon
             End Get
@@ -188,7 +188,7 @@ Public Class WGSession
             End Get
         End Property
 
-        Public Property TurnoverDec As Double Implements IFundHolder.TurnoverDec
+        Public Property TurnoverDec As Double Implements IFundHolder.TurnoverDec, ISessionTotals.TurnoverDec
             Get
                 Return Turnover / 100
             End Get
@@ -197,7 +197,7 @@ Public Class WGSession
             End Set
         End Property
 
-        Public Property FundsinDec As Double Implements IFundHolder.FundsinDec
+        Public Property FundsinDec As Double Implements ISessionTotals.FundsinDec
             Get
                 Return Cash_In / 100
             End Get
@@ -206,7 +206,7 @@ Public Class WGSession
             End Set
         End Property
 
-        Public Property WinsMeterDec As Double Implements IFundHolder.WinsMeterDec
+        Public Property WinsMeterDec As Double Implements ISessionTotals.WinsMeterDec
             Get
                 Return 0
             End Get
@@ -215,7 +215,7 @@ Public Class WGSession
             End Set
         End Property
 
-        Public Property GameAndSAPWonDec As Double Implements IFundHolder.GameAndSAPWonDec
+        Public Property GameAndSAPWonDec As Double Implements ISessionTotals.GameAndSAPWonDec
             Get
                 Return GameAndSAPWon / 100
             End Get
@@ -274,7 +274,7 @@ Public Class WGSession
             End Get
         End Property
 
-        Public ReadOnly Property TotalTicketsIn As Long Implements ISessionTotals.TotalTicketsIn
+        Public ReadOnly Property TotalTicketsIn As Long
             Get
                 Return TicketedFundsIn
             End Get

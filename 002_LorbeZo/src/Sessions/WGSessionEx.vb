@@ -238,7 +238,7 @@ Public MustInherit Class WGSessionex
         ''' <summary>
         ''' FundsOut is already net of cash-outs carried into a later record.
         ''' </summary>
-        ReadOnly Property NetCashOut As Long Implements ISessionTotalsEX.NetCashOut
+        ReadOnly Property NetCashOut As Long Implements IWatchGroupListData.NetCashOut
             Get
                 Return FundsOut
             End Get
@@ -247,32 +247,32 @@ Public MustInherit Class WGSessionex
         Public Property asd As NMPApp.MultiSessionStat
 
 
-        ReadOnly Property FirstUpdateTime As Date Implements ISessionTotalsEX.FirstUpdateTime
+        ReadOnly Property FirstUpdateTime As Date Implements IWatchGroupListData.FirstUpdateTime
             Get
                 Return _parent.GetfirstUpdateTime(asd)
             End Get
         End Property
 
-        ReadOnly Property LastWatchGroupData_ID As Long Implements ISessionTotalsEX.LastWatchGroupData_ID
+        ReadOnly Property LastWatchGroupData_ID As Long Implements IWatchGroupListData.LastWatchGroupData_ID
             Get
                 Return _parent.LastWatchGroupData_ID
             End Get
         End Property
 
 
-        ReadOnly Property SessionIDs As String Implements ISessionTotalsEX.SessionIDs
+        ReadOnly Property SessionIDs As String Implements IWatchGroupListData.SessionIDs
             Get
                 Return CR.CSV.Converter.GetPropertyFromLongs(_parent.AddToSessionList(asd, Nothing))
             End Get
         End Property
 
-        ReadOnly Property LastUpdateTime As Date Implements ISessionTotalsEX.LastUpdateTime
+        ReadOnly Property LastUpdateTime As Date Implements IWatchGroupListData.LastUpdateTime
             Get
                 Return _parent.LastUpdateTime
             End Get
         End Property
 
-        ReadOnly Property TimeAtMachine As TimeSpan Implements ISessionTotalsEX.TimeAtMachine
+        ReadOnly Property TimeAtMachine As TimeSpan Implements IWatchGroupListData.TimeAtMachine
             Get
                 Dim Ts As New TimeSpan
                 _parent.AddToTimeAtMachine(asd, Ts)
@@ -280,7 +280,7 @@ Public MustInherit Class WGSessionex
             End Get
         End Property
 
-        Public Overridable Property UpdateTime As Date Implements IWatchGroupDataEx.UpdateTime
+        Public Overridable Property UpdateTime As Date Implements IWGDExtra.UpdateTime
             Get
                 Return _parent.LastUpdateTime
             End Get
@@ -290,7 +290,7 @@ Public MustInherit Class WGSessionex
         End Property
 
 
-        Public Property Message_ID As Long Implements IWatchGroupDataEx.Message_ID
+        Public Property Message_ID As Long Implements IWGDExtra.Message_ID
             Get
                 Return Nothing
             End Get
@@ -299,7 +299,7 @@ Public MustInherit Class WGSessionex
             End Set
         End Property
 
-        Public Property ResetNo As Long Implements IWatchGroupDataEx.ResetNo
+        Public Property ResetNo As Long Implements IWGDExtra.ResetNo
             Get
                 Return Nothing
             End Get
@@ -307,7 +307,7 @@ Public MustInherit Class WGSessionex
 
             End Set
         End Property
-        Public Overridable Property Session_ID As Long Implements IWatchGroupData.Session_ID
+        Public Overridable Property Session_ID As Long Implements ISessionTotalsEX.Session_ID, IWGDExtra.Session_ID
             Get
                 Return _parent.Session_ID
             End Get
@@ -315,7 +315,7 @@ Public MustInherit Class WGSessionex
 
             End Set
         End Property
-        Public Overridable Property Cashable As Long Implements IWatchGroupDataEx.Cashable
+        Public Overridable Property Cashable As Long Implements IWGDExtra.Cashable
             Get
                 Return _parent.Cashable
 
@@ -324,7 +324,7 @@ Public MustInherit Class WGSessionex
 
             End Set
         End Property
-        Public ReadOnly Property CashOutReceivedOrDormant As Boolean Implements IWatchGroupDataEx.CashOutReceivedOrDormant
+        Public ReadOnly Property CashOutReceivedOrDormant As Boolean Implements ISessionTotalsEX.CashOutReceivedOrDormant
             Get
                 Return True
             End Get
@@ -333,7 +333,7 @@ Public MustInherit Class WGSessionex
         ''' <summary>
         ''' True whenever an earlier session is linked, regardless of asd.
         ''' </summary>
-        Public Property IsMultisession As Boolean Implements IWatchGroupDataEx.IsMultisession
+        Public Property IsMultisession As Boolean Implements ISessionTotalsEX.IsMultisession
             Get
                 Return _parent.PreviousWG IsNot Nothing    'multisession
             End Get
@@ -362,7 +362,7 @@ Public MustInherit Class WGSessionex
             End Get
         End Property
 
-        Public ReadOnly Property NetFundsOut As Long Implements IWatchGroupListData.NetFundsOut
+        Public ReadOnly Property NetFundsOut As Long Implements ISessionTotalsEX.NetFundsOut
             Get
                 Throw New NotImplementedException()
             End Get
@@ -374,7 +374,7 @@ Public MustInherit Class WGSessionex
             End Get
         End Property
 
-        Public Property LastMeterData_ID As Long Implements IWatchGroupData.LastMeterData_ID
+        Public Property LastMeterData_ID As Long Implements IWatchGroupListData.LastMeterData_ID
             Get
                 Return Nothing
             End Get
@@ -383,13 +383,13 @@ Public MustInherit Class WGSessionex
             End Set
         End Property
 
-        Public ReadOnly Property LastTicketedFundsOut As Long Implements IWatchGroupData.LastTicketedFundsOut
+        Public ReadOnly Property LastTicketedFundsOut As Long Implements ISessionTotalsEX.LastTicketedFundsOut
             Get
                 Throw New NotImplementedException()
             End Get
         End Property
 
-        Public ReadOnly Property LongSession_ID As Long Implements IWatchGroupData.LongSession_ID
+        Public ReadOnly Property LongSession_ID As Long
             Get
                 Throw New NotImplementedException()
             End Get

@@ -1108,6 +1108,14 @@ Partial Public Class AllWatchGroupData
             End Get
         End Property
 
+        ''' <summary>The rows' session ids, each once, in list order.</summary>
+        Public ReadOnly Property Sessions As List(Of Long) Implements IFirstLastWgd.Sessions
+            Get
+                If _lst Is Nothing Then Return New List(Of Long)
+                Return _lst.Select(Function(w) w.Session_ID).Distinct().ToList()
+            End Get
+        End Property
+
 
         Public ReadOnly Property Start As Date Implements IFirstLastWgd.Start
             Get

@@ -82,7 +82,7 @@ Public Class ClientFileStoreListener
                 Prefix & " (release, blob, chunk; read-only).", AppLogFields.Build("port", _port.ToString))
         Catch ex As Exception
             ' The warning names the cure for an access-denied error (netsh urlacl, granted by an administrator).
-            Log(AppLogLevel.Warn, "CLIENT_STORE_HTTP_FAILED: the client file store's HTTP route could not " &
+            Log(AppLogLevel.Warning, "CLIENT_STORE_HTTP_FAILED: the client file store's HTTP route could not " &
                 "start on port " & _port & " (" & ex.Message & "). Client PCs still fetch repairs over SQL. " &
                 "If this is an access-denied error, run as administrator: netsh http add urlacl url=http://+:" &
                 _port & PathPrefix & " user=""<the SelteTo Service account>""", AppLogFields.Build("port", _port.ToString))
@@ -294,7 +294,7 @@ Public Class ClientFileStoreListener
         End If
         Interlocked.Exchange(_lastWarningTicks, now) ' racing winners log one each: harmless
         Dim held = Interlocked.Exchange(_suppressedWarnings, 0)
-        Log(AppLogLevel.Warn, message & If(held > 0,
+        Log(AppLogLevel.Warning, message & If(held > 0,
             " (" & held & " similar in the last minute not logged)", "") &
             ". Client PCs fall back to SQL.", AppLogFields.Build(
                 "port", _port.ToString, "held_back", held.ToString))

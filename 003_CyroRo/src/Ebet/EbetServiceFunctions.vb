@@ -247,6 +247,29 @@ Public Class EbetServiceFunctions
 
     Public Property WinServiceInit As WinServiceInit Implements IWinServFunctions.WinServiceInit
 
+    Public ReadOnly Property IsUpgraderApp As Boolean Implements IWinServFunctions.IsUpgraderApp
+        Get
+            Return False
+        End Get
+    End Property
+
+    Public ReadOnly Property ApplicationName As String Implements IWinServFunctions.ApplicationName
+        Get
+            Return Name
+        End Get
+    End Property
+
+    Public ReadOnly Property ServiceName As String Implements IWinServFunctions.ServiceName
+        Get
+            Return Name
+        End Get
+    End Property
+
+    ''' <summary>Stops the host service when the stop came from below, as ServiceFuncs does.</summary>
+    Public Sub Shutdown(bwasfrombelow As Boolean) Implements IWinServFunctions.Shutdown
+        If bwasfrombelow AndAlso WinServiceInit IsNot Nothing AndAlso WinServiceInit.Service IsNot Nothing Then WinServiceInit.Service.Stop()
+    End Sub
+
     Protected Overrides ReadOnly Property Name As String
         Get
             Return "EbetServiceFunctions"

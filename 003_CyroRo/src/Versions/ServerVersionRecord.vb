@@ -106,7 +106,7 @@ Namespace Versions
         Private Shared Sub LogNotRecorded(ex As Exception)
             ' Logging failures are swallowed so that nothing escapes onto the ThreadPool thread.
             Try
-                AppLogger.Inst.Log(AppLogLevel.Warn, Source, "SERVER_VERSION_NOT_RECORDED: the server's versions could not be saved to SUpdateClients (" & ErrorText(ex) & "). The service runs normally; back-office PCs without a file store release cannot compare their SelteTo.exe with the server's.", {"Service", "Startup", "Software"}, ex.ToString(), False, Nothing, Nothing, Nothing)
+                AppLogger.Inst.Log(AppLogLevel.Warning, Source, "SERVER_VERSION_NOT_RECORDED: the server's versions could not be saved to SUpdateClients (" & ErrorText(ex) & "). The service runs normally; back-office PCs without a file store release cannot compare their SelteTo.exe with the server's.", {"Service", "Startup", "Software"}, ex.ToString(), False, Nothing, Nothing, Nothing)
             Catch
             End Try
         End Sub

@@ -3,7 +3,7 @@ Imports LorbeZo
 Imports LorbeZo.ReportObjects
 Imports NMPApp
 Imports AMReportLogic
-Imports DAL = DAL
+Imports DAL
 
 Namespace MachinesHistory
 Public Class frmAlertMachineHistory

@@ -293,7 +293,7 @@ Public Class frmMachineHistory
     Private Sub DateFinder1_Load(sender As Object, e As EventArgs) Handles DateFinder1.Load
 
     End Sub
-    Public ReadOnly Property ToggleSortOrderButton As DevExpress.XtraBars.BarButtonItem
+    Public ReadOnly Property ToggleSortOrderButton As DevExpress.XtraBars.BarButtonItem Implements frmhistoryBuilder.IFormReturner.ToggleSortOrderButton
         Get
             Return barToggleTimeSort
         End Get

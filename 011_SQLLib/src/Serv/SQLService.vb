@@ -8,6 +8,7 @@ Namespace Serv
 ''' </summary>
 Public MustInherit Class SQLService(Of T As {New, SqlObject})
     Inherits ServiceBase
+    Implements CR.IService(Of T)
 
 #Region "Queries"
     Public Function GetNewJoin() As JoinInfo
@@ -105,6 +106,20 @@ Public MustInherit Class SQLService(Of T As {New, SqlObject})
         j.OrderAscending(If(pi IsNot Nothing AndAlso pi.PropertyType Is GetType(String), CStr(pi.GetValue(New T, Nothing)), "PrimaryKey"))
         Return GetListFromQuery(j)
     End Function
+
+    ''' <summary>
+    ''' All rows of obj's type (any table object, not only T), ordered by its name property; the
+    ''' lists of the record lookups on the edit screens.
+    ''' </summary>
+    Public Function GetAllByOrderFromObj(obj As CR.INameObject) As IList Implements CR.IGetAllerByName.GetAllByOrderFromObj
+        Dim j As New JoinInfo(CType(obj, SqlObject).GetTypeLookup)
+        If Not String.IsNullOrEmpty(obj.NameProperty) Then j.OrderAscending(obj.NameProperty)
+        Return GetListFromQuery(Of SqlObject)(j)
+    End Function
+
+    Private Sub ISaveObject(obj As T) Implements CR.IService(Of T).SaveObject
+        SaveObject(obj)
+    End Sub
 
     Public Function GetHashTableFromQuery(sqldata As JoinInfo) As Hashtable
         Dim ht As New Hashtable

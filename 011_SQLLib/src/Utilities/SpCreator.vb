@@ -18,8 +18,12 @@ Public Class SpCreator
         tw = New MivaLio.STypes.TDWrapper(TypeDescriptor.GetProperties(obj))
     End Sub
 
-    ''' <summary>The SQL type of an output parameter for a property of type t.</summary>
+    ''' <summary>
+    ''' The SQL type of an output parameter for a property of type t; an Object property (a key such
+    ''' as PrimaryKey) is an identity, bigint.
+    ''' </summary>
     Protected Function GetDBType(t As Type, sprop As String) As SqlDbType
+        If t Is GetType(Object) Then Return SqlDbType.BigInt
         t = If(Nullable.GetUnderlyingType(t), t)
         If t.IsEnum Then t = [Enum].GetUnderlyingType(t)
         Select Case Type.GetTypeCode(t)

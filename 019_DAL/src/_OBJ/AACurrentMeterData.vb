@@ -146,7 +146,7 @@ Namespace OBJ
         ''' ticketed figure is zero. For example, TicketedFundsIn 0 and Tickets_In 2000 gives 2000,
         ''' while TicketedFundsIn 1500 gives 1500 whatever Tickets_In holds.
         ''' </summary>
-        Public ReadOnly Property TotalTicketsIn As Long Implements NMPApp.IWatchGroupData.TotalTicketsIn
+        Public ReadOnly Property TotalTicketsIn As Long
             Get
                 Dim res As Long
                 Dim temp = TicketedFundsIn
@@ -271,7 +271,7 @@ Namespace OBJ
         ''' <summary>
         ''' Zero means the row is not yet in a watch group. GetUpto loads only rows still at 0.
         ''' </summary>
-        Public Property WatchGroupData_ID As Long Implements NMPApp.IWatchGroupData.WatchGroupData_ID
+        Public Property WatchGroupData_ID As Long
             Get
                 Return GetPropertyvalue(0, "WatchGroupData_ID")
             End Get
@@ -297,7 +297,7 @@ Namespace OBJ
         ''' Non-empty once ticket-in records are linked to this row. HasGGData tests it, and
         ''' SearchExactFundsIn requires it to be empty.
         ''' </summary>
-        Public Overridable Property GGPKsIn As String Implements NMPApp.IWatchGroupData.GGPKsIn
+        Public Overridable Property GGPKsIn As String
             Get
                 Return CStr(GetPropertyvalue("", "GGPKsIn"))
             End Get
@@ -311,7 +311,7 @@ Namespace OBJ
         ''' Non-empty once ticket-out records are linked. SearchExactFundsOut requires it to be
         ''' empty, and HasGGData tests it.
         ''' </summary>
-        Public Property GGPks As String Implements NMPApp.IWatchGroupData.GGPks
+        Public Property GGPks As String
             Get
                 Return CStr(GetPropertyvalue("", "GGPks"))
             End Get
@@ -321,7 +321,7 @@ Namespace OBJ
         End Property
 
 
-        Public Property PreviousUpdateTime As DateTime Implements NMPApp.IWatchGroupData.PreviousUpdateTime
+        Public Property PreviousUpdateTime As DateTime
             Get
                 Return GetPropertyvalue(Nothing, "PreviousUpdateTime")
             End Get
@@ -330,7 +330,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property Cash_In As Long
+        Public Overridable Property Cash_In As Long Implements NMPApp.IWatchGroupData.Cash_In
             Get
                 Return GetPropertyvalue(Nothing, "Cash_In")
             End Get
@@ -344,7 +344,7 @@ Namespace OBJ
         ''' The part of Debit_Non_Electronic already explained by tickets. Several queries subtract
         ''' it from Debit_Non_Electronic to get the amount still unexplained.
         ''' </summary>
-        Public Overridable Property TicketedFundsIn As Long
+        Public Overridable Property TicketedFundsIn As Long Implements NMPApp.IWatchGroupData.TicketedFundsIn
             Get
                 Return GetPropertyvalue(Nothing, "TicketedFundsIn")
             End Get
@@ -353,7 +353,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property PrevLongSession_ID As Long Implements NMPApp.IWatchGroupData.PrevLongSession_ID
+        Public Property PrevLongSession_ID As Long
             Get
                 Return GetPropertyvalue(Nothing, "PrevLongSession_ID")
             End Get
@@ -367,7 +367,7 @@ Namespace OBJ
         ''' Used with HandpayAndVoucher in ZSearchLastSession to pick the funds-out rows that share
         ''' one reset number.
         ''' </summary>
-        Public Property ResetNo As Long Implements NMPApp.IWatchGroupData.ResetNo
+        Public Property ResetNo As Long
             Get
                 Return GetPropertyvalue(Nothing, "ResetNo")
             End Get
@@ -377,7 +377,7 @@ Namespace OBJ
         End Property
 
 
-        Public Property LongSession_ID As Long Implements NMPApp.IWatchGroupData.LongSession_ID
+        Public Property LongSession_ID As Long
             Get
                 Return GetPropertyvalue(Nothing, "LongSession_ID")
             End Get
@@ -391,7 +391,7 @@ Namespace OBJ
         ''' Derived, not read from the machine: Setfundsout fills it. GetWithfundsout scans for rows
         ''' where it is above 0.
         ''' </summary>
-        Public Property FundsOut As Long
+        Public Property FundsOut As Long Implements NMPApp.IWatchGroupData.FundsOut
             Get
                 Return GetPropertyvalue(Nothing, "FundsOut")
             End Get
@@ -400,7 +400,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property Session_ID As Long Implements NMPApp.IWatchGroupData.Session_ID
+        Public Property Session_ID As Long
             Get
                 Return GetPropertyvalue(Nothing, "Session_ID")
             End Get
@@ -425,7 +425,7 @@ Namespace OBJ
         ''' meter that all the ticket-in matching compares amounts against.
         ''' </summary>
         <Newtonsoft.Json.JsonProperty(PropertyName:="protocol.FundsIn.Debit.NonElectronic")>
-        Public Overridable Property Debit_Non_Electronic As Long Implements NMPApp.IWatchGroupData.Debit_Non_Electronic
+        Public Overridable Property Debit_Non_Electronic As Long
             Get
                 Return GetPropertyvalue(Nothing, "Debit_Non_Electronic")
             End Get
@@ -439,7 +439,7 @@ Namespace OBJ
         ''' column, which is the name lProp and the raw SQL in GetAmcFundsinByAmount use.
         ''' </summary>
         <Newtonsoft.Json.JsonProperty(PropertyName:="protocol.FundsIn.Debit.Electronic")>
-        Public Overridable Property ElectronicFundsIn As Long
+        Public Overridable Property ElectronicFundsIn As Long Implements NMPApp.IWatchGroupData.ElectronicFundsIn
             Get
                 Return GetPropertyvalue(Nothing, "Debit_Electronic")
             End Get
@@ -453,7 +453,7 @@ Namespace OBJ
         ''' FundsOut by Setfundsout.
         ''' </summary>
         <Newtonsoft.Json.JsonProperty(PropertyName:="protocol.FundsOut.Credit.HandpayAndVoucher")>
-        Public Overridable Property HandpayAndVoucher As Long Implements NMPApp.IWatchGroupData.HandpayAndVoucher
+        Public Overridable Property HandpayAndVoucher As Long
             Get
                 Return GetPropertyvalue(Nothing, "HandpayAndVoucher")
             End Get
@@ -483,7 +483,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property Turnover As Long
+        Public Overridable Property Turnover As Long Implements NMPApp.IWatchGroupData.Turnover
             Get
                 Return GetPropertyvalue(Nothing, "Turnover")
             End Get
@@ -491,7 +491,7 @@ Namespace OBJ
                 Setvalue(value, "Turnover")
             End Set
         End Property
-        Public Overridable Property GameAndSAPWon As Long
+        Public Overridable Property GameAndSAPWon As Long Implements NMPApp.IWatchGroupData.GameAndSAPWon
             Get
                 Return GetPropertyvalue(Nothing, "GameAndSAPWon")
             End Get
@@ -545,7 +545,7 @@ Namespace OBJ
         End Property
 
 
-        Public Overridable Property EGM_ID As Integer Implements NMPApp.IWatchGroupData.EGM_ID
+        Public Overridable Property EGM_ID As Integer
             Get
                 Return GetPropertyvalue(Nothing, "EGM_ID")
             End Get
@@ -554,7 +554,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property Site_ID As Integer Implements NMPApp.IWatchGroupData.Site_ID
+        Public Overridable Property Site_ID As Integer
             Get
                 Return GetPropertyvalue(Nothing, "Site_ID")
             End Get
@@ -582,7 +582,7 @@ Namespace OBJ
         ''' The key column name that the base class and Prop.PrimaryKey use in every key-based
         ''' filter and sort.
         ''' </summary>
-        Public Overrides ReadOnly Property PrimaryKeyName() As String Implements NMPApp.IWatchGroupData.pkName
+        Public Overrides ReadOnly Property PrimaryKeyName() As String
             Get
                 Return "MeterData_ID"
             End Get
@@ -593,7 +593,7 @@ Namespace OBJ
         ''' 24-hour time with milliseconds.
         ''' </summary>
         <Newtonsoft.Json.JsonProperty(PropertyName:="ReadTime")>
-        Public Property ReadTimeString() As String Implements NMPApp.IWatchGroupData.Updatetimestr
+        Public Property ReadTimeString() As String
             Get
                 Dim s As String = Format(Me.ReadTime, "dd/MM/yyyy HH:mm:ss.fff")
                 Return s
@@ -704,7 +704,7 @@ Namespace OBJ
         ''' Returns UpdateTime unchanged here. It is Overridable so that subclasses implementing the
         ''' interface can supply a shifted time.
         ''' </summary>
-        Public Overridable ReadOnly Property UpdateTimeMinus As Date Implements NMPApp.IWatchGroupData.UpdateTimeMinus
+        Public Overridable ReadOnly Property UpdateTimeMinus As Date
             Get
                 Return UpdateTime
             End Get

@@ -203,7 +203,7 @@ Public Class AMConnection
     End Property
     Protected _TimeoutMS As Integer = 10000
     Public Overridable Property TimeoutMS As Integer Implements _
-        IClientRegularConnectSettings.TimeoutMS
+        IClientRegularConnectSettings.TimeoutMS, IServerSettings.TimeoutMS
         Get
             Return _TimeoutMS
         End Get
@@ -213,7 +213,7 @@ Public Class AMConnection
     End Property
     Protected _AMName As String = "Output Connection"
     Public Overridable Property AMName As String Implements _
-        IClientRegularConnectSettings.AMName
+        IClientRegularConnectSettings.AMName, IServerSettings.Name, INameObject.Name
         Get
             Return _AMName
         End Get
@@ -226,7 +226,7 @@ Public Class AMConnection
     End Property
     Protected _ReceiveBuffLen As Integer = 2000
     Public Overridable Property ReceiveBuffLen As Integer Implements _
-        IClientRegularConnectSettings.ReceiveBuffLen
+        IClientRegularConnectSettings.ReceiveBuffLen, IServerSettings.ReceiveBuffLen
         Get
             Return _ReceiveBuffLen
         End Get

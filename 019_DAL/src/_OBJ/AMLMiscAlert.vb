@@ -249,7 +249,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property Name() As String Implements IAlertSourceType.AlertName
+        Public Property Name() As String Implements IAlertSourceType.AlertName, INameObject.Name
             Get
                 Return GetPropertyvalue(Nothing, "AlertName")
             End Get
@@ -292,7 +292,7 @@ Namespace OBJ
         ''' This is a plain auto-property rather than a Setvalue-backed value, and no lProp field
         ''' names it.
         ''' </summary>
-        Public Property Site_ID As Integer Implements ICoreObject.Site_ID
+        Public Property Site_ID As Integer Implements ICoreObject.Site_ID, IAlertSourceType.Site_ID
     End Class
 
     ''' <summary>

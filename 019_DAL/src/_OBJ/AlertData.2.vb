@@ -34,7 +34,7 @@ Namespace OBJ
         ''' 2000, setting 5000 stores TotalFundsIn = 3000 and reads back 5000. If TicketedFundsIn
         ''' changes later, the value read back changes with it.
         ''' </summary>
-        Public Property Debit_Non_Electronic As Long Implements IFundHolder.Debit_Non_Electronic
+        Public Property Debit_Non_Electronic As Long Implements IAMLSessionTotals.Debit_Non_Electronic
             Get
                 Return TotalFundsIn + TicketedFundsIn
             End Get
@@ -43,7 +43,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property HandpayAndVoucher As Long Implements IFundHolder.HandpayAndVoucher
+        Public Property HandpayAndVoucher As Long Implements IAMLSessionTotals.HandpayAndVoucher
             Get
                 Return TotalFundsOut
             End Get
@@ -55,7 +55,7 @@ Namespace OBJ
         ''' <summary>
         ''' Always 0. Assigned values are discarded, so Credit_CashDec also always reads 0.
         ''' </summary>
-        Public Property Credit_Cash As Long Implements IFundHolder.Credit_Cash
+        Public Property Credit_Cash As Long Implements IAMLSessionTotals.Credit_Cash
             Get
                 Return 0L
             End Get
@@ -66,7 +66,7 @@ Namespace OBJ
         ''' <summary>
         ''' Always 0. Assigned values are discarded, so Credit_ElectronicDec also always reads 0.
         ''' </summary>
-        Public Property Credit_Electronic As Long Implements IFundHolder.Credit_Electronic
+        Public Property Credit_Electronic As Long Implements IAMLSessionTotals.Credit_Electronic
             Get
                 Return 0L
             End Get
@@ -217,8 +217,8 @@ Namespace OBJ
         Public Property LastTicketedFundsOut As Long Implements IAMLSessionTotals.LastTicketedFundsOut
         Public Property CashTransferedBeteweenSessions As Long Implements IAMLSessionTotals.CashTransferedBeteweenSessions
         Public Property TicketedFundsOut As Long Implements IAMLSessionTotals.TicketedFundsOut
-        Public Property TicketedFundsIn As Long Implements IFundHolder.TicketedFundsIn
-        Public Property ElectronicFundsIn As Long Implements IFundHolder.ElectronicFundsIn
+        Public Property TicketedFundsIn As Long Implements IAMLSessionTotals.TicketedFundsIn
+        Public Property ElectronicFundsIn As Long Implements IAMLSessionTotals.ElectronicFundsIn
         Public Property TotalGamesandSAPWon As Long Implements IAMLSessionTotals.TotalGamesandSAPWon
         Public Property TotalGamesPlayed As Long Implements IAMLSessionTotals.TotalGamesPlayed
         Public Property TotalTurnover As Long Implements IAMLSessionTotals.TotalTurnover
@@ -653,7 +653,7 @@ Namespace OBJ
         ''' Whenever EGM_Parent is set, the value comes from the machine and anything assigned here
         ''' is ignored. The assigned value is used only when there is no machine.
         ''' </summary>
-        Public Property Site_ID As Integer
+        Public Property Site_ID As Integer Implements IAlertSourceType.Site_ID
             Get
                 GetSite()
                 Dim result As Integer
@@ -768,13 +768,13 @@ Namespace OBJ
         ''' Sums all three kinds of funds in. For example, 3000 + 2000 + 500 cents gives 55.00.
         ''' FundsInAtAlert covers TotalFundsIn alone.
         ''' </summary>
-        Public ReadOnly Property AllFundsInDec As Double
+        Public ReadOnly Property AllFundsInDec As Double Implements IFundHolder.AllFundsInDec
             Get
                 Return (TotalFundsIn + TicketedFundsIn + ElectronicFundsIn) / 100
             End Get
         End Property
 
-        Public ReadOnly Property FundOutDec As Double
+        Public ReadOnly Property FundOutDec As Double Implements IFundHolder.FundOutDec
             Get
                 Return TotalFundsOut / 100
             End Get

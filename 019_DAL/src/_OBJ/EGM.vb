@@ -133,8 +133,8 @@ Public Class EGM
         End Get
     End Property
 
-    Public Property MachineType As NMPApp.MachineTypes = MachineTypes.EGM
-    Public Overridable Property MachineId As String = ""
+    Public Property MachineType As NMPApp.MachineTypes = MachineTypes.EGM Implements PlaySafe.IEGM.MachineType
+    Public Overridable Property MachineId As String = "" Implements PlaySafe.IEGM.MachineId
 
 
 
@@ -162,7 +162,7 @@ Public Class EGM
     End Property
 
 
-    Public ReadOnly Property NameProperty As String
+    Public ReadOnly Property NameProperty As String Implements CR.INameObject.NameProperty
         Get
             Return Prop.egmElectronicId
         End Get
@@ -369,7 +369,7 @@ Public Class EGM
     ''' <summary>
     ''' Returns 0 when no site can be reached. The setter deliberately ignores the value.
     ''' </summary>
-    Public Property Site_ID As Integer Implements PlaySafe.IEGM.SiteID
+    Public Property Site_ID As Integer Implements PlaySafe.IEGM.SiteID, PlaySafe.IEGM.Site_ID
         Get
 
             If Not Site_Parent Is Nothing Then Return Site_Parent.PrimaryKey
@@ -485,7 +485,7 @@ Public Class EGM
     End Function
 
     <ClassProperty(PKeyProp:=True)>
-    Public Property EGM_ID() As Integer Implements PlaySafe.IEGM.ID
+    Public Property EGM_ID() As Integer Implements PlaySafe.IEGM.ID, PlaySafe.IEGM.EGM_ID
         Get
             Return PrimaryKey
         End Get

@@ -61,18 +61,18 @@ Namespace OBJ
             Return _ERepType <> NMPApp.Report.ReportTypes.Alerts
         End Get
     End Property
-    Protected _ERepType As ReportTypes = ReportTypes.Alerts
+    Protected _ERepType As NMPApp.Report.ReportTypes = NMPApp.Report.ReportTypes.Alerts
     ''' <summary>
     ''' Choosing Alerts with no severity filter selects every severity, so a new Alerts profile does
     ''' not start empty. A filter that is already set is kept. This writes the field directly, so
     ''' FilterString gets no change notice.
     ''' </summary>
-    Public Overridable Property ERepType() As ReportTypes Implements IReportProfileBase.ReportType
+    Public Overridable Property ERepType() As NMPApp.Report.ReportTypes Implements IReportProfileBase.ReportType
         Get
             Return _ERepType
         End Get
-        Set(ByVal Value As ReportTypes)
-            If Value = ReportTypes.Alerts AndAlso _Filter1PKs = "" Then
+        Set(ByVal Value As NMPApp.Report.ReportTypes)
+            If Value = NMPApp.Report.ReportTypes.Alerts AndAlso _Filter1PKs = "" Then
                 _Filter1PKs = CSV.Converter.GetPropertyFromAllenum(Of NMPApp.AlertdataReportSeverity)()
             End If
             _ERepType = Value
@@ -100,7 +100,7 @@ Namespace OBJ
     End Property
 
     Protected _UserIds As String
-    Public Overridable Property UserIds As String
+    Public Overridable Property UserIds As String Implements NMPApp.PlaySafe.IEReport.UserIds
         Get
             Return _UserIds
         End Get
@@ -124,7 +124,7 @@ Namespace OBJ
     ''' Stores severity or player-alert keys, depending on ERepType. Only this setter raises the
     ''' FilterString change; SeverityFilter and PSAAlertFilter write the same field silently.
     ''' </summary>
-    Public Overridable Property Filter1PKs As String
+    Public Overridable Property Filter1PKs As String Implements NMPApp.PlaySafe.IEReport.Filter1PKs
         Get
             Return _Filter1PKs
         End Get
@@ -138,7 +138,7 @@ Namespace OBJ
     ''' <summary>
     ''' Holds site keys; SitePKs reads and writes the same field.
     ''' </summary>
-    Public Overridable Property Filter2PKs As String
+    Public Overridable Property Filter2PKs As String Implements NMPApp.PlaySafe.IEReport.Filter2PKs
         Get
             Return _Filter2PKs
         End Get

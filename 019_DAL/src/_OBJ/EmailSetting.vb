@@ -36,7 +36,7 @@ Namespace OBJ
     ''' </summary>
     Public Property DecryptedPassword As String Implements IEmailserverSettings.DecryptedPassword
         Get
-            Return _Password.DecryptasString
+            Return BaseEncrypter.DecryptasString(_Password)
         End Get
         Set(Value As String)
             _Password = BaseEncrypter.EncryptAsBytes(Value)

@@ -198,7 +198,7 @@ Public Class MemberSessionsDir
     ''' The property name differs from the column, so the column name is written out instead of
     ''' using NameOf. Renaming this property leaves the stored column as Funds_Out.
     ''' </summary>
-    Public Overridable Property FundsOut As Long
+    Public Overridable Property FundsOut As Long Implements IMemberSessionEx.FundsOut
         Get
             Return GetValue(Nothing, "Funds_Out")
         End Get

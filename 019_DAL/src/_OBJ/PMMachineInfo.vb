@@ -74,8 +74,8 @@ Namespace OBJ
         'This is taken from getmembercashableavailable.  It is the amount that the customer can cash out. (TicketedFundsIn - TicketedFundsOut - Value of Non-Reedemable credits (???)).
         Public Property Cashable As Long
 
-        Public Property ElectronicFundsIn As Long
-        Public Property TicketedFundsIn As Long
+        Public Property ElectronicFundsIn As Long Implements IWatchGroupData.ElectronicFundsIn
+        Public Property TicketedFundsIn As Long Implements IWatchGroupData.TicketedFundsIn
 
         Public Property GamesPlayedFactor As Double
 
@@ -134,7 +134,7 @@ Namespace OBJ
 
 
         Protected _GameAndSAPWon As Long
-        Public Property GameAndSAPWon As Long
+        Public Property GameAndSAPWon As Long Implements IWatchGroupData.GameAndSAPWon
             Get
                 Return _GameAndSAPWon
             End Get
@@ -154,7 +154,7 @@ Namespace OBJ
         Public Property Denominations As String = ""
 
         Private _WinMeter As Long
-        Public Property WinsMeter As Long
+        Public Property WinsMeter As Long Implements IWatchGroupData.WinsMeter
             Get
                 Return _WinMeter
             End Get
@@ -170,7 +170,7 @@ Namespace OBJ
         ''' <value></value>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Property Turnover As Long
+        Public Property Turnover As Long Implements IWatchGroupData.Turnover
             Get
                 Return _Turnover
             End Get
@@ -203,7 +203,7 @@ Namespace OBJ
         ''' Reads and writes the cash funds-in field; FundsinDec is the dollar view of the same
         ''' field.
         ''' </summary>
-        Public Overridable Property Cash_In As Long
+        Public Overridable Property Cash_In As Long Implements IWatchGroupData.Cash_In
             Get
                 Return _FundsIn
             End Get
@@ -213,7 +213,7 @@ Namespace OBJ
         End Property
         Protected _FundsIn As Long
 
-        Public Overridable Property FundsOut As Long
+        Public Overridable Property FundsOut As Long Implements IWatchGroupData.FundsOut
             Get
                 Return _FundsOut
             End Get
@@ -224,7 +224,7 @@ Namespace OBJ
         End Property
         Protected _FundsOut As Long
 
-        Public Overridable Property GamesPlayed As Long
+        Public Overridable Property GamesPlayed As Long Implements IWatchGroupData.GamesPlayed
             Get
                 Return _GamesPlayed
             End Get
@@ -279,7 +279,7 @@ Namespace OBJ
         ''' <summary>
         ''' Bet amount as a multiple of all funds in. For example, 5000 bet on 2000 in gives 2.5.
         ''' </summary>
-        Public ReadOnly Property TurnoverToFundsIn As Double
+        Public ReadOnly Property TurnoverToFundsIn As Double Implements ISessionTotals.TurnoverToFundsIn
             Get
                 Dim fi As Long = AllFundsIn
                 If fi <> 0 Then
@@ -312,7 +312,7 @@ Namespace OBJ
         ''' <summary>
         ''' Same average in dollars, so 5000 cents over 40 games gives 1.25.
         ''' </summary>
-        Public ReadOnly Property TurnoverToGPDec As Double
+        Public ReadOnly Property TurnoverToGPDec As Double Implements ISessionTotals.TurnoverToGPDec
             Get
                 Dim gp As Long = GamesPlayed
                 If gp <> 0 Then
@@ -341,7 +341,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public ReadOnly Property TotalWins As Long
+        Public ReadOnly Property TotalWins As Long Implements ISessionTotals.TotalWins
             Get
                 Return GameAndSAPWon
             End Get
@@ -352,7 +352,7 @@ Namespace OBJ
         ''' value like 0.29 still stores as 29 cents even though 0.29 * 100 is slightly under 29 as
         ''' a Double.
         ''' </summary>
-        Public Property FundsinDec As Double
+        Public Property FundsinDec As Double Implements ISessionTotals.FundsinDec
             Get
                 Return _FundsIn / 100
             End Get
@@ -361,7 +361,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property FundsOutDec As Double
+        Public Property FundsOutDec As Double Implements ISessionTotals.FundsOutDec, IFundHolder.FundOutDec
             Get
                 Return _FundsOut / 100
             End Get
@@ -370,7 +370,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property TurnoverDec As Double
+        Public Property TurnoverDec As Double Implements ISessionTotals.TurnoverDec, IFundHolder.TurnoverDec
             Get
                 Return _Turnover / 100
             End Get
@@ -380,7 +380,7 @@ Namespace OBJ
         End Property
 
 
-        Public Property GameAndSAPWonDec() As Double
+        Public Property GameAndSAPWonDec() As Double Implements ISessionTotals.GameAndSAPWonDec
             Get
                 Return _GameAndSAPWon / 100
             End Get
@@ -395,7 +395,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public Property WinsMeterDec As Double
+        Public Property WinsMeterDec As Double Implements ISessionTotals.WinsMeterDec
             Get
                 Return _WinMeter / 100
             End Get
@@ -434,7 +434,7 @@ Namespace OBJ
         ''' counted. For example, 2000 in and 1500 out gives 0.25. When there is no cash in, it
         ''' returns -1, so callers must read any negative result as "no value".
         ''' </summary>
-        Public ReadOnly Property FundOutToInProximity As Double
+        Public ReadOnly Property FundOutToInProximity As Double Implements ISessionTotals.FundOutToInProximity
             Get
                 If _FundsIn > 0 Then
                     Return Math.Abs(_FundsOut - _FundsIn) / _FundsIn
@@ -566,7 +566,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public ReadOnly Property MatchedTicketsOutDec As Double
+        Public ReadOnly Property MatchedTicketsOutDec As Double Implements ISessionTotals.MatchedTicketsOutDec
             Get
                 Return 0
             End Get

@@ -70,7 +70,7 @@ Namespace OBJ
             Public FirstUpdateTime As String = "FirstUpdateTime"
         End Class
 
-        Public Overridable Property FirstUpdateTime As Date
+        Public Overridable Property FirstUpdateTime As Date Implements IMemberSessionBase.FirstUpdateTime
             Set(Value As Date)
                 MyBase.SetValue(Value, "FirstUpdateTime")
             End Set
@@ -242,8 +242,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property Session_ID As Long Implements IMemberSessionEx.Session_ID,
-                                                     IMemberInfo.MemberSession_ID
+        Public Property Session_ID As Long Implements ISessionWithStartEnd.Session_ID
             Set(Value As Long)
                 SetValue(Value, "Session_ID")
             End Set
@@ -271,7 +270,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property LastWatchGroupData_ID As Long
+        Public Property LastWatchGroupData_ID As Long Implements IMemberSessionBase.LastWatchGroupData_ID, ISessionWithStartEnd.LastWatchGroupData_ID
             Set(Value As Long)
                 SetValue(Value, "LastWatchGroupData_ID")
             End Set
@@ -280,7 +279,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public Property CardOutTime As Date
+        Public Property CardOutTime As Date Implements MemSess.IMemberSessionEx.CardOutTime
             Get
                 Return GetValue(Nothing, "CardOutTime")
             End Get
@@ -292,7 +291,7 @@ Namespace OBJ
         ''' <summary>
         ''' Probably won't eventually be overriding EGM_ID
         ''' </summary>
-        Public Shadows Property EGM_ID As Integer Implements IMemberSessionEx.EGM_ID, IMemberInfo.EGM_ID
+        Public Shadows Property EGM_ID As Integer Implements IMemberSessionEx.EGM_ID
             Set(Value As Integer)
                 SetValue(Value, "EGM_ID")
             End Set
@@ -304,7 +303,7 @@ Namespace OBJ
         ''' <summary>
         ''' Stored under the column name Games_Played, not under the property name.
         ''' </summary>
-        Public Overridable Property GamesPlayed As Long Implements IMemberSessionEx.GamesPlayed
+        Public Overridable Property GamesPlayed As Long Implements IWatchGroupData.GamesPlayed
             Set(value As Long)
                 SetValue(value, "Games_Played")
             End Set
@@ -313,8 +312,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public Overridable Shadows Property Cash_In As Long Implements IMemberSessionEx.Cash_In,
-                                                              IMemberInfo.Cash_In
+        Public Overridable Shadows Property Cash_In As Long Implements IWatchGroupData.Cash_In
             Set(Value As Long)
                 SetValue(Value, "Cash_In")
             End Set
@@ -323,8 +321,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public Overridable Property ElectronicFundsIn As Long Implements IMemberSessionEx.ElectronicFundsIn,
-                                                                         IMemberInfo.ElectronicFundsIn
+        Public Overridable Property ElectronicFundsIn As Long Implements IWatchGroupData.ElectronicFundsIn
             Set(Value As Long)
                 SetValue(Value, "ElectronicFundsIn")
             End Set
@@ -333,8 +330,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public Overridable Property TicketedFundsIn As Long Implements IMemberSessionEx.TicketedFundsIn,
-                                                                       IMemberInfo.TicketedFundsIn
+        Public Overridable Property TicketedFundsIn As Long Implements IWatchGroupData.TicketedFundsIn
             Set(Value As Long)
                 SetValue(Value, "TicketedFundsIn")
             End Set
@@ -343,8 +339,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public Overridable Shadows Property Funds_Out As Long Implements IMemberSessionEx.Funds_Out,
-                                                                        IMemberInfo.Funds_Out
+        Public Overridable Shadows Property Funds_Out As Long Implements IWatchGroupData.FundsOut, MemSess.IMemberSessionEx.FundsOut
             Set(Value As Long)
                 SetValue(Value, "Funds_Out")
             End Set
@@ -353,8 +348,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public Overridable Property Turnover As Long Implements IMemberSessionEx.Turnover,
-                                                                ISessionWithStartEnd.Turnover
+        Public Overridable Property Turnover As Long Implements ISessionWithStartEnd.Turnover
             Set(Value As Long)
                 SetValue(Value, "Turnover")
             End Set
@@ -363,9 +357,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public Overridable Property GameAndSAPWon As Long Implements IMemberSessionEx.GameAndSAPWon,
-                                                                     ISessionWithStartEnd.GameAndSAPWon,
-                                                                     IMemberInfo.GameAndSAPWon
+        Public Overridable Property GameAndSAPWon As Long Implements ISessionWithStartEnd.GameAndSAPWon
             Set(Value As Long)
                 SetValue(Value, "GameAndSAPWon")
             End Set
@@ -374,8 +366,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public Overridable Property WinsMeter As Long Implements IMemberSessionEx.WinsMeter,
-                                                                 IMemberInfo.WinsMeter
+        Public Overridable Property WinsMeter As Long Implements IWatchGroupData.WinsMeter
             Set(Value As Long)
                 SetValue(Value, "WinsMeter")
             End Set
@@ -384,7 +375,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public Overridable Property TempMember_ID As Long
+        Public Overridable Property TempMember_ID As Long Implements IMemberSessionBase.TempMember_ID
             Get
                 Return GetValue(Nothing, "TempMember_ID")
             End Get
@@ -402,7 +393,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property CardTimeStart As Date Implements IMemberSession.CardTimeStart
+        Public Overridable Property CardTimeStart As Date Implements IMemberSession.CardTimeStart, ISessionWithStartEnd.CardTimeStart
             Get
                 Return GetValue(Nothing, "CardTimeStart")
             End Get
@@ -411,7 +402,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property CardTimeFinish As Date Implements IMemberSession.CardTimeFinish
+        Public Overridable Property CardTimeFinish As Date Implements IMemberSession.CardTimeFinish, ISessionWithStartEnd.CardTimeFinish
             Get
                 Return GetValue(Nothing, "CardTimeFinish")
             End Get
@@ -420,7 +411,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overrides Property PrimaryKey As Object Implements IMemberSessionEx.MemberSession_ID
+        Public Overrides Property PrimaryKey As Object Implements MemSess.IMemberSession.PrimaryKey
             Get
                 Return MyBase.PrimaryKey
             End Get
@@ -450,7 +441,7 @@ Namespace OBJ
         ''' <summary>
         ''' Typed view of PrimaryKey, whose column is MemberSession_ID.
         ''' </summary>
-        Public Property MemberSession_ID As Long
+        Public Property MemberSession_ID As Long Implements IMemberSessionBase.MemberSession_ID
             Get
                 Return PrimaryKey
             End Get
@@ -459,12 +450,12 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property WasAdded As Boolean
+        Public Property WasAdded As Boolean Implements MemSess.IMemberSession.WasAdded
 
         ''' <summary>
         ''' Always computed from the three funds-in amounts. The setter discards any assigned value.
         ''' </summary>
-        Public Property TotalFundsIn As Long
+        Public Property TotalFundsIn As Long Implements ISessionWithStartEnd.TotalFundsIn
             Get
                 Return Cash_In + ElectronicFundsIn + TicketedFundsIn
             End Get
@@ -475,7 +466,7 @@ Namespace OBJ
         ''' <summary>
         ''' 1/1/1900 means no card-out has been recorded.
         ''' </summary>
-        Public ReadOnly Property HasCardOut As Boolean
+        Public ReadOnly Property HasCardOut As Boolean Implements IMemberSessionBase.HasCardOut
             Get
                 Return Not CardOutTime = #1/1/1900#
             End Get
@@ -501,13 +492,13 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property NetTotalFundsInd As Double
+        Public Property NetTotalFundsInd As Double Implements MemSess.IMemberSessionEx.NetTotalFundsInd
 
         ''' <summary>
         ''' Positive when wins exceed turnover. Example: GameAndSAPWon 300 + WinsMeter 50 - Turnover
         ''' 400 = -50.
         ''' </summary>
-        Public ReadOnly Property NetWinLoss As Long
+        Public ReadOnly Property NetWinLoss As Long Implements MemSess.IMemberSessionEx.NetWinLoss
             Get
                 Return GameAndSAPWon + WinsMeter - Turnover
             End Get
@@ -516,7 +507,7 @@ Namespace OBJ
         ''' <summary>
         ''' Same sum as TotalFundsIn, exposed through ISessionWithStartEnd.
         ''' </summary>
-        Public ReadOnly Property TotaFundsIn As Long Implements ISessionWithStartEnd.TotaFundsIn
+        Public ReadOnly Property TotaFundsIn As Long Implements MemSess.IMemberSessionEx.TotaFundsIn
             Get
                 Return TicketedFundsIn + Cash_In + ElectronicFundsIn
             End Get
@@ -637,7 +628,7 @@ Namespace OBJ
         End Class
 
         Public Property EGM_Parent As EGM
-        Public ReadOnly Property GMID As String Implements ISessionWithStartEnd.GMID
+        Public ReadOnly Property GMID As String
             Get
                 ' Nothing while EGM_Parent is not set, and ToString then starts with an empty id.
                 Return EGM_Parent?.egmElectronicId
@@ -653,7 +644,7 @@ Namespace OBJ
         ''' watch-group update time, or the card-in time if that is unset. Example:
         ''' LastWGDUpdateTime 10:40 and FirstUpdateTime 10:05 give 35 minutes.
         ''' </summary>
-        Public ReadOnly Property TimeAtMachine As TimeSpan Implements ISessionWithStartEnd.TimeAtMachine
+        Public ReadOnly Property TimeAtMachine As TimeSpan
             Get
                 Dim claimtime As Date = LastWGDUpdateTime
                 ' 1/1/1900 marks an unset date throughout this class, so an unset update time

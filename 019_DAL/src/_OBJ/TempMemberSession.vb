@@ -16,7 +16,7 @@ Public Class TempMemberSession : Inherits SqlObject : Implements IMemberSession,
         End Get
     End Property
 
-    Public Property FirstUpdateTime As DateTime = #1/1/1900#
+    Public Property FirstUpdateTime As DateTime = #1/1/1900# Implements IMemberSessionBase.FirstUpdateTime
     Public Property LastCashable As Long
     Public Property TimedOutLowCashable As Boolean Implements IMemberSessionEx.TimedOutLowCashable, ISessionWithStartEnd.TimedOutLowCashable
     Public Property LastMeterData_ID As Long
@@ -28,13 +28,13 @@ Public Class TempMemberSession : Inherits SqlObject : Implements IMemberSession,
     Public Property MemberData_ID_In As Long
     Public Property MovementStatus As NMPApp.Misc.CardInOutStatus
     Public Property MachineId As String = ""
-    Public Property MemberName As String = ""
+    Public Property MemberName As String = "" Implements IMemberSessionEx.MemberName
     Public Property LastWGDUpdateTime As DateTime = #1/1/1900# Implements IMemberSessionEx.LastWGDUpdateTime, ISessionWithStartEnd.LastWGDUpdateTime
     Public Property TempMemberOut_ID As Long = 0
     Public Property FirstWatchGroupData_ID As Long
 
     Private _Games_Played As Long
-    Public Overridable Property GamesPlayed As Long
+    Public Overridable Property GamesPlayed As Long Implements IWatchGroupData.GamesPlayed
         Get
             Return _Games_Played
         End Get
@@ -43,16 +43,16 @@ Public Class TempMemberSession : Inherits SqlObject : Implements IMemberSession,
         End Set
     End Property
 
-    Public Property LastWatchGroupData_ID As Long
-    Public Property CardOutTime As DateTime = CR.DateFMT.DATENOTSET
-    Public Property EGM_ID As Integer
+    Public Property LastWatchGroupData_ID As Long Implements ISessionWithStartEnd.LastWatchGroupData_ID, IMemberSessionBase.LastWatchGroupData_ID
+    Public Property CardOutTime As DateTime = CR.DateFMT.DATENOTSET Implements IMemberSessionEx.CardOutTime
+    Public Property EGM_ID As Integer Implements IMemberSessionBase.EGM_ID
 
     Protected _TempMember_ID As Long
     Protected _MemberId As String
     Protected _CardTimeStart As DateTime
     Protected _CardTimeFinish As DateTime
 
-    Public Overridable Property TempMember_ID As Long
+    Public Overridable Property TempMember_ID As Long Implements IMemberSessionBase.TempMember_ID
         Get
             Return _TempMember_ID
         End Get
@@ -60,7 +60,7 @@ Public Class TempMemberSession : Inherits SqlObject : Implements IMemberSession,
             _TempMember_ID = value
         End Set
     End Property
-    Public Overridable Property MemberId As String
+    Public Overridable Property MemberId As String Implements IMemberSessionEx.MemberId
         Get
             Return _MemberId
         End Get
@@ -68,7 +68,7 @@ Public Class TempMemberSession : Inherits SqlObject : Implements IMemberSession,
             _MemberId = value
         End Set
     End Property
-    Public Overridable Property CardTimeStart As DateTime
+    Public Overridable Property CardTimeStart As DateTime Implements ISessionWithStartEnd.CardTimeStart, IMemberSessionBase.CardTimeStart
         Get
             Return _CardTimeStart
         End Get
@@ -76,7 +76,7 @@ Public Class TempMemberSession : Inherits SqlObject : Implements IMemberSession,
             _CardTimeStart = value
         End Set
     End Property
-    Public Overridable Property CardTimeFinish As DateTime
+    Public Overridable Property CardTimeFinish As DateTime Implements ISessionWithStartEnd.CardTimeFinish, IMemberSessionBase.CardTimeFinish
         Get
             Return _CardTimeFinish
         End Get
@@ -85,15 +85,15 @@ Public Class TempMemberSession : Inherits SqlObject : Implements IMemberSession,
         End Set
     End Property
 
-    Public Overridable Property Cash_In As Long
-    Public Overridable Property ElectronicFundsIn As Long
-    Public Overridable Property TicketedFundsIn As Long
-    Public Overridable Property Funds_Out As Long
-    Public Overridable Property Turnover As Long
-    Public Overridable Property GameAndSAPWon As Long
-    Public Overridable Property WinsMeter As Long
+    Public Overridable Property Cash_In As Long Implements IWatchGroupData.Cash_In
+    Public Overridable Property ElectronicFundsIn As Long Implements IWatchGroupData.ElectronicFundsIn
+    Public Overridable Property TicketedFundsIn As Long Implements IWatchGroupData.TicketedFundsIn
+    Public Overridable Property Funds_Out As Long Implements IWatchGroupData.FundsOut, IMemberSessionEx.FundsOut
+    Public Overridable Property Turnover As Long Implements IWatchGroupData.Turnover
+    Public Overridable Property GameAndSAPWon As Long Implements IWatchGroupData.GameAndSAPWon
+    Public Overridable Property WinsMeter As Long Implements IWatchGroupData.WinsMeter
 
-    Public Overrides Property PrimaryKey As Object
+    Public Overrides Property PrimaryKey As Object Implements IMemberSession.PrimaryKey
         Get
             Return MyBase.PrimaryKey
         End Get
@@ -125,7 +125,7 @@ Public Class TempMemberSession : Inherits SqlObject : Implements IMemberSession,
     Public Sub SaveObjectOneprop(prop As String)
         Srv.SaveObjectOneProperty(Me, prop)
     End Sub
-    Public Property MemberSession_ID As Long
+    Public Property MemberSession_ID As Long Implements IMemberSessionBase.MemberSession_ID
         Get
             Return PrimaryKey
         End Get
@@ -133,7 +133,7 @@ Public Class TempMemberSession : Inherits SqlObject : Implements IMemberSession,
             PrimaryKey = value
         End Set
     End Property
-    Public Property WasAdded As Boolean
+    Public Property WasAdded As Boolean Implements IMemberSession.WasAdded
     Public Function TimeatMachineatAlert() As String
         Dim dtdiff = AlertCheckTime - CardTimeStart
         ' Adding the span to midnight and formatting as HH:mm:ss drops whole days, so a span of
@@ -151,15 +151,15 @@ Public Class TempMemberSession : Inherits SqlObject : Implements IMemberSession,
         End If
         Return "00:00:00"
     End Function
-    ReadOnly Property HasCardOut As Boolean
+    ReadOnly Property HasCardOut As Boolean Implements IMemberSessionBase.HasCardOut
         Get
             Return CardOutTime <> CR.DateFMT.DATENOTSET
         End Get
     End Property
 
-    Public Property NetTotalFundsInd As Double
+    Public Property NetTotalFundsInd As Double Implements IMemberSessionEx.NetTotalFundsInd
 
-    Public ReadOnly Property NetWinLoss As Long
+    Public ReadOnly Property NetWinLoss As Long Implements IMemberSessionEx.NetWinLoss
         Get
             ' Example: GameAndSAPWon 500 + WinsMeter 200 - Turnover 1000 = -300.
             Return GameAndSAPWon + WinsMeter - Turnover
@@ -336,7 +336,7 @@ Public Class TempMemberSession : Inherits SqlObject : Implements IMemberSession,
             & "," & TimeatMachineatAlert()
     End Function
 
-    Public Overridable Property AlertCheckTime As Date Implements ISessionWithStartEnd.AlertCheckTime
+    Public Overridable Property AlertCheckTime As Date
     Public Property Nexttms As TempMemberSession
 
     ''' <summary>

@@ -92,7 +92,7 @@ Public Class TempWGDataDirect
         End Set
     End Property
 
-    Public Property PreviousWGD_ID As Long
+    Public Property PreviousWGD_ID As Long Implements IWGDWithMatching.PreviousWGD_ID
         Get
             Return CLng(GetValue(0))
         End Get
@@ -118,7 +118,7 @@ Public Class TempWGDataDirect
             MyBase.SetValue(value)
         End Set
     End Property
-    Public Overridable Property ResetNo As Long
+    Public Overridable Property ResetNo As Long Implements IWGDExtra.ResetNo
         Get
             Return CLng(GetValue(0))
         End Get
@@ -134,7 +134,7 @@ Public Class TempWGDataDirect
             MyBase.SetValue(value)
         End Set
     End Property
-    Public Overridable Property Cash_In As Long
+    Public Overridable Property Cash_In As Long Implements IWatchGroupData.Cash_In
         Get
             Return CLng(GetValue(0))
         End Get
@@ -142,7 +142,7 @@ Public Class TempWGDataDirect
             MyBase.SetValue(value)
         End Set
     End Property
-    Public Overridable Property ElectronicFundsIn As Long
+    Public Overridable Property ElectronicFundsIn As Long Implements IWatchGroupData.ElectronicFundsIn
         Get
             Return CLng(GetValue(0))
         End Get
@@ -150,7 +150,7 @@ Public Class TempWGDataDirect
             MyBase.SetValue(value)
         End Set
     End Property
-    Public Overridable Property TicketedFundsIn As Long
+    Public Overridable Property TicketedFundsIn As Long Implements IWatchGroupData.TicketedFundsIn
         Get
             Return CLng(GetValue(0))
         End Get
@@ -158,7 +158,7 @@ Public Class TempWGDataDirect
             MyBase.SetValue(value)
         End Set
     End Property
-    Public Overridable Property FundsOut As Long
+    Public Overridable Property FundsOut As Long Implements IWatchGroupData.FundsOut
         Get
             ' The property name differs from the column name, so "Funds_Out" is passed explicitly
             ' and must stay equal to Prop.Funds_Out.
@@ -168,7 +168,7 @@ Public Class TempWGDataDirect
             MyBase.SetValue(value, "Funds_Out")
         End Set
     End Property
-    Public Overridable Property Turnover As Long
+    Public Overridable Property Turnover As Long Implements IWatchGroupData.Turnover
         Get
             Return CLng(GetValue(0))
         End Get
@@ -176,24 +176,7 @@ Public Class TempWGDataDirect
             MyBase.SetValue(value)
         End Set
     End Property
-    Public Overridable Property GameAndSAPWon As Long
-        Get
-            Return CLng(GetValue(0))
-        End Get
-        Set(value As Long)
-            MyBase.SetValue(value)
-        End Set
-    End Property
-
-    Public Overridable Property WinsMeter As Long
-        Get
-            Return CLng(GetValue(0))
-        End Get
-        Set(value As Long)
-            MyBase.SetValue(value)
-        End Set
-    End Property
-    Public Overridable Property Cashable As Long
+    Public Overridable Property GameAndSAPWon As Long Implements IWatchGroupData.GameAndSAPWon
         Get
             Return CLng(GetValue(0))
         End Get
@@ -202,7 +185,24 @@ Public Class TempWGDataDirect
         End Set
     End Property
 
-    Public Overridable Property UpdateTime As Date
+    Public Overridable Property WinsMeter As Long Implements IWatchGroupData.WinsMeter
+        Get
+            Return CLng(GetValue(0))
+        End Get
+        Set(value As Long)
+            MyBase.SetValue(value)
+        End Set
+    End Property
+    Public Overridable Property Cashable As Long Implements IWGDExtra.Cashable
+        Get
+            Return CLng(GetValue(0))
+        End Get
+        Set(value As Long)
+            MyBase.SetValue(value)
+        End Set
+    End Property
+
+    Public Overridable Property UpdateTime As Date Implements IWGDExtra.UpdateTime
         Get
             ' This date is returned when no value is held, so callers can compare against it
             ' instead of checking for Nothing.
@@ -213,7 +213,7 @@ Public Class TempWGDataDirect
         End Set
     End Property
 
-    Public Overridable Property Message_ID As Long
+    Public Overridable Property Message_ID As Long Implements IWGDExtra.Message_ID
         Get
             Return CLng(GetValue(0))
         End Get
@@ -221,7 +221,7 @@ Public Class TempWGDataDirect
             MyBase.SetValue(value)
         End Set
     End Property
-    Public Overridable Property GamesPlayed As Long
+    Public Overridable Property GamesPlayed As Long Implements IWatchGroupData.GamesPlayed
         Get
             ' The column name "Games_Played" is passed explicitly because it differs from the
             ' property name, and it must match Prop.Games_Played.
@@ -241,7 +241,7 @@ Public Class TempWGDataDirect
     End Property
 
 
-    Public Overridable Property Session_ID As Long
+    Public Overridable Property Session_ID As Long Implements IWGDExtra.Session_ID
         Get
             Return CLng(GetValue(0))
         End Get
@@ -294,7 +294,7 @@ Public Class TempWGDataDirect
         End Set
     End Property
 
-    Public Property EGM_Parent As EGM Implements IWatchGroupDataWithId.EGM_Parent
+    Public Property EGM_Parent As EGM
         Get
             Return _Egm_Parent
         End Get

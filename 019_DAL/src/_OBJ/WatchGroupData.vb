@@ -42,11 +42,11 @@ Namespace OBJ
         Public Property MemberData_ID As Long
         Public Property TicketsOut As Long
         Public Property LongSession_ID As Long
-        Public Property PreviousWGD_ID As Long
+        Public Property PreviousWGD_ID As Long Implements IWGDWithMatching.PreviousWGD_ID
         Public Property MemberSession_ID As Long
 
-        Public Property Session_ID As Long
-        Public Property ResetNo As Long
+        Public Property Session_ID As Long Implements NMPApp.IWGDExtra.Session_ID
+        Public Property ResetNo As Long Implements NMPApp.IWGDExtra.ResetNo
 
         Protected _EGM_Parent As EGM
         <SQLLib.Attributes.Association(
@@ -68,7 +68,7 @@ Namespace OBJ
         ''' Shares the backing field with EGM_Parent. The setter uses CType, so an IEGM that is not
         ''' an EGM throws InvalidCastException.
         ''' </summary>
-        Public Overridable Property IEgm_Parent As NMPApp.PlaySafe.IEGM Implements IWGDExtra.IEgm_Parent
+        Public Overridable Property IEgm_Parent As NMPApp.PlaySafe.IEGM Implements IWGDWithMatching.IEgm_Parent
             Get
                 Return _EGM_Parent
             End Get
@@ -78,7 +78,7 @@ Namespace OBJ
         End Property
 
         Protected _Cash_In As Long
-        Public Overridable Property Cash_In As Long
+        Public Overridable Property Cash_In As Long Implements IWatchGroupData.Cash_In
             Get
                 Return _Cash_In
             End Get
@@ -89,7 +89,7 @@ Namespace OBJ
 
 
         Protected _ElectronicFundsIn As Long
-        Public Overridable Property ElectronicFundsIn As Long
+        Public Overridable Property ElectronicFundsIn As Long Implements IWatchGroupData.ElectronicFundsIn
             Get
                 Return _ElectronicFundsIn
             End Get
@@ -100,7 +100,7 @@ Namespace OBJ
 
         Protected _TicketedFundsIn As Long
 
-        Public Overridable Property TicketedFundsIn As Long
+        Public Overridable Property TicketedFundsIn As Long Implements IWatchGroupData.TicketedFundsIn
             Get
                 Return _TicketedFundsIn
             End Get
@@ -112,7 +112,7 @@ Namespace OBJ
 
         Protected _Funds_Out As Long
 
-        Public Overridable Property FundsOut As Long
+        Public Overridable Property FundsOut As Long Implements IWatchGroupData.FundsOut
             Get
                 Return _Funds_Out
             End Get
@@ -123,7 +123,7 @@ Namespace OBJ
 
 
         Protected _Turnover As Long
-        Public Overridable Property Turnover As Long
+        Public Overridable Property Turnover As Long Implements IWatchGroupData.Turnover
             Get
                 Return _Turnover
             End Get
@@ -134,7 +134,7 @@ Namespace OBJ
 
 
         Protected _GameAndSAPWon As Long
-        Public Overridable Property GameAndSAPWon As Long
+        Public Overridable Property GameAndSAPWon As Long Implements IWatchGroupData.GameAndSAPWon
             Get
                 Return _GameAndSAPWon
             End Get
@@ -145,7 +145,7 @@ Namespace OBJ
 
 
         Protected _WinsMeter As Long
-        Public Overridable Property WinsMeter As Long
+        Public Overridable Property WinsMeter As Long Implements IWatchGroupData.WinsMeter
             Get
                 Return _WinsMeter
             End Get
@@ -156,7 +156,7 @@ Namespace OBJ
 
 
         Protected _Cashable As Long
-        Public Overridable Property Cashable As Long
+        Public Overridable Property Cashable As Long Implements NMPApp.IWGDExtra.Cashable
             Get
                 Return _Cashable
             End Get
@@ -167,7 +167,7 @@ Namespace OBJ
 
 
         Protected _updateTime As Date
-        Public Overridable Property UpdateTime As Date
+        Public Overridable Property UpdateTime As Date Implements NMPApp.IWGDExtra.UpdateTime
             Get
                 Return _updateTime
             End Get
@@ -178,7 +178,7 @@ Namespace OBJ
 
 
         Protected _Message_ID As Long
-        Public Overridable Property Message_ID As Long
+        Public Overridable Property Message_ID As Long Implements NMPApp.IWGDExtra.Message_ID
             Get
                 Return _Message_ID
             End Get
@@ -188,7 +188,7 @@ Namespace OBJ
         End Property
 
         Protected _Games_Played As Long
-        Public Overridable Property GamesPlayed() As Long
+        Public Overridable Property GamesPlayed() As Long Implements IWatchGroupData.GamesPlayed
             Get
                 Return _Games_Played
             End Get

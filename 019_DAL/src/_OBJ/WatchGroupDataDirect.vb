@@ -155,7 +155,7 @@ Namespace OBJ
                 SetValue(value, Prop.TicketsOut)
             End Set
         End Property
-        Public Property LongSession_ID() As Long Implements IWGDExtra.LongSession_ID
+        Public Property LongSession_ID() As Long
             Get
                 Return GetValue(0, Prop.LongSession_ID)
             End Get
@@ -173,7 +173,7 @@ Namespace OBJ
             End Get
 
         End Property
-        Public Property MemberSession_ID() As Long Implements IWGDExtra.MemberSession_ID
+        Public Property MemberSession_ID() As Long
             Get
                 Return GetValue(0, Prop.MemberSession_ID)
             End Get
@@ -194,7 +194,7 @@ Namespace OBJ
                 SetValue(value, Prop.Session_ID)
             End Set
         End Property
-        Public Property ResetNo() As Long
+        Public Property ResetNo() As Long Implements IWGDExtra.ResetNo
 
             Get
                 Return GetValue(Nothing, Prop.ResetNo)
@@ -204,7 +204,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property EGM_ID() As Integer
+        Public Overridable Property EGM_ID() As Integer Implements IWGDWithMatching.EGM_ID
             Get
                 Return GetValue(Nothing, Prop.EGM_ID)
             End Get
@@ -212,7 +212,7 @@ Namespace OBJ
                 SetValue(value, Prop.EGM_ID)
             End Set
         End Property
-        Public Overridable Property Cash_In() As Long
+        Public Overridable Property Cash_In() As Long Implements IWatchGroupData.Cash_In
             Get
                 Return GetValue(Nothing, Prop.Cash_In)
             End Get
@@ -228,7 +228,7 @@ Namespace OBJ
                 SetValue(value, Prop.ElectronicFundsIn)
             End Set
         End Property
-        Public Overridable Property TicketedFundsIn() As Long
+        Public Overridable Property TicketedFundsIn() As Long Implements IWatchGroupData.TicketedFundsIn
             Get
                 Return GetValue(Nothing, Prop.TicketedFundsIn)
             End Get
@@ -236,7 +236,7 @@ Namespace OBJ
                 SetValue(value, Prop.TicketedFundsIn)
             End Set
         End Property
-        Public Overridable Property FundsOut() As Long
+        Public Overridable Property FundsOut() As Long Implements IWatchGroupData.FundsOut
             Get
                 Return GetValue(Nothing, Prop.Funds_Out)
             End Get
@@ -244,7 +244,7 @@ Namespace OBJ
                 SetValue(value, Prop.Funds_Out)
             End Set
         End Property
-        Public Overridable Property Turnover() As Long
+        Public Overridable Property Turnover() As Long Implements IWatchGroupData.Turnover
             Get
                 Return GetValue(Nothing, Prop.Turnover)
             End Get
@@ -252,7 +252,7 @@ Namespace OBJ
                 SetValue(value, Prop.Turnover)
             End Set
         End Property
-        Public Overridable Property GameAndSAPWon() As Long
+        Public Overridable Property GameAndSAPWon() As Long Implements IWatchGroupData.GameAndSAPWon
             Get
                 Return GetValue(Nothing, Prop.GameAndSAPWon)
             End Get
@@ -260,7 +260,7 @@ Namespace OBJ
                 SetValue(value, Prop.GameAndSAPWon)
             End Set
         End Property
-        Public Overridable Property WinsMeter() As Long
+        Public Overridable Property WinsMeter() As Long Implements IWatchGroupData.WinsMeter
             Get
                 Return GetValue(Nothing, Prop.WinsMeter)
             End Get
@@ -268,7 +268,7 @@ Namespace OBJ
                 SetValue(value, Prop.WinsMeter)
             End Set
         End Property
-        Public Overridable Property Cashable() As Long
+        Public Overridable Property Cashable() As Long Implements IWGDExtra.Cashable
             Get
                 Return GetValue(Nothing, Prop.Cashable)
             End Get
@@ -288,7 +288,7 @@ Namespace OBJ
                 SetValue(value, Prop.UpdateTime)
             End Set
         End Property
-        Public Overridable Property Message_ID() As Long
+        Public Overridable Property Message_ID() As Long Implements IWGDExtra.Message_ID
 
             Get
                 Return GetValue(Nothing, Prop.Message_ID)
@@ -298,7 +298,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property GamesPlayed() As Long
+        Public Overridable Property GamesPlayed() As Long Implements IWatchGroupData.GamesPlayed
             Get
                 Return GetValue(Nothing, Prop.Games_Played)
             End Get
@@ -433,7 +433,7 @@ Namespace OBJ
         ''' The getter always reads the WatchGroupData_ID column, even after SetPrimaryKeyName. The
         ''' setter goes through PrimaryKey instead.
         ''' </summary>
-        Public Property WatchGroupData_ID As Long Implements IWGDExtra.WatchGroupData_ID, SQLLib.Archiving.IArchiveObject.ID
+        Public Property WatchGroupData_ID As Long Implements SQLLib.Archiving.IArchiveObject.ID, IWGDWithMatching.WatchGroupData_ID
             Get
                 Return GetValue(0, "WatchGroupData_ID")
             End Get
@@ -461,7 +461,7 @@ Namespace OBJ
         ''' Shares the same field as EGM_Parent. The setter casts to EGM, so an IEGM that is not an
         ''' EGM throws InvalidCastException, while Nothing is stored as is.
         ''' </summary>
-        Public Property IEgm_Parent As IEGM Implements IWGDExtra.EgmParent
+        Public Property IEgm_Parent As IEGM Implements IWGDWithMatching.IEgm_Parent
             Get
                 Return _Egm_Parent
             End Get

@@ -57,12 +57,12 @@ Public Class itSession
     Public Property LastUpdate As Date = #1900-01-01# Implements ISession.LastUpdate
     Public Property FirstUpdate As Date = #1900-01-01# Implements ISession.FirstUpdate
 
-    Public Property AlertData_ID As Long
+    Public Property AlertData_ID As Long Implements ISession.AlertData_ID
 
     Protected _PrevSession_ID As Long
     Protected _NextSession_ID As Long
 
-    Public Overridable Property PrevSession_ID As Long
+    Public Overridable Property PrevSession_ID As Long Implements ISession.PrevSession_ID
         Get
             Return _PrevSession_ID
         End Get
@@ -71,7 +71,7 @@ Public Class itSession
         End Set
     End Property
 
-    Public Overridable Property NextSession_ID As Long
+    Public Overridable Property NextSession_ID As Long Implements ISession.NextSession_ID
         Get
             Return _NextSession_ID
         End Get

@@ -51,7 +51,7 @@ Partial Public Class MapItem
         End Get
     End Property
 
-    Public Property MapParent_ID As Integer
+    Public Property MapParent_ID As Integer Implements IMapItem.MapParent_ID
 
     ''' <summary>
     ''' Starts at 0, while _Expectedlength starts at -1 and _Delimiter at -1, so new items begin
@@ -69,7 +69,7 @@ Partial Public Class MapItem
     Protected _CanEdit As Editibility
     Protected _ItemIndex As Short
 
-    Public Overridable Property Delimiter As Delimiters 'Deliminator
+    Public Overridable Property Delimiter As Delimiters Implements IMapItem.Delimiter 'Deliminator
         Get
             Return _Delimiter
         End Get
@@ -77,7 +77,7 @@ Partial Public Class MapItem
             _Delimiter = Value
         End Set
     End Property
-    Public Overridable Property DelimitedFixed As MSGStructure
+    Public Overridable Property DelimitedFixed As MSGStructure Implements IMapItem.DelimitedFixed
         Get
             Return _DelimitedFixed
         End Get
@@ -85,7 +85,7 @@ Partial Public Class MapItem
             _DelimitedFixed = value
         End Set
     End Property
-    Public Overridable Property Expectedlength As Short              'LenEXP
+    Public Overridable Property Expectedlength As Short Implements IMapItem.Expectedlength 'LenEXP
         Get
             Return _Expectedlength
         End Get
@@ -93,7 +93,7 @@ Partial Public Class MapItem
             _Expectedlength = value
         End Set
     End Property
-    Public Overridable Property GeneralPartName As String           'Known
+    Public Overridable Property GeneralPartName As String Implements IMapItem.GeneralPartName 'Known
         Get
             Return _GeneralPartName
         End Get
@@ -101,7 +101,7 @@ Partial Public Class MapItem
             _GeneralPartName = value
         End Set
     End Property
-    Public Overridable Property MessageLen As Short                 ' Len
+    Public Overridable Property MessageLen As Short Implements IMapItem.MessageLen ' Len
         Get
             Return _MessageLen
         End Get
@@ -109,7 +109,7 @@ Partial Public Class MapItem
             _MessageLen = value
         End Set
     End Property
-    Public Overridable Property MessageStart As Short               'Start
+    Public Overridable Property MessageStart As Short Implements IMapItem.MessageStart 'Start
         Get
             Return _MessageStart
         End Get
@@ -117,7 +117,7 @@ Partial Public Class MapItem
             _MessageStart = value
         End Set
     End Property
-    Public Overridable Property TrimStartChar As TrimCharacters
+    Public Overridable Property TrimStartChar As TrimCharacters Implements IMapItem.TrimStartChar
         Get
             Return _TrimStartChar
         End Get
@@ -125,7 +125,7 @@ Partial Public Class MapItem
             _TrimStartChar = value
         End Set
     End Property
-    Public Overridable Property TrimEndChar As TrimCharacters
+    Public Overridable Property TrimEndChar As TrimCharacters Implements IMapItem.TrimEndChar
         Get
             Return _TrimEndChar
         End Get
@@ -133,7 +133,7 @@ Partial Public Class MapItem
             _TrimEndChar = value
         End Set
     End Property
-    Public Overridable Property PartName As Short
+    Public Overridable Property PartName As Short Implements IMapItem.PartName
         Get
             Return _PartName
         End Get
@@ -155,7 +155,7 @@ Partial Public Class MapItem
             End If
         End Set
     End Property
-    Public Overridable Property Orientation As Orientation
+    Public Overridable Property Orientation As Orientation Implements IMapItem.Orientation
         Get
             Return _Orientation
         End Get
@@ -163,7 +163,7 @@ Partial Public Class MapItem
             _Orientation = value
         End Set
     End Property
-    Public Overridable Property CanEdit As Editibility
+    Public Overridable Property CanEdit As Editibility Implements IMapItem.CanEdit
         Get
             Return _CanEdit
         End Get
@@ -171,7 +171,7 @@ Partial Public Class MapItem
             _CanEdit = value
         End Set
     End Property
-    Public Overridable Property ItemIndex As Short
+    Public Overridable Property ItemIndex As Short Implements IMapItem.ItemIndex
         Get
             Return _ItemIndex
         End Get
@@ -201,7 +201,7 @@ Partial Public Class MapItem
     ''' </summary>
     Private _Delimiter As Delimiters = CType(-1, Delimiters)
 
-    Public Overridable Property DBColumnName As String
+    Public Overridable Property DBColumnName As String Implements IMapItem.DBColumnName
         Get
             Return _DBColumnName
         End Get
@@ -209,7 +209,7 @@ Partial Public Class MapItem
             _DBColumnName = value
         End Set
     End Property
-    Public Overridable Property FillStartChars As String
+    Public Overridable Property FillStartChars As String Implements IMapItem.FillStartChars
         Get
             Return _FillStartChars
         End Get
@@ -217,7 +217,7 @@ Partial Public Class MapItem
             _FillStartChars = value
         End Set
     End Property
-    Public Overridable Property FillEndChars As String
+    Public Overridable Property FillEndChars As String Implements IMapItem.FillEndChars
         Get
             Return _FillEndChars
         End Get
@@ -225,7 +225,7 @@ Partial Public Class MapItem
             _FillEndChars = value
         End Set
     End Property
-    Public Overridable Property SeperationString As String
+    Public Overridable Property SeperationString As String Implements IMapItem.SeperationString
         Get
             Return _SeperationString
         End Get
@@ -241,7 +241,7 @@ Partial Public Class MapItem
 
 #End Region
 
-    Public Overridable Property MultiMessage As Boolean
+    Public Overridable Property MultiMessage As Boolean Implements IMapItem.MultiMessage
         Get
             Return _MultiMessage
         End Get
@@ -275,12 +275,12 @@ Partial Public Class MapItem
         End Set
     End Property
 
-    Public Overrides ReadOnly Property [Error] As String
+    Public Overrides ReadOnly Property [Error] As String Implements IMapItem.Error
         Get
             Return MyBase.Error
         End Get
     End Property
-    Public Overrides Property TAG As Object
+    Public Overrides Property TAG As Object Implements IMapItem.Tag
         Get
             Return MyBase.TAG
         End Get
@@ -303,12 +303,12 @@ Partial Public Class MapItem
 
 #End Region
 
-    Sub Save()
+    Sub Save() Implements IMapItem.Save
         Serv.MapItemSv.Inst.SaveObject(Me)
 
     End Sub
 
-    Sub Delete()
+    Sub Delete() Implements IMapItem.Delete
         Serv.MapItemSv.Inst.Delete(Me)
     End Sub
 

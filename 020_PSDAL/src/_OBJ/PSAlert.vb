@@ -200,7 +200,7 @@ Public Class PSAlert
 
     Protected _AlertName As String
 
-    Public Overridable Property AlertName() As String Implements IPlayerAlert.Name, INamePkObject.Name
+    Public Overridable Property AlertName() As String Implements IPlayerAlert.AlertName, INamePkObject.Name
         Get
             Return _AlertName
         End Get
@@ -536,7 +536,7 @@ Public Class PSAlert
         End Get
     End Property
 
-    Public Overloads Overrides Property PrimaryKey() As Object
+    Public Overloads Overrides Property PrimaryKey() As Object Implements IPlayerAlert.PrimaryKey
         Get
             Return MyBase.PrimaryKey
         End Get

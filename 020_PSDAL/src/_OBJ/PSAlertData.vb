@@ -22,14 +22,14 @@ Public Class PSAlertData
             _LastMeterData_ID = value
         End Set
     End Property
-    Property SessionPKs As String = "" 'These are the Sessions at this Site & Member for this Alert if Multiple
-    Property LastWatchGroupData_ID As Long
+    Property SessionPKs As String = "" Implements IPSAData.SessionPKs 'These are the Sessions at this Site & Member for this Alert if Multiple
+    Property LastWatchGroupData_ID As Long Implements IPSAData.LastWatchGroupData_ID
 
     Dim _TotalTimatMachineSeconds As Long
     ''' <summary>
     ''' Held in whole seconds; TimeAtMachineDesc turns this into a clock-style string.
     ''' </summary>
-    Property TotalTimatMachineSeconds As Long
+    Property TotalTimatMachineSeconds As Long Implements IPSAData.TotalTimatMachineSeconds
         Get
             Return _TotalTimatMachineSeconds
         End Get
@@ -41,7 +41,7 @@ Public Class PSAlertData
         End Set
     End Property
     Dim _TempMemberSessPKS As String = "" 'only for JSON Temp Storage
-    Property TempMemberSessPKS As String 'only for JSON Temp Storage
+    Property TempMemberSessPKS As String Implements IPSAData.TempMemberSessPKS 'only for JSON Temp Storage
         Get
             Return _TempMemberSessPKS
         End Get
@@ -95,7 +95,7 @@ Public Class PSAlertData
         End Get
     End Property
 
-    Public ReadOnly Property FundoutDec As Double
+    Public ReadOnly Property FundoutDec As Double Implements IPSAData.FundoutDec
         Get
             Return Math.Round(Funds_Out / 100, 2)
         End Get
@@ -130,7 +130,7 @@ Public Class PSAlertData
     ''' <summary>
     ''' Builds the JSON summary. Any JsonPSAdata field not assigned here keeps its default value.
     ''' </summary>
-    Public Function GetJsonObject() As Object
+    Public Function GetJsonObject() As Object Implements IPSAData.GetJsonObject
         Dim jsonData As New JsonPSAdata
         jsonData.AlertType = Me.Alertype
         jsonData.AlertName = Me.AlertName
@@ -180,7 +180,7 @@ Public Class PSAlertData
             _UpdateTime = value
         End Set
     End Property
-    Public Overridable Property Site_ID As Integer Implements IPSAData.Site_ID
+    Public Overridable Property Site_ID As Integer Implements IPSAData.Site_ID, NMPApp.IAlertSourceType.Site_ID
         Get
             Return _Site_ID
         End Get
@@ -312,7 +312,7 @@ Public Class PSAlertData
     End Sub
 
     Public Property lstSess As IList
-    ReadOnly Property AlertypeString As String
+    ReadOnly Property AlertypeString As String Implements IPSAData.AlertypeString
         Get
             If PSAlert_Parent IsNot Nothing Then
                 Return PSAlert_Parent.AlertypeString
@@ -392,7 +392,7 @@ Public Class PSAlertData
     ''' games played only for High_SAP_Won and TimeAtSingleSite, so High_SAP_Won gets time, loss and
     ''' games.
     ''' </summary>
-    Public ReadOnly Property FulDescription As String
+    Public ReadOnly Property FulDescription As String Implements IPSAData.FulDescription
         Get
             Dim Desc As String = AlertName
 
@@ -432,7 +432,7 @@ Public Class PSAlertData
     ''' When not empty the result starts with a space. Keep the type lists in step with
     ''' FulDescription, Loss_PercentageDesc and HasLosssPercentage.
     ''' </summary>
-    Public ReadOnly Property PartDescription As String
+    Public ReadOnly Property PartDescription As String Implements IPSAData.PartDescription
         Get
             Dim Desc As String = ""
 
@@ -459,7 +459,7 @@ Public Class PSAlertData
             Return Desc
         End Get
     End Property
-    Public ReadOnly Property ColourValue As Integer
+    Public ReadOnly Property ColourValue As Integer Implements IPSAData.ColourValue
         Get
             If PSAlert_Parent IsNot Nothing Then
                 Return PSAlert_Parent.ColourValue
@@ -469,7 +469,7 @@ Public Class PSAlertData
         End Get
     End Property
 
-    Public ReadOnly Property FundInDesc As String
+    Public ReadOnly Property FundInDesc As String Implements IPSAData.FundInDesc
         Get
             ' No thousands separator here, unlike the descriptions: 1234567 gives "12345.67"
             ' rather than "12,345.67".
@@ -477,7 +477,7 @@ Public Class PSAlertData
         End Get
     End Property
 
-    Public ReadOnly Property Loss_PercentageDesc As String
+    Public ReadOnly Property Loss_PercentageDesc As String Implements IPSAData.Loss_PercentageDesc
         Get
             ' Same two alert types as the loss lines in the descriptions; any other type, or no
             ' parent, gives an empty string.
@@ -488,12 +488,12 @@ Public Class PSAlertData
             End If
         End Get
     End Property
-    Public ReadOnly Property GamesPlayedDesc As String
+    Public ReadOnly Property GamesPlayedDesc As String Implements IPSAData.GamesPlayedDesc
         Get
             Return _GamesPlayed.ToString
         End Get
     End Property
-    Public ReadOnly Property HasLosssPercentage As Boolean
+    Public ReadOnly Property HasLosssPercentage As Boolean Implements IPSAData.HasLosssPercentage
         Get
             If PSAlert_Parent IsNot Nothing AndAlso (PSAlert_Parent.AlertType = PlaySafe.AlertTypes.High_SAP_Won Or PSAlert_Parent.AlertType = PlaySafe.AlertTypes.TimeAtSingleSite) Then
                 Return True
@@ -502,7 +502,7 @@ Public Class PSAlertData
             End If
         End Get
     End Property
-    Public ReadOnly Property PSAlertPk As Integer Implements IPSAData.PSAlert_PK
+    Public ReadOnly Property PSAlertPk As Integer Implements IPSAData.PSAlertPk
         Get
             If PSAlert_Parent IsNot Nothing Then
                 ' CInt throws OverflowException if the parent key is outside the Integer range.
@@ -556,7 +556,7 @@ Public Class PSAlertData
         End Get
     End Property
 
-    Public ReadOnly Property AlertDescription As String Implements NMPApp.IAlertSourceType.AlertDescription
+    Public ReadOnly Property AlertDescription As String Implements IAlertWithDescription.AlertDescription
         Get
             Return Me.AlertName
         End Get

@@ -31,7 +31,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public Property SessionPKs As String
+        Public Property SessionPKs As String Implements IPSAData.SessionPKs
             Get
                 Return CStr(Me.GetValue(Nothing, "SessionPKs"))
             End Get
@@ -40,7 +40,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property LastWatchGroupData_ID As Long
+        Public Property LastWatchGroupData_ID As Long Implements IPSAData.LastWatchGroupData_ID
             Get
                 ' If the stored value is Nothing, CLng gives 0. In the same way, CInt gives 0,
                 ' CDate gives DateTime.MinValue and CStr gives Nothing.
@@ -51,7 +51,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property TotalTimatMachineSeconds As Long
+        Public Property TotalTimatMachineSeconds As Long Implements IPSAData.TotalTimatMachineSeconds
             Get
                 Return CLng(Me.GetValue(Nothing, "TotalTimatMachineSeconds"))
             End Get
@@ -60,7 +60,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property TempMemberSessPKS As String
+        Public Property TempMemberSessPKS As String Implements IPSAData.TempMemberSessPKS
             Get
                 Return CStr(Me.GetValue("", "TempMemberSessPKS"))
             End Get
@@ -123,7 +123,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property UpdateTime As DateTime
+        Public Overridable Property UpdateTime As DateTime Implements IPSAData.UpdateTime
             Get
                 Return CDate(Me.GetValue(Nothing, "UpdateTime"))
             End Get
@@ -132,7 +132,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property Site_ID As Integer
+        Public Overridable Property Site_ID As Integer Implements IPSAData.Site_ID
             Get
                 Return CInt(Me.GetValue(Nothing, "Site_ID"))
             End Get
@@ -141,7 +141,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property MemberId As String
+        Public Overridable Property MemberId As String Implements IPSAData.MemberId
             Get
                 Return CStr(Me.GetValue(Nothing, "MemberId"))
             End Get
@@ -150,7 +150,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property MemberName As String
+        Public Overridable Property MemberName As String Implements IPSAData.MemberName
             Get
                 Return CStr(Me.GetValue(Nothing, "MemberName"))
             End Get
@@ -159,7 +159,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property StartTimeAtMachine As DateTime
+        Public Overridable Property StartTimeAtMachine As DateTime Implements IPSAData.StartTimeAtMachine
             Get
                 Return CDate(Me.GetValue(Nothing, "StartTimeAtMachine"))
             End Get
@@ -168,7 +168,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property EndTimeAtMachine As DateTime
+        Public Overridable Property EndTimeAtMachine As DateTime Implements IPSAData.EndTimeAtMachine
             Get
                 Return CDate(Me.GetValue(Nothing, "EndTimeAtMachine"))
             End Get
@@ -186,7 +186,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property Loss_Percentage As Double
+        Public Overridable Property Loss_Percentage As Double Implements IPSAData.Loss_Percentage
             Get
                 Return CDbl(Me.GetValue(Nothing, "Loss_Percentage"))
             End Get
@@ -195,7 +195,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable Property GamesPlayed As Long
+        Public Overridable Property GamesPlayed As Long Implements IPSAData.GamesPlayed
             Get
                 Return CLng(Me.GetValue(Nothing, "GamesPlayed"))
             End Get
@@ -204,7 +204,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Overridable ReadOnly Property SiteName As String Implements IPlayerAlert.SiteName
+        Public Overridable ReadOnly Property SiteName As String Implements IPSAData.SiteName
             Get
                 ' Returns Nothing when no site has been attached.
                 Return Site_Parent?.SiteName
@@ -241,7 +241,7 @@ Namespace OBJ
 
         End Property
 
-        Public ReadOnly Property FundoutDec As Double
+        Public ReadOnly Property FundoutDec As Double Implements IPSAData.FundoutDec
             Get
 
                 ' Only funds out is rounded to 2 decimal places here. For example, 12345 gives
@@ -271,7 +271,7 @@ Namespace OBJ
 
         End Property
 
-        Public ReadOnly Property TimeAtMachineDesc As String Implements IPlayerAlert.TimeAtMachineDesc
+        Public ReadOnly Property TimeAtMachineDesc As String Implements IPSAData.TimeAtMachineDesc
             Get
 
                 Try
@@ -293,7 +293,7 @@ Namespace OBJ
 
         End Property
 
-        Public ReadOnly Property Colour As Color
+        Public ReadOnly Property Colour As Color Implements IPSAData.Colour
             Get
 
                 If Me.PSAlert_Parent IsNot Nothing Then
@@ -308,7 +308,7 @@ Namespace OBJ
 
         End Property
 
-        Public ReadOnly Property AlertName As String Implements IPlayerAlert.AlertName
+        Public ReadOnly Property AlertName As String Implements IPSAData.AlertName
             Get
 
                 If Me.PSAlert_Parent IsNot Nothing Then
@@ -326,7 +326,7 @@ Namespace OBJ
 
         Public Property lstSess As IList
 
-        Public ReadOnly Property FundInDesc As String Implements IPlayerAlert.FundInDesc
+        Public ReadOnly Property FundInDesc As String Implements IPSAData.FundInDesc
             Get
 
                 Return Format(Funds_InDec, "0.00")
@@ -334,7 +334,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public ReadOnly Property Loss_PercentageDesc As String Implements IPlayerAlert.Loss_PercentageDesc
+        Public ReadOnly Property Loss_PercentageDesc As String Implements IPSAData.Loss_PercentageDesc
             Get
 
                 ' A loss percentage only means something for the two loss-percent alert types.
@@ -353,7 +353,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public ReadOnly Property GamesPlayedDesc As String Implements IPlayerAlert.GamesPlayedDesc
+        Public ReadOnly Property GamesPlayedDesc As String Implements IPSAData.GamesPlayedDesc
             Get
 
                 ' The Long is converted to its string form on return. For example, 42 gives "42".
@@ -366,7 +366,7 @@ Namespace OBJ
         ''' This is the short form of FulDescription: it leaves out the alert name and labels each
         ''' value "At Alert". The text starts with a space so it can be added to other text.
         ''' </summary>
-        Public ReadOnly Property PartDescription As String Implements IPlayerAlert.PartDescription
+        Public ReadOnly Property PartDescription As String Implements IPSAData.PartDescription
             Get
                 Dim Text As String = ""
 
@@ -409,7 +409,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public ReadOnly Property FulDescription As String Implements IPlayerAlert.FulDescription
+        Public ReadOnly Property FulDescription As String Implements IPSAData.FulDescription
             Get
 
                 Dim Text As String = Me.AlertName
@@ -449,7 +449,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public ReadOnly Property ColourValue As Integer
+        Public ReadOnly Property ColourValue As Integer Implements IPSAData.ColourValue
             Get
 
                 If Me.PSAlert_Parent IsNot Nothing Then
@@ -533,7 +533,7 @@ Namespace OBJ
         End Sub
 
 
-        Public ReadOnly Property AlertypeString As String
+        Public ReadOnly Property AlertypeString As String Implements IPSAData.AlertypeString
             Get
                 ' An empty string means no parent alert is attached.
                 If PSAlert_Parent IsNot Nothing Then Return PSAlert_Parent.AlertypeString
@@ -578,7 +578,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public ReadOnly Property HasLosssPercentage As Boolean
+        Public ReadOnly Property HasLosssPercentage As Boolean Implements IPSAData.HasLosssPercentage
             Get
 
                 If Me.PSAlert_Parent IsNot Nothing AndAlso (Me.PSAlert_Parent.AlertType = AlertTypes.GameLossPercent Or Me.PSAlert_Parent.AlertType = AlertTypes.SessionLossPercent) Then
@@ -591,7 +591,7 @@ Namespace OBJ
         End Property
 
 #Region " IPlayerAlert "
-        Public ReadOnly Property Alertype As AlertTypes
+        Public ReadOnly Property Alertype As AlertTypes Implements IPSAData.Alertype
             Get
                 If PSAlert_Parent IsNot Nothing Then Return PSAlert_Parent.AlertType
                 ' Returning Nothing from an enum property gives the zero value of AlertTypes, not
@@ -600,7 +600,7 @@ Namespace OBJ
             End Get
         End Property
 
-        Public ReadOnly Property PSAlertPk As Integer
+        Public ReadOnly Property PSAlertPk As Integer Implements IPSAData.PSAlertPk
             Get
                 If PSAlert_Parent IsNot Nothing Then Return PSAlert_Parent.PrimaryKey
                 ' 0 means no parent alert is attached.
@@ -609,7 +609,7 @@ Namespace OBJ
         End Property
 
 
-        Public ReadOnly Property PlayerAlertMessage_ID As Long
+        Public ReadOnly Property PlayerAlertMessage_ID As Long Implements IPSAData.PlayerAlertMessage_ID
             Get
 
                 ' This is this data row's own primary key, not the parent alert's key; the
@@ -619,7 +619,7 @@ Namespace OBJ
 
         End Property
 
-        Public ReadOnly Property Notification_ID As Integer
+        Public ReadOnly Property Notification_ID As Integer Implements IPSAData.Notification_ID
             Get
                 If PSAlert_Parent IsNot Nothing Then Return PSAlert_Parent.Notification_ID
                 ' 0 means no parent alert is attached.

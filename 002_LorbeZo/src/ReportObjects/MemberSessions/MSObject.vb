@@ -24,7 +24,7 @@ Public Class MSObject
         End Get
     End Property
 
-    Public ReadOnly Property SortTime() As Date
+    Public ReadOnly Property SortTime() As Date Implements WGD.ISessionObject.SortTime
         Get
             Return _ms.LastWGDUpdateTime
         End Get
@@ -113,9 +113,9 @@ Public Class MSObject
     Public Sub setEgmObject(egm As EGM)
         _egm = egm
     End Sub
-    Public Property IsLastOfMulti As Boolean
+    Public Property IsLastOfMulti As Boolean Implements WGD.ISessionObject.IsLastOfMulti
 
-    Public ReadOnly Property MemberSession_ID As Object Implements WGD.ISessionObject.MemberSession_ID
+    Public ReadOnly Property MemberSession_ID As Object
         Get
             Return _ms.MemberSession_ID
         End Get

@@ -39,7 +39,7 @@ Public Class MultiSessionReportMaker
             Return Header
         End Get
     End Property
-    Public ReadOnly Property Header As String
+    Public ReadOnly Property Header As String Implements IReportMakerBase.Header
         Get
             Return GetLowerHeader()
 
@@ -235,8 +235,8 @@ Public Class MultiSessionReportMaker
             Init()
             _wasIitialised = True
         End If
-        If Me.Activefilter <> "" Then
-            _rptInfo.Rpt.FilterString = Activefilter
+        If Me.Filter <> "" Then
+            _rptInfo.Rpt.FilterString = Filter
         End If
         ' Must come before the details and header steps below. This call sets _siteName,
         ' ReportPeriods and LstDatasource, which they read.

@@ -37,7 +37,7 @@ Public Class OneMachineReportMaker
     ''' Each part ends with a space. For example, site "A", machine 12 and GMID 345 give "A Machine
     ''' ID 12 GMID 345 ".
     ''' </summary>
-    Public ReadOnly Property Header As String
+    Public ReadOnly Property Header As String Implements IReportMakerBase.Header
         Get
             Dim str As String
             str = ""
@@ -203,8 +203,8 @@ Public Class OneMachineReportMaker
             Init()
             _wasIitialised = True
         End If
-        If Me.Activefilter <> "" Then
-            _rptInfo.Rpt.FilterString = Activefilter
+        If Me.Filter <> "" Then
+            _rptInfo.Rpt.FilterString = Filter
         End If
         ' Must come before SetSubRportDataSource, which reads the LstDatasource set by this call.
         _rptInfo.Datasource1 = Getdatasource1()

@@ -1,5 +1,5 @@
 Imports LorbeZo.ReportObjects
-Imports frmhistoryBuilder
+Imports ValraNia.MachinesHistory.frmhistoryBuilder
 Imports LorbeZo
 Namespace MachinesHistory.Cash2
 Public Class WatchInfo

@@ -23,20 +23,20 @@ Public Class frmSearchFundsInOut
 
     End Sub
     Private _cm As CRD.GridUtilities.GridViewcontext(Of LorbeZo.ReportObjects.WGD)
-    Public ReadOnly Property Frm As System.Windows.Forms.Form Implements CRD.GridUtilities.IhistoryBuilder.Frm
+    Public ReadOnly Property Frm As System.Windows.Forms.Form Implements frmhistoryBuilder.IFormReturner.Frm
         Get
             Return Me
         End Get
     End Property
 
-    Public Property ReturnParent As CRD.GridUtilities.frmhistoryBuilder.IFormReturner Implements CRD.GridUtilities.frmhistoryBuilder.IFormReturner.ReturnParent
-    Public ReadOnly Property ToggleSortOrderButton As DevExpress.XtraBars.BarButtonItem Implements CRD.GridUtilities.IhistoryBuilder.ToggleSortOrderButton
+    Public Property ReturnParent As frmhistoryBuilder.IFormReturner Implements frmhistoryBuilder.IFormReturner.ReturnParent
+    Public ReadOnly Property ToggleSortOrderButton As DevExpress.XtraBars.BarButtonItem Implements frmhistoryBuilder.IFormReturner.ToggleSortOrderButton
         Get
             ' This form has no sort-order toggle.
             Return Nothing
         End Get
     End Property
-    Public ReadOnly Property GDList As List(Of WGD) Implements CRD.GridUtilities.IhistoryBuilder.gdlist
+    Public ReadOnly Property GDList As List(Of WGD) Implements frmhistoryBuilder.IFormReturner.GDList
         Get
             ' Returns the same list that was passed to the constructor.
             Return CType(WatchGroupDataBindingSource.DataSource, List(Of WGD))
