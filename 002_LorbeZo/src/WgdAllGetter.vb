@@ -272,7 +272,7 @@ Public Class WgdAllGetter
             If tb IsNot Nothing Then
                 For Each rw In tb.Rows
                     Dim wgd As New t
-                    wgd.SqlData.SetCurrentvalues(rw, wgd)
+                    wgd.SqlData(Of t)().SetCurrentvalues(rw, wgd)
                     lst.Add(wgd)
                     If firstid = 0 Then
                         firstid = wgd.WatchGroupData_ID
@@ -288,7 +288,7 @@ Public Class WgdAllGetter
             If tb IsNot Nothing Then
                 For Each rw In tb.Rows
                     Dim wgd As New t
-                    wgd.SqlData.SetCurrentvalues(rw, wgd)
+                    wgd.SqlData(Of t)().SetCurrentvalues(rw, wgd)
                     lst.Add(wgd)
                 Next
             End If
@@ -347,7 +347,7 @@ Public Class WgdAllGetter
 
             For Each rw In tb.Rows
                 Dim wgd As New t
-                wgd.SqlData.SetCurrentvalues(rw, wgd)
+                wgd.SqlData(Of t)().SetCurrentvalues(rw, wgd)
                 lst.Add(wgd)
                 If firstid = 0 Then
                     firstid = wgd.PrimaryKey
@@ -362,7 +362,7 @@ Public Class WgdAllGetter
 
             For Each rw In tb.Rows
                 Dim wgd As New t
-                wgd.SqlData.SetCurrentvalues(rw, wgd)
+                wgd.SqlData(Of t)().SetCurrentvalues(rw, wgd)
                 lst.Add(wgd)
             Next
 

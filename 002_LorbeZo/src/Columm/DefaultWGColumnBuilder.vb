@@ -51,36 +51,36 @@ Public Class DefaultWGColumnBuilder
         ' GroupIndex 0 groups the report rows by session.
         col = New t With {.RelativeWidth = 78, .FieldName = prop.Session, .Caption = "Session", .SumType = SummaryItemType.Count, .VisibleIndex = index, .GroupIndex = 0}
         AddIncindex(dict, col, index, totalrelwidth)
-        col = New t With {.RelativeWidth = 150, .FieldName = prop.UpdateTime, .SumType = SummaryItemType.Count, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.DateTime, .SFormat = "dd/MM/yyyy HH:mm:ss"}
+        col = New t With {.RelativeWidth = 150, .FieldName = prop.UpdateTime, .SumType = SummaryItemType.Count, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.DateTime, .SFormat = "dd/MM/yyyy HH:mm:ss"}
         AddIncindex(dict, col, index, totalrelwidth)
-        col = New t With {.RelativeWidth = 90, .FieldName = prop.Cash_InDec, .Caption = "Cash In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"}
+        col = New t With {.RelativeWidth = 90, .FieldName = prop.Cash_InDec, .Caption = "Cash In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"}
         AddIncindex(dict, col, index, totalrelwidth)
-        col = New t With {.RelativeWidth = 140, .FieldName = prop.TicketedFundsInDec, .Caption = "Ticketed Funds In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"}
+        col = New t With {.RelativeWidth = 140, .FieldName = prop.TicketedFundsInDec, .Caption = "Ticketed Funds In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"}
         AddIncindex(dict, col, index, totalrelwidth)
-        col = New t With {.RelativeWidth = 123, .FieldName = prop.ElectronicFundsInDec, .Caption = "Electronic Funds In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"}
+        col = New t With {.RelativeWidth = 123, .FieldName = prop.ElectronicFundsInDec, .Caption = "Electronic Funds In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"}
         AddIncindex(dict, col, index, totalrelwidth)
-        col = New t With {.RelativeWidth = 123, .FieldName = prop.AllFundsInDec, .Caption = "Total Funds In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"}
+        col = New t With {.RelativeWidth = 123, .FieldName = prop.AllFundsInDec, .Caption = "Total Funds In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"}
         AddIncindex(dict, col, index, totalrelwidth)
-        col = New t With {.RelativeWidth = 102, .FieldName = prop.Funds_OutDec, .Caption = "Total Funds Out", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"}
+        col = New t With {.RelativeWidth = 102, .FieldName = prop.Funds_OutDec, .Caption = "Total Funds Out", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"}
         AddIncindex(dict, col, index, totalrelwidth)
-        col = New t With {.RelativeWidth = 110, .FieldName = prop.FundWithdrawnDec, .Caption = "Funds Out Not to EGM", .SumType = SummaryItemType.Sum, .VisibleIndex = -1, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"}
+        col = New t With {.RelativeWidth = 110, .FieldName = prop.FundWithdrawnDec, .Caption = "Funds Out Not to EGM", .SumType = SummaryItemType.Sum, .VisibleIndex = -1, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"}
         AddIncindex(dict, col, -1, totalrelwidth)
-        col = New t With {.RelativeWidth = 110, .FieldName = prop.TicketsOutDec, .Caption = "Tickets Out To EGM", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"}
+        col = New t With {.RelativeWidth = 110, .FieldName = prop.TicketsOutDec, .Caption = "Tickets Out To EGM", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"}
         AddIncindex(dict, col, index, totalrelwidth)
-        col = New t With {.RelativeWidth = 102, .FieldName = prop.TurnoverDec, .Caption = "Turnover", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"}
+        col = New t With {.RelativeWidth = 102, .FieldName = prop.TurnoverDec, .Caption = "Turnover", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"}
         AddIncindex(dict, col, index, totalrelwidth)
-        col = New t With {.RelativeWidth = 115, .FieldName = prop.GameAndSAPWonDec, .Caption = "Games And SAP Won", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"}
+        col = New t With {.RelativeWidth = 115, .FieldName = prop.GameAndSAPWonDec, .Caption = "Games And SAP Won", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"}
         AddIncindex(dict, col, index, totalrelwidth)
-        col = New t With {.RelativeWidth = 78, .FieldName = prop.CashableDec, .Caption = "Cashable", .SumType = SummaryItemType.Count, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"}
+        col = New t With {.RelativeWidth = 78, .FieldName = prop.CashableDec, .Caption = "Cashable", .SumType = SummaryItemType.Count, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"}
         AddIncindex(dict, col, index, totalrelwidth)
         ' The 7 set here does not survive, because AddIncindex assigns the running index instead.
-        col = New t With {.RelativeWidth = 115, .FieldName = prop.Games_Played, .Caption = "Games Played", .SumType = SummaryItemType.Sum, .VisibleIndex = 7, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N00"}
+        col = New t With {.RelativeWidth = 115, .FieldName = prop.Games_Played, .Caption = "Games Played", .SumType = SummaryItemType.Sum, .VisibleIndex = 7, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N00"}
         AddIncindex(dict, col, index, totalrelwidth)
-        col = New t With {.RelativeWidth = 78, .Caption = "Average Bet", .FieldName = prop.AverageBet, .SumType = SummaryItemType.Average, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N03"}
+        col = New t With {.RelativeWidth = 78, .Caption = "Average Bet", .FieldName = prop.AverageBet, .SumType = SummaryItemType.Average, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N03"}
         AddIncindex(dict, col, index, totalrelwidth)
-        col = New t With {.RelativeWidth = 78, .FieldName = "NetWinLossDec", .Caption = "Net Win/Loss", .SumType = SummaryItemType.Count, .VisibleIndex = -1, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"}
+        col = New t With {.RelativeWidth = 78, .FieldName = "NetWinLossDec", .Caption = "Net Win/Loss", .SumType = SummaryItemType.Count, .VisibleIndex = -1, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"}
         AddIncindex(dict, col, index, totalrelwidth)
-        col = New t With {.RelativeWidth = 78, .FieldName = "NetTotalFundsInDec", .Caption = "Net Total Funds In", .SumType = SummaryItemType.Count, .VisibleIndex = -1, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"}
+        col = New t With {.RelativeWidth = 78, .FieldName = "NetTotalFundsInDec", .Caption = "Net Total Funds In", .SumType = SummaryItemType.Count, .VisibleIndex = -1, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"}
         AddIncindex(dict, col, index, totalrelwidth)
         ' Runs only after every column exists, so each one sees the property descriptors of stype.
         For Each c In dict.Values
@@ -110,50 +110,50 @@ Public Class DefaultWGColumnBuilder
         l.Add(New t With {.RelativeWidth = 78, .FieldName = prop.Session, .Caption = "Session", .SumType = SummaryItemType.Count, .VisibleIndex = index, .GroupIndex = 0})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
-        l.Add(New t With {.RelativeWidth = 150, .FieldName = prop.UpdateTime, .SumType = SummaryItemType.Count, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.DateTime, .SFormat = "dd/MM/yyyy HH:mm:ss"})
+        l.Add(New t With {.RelativeWidth = 150, .FieldName = prop.UpdateTime, .SumType = SummaryItemType.Count, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.DateTime, .SFormat = "dd/MM/yyyy HH:mm:ss"})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
-        l.Add(New t With {.RelativeWidth = 90, .FieldName = prop.Cash_InDec, .Caption = "Cash In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"})
+        l.Add(New t With {.RelativeWidth = 90, .FieldName = prop.Cash_InDec, .Caption = "Cash In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
-        l.Add(New t With {.RelativeWidth = 140, .FieldName = prop.TicketedFundsInDec, .Caption = "Ticketed Funds In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"})
+        l.Add(New t With {.RelativeWidth = 140, .FieldName = prop.TicketedFundsInDec, .Caption = "Ticketed Funds In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
-        l.Add(New t With {.RelativeWidth = 123, .FieldName = prop.ElectronicFundsInDec, .Caption = "Electronic Funds In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"})
+        l.Add(New t With {.RelativeWidth = 123, .FieldName = prop.ElectronicFundsInDec, .Caption = "Electronic Funds In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
-        l.Add(New t With {.RelativeWidth = 123, .FieldName = prop.AllFundsInDec, .Caption = "Total Funds In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"})
+        l.Add(New t With {.RelativeWidth = 123, .FieldName = prop.AllFundsInDec, .Caption = "Total Funds In", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
-        l.Add(New t With {.RelativeWidth = 102, .FieldName = prop.Funds_OutDec, .Caption = "Total Funds Out", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"})
+        l.Add(New t With {.RelativeWidth = 102, .FieldName = prop.Funds_OutDec, .Caption = "Total Funds Out", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
-        l.Add(New t With {.RelativeWidth = 110, .FieldName = prop.TicketsOutDec, .Caption = "Tickets Out To EGM", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"})
+        l.Add(New t With {.RelativeWidth = 110, .FieldName = prop.TicketsOutDec, .Caption = "Tickets Out To EGM", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
-        l.Add(New t With {.RelativeWidth = 102, .FieldName = prop.TurnoverDec, .Caption = "Turnover", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"})
+        l.Add(New t With {.RelativeWidth = 102, .FieldName = prop.TurnoverDec, .Caption = "Turnover", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
-        l.Add(New t With {.RelativeWidth = 115, .FieldName = prop.GameAndSAPWonDec, .Caption = "Games And SAP Won", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"})
+        l.Add(New t With {.RelativeWidth = 115, .FieldName = prop.GameAndSAPWonDec, .Caption = "Games And SAP Won", .SumType = SummaryItemType.Sum, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
-        l.Add(New t With {.RelativeWidth = 78, .FieldName = prop.CashableDec, .Caption = "Cashable", .SumType = SummaryItemType.Count, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"})
+        l.Add(New t With {.RelativeWidth = 78, .FieldName = prop.CashableDec, .Caption = "Cashable", .SumType = SummaryItemType.Count, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
-        l.Add(New t With {.RelativeWidth = 115, .FieldName = prop.Games_Played, .Caption = "Games Played", .SumType = SummaryItemType.Sum, .VisibleIndex = 7, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N00"})
+        l.Add(New t With {.RelativeWidth = 115, .FieldName = prop.Games_Played, .Caption = "Games Played", .SumType = SummaryItemType.Sum, .VisibleIndex = 7, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N00"})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
-        l.Add(New t With {.RelativeWidth = 78, .Caption = "Average Bet", .FieldName = prop.AverageBet, .SumType = SummaryItemType.Average, .VisibleIndex = index, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N03"})
+        l.Add(New t With {.RelativeWidth = 78, .Caption = "Average Bet", .FieldName = prop.AverageBet, .SumType = SummaryItemType.Average, .VisibleIndex = index, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N03"})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
-        l.Add(New t With {.RelativeWidth = 78, .FieldName = "NetWinLossDec", .Caption = "Net Win/Loss", .SumType = SummaryItemType.Count, .VisibleIndex = -1, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"})
+        l.Add(New t With {.RelativeWidth = 78, .FieldName = "NetWinLossDec", .Caption = "Net Win/Loss", .SumType = SummaryItemType.Count, .VisibleIndex = -1, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
-        l.Add(New t With {.RelativeWidth = 78, .FieldName = "NetTotalFundsInDec", .Caption = "Net Total Funds In", .SumType = SummaryItemType.Count, .VisibleIndex = -1, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"})
+        l.Add(New t With {.RelativeWidth = 78, .FieldName = "NetTotalFundsInDec", .Caption = "Net Total Funds In", .SumType = SummaryItemType.Count, .VisibleIndex = -1, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"})
         totalrelwidth += l.Last.RelativeWidth
         index += 1
         ' Added last and without touching totalrelwidth, so its width is left out of the total.
-        l.Add(New t With {.RelativeWidth = 110, .FieldName = prop.FundWithdrawnDec, .Caption = "Funds Out Not to EGM", .SumType = SummaryItemType.Sum, .VisibleIndex = -1, .FormatType = DevReportSettings.FormatType.Numeric, .SFormat = "N02"})
+        l.Add(New t With {.RelativeWidth = 110, .FieldName = prop.FundWithdrawnDec, .Caption = "Funds Out Not to EGM", .SumType = SummaryItemType.Sum, .VisibleIndex = -1, .FormatType = MivaLio.Columns.FormatType.Numeric, .SFormat = "N02"})
         For Each c In l
             c.SetFormatType(fnametosize)
         Next

@@ -50,11 +50,11 @@ Namespace DebugViews
             Get
                 ' A session with no games gives 0 rather than dividing by zero. TurnoverDec is
                 ' already in dollars, so turnover 5000 cents over 200 games gives 0.25.
-                Select Case Games_Played
+                Select Case GamesPlayed
                     Case 0
                         Return 0
                     Case Else
-                        Return TurnoverDec / Games_Played
+                        Return TurnoverDec / GamesPlayed
                 End Select
             End Get
         End Property
@@ -342,7 +342,7 @@ Namespace DebugViews
                 Get
 
                     For Each a In Lstpres
-                        If a.Games_Played <> 0 Then
+                        If a.GamesPlayed <> 0 Then
                             ActiveSessionCount += 1
                         End If
 

@@ -24,7 +24,7 @@ Namespace DebugViews
         Public Sub AddTms(tms As PresMemberSession)
             With tms
                 Me.MemberName = .MemberName
-                Me.Games_Played += .Games_Played
+                Me.Games_Played += .GamesPlayed
                 Me.GameAndSAPWon += .GameAndSAPWon / 100
                 Me.Cash_In += .Cash_In / 100
                 Me.ElectronicFundsIn += .ElectronicFundsIn / 100

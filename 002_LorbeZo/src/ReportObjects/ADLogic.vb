@@ -20,6 +20,20 @@ Public Class ADLogic
             Return _sprop
         End Get
     End Property
+
+    ''' <summary>The alert's funds out and turnover in units (the names the report columns bind to).</summary>
+    Public ReadOnly Property FundsOutAtAlert As Double
+        Get
+            Return FundOutDec
+        End Get
+    End Property
+    Public ReadOnly Property TurnoverAtAlert As Double
+        Get
+            Return TurnoverDec
+        End Get
+    End Property
+    ''' <summary>Cashable credit in units at the alert (the AlertDatas table holds no Cashable column, so 0 unless set).</summary>
+    Public Property CashableDec As Double
     ''' <summary>
     ''' Each value equals its field name, so the strings can be used for sorting and grouping by
     ''' property name. Renaming a property means changing its string here too.

@@ -11,6 +11,18 @@ Public Class AMCWithColours
     Friend _tcin As Ticketcoloursamc
     Friend _tcout As Ticketcoloursamc
 
+    ''' <summary>The group palette and the unmatched grey, the same as WGD's.</summary>
+    Public Shared ReadOnly Property Colours As System.Drawing.Color()
+        Get
+            Return WGD.Colours
+        End Get
+    End Property
+    Public Shared ReadOnly Property Unmatchedcolour As System.Drawing.Color
+        Get
+            Return WGD.Unmatchedcolour
+        End Get
+    End Property
+
     ''' <summary>The group colour of a cell: the ticket-in group first, then the ticket-out group.</summary>
     Public Function GetBackgroundColour(columnname As String) As System.Drawing.Color
         If _tcin IsNot Nothing Then Return _tcin.GetBackgroundColour(columnname, Me)

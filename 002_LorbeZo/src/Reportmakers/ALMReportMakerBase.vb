@@ -252,7 +252,7 @@ Namespace Reportmakers
                 End If
                 ' Sorting comes first so the following passes work over rows in update-time order.
                 WGD.Sortbyupdatetime(Of WGD)(result)
-                WGD.TicketcolourBuilder.AddBackColourstoTickets(result)
+                WGD.Ticketcolours.AddBackColourstoTickets(result)
                 WGD.UpdateGroupingProperties(result)
                 WGD.SessionObject.UpdateSessionObjects(Of WGD)(result)
                 WGD.SetNetTotals(Of WGD)(result)
@@ -554,7 +554,7 @@ Namespace Reportmakers
                         Next
                         Return total
                     Else
-                        Return _tms.Games_Played
+                        Return _tms.GamesPlayed
                     End If
                 End Get
             End Property

@@ -83,7 +83,7 @@ Public Class MemberSummaryReportmaker
 	Public Overrides Function getFileNameNoExtension() As String
 		Dim str As String = ""
 		If _ri IsNot Nothing Then
-			str = _ri.ERName.Replace(" ", "_")
+			str = _ri.Name.Replace(" ", "_")
 		End If
 		' Falls back to a fixed name when there is no report info or its name is empty.
 		If str = "" Then
@@ -159,8 +159,8 @@ Public Class MemberSummaryReportmaker
 	Protected Overrides Function GetReportnameNoDates() As String
 		Dim str As String = "Member Summary"
 		If _ri IsNot Nothing Then
-			If _ri.ERName <> "" Then
-				str = str & "-" & _ri.ERName
+			If _ri.Name <> "" Then
+				str = str & "-" & _ri.Name
 			End If
 		End If
 		Return str

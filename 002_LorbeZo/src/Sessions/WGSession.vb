@@ -331,7 +331,7 @@ Public Class WGSession
         ''' Runs over a snapshot of the bag, in no fixed order.
         ''' </summary>
         Public Sub Foreach(action As Action(Of NMPApp.IWGDWithMatching))
-            _BagofWGL.ForEach(action)
+            _BagofWGL.ToList().ForEach(action)
         End Sub
     End Class
 

@@ -1343,7 +1343,7 @@ Partial Public Class AllWatchGroupData
                 data = param.GetNewSqldata(Of g)(prop, "TempWGData_ID", "TempWGDatas")
 
 
-                templst = TempWgdDataDirectSv.Inst.GetListFromQuery(data)
+                templst = TempWgdDataDirectSv.Inst.GetListFromQuery(Of g)(data)
                 If templst.Count > 0 Then
                     firstwgdId = templst(0).WatchGroupData_ID
                     For Each wgd As g In templst
@@ -1364,7 +1364,7 @@ Partial Public Class AllWatchGroupData
 
             Dim data As JoinInfo = param.GetNewSqldata(Of g)(prop, "TempWGData_ID", "TempWGDatas")
 
-            templst = TempWgdDataDirectSv.Inst.GetListFromQuery(data)
+            templst = TempWgdDataDirectSv.Inst.GetListFromQuery(Of g)(data)
             If templst.Count > 0 Then
                 firstwgdId = templst(0).WatchGroupData_ID
                 For Each wgd As g In templst
@@ -1588,7 +1588,7 @@ Partial Public Class AllWatchGroupData
             Dim templst As New List(Of g)
 
             Dim data As JoinInfo = param.GetNewSqldata(Of g)(prop, "MeterData_ID", "AACurrentMeterData")
-            templst = TempWgdDataDirectSv.Inst.GetListFromQuery(data)
+            templst = TempWgdDataDirectSv.Inst.GetListFromQuery(Of g)(data)
             If templst.Count > 0 Then
                 For Each wgd As g In templst
                     wgd.SetIsAameter()
@@ -1609,7 +1609,7 @@ Partial Public Class AllWatchGroupData
 
             Dim lastmeterdataid As Long
             Dim tempList As List(Of g) = GetTempdataFromSessionid(Of g)(param, sessionid, lastmeterdataid)
-            Dim _ut As Boolean = _ttd.TimeForUsingTempData
+            Dim _ut As DateTime = _ttd.TimeForUsingTempData
 
             Dim data As JoinInfo = param.GetNewSqldata(Of g)(prop, "WatchGroupData_ID", "WatchGroupDatas")
             If lastmeterdataid > 0 Then
@@ -1683,7 +1683,7 @@ Partial Public Class AllWatchGroupData
             data = param.GetNewSqldata(Of g)(prop, "MeterData_ID", "AACurrentMeterData")
 
 
-            lst = TempWgdDataDirectSv.Inst.GetListFromQuery(data)
+            lst = TempWgdDataDirectSv.Inst.GetListFromQuery(Of g)(data)
             If lst.Count > 0 Then
 
                 For Each wgd As g In lst

@@ -28,6 +28,13 @@ Namespace Reg
 
         Protected MustOverride ReadOnly Property RegPath() As STR
         Protected MustOverride ReadOnly Property EncryptedProperties() As String()
+        ' Told of every value written: (reg, value name, before, after, encrypted).
+        Public Shared WriteObserver As Action(Of RegLm, String, Object, Object, Boolean)
+        Public ReadOnly Property RegistryPath As String
+            Get
+                Return RegPath
+            End Get
+        End Property
         Public Sub RefreshSettings()
             ReadAll()
         End Sub
@@ -106,6 +113,7 @@ Namespace Reg
             ' Unlike ReadFromReg, this does not catch exceptions, so a failed CreateSubKey reaches
             ' the caller.
             Dim key As RegistryKey = Registry.LocalMachine.CreateSubKey(RegPath)
+            Dim before = key.GetValue(KeyName)
             If Value IsNot Nothing Then
                 If Value.GetType Is GetType(Byte()) Then
                     key.SetValue(KeyName, Value)
@@ -124,6 +132,7 @@ Namespace Reg
                 ' Nothing is stored as an empty string, so the value exists but is blank.
                 key.SetValue(KeyName, "")
             End If
+            If WriteObserver IsNot Nothing Then WriteObserver(Me, KeyName, before, key.GetValue(KeyName), TypeOf Value Is Byte())
 
         End Sub
         Public Overridable Sub ReadAll()

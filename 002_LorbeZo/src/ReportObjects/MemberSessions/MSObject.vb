@@ -406,7 +406,7 @@ Public Class WGDMS
         Get
             If MSObject Is Nothing Then Return #1/1/1900#
             If MSObject.LastWGDUpdateTime = #1/1/1900# Then Return ""
-            Return MSObject.LastWGDUpdateTime.GetLongDate()
+            Return DateFMT.GetLongDate(MSObject.LastWGDUpdateTime)
         End Get
     End Property
 
@@ -415,7 +415,7 @@ Public Class WGDMS
             If MSObject IsNot Nothing Then
                 ' The 1/1/1900 sentinel means no card in, which is shown as blank.
                 If MSObject.CardTimeStart = #1/1/1900# Then Return ""
-                Return MSObject.CardTimeStart.GetLongDate()
+                Return DateFMT.GetLongDate(MSObject.CardTimeStart)
             End If
             Return ""
         End Get
@@ -437,7 +437,7 @@ Public Class WGDMS
                     Return ""
 
                 End If
-                Return MSObject.CardOutTime.GetLongDate()
+                Return DateFMT.GetLongDate(MSObject.CardOutTime)
             End If
             Return ""
         End Get
@@ -465,7 +465,7 @@ Public Class WGDMS
         Get
             ' Without a session, Card In shows the 1/1/1900 default and time at machine shows
             ' "00:00:00".
-            Return "GMID: " & GMID & " MachineId " & MachineID & " MachineType: " & MachineType & " Card In: " & CardTimeStart.GetLongDate() & " Card Out : " & Cardoutstring & " Time at Machine :" & TotalTimeatMachine
+            Return "GMID: " & GMID & " MachineId " & MachineID & " MachineType: " & MachineType & " Card In: " & DateFMT.GetLongDate(CardTimeStart) & " Card Out : " & Cardoutstring & " Time at Machine :" & TotalTimeatMachine
         End Get
 
     End Property

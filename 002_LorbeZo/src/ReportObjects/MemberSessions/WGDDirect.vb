@@ -66,10 +66,10 @@ Public Class WGDDirect
         For Each d In lst
 
             If d.MSObject IsNot Nothing Then
-                ' Rows with a member session add funds in minus funds out, except where isLast is
+                ' Rows with a member session add funds in minus funds out, except where IsLastOfMulti is
                 ' set, which adds nothing. Rows without one add all funds in. For example, in 1000
                 ' and out 200, followed by a row with no session and in 500, gives 800 then 1300.
-                If Not d.MSObject.isLast Then
+                If Not d.MSObject.IsLastOfMulti Then
                     netIN += d.AllFundsIn - d.Funds_Out
                 End If
             Else

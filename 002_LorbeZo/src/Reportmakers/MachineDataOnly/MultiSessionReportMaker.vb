@@ -158,7 +158,7 @@ Public Class MultiSessionReportMaker
         ' The window runs one day either side of the update time. For example, 10 Jan 14:00 loads
         ' from 9 Jan 14:00 to 11 Jan 14:00.
         Dim result = WgdAllGetter.Inst.GetFromLongSession(Of WGD, WGDAmdN)(_longsessionid, _updateTime.AddDays(-1), _updateTime.AddDays(1), False)
-        WGD.TicketcolourBuilder.AddBackColourstoTickets(result)
+        WGD.Ticketcolours.AddBackColourstoTickets(result)
         Egmdict.Inst.UpdateAllParents(result, Nothing)
 
         WGD.Sortbyupdatetime(result)

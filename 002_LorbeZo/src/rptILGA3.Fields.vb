@@ -1,0 +1,5 @@
+' The designer's control fields, which the first commit's designer file lacks (one per
+' control that InitializeComponent creates).
+Partial Class rptILGA3
+    Private components As System.ComponentModel.IContainer
+End Class
