@@ -97,7 +97,7 @@ Public Class AlertReportmaker
     Private Function BuilderHeader(Optional ByVal space As String = " ") As String
         Dim s As String = " Alert Report"
         If _er IsNot Nothing Then
-            s = _er.ERName
+            s = _er.Name
         End If
 
         If _lst.Count > 0 Then

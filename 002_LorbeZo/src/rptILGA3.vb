@@ -1,4 +1,4 @@
-Partial Class rptILGA3
+Partial Public Class rptILGA3
     Inherits DevExpress.XtraReports.UI.XtraReport
 
     Friend WithEvents XrLabel37 As DevExpress.XtraReports.UI.XRLabel

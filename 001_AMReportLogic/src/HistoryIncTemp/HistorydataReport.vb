@@ -19,7 +19,7 @@ Public MustInherit Class HistorydataReport
     Public MustOverride Function GetWatchData() As LorbeZo.TempMainArchived.AllWatchGroupData.IFirstLastWgd
     Protected MustOverride ReadOnly Property getFileTime As DateTime
 
-    Public Property MAILSENT As Boolean Implements LorbeZo.IHistoryDataReport.MAILSENT
+    Public Property MAILSENT As Boolean
 
     Public Overrides Sub Init()
         MyBase.Init()

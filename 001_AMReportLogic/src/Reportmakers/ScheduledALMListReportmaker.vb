@@ -6,7 +6,7 @@ Imports MivaLio.CollectionsEx
 Imports MivaLio.DateTimes
 Imports DAL.Serv
 Imports DAL.OBJ
-Imports LorbeZo.ReportmakerWithcolumns
+Imports LorbeZo.ReportmakerWithcolumns(Of LorbeZo.ReportObjects.ADLogic)
 Imports MivaLio.IEnumberableAndList
 Imports DevReportSettings
 Imports DevReports.Columns
@@ -20,7 +20,7 @@ Namespace Reportmakers
 ''' row.
 ''' </summary>
 Public Class ScheduledALMListReportmaker
-    Inherits LorbeZo.ReportmakerWithcolumns(Of ADLogic)
+    Inherits LorbeZo.ReportmakerWithcolumns(Of LorbeZo.ReportObjects.ADLogic)
 
     Private _lst As List(Of ADLogic)
     Private _rd As ReportDates
@@ -133,7 +133,7 @@ Public Class ScheduledALMListReportmaker
 
         Dim headerText = " Alert Report"
         If _er IsNot Nothing Then
-            headerText = _er.ERName
+            headerText = _er.Name
         End If
         Dim Filtervalue = ""
         If _lst.Count > 0 Then
@@ -217,7 +217,7 @@ Public Class ScheduledALMListReportmaker
 
             ' Attaches the parent record by ID. Rows whose ID is not in the dictionary keep their
             ' current parent.
-            Dim amlmds = DAL.OBJ.AMLMiscAlert.DB.GetAlldict
+            Dim amlmds = DAL.OBJ.AMLMiscAlert.DB.GetDictAll(Of DAL.OBJ.AMLMiscAlert)()
             For Each rd In _lst
 
                 If amlmds.ContainsKey(rd.AMLMiscAlert_ID) Then
@@ -365,6 +365,16 @@ Public Class ScheduledALMListReportmaker
 
         Public Class Eric
             Inherits ERIColumn
+
+            ''' <summary>Settable here so the default columns can be given their sums; it writes the saved field.</summary>
+            Public Shadows Property SumType As SummaryItemType
+                Get
+                    Return CType(_SumType, SummaryItemType)
+                End Get
+                Set(value As SummaryItemType)
+                    _SumType = CShort(value)
+                End Set
+            End Property
 
 
             Public Overrides ReadOnly Property GetTypeLookup As Type

@@ -45,6 +45,28 @@ Public Class ArchivingService
     End Sub
 
     Public Property WinServiceInit As WinServiceInit Implements IWinServFunctions.WinServiceInit
+    ReadOnly Property IsUpgraderApp As Boolean Implements IWinServFunctions.IsUpgraderApp
+        Get
+            Return False
+        End Get
+    End Property
+    ''' <summary>The Windows service name, the one DoesSeviceExist looks for.</summary>
+    ReadOnly Property ServiceName As String Implements IWinServFunctions.ServiceName
+        Get
+            Return "SelteTo Archive Service"
+        End Get
+    End Property
+    ReadOnly Property ApplicationName As String Implements IWinServFunctions.ApplicationName
+        Get
+            Return ServiceName
+        End Get
+    End Property
+    ''' <summary>A shutdown from below (the work raised OnStop) stops the host service.</summary>
+    Public Sub Shutdown(bwasfrombelow As Boolean) Implements IWinServFunctions.Shutdown
+        If bwasfrombelow AndAlso WinServiceInit IsNot Nothing AndAlso WinServiceInit.Service IsNot Nothing Then
+            WinServiceInit.Service.Stop()
+        End If
+    End Sub
     Protected Overrides ReadOnly Property Name As String
         Get
             Return "ArchivingService"

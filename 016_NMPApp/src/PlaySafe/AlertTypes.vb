@@ -11,22 +11,22 @@ Namespace PlaySafe
         Multi_Session_TimeAt_Machine = 5
         Multi_Session_Funds_In = 6
         One_Off_Funds_Out = 7
-        FundsInAlert = 8
-        LossRatio = 9
-        TimeAsMachine = 10
+        FundsInAlert = One_Session_Funds_In
+        LossRatio = One_Session_Loss_Percent
+        TimeAsMachine = One_Session_Time_At_Machine
         High_SAP_Won = 11
         TimeAtSingleSite = 12
         GameLossPercent = 13
         SessionLossPercent = 14
-        FundsIn_WithMinBreak = 15
-        LossRatio_WithMinBreak = 16
-        TimeAsMachine_WithMinBreak = 17
-        Funds_In = 18
-        FundsOut = 19
+        FundsIn_WithMinBreak = Multi_Session_Funds_In
+        LossRatio_WithMinBreak = Multi_Session_Loss_Percent
+        TimeAsMachine_WithMinBreak = Multi_Session_TimeAt_Machine
+        Funds_In = One_Session_Funds_In
+        FundsOut = One_Off_Funds_Out
         NormalMemberSessCompleted = 20
         NormalNonMemberSessRead = 21
         NormalNonMemberSessionStarted = 22
-        FundsOutAlert = 23
+        FundsOutAlert = One_Off_Funds_Out
         NormalMemberSessionStarted = 24
         NormalMemberSessRead = 25
         NormalNonMemberSessCompleted = 26
@@ -40,7 +40,21 @@ Namespace PlaySafe
         SessionInFunds = 34
         SessionTimeAtMachine = 35
         DayTime = 36
-        Time_Atmachine = 37
+        Time_Atmachine = One_Session_Time_At_Machine
+        ' The player alert builder (021_PSLogic) and the message builders name the stored types so.
+        FundsIn = One_Session_Funds_In
+        TimeAtMachine = One_Session_Time_At_Machine
+        Loss_Percentage = One_Session_Loss_Percent
+        MultiSessionFundsIn = Multi_Session_Funds_In
+        MultiSessionTimeAtMachine = Multi_Session_TimeAt_Machine
+        MultiSessionLossRatio = Multi_Session_Loss_Percent
+        MemFundsIn = Multi_Session_Funds_In
+        MemMCTime = Multi_Session_TimeAt_Machine
+        MemMCLoss = Multi_Session_Loss_Percent
+        Both = 38
+        BigJackPot = 39
+        SmallJackpot = 40
+        ProgessiveJackpot = 41
     End Enum
 
 End Namespace

@@ -630,7 +630,7 @@ Public Class PSAlert
     ''' <value>The appropriate value depending on PSAlert Type</value>
     ''' <returns>String</returns>
     ''' <remarks>Alert grid col is cell coded by Drawing.Tag - Val set to this property.</remarks>
-    Public ReadOnly Property Threshhold() As String
+    Public ReadOnly Property Threshhold() As String Implements IPlayerAlert.Threshhold
         Get
             ' The Double is converted to String unformatted, using the current culture.
             Select Case AlertType
