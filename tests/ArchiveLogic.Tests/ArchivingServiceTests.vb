@@ -45,6 +45,7 @@ Public Class ArchivingServiceTests
         Dim oldId = NewRow(Now.AddDays(-30))
         Dim newId = NewRow(Now)
         Dim svc As New ArchiveLogic.Archiving.ArchivingService
+        svc.Logger = New ConsoleLog
         svc.InitFunctions()
         svc.ConnectFunctions()
         Try
@@ -60,5 +61,15 @@ Public Class ArchivingServiceTests
         Dim table = CStr(Scalar("ValraNiaArchive", "SELECT TOP 1 ArchTableName FROM WGD_ArchTables ORDER BY ArchTableName DESC"))
         Assert.StartsWith("WGD_", table)
         Assert.Equal(500L, CLng(Scalar("ValraNiaArchive", "SELECT Cash_In FROM [" & table & "] WHERE WatchGroupData_ID = @id", New SqlParameter("@id", oldId))))
+    End Sub
+End Class
+
+Public Class ConsoleLog
+    Inherits CR.Logging.ALogBase
+    Public Overrides Sub LogMessage(msg As String, blog As Boolean)
+        Console.WriteLine("LOG " & msg)
+    End Sub
+    Public Overrides Sub LogException(msg As String, ex As Exception)
+        Console.WriteLine("EX " & msg & " " & ex.ToString)
     End Sub
 End Class

@@ -66,4 +66,20 @@ Public Class StandInTests
         Assert.True(machines.Delete(m))
         Assert.Null(machines.GetOneByPk(m.PrimaryKey))
     End Sub
+
+    Public Class SpArgs
+        Public Property A As Integer = 21
+        Public Property Name As String = "x"
+        Public Property PrimaryKey As Object
+    End Class
+
+    <Fact>
+    Public Sub StoredProcedureTakesPropertiesAndWritesOutputsBack()
+        Dim sv As New LiveSv(Of TSite)
+        sv.Executesql("IF OBJECT_ID('dbo.sp_SqlLibTest') IS NOT NULL DROP PROCEDURE sp_SqlLibTest")
+        sv.Executesql("CREATE PROCEDURE sp_SqlLibTest @A int, @Name nvarchar(50), @PrimaryKey bigint OUTPUT AS SET @PrimaryKey = @A * 2")
+        Dim o As New SpArgs
+        Call New SQLLib.Utilities.SpCreator(o, "sp_SqlLibTest", sv).BuildandExecute({"A", "Name", "NoSuchProperty"}, {"PrimaryKey"})
+        Assert.Equal(42L, CLng(o.PrimaryKey))
+    End Sub
 End Class
