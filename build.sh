@@ -1,5 +1,6 @@
 #!/usr/bin/env bash
 # Installs what the project needs, builds the solution and runs every test.
+# ./build.sh [X.Tests ...] runs only the test projects named.
 # Ends with a line "N passed, N failed"; exits non-zero on a failed build or test.
 set -u
 cd "$(dirname "$0")"
@@ -48,6 +49,7 @@ for proj in tests/*/*.Tests.vbproj; do
   name=$(basename "$proj" .vbproj)
   dll=$(ls "$(dirname "$proj")"/bin/Debug/"$name".dll 2>/dev/null | head -1)
   grep -q "$name" Backend.slnx || continue
+  [ $# -gt 0 ] && [[ " $* " != *" $name "* ]] && continue
   if [ -z "$dll" ] || [ -z "$runner" ]; then echo "$name: not built"; failed=$((failed+1)); continue; fi
   out=$(cd "$(dirname "$dll")" && timeout 900 xvfb-run -a mono "$runner" "$(basename "$dll")" -noshadow -noappdomain 2>&1)
   echo "$out" | grep -E "\[FAIL\]|Total:" | sed "s/^/$name: /"

@@ -13,5 +13,7 @@ Public Class WatchMemberDataScheduleID
         Parameters.Add(New DevExpress.XtraReports.Parameters.Parameter With {.Name = "SchIdParam", .Type = GetType(Long), .Visible = False})
         Detail.Controls.Add(xrTableDetail)
         Bands.Add(Detail)
+        ' The parent report maker hands the member rows to this data source (SetSubRportDataSource).
+        DataSource = New DevExpress.DataAccess.ObjectBinding.ObjectDataSource()
     End Sub
 End Class

@@ -2,7 +2,7 @@
 ' ScheduledALMListReportmaker and AlertReportmaker fill (columns come from their TableColumnBuilder).
 Imports DevExpress.XtraReports.UI
 
-''' <summary>Alert list: report header, page header and detail tables, a site group header and a summary table.</summary>
+''' <summary>Alert list: report header, page header and detail tables and a site group header.</summary>
 Public Class rptAlert
     Inherits XtraReport
 
@@ -10,20 +10,20 @@ Public Class rptAlert
     Friend PageHeader As New PageHeaderBand
     Friend GroupHeader1 As New GroupHeaderBand
     Friend Detail As New DetailBand
-    Friend ReportFooter As New ReportFooterBand
     Friend xrlReportname As New XRLabel
     Friend xrldatetime As New XRLabel
     Friend xrTablePageHeader As New XRTable
     Friend xrTableDetail As New XRTable
-    Friend xrTableGroupFooter As New XRTable
-    Friend xrTableReportFooter As New XRTable
 
     Public Sub New()
+        For Each t In {xrTablePageHeader, xrTableDetail}
+            t.Rows.Add(New XRTableRow)
+            t.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0)
+        Next
         ReportHeader.Controls.AddRange(New XRControl() {xrlReportname, xrldatetime})
         PageHeader.Controls.Add(xrTablePageHeader)
         Detail.Controls.Add(xrTableDetail)
-        ReportFooter.Controls.Add(xrTableReportFooter)
-        Bands.AddRange(New Band() {ReportHeader, PageHeader, GroupHeader1, Detail, ReportFooter})
+        Bands.AddRange(New Band() {ReportHeader, PageHeader, GroupHeader1, Detail})
     End Sub
 
     Public Class RptInfo
@@ -96,9 +96,10 @@ Public Class rptAlert
             End Get
         End Property
 
+        ''' <summary>The alert list has no totals (its makers supply no custom sums).</summary>
         Public ReadOnly Property ReportSummaryTable As XRTable Implements IReportInfoWithColumns.ReportSummaryTable
             Get
-                Return _rpt.xrTableReportFooter
+                Return Nothing
             End Get
         End Property
 

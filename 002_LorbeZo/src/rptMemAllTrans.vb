@@ -19,6 +19,10 @@ Public Class rptMemAllTrans
     Friend xrTableReportFooter As New XRTable
 
     Public Sub New()
+        For Each t In {xrTablePageHeader, xrTableDetail, xrTableGroupFooter, xrTableReportFooter}
+            t.Rows.Add(New XRTableRow)
+            t.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0)
+        Next
         ReportHeader.Controls.AddRange(New XRControl() {xrlReportname, XrlMemberName, xrldatetime})
         PageHeader.Controls.Add(xrTablePageHeader)
         Detail.Controls.Add(xrTableDetail)

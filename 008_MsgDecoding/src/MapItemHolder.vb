@@ -548,14 +548,14 @@ Public Class MapItemHolder
     End Sub
 
 
-    Public Function AddToLst() As IList Implements IMapItem.AddToLst
+    Public Function AddToLst() As IList
 
     End Function
 
     ''' <summary>
     ''' Character codes separated by single spaces: "AB" gives "65 66".
     ''' </summary>
-    Public ReadOnly Property GetBytes As String Implements IMapItem.GetBytes
+    Public ReadOnly Property GetBytes As String
         Get
 
             GetBytes = ""
@@ -569,7 +569,7 @@ Public Class MapItemHolder
     ''' <summary>
     ''' Collects distinct names, this item first, then each child subtree in list order.
     ''' </summary>
-    Public Function GeneralPartnames(Optional ByVal lst As List(Of String) = Nothing) As List(Of String) Implements IMapItem.GeneralPartnames
+    Public Function GeneralPartnames(Optional ByVal lst As List(Of String) = Nothing) As List(Of String)
         'gets a list of generalpartnames of this and all child map items if not already added
         If lst Is Nothing Then lst = New List(Of String)
         If Not lst.Contains(m.GeneralPartName) Then lst.Add(m.GeneralPartName)

@@ -390,6 +390,22 @@ Public Class AmRegistry
                 Return "SOFTWARE\\ValraNia\\ILGASettings"
             End Get
         End Property
+        Public Property ViewILGAAlerts As Boolean
+            Get
+                Return ReadBool(False, NameOf(ViewILGAAlerts))
+            End Get
+            Set(ByVal value As Boolean)
+                Write(value, NameOf(ViewILGAAlerts))
+            End Set
+        End Property
+        Public Property RaiseIILGAAlerts As Boolean
+            Get
+                Return ReadBool(False, NameOf(RaiseIILGAAlerts))
+            End Get
+            Set(ByVal value As Boolean)
+                Write(value, NameOf(RaiseIILGAAlerts))
+            End Set
+        End Property
         Public Property FundsInThreshold As Single
             Get
                 Return ReadSingle(500, NameOf(FundsInThreshold))

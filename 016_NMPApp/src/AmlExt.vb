@@ -51,6 +51,8 @@ Public Enum AlertdataSeverity
     FundsOut = Funds_Out
     HighCashOnHand = 29
     RunDownHighCashOnHand = 30
+    Minor = 31
+    EFTIFailureWarning = 32
 End Enum
 
 Public Enum AlertdataType

@@ -44,6 +44,8 @@ Public Enum NotifyTypes
     closed = 35
     ncautobarcode = 36
     sessionstart = 37
+    Persist = 38
+    CreditsFunds = 39
 End Enum
 
 

@@ -47,8 +47,4 @@ Public Interface ISession
     ''' PK is read-only and separate from Session_ID.
     ''' </summary>
     ReadOnly Property PK As Long
-    ''' <summary>Halfway between the previous session's last update and this session's first.</summary>
-    Function GetHalfAfterlastSession() As Date
-    ''' <summary>Halfway between this session's last update and the next session's first (or dtnow).</summary>
-    Function GetHalfWayBeforenextsession(dtnow As Date) As Date
 End Interface

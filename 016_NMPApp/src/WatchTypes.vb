@@ -76,4 +76,8 @@ Public Enum WatchGoups
     FundsinCalculated = 36
     FundsOut = 37
     FundsTransferFromEgm = 38
+    CardOut = 39
+    CardIn = 40
+    ManualPreSet = 41
+    ManualIn = 42
 End Enum

@@ -8,9 +8,6 @@ Public Interface IMapItem
 
     Sub Delete()
     Sub Save()
-    Function AddToLst() As IList
-    ReadOnly Property GetBytes As String
-    Function GeneralPartnames(Optional ByVal lst As List(Of String) = Nothing) As List(Of String)
     Function GetNewClone() As IMapItem
     ReadOnly Property [Error] As String
 

@@ -45,7 +45,6 @@ Public Class ArchivingServiceTests
         Dim oldId = NewRow(Now.AddDays(-30))
         Dim newId = NewRow(Now)
         Dim svc As New ArchiveLogic.Archiving.ArchivingService
-        svc.Logger = New ConsoleLog
         svc.InitFunctions()
         svc.ConnectFunctions()
         Try
@@ -64,12 +63,3 @@ Public Class ArchivingServiceTests
     End Sub
 End Class
 
-Public Class ConsoleLog
-    Inherits CR.Logging.ALogBase
-    Public Overrides Sub LogMessage(msg As String, blog As Boolean)
-        Console.WriteLine("LOG " & msg)
-    End Sub
-    Public Overrides Sub LogException(msg As String, ex As Exception)
-        Console.WriteLine("EX " & msg & " " & ex.ToString)
-    End Sub
-End Class

@@ -26,11 +26,11 @@ Public Class MapItemHolderTests
         End Sub
         Public Sub Save() Implements IMapItem.Save
         End Sub
-        Public Function AddToLst() As IList Implements IMapItem.AddToLst
+        Public Function AddToLst() As IList
             Return Nothing
         End Function
-        Public ReadOnly Property GetBytes As String Implements IMapItem.GetBytes
-        Public Function GeneralPartnames(Optional lst As List(Of String) = Nothing) As List(Of String) Implements IMapItem.GeneralPartnames
+        Public ReadOnly Property GetBytes As String
+        Public Function GeneralPartnames(Optional lst As List(Of String) = Nothing) As List(Of String)
             Return lst
         End Function
         Public Function GetNewClone() As IMapItem Implements IMapItem.GetNewClone

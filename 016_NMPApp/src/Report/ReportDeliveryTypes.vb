@@ -109,6 +109,9 @@ Namespace Output
         webjson = 44
         memberViewerPassthrough = 45
         Valuetable = 46
+        WebConnection = 47
+        FirstWebAudit = 48
+        FirstValueAudit = 49
     End Enum
 
 End Namespace

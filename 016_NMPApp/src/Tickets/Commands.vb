@@ -44,6 +44,7 @@ Namespace Tickets
         receiptcashed = 31
         receiptprinted = 32
         receiptscanned = 33
+        TestWatchFail = 34
     End Enum
 
 End Namespace

@@ -259,7 +259,7 @@ Namespace OBJ
     ''' Midpoint between the previous session's last update and this session's first update. With no
     ''' previous session (LastPrevUpdate still 1/1/1900) it returns FirstUpdate.
     ''' </summary>
-    Public Function GetHalfAfterlastSession() As Date Implements ISession.GetHalfAfterlastSession
+    Public Function GetHalfAfterlastSession() As Date
       Dim dtLastPrev = LastPrevUpdate
       If dtLastPrev = #1/1/1900# Then Return FirstUpdate
       Dim dtDiff = FirstUpdate - dtLastPrev
@@ -269,7 +269,7 @@ Namespace OBJ
       dtDiff = New TimeSpan(dtDiff.Ticks / 2)
       Return dtLastPrev + dtDiff
     End Function
-    Public Function GetHalfWayBeforenextsession(ByVal dtnow As Date) As Date Implements ISession.GetHalfWayBeforenextsession
+    Public Function GetHalfWayBeforenextsession(ByVal dtnow As Date) As Date
       Dim FirstNextupdate0 = FirstNextUpdate
       ' When no next session is recorded (still 1/1/1900), the caller's dtnow takes its place.
       If FirstNextupdate0 = #1/1/1900# Then FirstNextupdate0 = dtnow

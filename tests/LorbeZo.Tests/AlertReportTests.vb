@@ -1,0 +1,51 @@
+Imports System.Net.Mail
+
+Public Class AlertReportTests
+    Public Sub New()
+        Db.UseStandIn()
+    End Sub
+
+    Private Shared Function Text(att As Attachment) As String
+        Using r As New IO.StreamReader(att.ContentStream)
+            Return r.ReadToEnd()
+        End Using
+    End Function
+
+    Private Shared Function NewEgm(tag As String) As DAL.OBJ.EGM
+        Dim site As New DAL.OBJ.Site With {.SiteName = "Site " & tag, .VenueId = tag}
+        Assert.True(DAL.Serv.Sitesv.Inst.SaveObject(site))
+        Dim grp As New DAL.OBJ.MachineGroup With {.Name = "Group " & tag, .Site_Parent = site}
+        Assert.True(DAL.Serv.MachineGroupSv.Inst.SaveObject(grp))
+        Dim egm As New DAL.OBJ.EGM With {.MachineId = "M" & tag, .GameName = "G1", .MachineGroup_Parent = grp, .Site_Parent = site}
+        Assert.True(DAL.Serv.EGMSv.Inst.SaveObject(egm))
+        Return egm
+    End Function
+
+    <Fact>
+    Public Sub TheAmlAlertReportShowsTheAlertsSessionRowsAndItsFigures()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim egm = NewEgm(tag)
+        Dim sess = New Random().Next(100000, 900000)
+        Dim at = Now.AddMinutes(-10)
+        For Each row In {({12345L, at.AddMinutes(-20)}), ({67800L, at.AddMinutes(-5)})}
+            Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime, Session_ID, LongSession_ID) VALUES (@e, @c, @t, @s, @s)",
+                 P("@e", egm.PrimaryKey), P("@c", row(0)), P("@t", row(1)), P("@s", sess))
+        Next
+        Dim id = CLng(Exec("ValraNia", "INSERT INTO AlertDatas (Severity, AlertType, updatedTime, ReadTime, TotalFundsIn, TotalTurnover, TotalFundsOut, EGM_ID, Session_ID, LongSession_ID, SessionPKS) " &
+                           "VALUES (3, 0, @t, @t, 80145, 2000, 2500, @e, @s, @s, @sp); SELECT SCOPE_IDENTITY()", P("@t", at), P("@e", egm.PrimaryKey), P("@s", sess), P("@sp", CStr(sess))))
+        Dim ad = DAL.Serv.AlertDataSv.Inst.GetOneByPk(id)
+
+        ' As the service makes it for an AML alert (ServiceFuncs GetReport, AML report style).
+        Dim mk As New LorbeZo.Reportmakers.AMLReportMaker(ad)
+        mk.BuildReport()
+        Dim serr = ""
+        Dim pdf = Text(mk.GetReportattachmentCreator().CreateAttachment(serr))
+        Dim csv = Text(mk.GetCSVAttachmentCreator().CreateAttachment(serr))
+
+        Assert.Equal("", serr)
+        Assert.Contains("801.45", pdf)
+        Assert.Contains("123.45", pdf)
+        Assert.Contains("678.00", pdf)
+        Assert.Contains("678", csv)
+    End Sub
+End Class

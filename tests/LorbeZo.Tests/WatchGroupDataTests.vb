@@ -1,0 +1,26 @@
+Public Class WatchGroupDataTests
+    Public Sub New()
+        Db.UseStandIn()
+    End Sub
+
+    <Fact>
+    Public Sub AllWatchGroupDataReadsAMachinesRowsFromTheLiveAndTheArchiveDatabase()
+        Dim egmId = New Random().Next(100000, 900000)
+        Dim archived = Now.AddDays(-20).Date.AddHours(10)
+        Dim table = "WGD_" & Format(archived, "yyyy_MM_dd")
+        ' The archive table, as sp_ArchiveWgData leaves it: its rows and its record in WGD_ArchTables.
+        Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime) VALUES (@e, 300, @t)", P("@e", egmId), P("@t", archived))
+        Exec("ValraNia", "DECLARE @rc BIGINT = 100000, @m VARCHAR(2000), @c BIGINT, @f DATETIME, @n BIGINT " &
+             "EXEC sp_ArchiveWgData @rc OUTPUT, @tb, 1000, 10000000, @m OUTPUT, @c OUTPUT, @f OUTPUT, @n OUTPUT", P("@tb", table))
+        If CInt(Exec("ValraNiaArchive", "SELECT COUNT(*) FROM WGD_ArchTables WHERE ArchTableName = @tb", P("@tb", table))) = 0 Then
+            Exec("ValraNiaArchive", "INSERT INTO WGD_ArchTables (ArchTableName, EndDate, RecordCount, LastId) VALUES (@tb, @d, 1, 0)", P("@tb", table), P("@d", Now.AddDays(-8)))
+        End If
+        Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime) VALUES (@e, 700, @t)", P("@e", egmId), P("@t", Now.AddHours(-1)))
+
+        Dim egm As New DAL.OBJ.EGM With {.PrimaryKey = egmId}
+        LorbeZo.TempMainArchived.AllWatchGroupData.Inst.Init()
+        Dim lst = LorbeZo.TempMainArchived.AllWatchGroupData.Inst.GetBetweenDates(egm, Now.AddDays(-25), Now)
+
+        Assert.Equal({300L, 700L}, lst.Select(Function(w) w.Cash_In).OrderBy(Function(c) c).ToArray())
+    End Sub
+End Class
