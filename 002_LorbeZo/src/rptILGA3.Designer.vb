@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class rptILGA3
     Inherits DevExpress.XtraReports.UI.XtraReport
 

@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Class rptWatchData5
     Inherits DevExpress.XtraReports.UI.XtraReport
 

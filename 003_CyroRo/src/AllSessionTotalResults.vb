@@ -35,12 +35,12 @@ Public Class AllSessionTotalResults
 
 	'Next Summeries data
 
-	Public ReadOnly Property NetCashOut As Long Implements ISessionWithStartEnd.NetCashOut
+	Public ReadOnly Property NetCashOut As Long Implements NMPApp.PlaySafe.IWatchGroupListData.NetCashOut
 		Get
 			Return 0
 		End Get
 	End Property
-	Public Property LastWatchGroupData_ID As Long Implements IWatchGroupListData.LastWatchGroupData_ID
+	Public Property LastWatchGroupData_ID As Long Implements IWatchGroupListData.LastWatchGroupData_ID, NMPApp.ISessionWithStartEnd.LastWatchGroupData_ID
 	''' <summary>
 	''' The amount totals are set by the caller; nothing here sums them from the session list.
 	''' </summary>
@@ -57,16 +57,16 @@ Public Class AllSessionTotalResults
 	Public Property CardTimeStart As Date Implements ISessionWithStartEnd.CardTimeStart
 	Public Property CardTimeFinish As Date Implements ISessionWithStartEnd.CardTimeFinish
 
-	Public Property PSAlertData_ID As Long Implements IWatchGroupListData.PSAlertData_ID
+	Public Property PSAlertData_ID As Long Implements NMPApp.ISessionWithStartEnd.PSAlertData_ID
 
-	Public Property FinalSessList As New List(Of ISessionWithStartEnd)
+	Public Property FinalSessList As New List(Of ISessionWithStartEnd) Implements NMPApp.ISessionWithStartEnd.FinalSessList
 
 
 	''' <summary>
 	''' With no sessions this returns 1/1/1900, while LastUpdateTime and UpdateTime return
 	''' DateNotSet.
 	''' </summary>
-	Public ReadOnly Property FirstUpdateTime As Date Implements ISessionWithStartEnd.FirstUpdateTime
+	Public ReadOnly Property FirstUpdateTime As Date Implements NMPApp.PlaySafe.IWatchGroupListData.FirstUpdateTime
 		Get
 			If _lst.Count > 0 Then
 				Return _lst(0).CardTimeStart
@@ -79,7 +79,7 @@ Public Class AllSessionTotalResults
 	''' <summary>
 	''' IDs are joined in list order, e.g. sessions 12, 15, 20 give "12,15,20"; no sessions give "".
 	''' </summary>
-	Public ReadOnly Property SessionIDs As String Implements ISessionWithStartEnd.SessionIDs
+	Public ReadOnly Property SessionIDs As String Implements NMPApp.PlaySafe.IWatchGroupListData.SessionIDs
 		Get
 			Dim i As Int32
 			Dim ss As String = ""
@@ -95,7 +95,7 @@ Public Class AllSessionTotalResults
 		End Get
 	End Property
 
-	Public ReadOnly Property LastUpdateTime As Date Implements ISessionWithStartEnd.LastUpdateTime
+	Public ReadOnly Property LastUpdateTime As Date Implements NMPApp.PlaySafe.IWatchGroupListData.LastUpdateTime
 		Get
 			If _lst.Count > 0 Then
 				Return _lst.Last.CardTimeFinish
@@ -109,7 +109,7 @@ Public Class AllSessionTotalResults
 	''' Adds each session's own length, so gaps between sessions are not counted: 10:00-10:30 plus
 	''' 11:00-11:20 gives 50 minutes, not 80.
 	''' </summary>
-	Public ReadOnly Property TimeAtMachine As TimeSpan Implements ISessionWithStartEnd.TimeAtMachine
+	Public ReadOnly Property TimeAtMachine As TimeSpan Implements NMPApp.PlaySafe.IWatchGroupListData.TimeAtMachine
 		Get
 			Dim ts As New TimeSpan(0)
 			If _lst.Count > 0 Then
@@ -125,7 +125,7 @@ Public Class AllSessionTotalResults
 	''' <summary>
 	''' The setter discards the value; the time always comes from the last session.
 	''' </summary>
-	Public Property UpdateTime As DateTime Implements ISessionWithStartEnd.UpdateTime
+	Public Property UpdateTime As DateTime Implements NMPApp.IWGDExtra.UpdateTime
 		Get
 			If _lst.Count > 0 Then
 				Return _lst.Last().CardTimeFinish
@@ -138,13 +138,13 @@ Public Class AllSessionTotalResults
 		End Set
 	End Property
 
-	Public Property Message_ID As Long Implements ISessionWithStartEnd.Message_ID
+	Public Property Message_ID As Long Implements NMPApp.IWGDExtra.Message_ID
 
 	''' <summary>
 	''' Nothing in a Long gives 0, so with no sessions ResetNo, Session_ID and MemberSession_ID read
 	''' 0.
 	''' </summary>
-	Public Property ResetNo As Long Implements ISessionWithStartEnd.ResetNo
+	Public Property ResetNo As Long Implements ISessionWithStartEnd.ResetNo, NMPApp.IWGDExtra.ResetNo
 		Get
 			If _lst.Count > 0 Then
 				Return _lst.Last().ResetNo
@@ -157,9 +157,9 @@ Public Class AllSessionTotalResults
 		End Set
 	End Property
 
-	Public Property Cashable As Long Implements ISessionWithStartEnd.Cashable
+	Public Property Cashable As Long Implements NMPApp.IWGDExtra.Cashable
 
-	Public Property Session_ID As Long Implements ISessionWithStartEnd.Session_ID
+	Public Property Session_ID As Long Implements ISessionWithStartEnd.Session_ID, NMPApp.IWGDExtra.Session_ID
 		Get
 			If _lst.Count > 0 Then
 				Return _lst.Last.Session_ID
@@ -185,7 +185,7 @@ Public Class AllSessionTotalResults
 		End Set
 	End Property
 
-	Public ReadOnly Property PreviousSessionTicketsIn As Long Implements ISessionWithStartEnd.PreviousSessionTicketsIn
+	Public ReadOnly Property PreviousSessionTicketsIn As Long Implements NMPApp.PlaySafe.IWatchGroupListData.PreviousSessionTicketsIn
 		Get
 			Throw New NotImplementedException
 		End Get
@@ -203,7 +203,7 @@ Public Class AllSessionTotalResults
 	''' <summary>
 	''' With no sessions this returns Nothing, which is Date.MinValue (1/1/0001).
 	''' </summary>
-	Public Property LastWGDUpdateTime As Date Implements IWatchGroupListData.LastWGDUpdateTime
+	Public Property LastWGDUpdateTime As Date Implements NMPApp.ISessionWithStartEnd.LastWGDUpdateTime
 		Get
 			If _lst.Count > 0 Then
 				Return _lst.Last().LastWGDUpdateTime
@@ -217,7 +217,7 @@ Public Class AllSessionTotalResults
 	End Property
 
 	Public Property TimedOutLowCashable As Boolean Implements ISessionWithStartEnd.TimedOutLowCashable
-	Public ReadOnly Property LongSession_ID As Long Implements ISessionWithStartEnd.LongSession_ID
+	Public ReadOnly Property LongSession_ID As Long
 		Get
 			Dim ret As Long
 			Return ret
@@ -227,7 +227,7 @@ Public Class AllSessionTotalResults
 	''' <summary>
 	''' Same value as TicketedFundsIn.
 	''' </summary>
-	Public ReadOnly Property TotalTicketsIn As Long Implements ISessionWithStartEnd.TotalTicketsIn
+	Public ReadOnly Property TotalTicketsIn As Long
 		Get
 			Return TicketedFundsIn
 		End Get
@@ -246,7 +246,7 @@ Public Class AllSessionTotalResults
 		Return ret
 	End Function
 
-	Public Function SessionIdlist() As List(Of Long)
+	Public Function SessionIdlist() As List(Of Long) Implements NMPApp.PlaySafe.IWatchGroupListData.SessionIdlist
 		Dim ret As New List(Of Long)
 		For Each ssw As ISessionWithStartEnd In _lst
 			ret.Add(ssw.Session_ID)
@@ -257,7 +257,7 @@ Public Class AllSessionTotalResults
 	''' <summary>
 	''' Returns the list passed to the constructor, so changes made by the caller show up here.
 	''' </summary>
-	Public Function GetEgmList() As List(Of IEGM)
+	Public Function GetEgmList() As List(Of IEGM) Implements NMPApp.PlaySafe.IWatchGroupListData.GetEgmList
 		Return _lstegm
 	End Function
 End Class

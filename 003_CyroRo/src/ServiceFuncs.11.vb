@@ -204,8 +204,10 @@ Partial Public Class ServiceFuncs
 		End Interface
 
 		Public Interface IAlertInfoAML
-			Inherits IAlertInfoBase
+			Inherits IAlertInfoBase, Overriders.INMsessionviewID
 			Property Ad As AlertData
+			ReadOnly Property EGM As DAL.OBJ.EGM
+			ReadOnly Property MemberInfo As NMPApp.IMemberInfo
 		End Interface
 
 		Public Interface IAlertInfoBase

@@ -336,7 +336,7 @@ Partial Public Class ServiceFuncs
                     End Get
                 End Property
 
-                Public Overrides Property TempMember_ID As Long Implements ITMemberInfo.TempMember_ID
+                Public Overrides Property TempMember_ID As Long
                     Get
                         Return MyBase.TempMember_ID
                     End Get
@@ -351,7 +351,7 @@ Partial Public Class ServiceFuncs
                     End Get
                 End Property
 
-                Public Sub SaveSessionId()
+                Public Sub SaveSessionId() Implements NMPApp.ITMemberInfo.SaveSessionId
                     TempMemDataDirectSv.Inst.SaveObjectOneProperty(Me, TempMemDataDirect.Prop.Session_ID)
                     MemberDataSv.Inst.UpdateSessionId(MemberData_ID, Session_ID)
 
@@ -387,12 +387,12 @@ Partial Public Class ServiceFuncs
                         Return True
                     End Get
                 End Property
-                Public Property ResetNo As Long
+                Public Property ResetNo As Long Implements NMPApp.ITMemberInfo.ResetNo
                 ''' <summary>
                 ''' ResetNo and BCC are given as literal names rather than Prop entries. BCC is
                 ''' computed from MemberName at save time.
                 ''' </summary>
-                Public Overridable Sub SaveMe()
+                Public Overridable Sub SaveMe() Implements NMPApp.ITMemberInfo.SaveMe
                     Dim sp As New SpCreator(Me, "sp_Insert_MemberData2", TempSesDirectSv.Inst)
                     With TempMemDataDirect.Prop
                         sp.BuildandExecute(New String() { .MemberId, .ReadTime, .EGM_ID, .NotifyType, .TimeCreated, .MemberName, "ResetNo", "BCC", .Session_ID},
@@ -420,7 +420,7 @@ Partial Public Class ServiceFuncs
                 ''' Keeps digits only and keeps leading zeros. Example: "EGM-012" becomes "012", and
                 ''' a value with no digits becomes "".
                 ''' </summary>
-                Public Sub CheckMachineId()
+                Public Sub CheckMachineId() Implements NMPApp.ITMemberInfo.CheckMachineId
                     Dim sid As String = ""
                     For Each ch As Char In MachineId
                         If IsNumeric(ch) Then

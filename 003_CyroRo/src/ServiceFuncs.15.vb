@@ -377,14 +377,14 @@ Partial Public Class ServiceFuncs
                 ''' <summary>
                 ''' 1/1/1900 is the default until a finish time is set.
                 ''' </summary>
-                Public Property CardFinishTime As Date = #1/1/1900# Implements IMemberInfo.CardFinishTime
-                Public Property MachineId As String = "" Implements IMemberInfo.MachineId
+                Public Property CardFinishTime As Date = #1/1/1900# Implements NMPApp.ITMemberInfo.CardFinishTime
+                Public Property MachineId As String = "" Implements NMPApp.ITMemberInfo.MachineId
                 Public Property FirstName As String = ""
                 Public Property LastName As String = ""
-                Public Property NotifyChars As String = "" Implements IMemberInfo.NotifyChars
+                Public Property NotifyChars As String = "" Implements NMPApp.ITMemberInfo.NotifyChars
                 Public Property IsUnaccepdableLength As Boolean Implements DecodeSettings.IUnnaceptable.IsUnaccepdableLength
 
-                Public Overrides Property ReadTime As Date Implements IMemberData.ReadTime, IWatchGroupData.ReadTime
+                Public Overrides Property ReadTime As Date Implements NMPApp.ITMemberInfo.ReadTime
                     Get
                         Return MyBase.ReadTime
                     End Get
@@ -397,7 +397,7 @@ Partial Public Class ServiceFuncs
                         Return GetType(MemberData)
                     End Get
                 End Property
-                Overrides Property MemberName As String Implements IMemberDataLocal.MemberName
+                Overrides Property MemberName As String
                     Get
                         ' Falls back to first and last name. When both are empty, the result is a
                         ' single space.
@@ -414,7 +414,7 @@ Partial Public Class ServiceFuncs
 
                 Sub New()
                 End Sub
-                Overrides Property MemberId As String Implements IMemberData.MemberId, IMemberInfo.MemberId
+                Overrides Property MemberId As String Implements IMemberData.MemberId
                     Set(value As String)
                         MyBase.MemberId = value
                     End Set
@@ -422,7 +422,7 @@ Partial Public Class ServiceFuncs
                         Return MyBase.MemberId
                     End Get
                 End Property
-                Overrides Property NotifyType As NotifyTypes Implements IMemberData.NotifyType, IMemberInfo.NotifyType
+                Overrides Property NotifyType As NotifyTypes Implements IMemberData.NotifyType
                     Get
                         Return MyBase.NotifyType
                     End Get
@@ -430,7 +430,7 @@ Partial Public Class ServiceFuncs
                         MyBase.NotifyType = value
                     End Set
                 End Property
-                Overrides ReadOnly Property CardTime As Date Implements IMemberData.CardTime, IMemberInfo.CardTime
+                Overrides ReadOnly Property CardTime As Date Implements IMemberData.CardTime
                     Get
                         Return MyBase.CardTime
                     End Get
@@ -438,13 +438,13 @@ Partial Public Class ServiceFuncs
                 ''' <summary>
                 ''' Returns this record's own PrimaryKey, not a stored foreign key.
                 ''' </summary>
-                Overloads ReadOnly Property MemberData_ID As Long Implements IWatchGroupData.MemberData_ID
+                Overloads ReadOnly Property MemberData_ID As Long Implements NMPApp.ITMemberInfo.MemberData_ID
 
                     Get
                         Return PrimaryKey
                     End Get
                 End Property
-                Overrides Property ResetNo As Long Implements IMemberData.ResetNo
+                Overrides Property ResetNo As Long Implements NMPApp.ITMemberInfo.ResetNo
                     Get
                         Return MyBase.ResetNo
                     End Get
@@ -477,7 +477,7 @@ Partial Public Class ServiceFuncs
                     End Get
                 End Property
 
-                Public ReadOnly Property IscompletOk As Boolean Implements IMemberInfo.IscompletOk
+                Public ReadOnly Property IscompletOk As Boolean
                     Get
                         ' Checks the backing field directly. A NotifyType of 0 counts as unset.
                         If _MemberId = "" Then Return False
@@ -486,10 +486,10 @@ Partial Public Class ServiceFuncs
                         Return True
                     End Get
                 End Property
-                Public Sub SaveMe() Implements IMemberData.SaveMe
+                Public Sub SaveMe() Implements NMPApp.ITMemberInfo.SaveMe
                     MemberDataSv.inst.SaveObject(Me)
                 End Sub
-                Public Sub SaveSessionId()
+                Public Sub SaveSessionId() Implements NMPApp.ITMemberInfo.SaveSessionId
                     MemberDataSv.inst.SaveObjectOneProperty(Me, Prop.Session_ID)
                 End Sub
 
@@ -505,7 +505,7 @@ Partial Public Class ServiceFuncs
                 ''' Keeps digits only. Example: "EGM-012" becomes "012" with its leading zero kept.
                 ''' A value without digits becomes "".
                 ''' </summary>
-                Public Sub CheckMachineId()
+                Public Sub CheckMachineId() Implements NMPApp.ITMemberInfo.CheckMachineId
                     Dim s = "", c As Char
 
                     For i = 0 To MachineId.Length - 1

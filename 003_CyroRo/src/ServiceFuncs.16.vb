@@ -63,7 +63,7 @@ Partial Public Class ServiceFuncs
                 SessionSv.Inst.SaveObjectTwoProperties(Me, Prop.FirstNextUpdate, Prop.LastUpdate)
             End Sub
 
-            Public Sub SaveMe() Implements ITSess.SaveMe, NMPApp.ISession.SaveMe
+            Public Sub SaveMe() Implements ITSess.SaveMe
                 ' Runs before the save so that anything it changes on this session goes into the
                 ' saved object.
                 GetNewTempSession()

@@ -341,13 +341,13 @@ Partial Public Class ServiceFuncs
 
                         Private _NetCashOut As Long
                         Private _InfoFromall As DictShortLong.InfoFromall
-                        Public Property Session_ID As Long Implements IWGDExtra.Session_ID
+                        Public Property Session_ID As Long Implements IWGDExtra.Session_ID, NMPApp.ISessionTotalsEX.Session_Id
 
                         ''' <summary>
                         ''' Each list gives one EGM, taken from its first record, so a list must not
                         ''' be empty. EGMs that are not found are left out.
                         ''' </summary>
-                        Public Function GetEgmList() As List(Of IEGM)
+                        Public Function GetEgmList() As List(Of IEGM) Implements NMPApp.PlaySafe.IWatchGroupListData.GetEgmList
                             Dim r As New List(Of IEGM)
                             For Each itm In _dict.Values
                                 Dim egmf = SI._EgmPkGetter.Getegm(itm.First.EGM_ID)
@@ -383,7 +383,7 @@ Partial Public Class ServiceFuncs
                                 Return tino
                             End Get
                         End Property
-                        Public ReadOnly Property NetFundsOut As Long Implements NMPApp.IFundHolder.NetFundsOut
+                        Public ReadOnly Property NetFundsOut As Long Implements NMPApp.ISessionTotalsEX.NetFundsOut
                             Get
                                 ' The total is built once and cached through _InfoFromall. Later
                                 ' reads return the same value even if _dict changes. It stays 0
@@ -411,7 +411,7 @@ Partial Public Class ServiceFuncs
                             End Get
                         End Property
 
-                        ReadOnly Property LastTicketedFundsOut As Long Implements NMPApp.IFundHolder.LastTicketedFundsOut
+                        ReadOnly Property LastTicketedFundsOut As Long Implements NMPApp.ISessionTotalsEX.LastTicketedFundsOut
                             Get
                                 Dim r As Long = 0
                                 For Each lst As List(Of ADLHolder.AMC) In _dict.Values
@@ -428,7 +428,7 @@ Partial Public Class ServiceFuncs
                             End Get
                         End Property
 
-                        ReadOnly Property FundOutToInProximity As Double Implements NMPApp.IFundHolder.FundOutToInProximity
+                        ReadOnly Property FundOutToInProximity As Double Implements NMPApp.ISessionTotals.FundOutToInProximity
                             Get
                                 Dim fin As Long = Cash_In
                                 If fin > 0 Then
@@ -452,7 +452,7 @@ Partial Public Class ServiceFuncs
                             End Get
                         End Property
 
-                        Public Property IsMultisession As Boolean
+                        Public Property IsMultisession As Boolean Implements NMPApp.ISessionTotalsEX.IsMultisession
                             Get
                                 ' True when records come from more than one session. The setter
                                 ' ignores its value.
@@ -462,19 +462,19 @@ Partial Public Class ServiceFuncs
                             End Set
                         End Property
 
-                        ReadOnly Property CashOutReceivedOrDormant As Boolean
+                        ReadOnly Property CashOutReceivedOrDormant As Boolean Implements NMPApp.ISessionTotalsEX.CashOutReceivedOrDormant
                             Get
                                 Return True
                             End Get
                         End Property
 
-                        ReadOnly Property TotalWinsDec As Double Implements IFundHolder.TotalWinsDec
+                        ReadOnly Property TotalWinsDec As Double Implements IFundHolder.TotalWinsDec, NMPApp.ISessionTotals.TotalWinsDec
                             Get
                                 Return GameAndSAPWon / 100
                             End Get
                         End Property
 
-                        Public Property FundsOutDec As Double
+                        Public Property FundsOutDec As Double Implements NMPApp.ISessionTotals.FundsOutDec
                             Get
                                 ' Meter values are in cents. For example, 1234 gives 12.34. The
                                 ' setter ignores its value.
@@ -486,19 +486,19 @@ Partial Public Class ServiceFuncs
                             End Set
                         End Property
 
-                        ReadOnly Property TotalWins As Long
+                        ReadOnly Property TotalWins As Long Implements NMPApp.ISessionTotals.TotalWins
                             Get
                                 Return GameAndSAPWon
                             End Get
                         End Property
 
-                        ReadOnly Property AllFundsInDec As Double Implements IFundHolder.AllFundsInDec
+                        ReadOnly Property AllFundsInDec As Double Implements IFundHolder.AllFundsInDec, NMPApp.ISessionTotals.AllFundsInDec
                             Get
                                 Return (Debit_Electronic + Debit_Non_Electronic) / 100
                             End Get
                         End Property
 
-                        Public Property TurnoverDec As Double Implements IFundHolder.TurnoverDec
+                        Public Property TurnoverDec As Double Implements IFundHolder.TurnoverDec, NMPApp.ISessionTotals.TurnoverDec
                             Get
                                 Return Turnover / 100
                             End Get
@@ -507,7 +507,7 @@ Partial Public Class ServiceFuncs
                                 Turnover = value * 100
                             End Set
                         End Property
-                        Public Property FundsinDec As Double
+                        Public Property FundsinDec As Double Implements NMPApp.ISessionTotals.FundsinDec
                             Get
                                 ' Non-electronic funds in without ticketed funds in. For example,
                                 ' 5000 - 2000 cents gives 30.00.
@@ -517,7 +517,7 @@ Partial Public Class ServiceFuncs
 
                             End Set
                         End Property
-                        Public Property WinsMeterDec As Double
+                        Public Property WinsMeterDec As Double Implements NMPApp.ISessionTotals.WinsMeterDec
                             Get
                                 Return (0)
                             End Get

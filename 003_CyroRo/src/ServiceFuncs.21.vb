@@ -31,12 +31,12 @@ Partial Public Class ServiceFuncs
                     Partial Public Class AdlNMSesTotalsNew
                         Implements NMPApp.ISessionTotalsEX, NMPApp.IFundHolder, NMPApp.PlaySafe.IWatchGroupListData
                         Implements NMPApp.IMessage_ID, NMPApp.IMoney, NMPApp.ICreditedMoney, NMPApp.ITotalsLogSource
-                        Public Property TicketedFundsIn As Long
-                        Public Property Turnover As Long
-                        Public Property GameAndSAPWon As Long
-                        Public Property WinsMeter As Long
-                        Public Property GamesPlayed As Long
-                        Public Property LastMeterData_ID As Long
+                        Public Property TicketedFundsIn As Long Implements NMPApp.IWatchGroupData.TicketedFundsIn
+                        Public Property Turnover As Long Implements NMPApp.IWatchGroupData.Turnover
+                        Public Property GameAndSAPWon As Long Implements NMPApp.IWatchGroupData.GameAndSAPWon
+                        Public Property WinsMeter As Long Implements NMPApp.IWatchGroupData.WinsMeter
+                        Public Property GamesPlayed As Long Implements NMPApp.IWatchGroupData.GamesPlayed
+                        Public Property LastMeterData_ID As Long Implements NMPApp.PlaySafe.IWatchGroupListData.LastMeterData_ID
                         Private _dict As Dictionary(Of Long, List(Of AMC)) = New Dictionary(Of Long, List(Of AMC))
                         ''' <summary>
                         ''' 1900-01-01 marks a holder with no sessions. Otherwise this is the first
@@ -118,7 +118,7 @@ Partial Public Class ServiceFuncs
                             End Get
                         End Property
 
-                        Public Property GameAndSAPWonDec As Double Implements IFundHolder.GameAndSAPWonDec
+                        Public Property GameAndSAPWonDec As Double Implements NMPApp.ISessionTotals.GameAndSAPWonDec
                             Get
                                 Return GameAndSAPWon / 100
                             End Get
@@ -128,13 +128,13 @@ Partial Public Class ServiceFuncs
                             End Set
                         End Property
 
-                        Public ReadOnly Property NetCashOut As Long Implements IFundHolder.NetCashOut
+                        Public ReadOnly Property NetCashOut As Long Implements NMPApp.PlaySafe.IWatchGroupListData.NetCashOut
                             Get
 
                             End Get
                         End Property
 
-                        Public ReadOnly Property PreviousSessionTicketsIn As Long Implements IFundHolder.PreviousSessionTicketsIn
+                        Public ReadOnly Property PreviousSessionTicketsIn As Long Implements NMPApp.PlaySafe.IWatchGroupListData.PreviousSessionTicketsIn
                             Get
 
                             End Get
@@ -144,7 +144,7 @@ Partial Public Class ServiceFuncs
                         ''' The setter discards the value. Reads always come from the last reading
                         ''' of the last session, or 1900-01-01 when there is none.
                         ''' </summary>
-                        Public Property UpdateTime As Date
+                        Public Property UpdateTime As Date Implements NMPApp.IWGDExtra.UpdateTime
                             Get
                                 If _dict.Count = 0 Then
                                     Return New Date(1900, 1, 1)
@@ -160,7 +160,7 @@ Partial Public Class ServiceFuncs
                         ''' <summary>
                         ''' This always reads 0, and assignments are ignored.
                         ''' </summary>
-                        Public Property Message_ID As Long Implements IMessage_ID.Message_ID
+                        Public Property Message_ID As Long Implements IMessage_ID.Message_ID, NMPApp.IWGDExtra.Message_ID
                             Get
                                 Return 0
                             End Get
@@ -173,7 +173,7 @@ Partial Public Class ServiceFuncs
                         ''' ResetNo and Cashable come from the latest reading, not from a sum. Both
                         ''' are 0 when there are no sessions, and assignments are ignored.
                         ''' </summary>
-                        Public Property ResetNo As Long Implements IMessage_ID.ResetNo
+                        Public Property ResetNo As Long Implements IMessage_ID.ResetNo, NMPApp.IWGDExtra.ResetNo
                             Get
                                 If _dict.Count = 0 Then
                                     Return 0
@@ -186,7 +186,7 @@ Partial Public Class ServiceFuncs
                             End Set
                         End Property
 
-                        Public Property Cashable As Long Implements IMoney.Cashable
+                        Public Property Cashable As Long Implements IMoney.Cashable, NMPApp.IWGDExtra.Cashable
                             Get
                                 If _dict.Count = 0 Then
                                     Return 0
@@ -228,7 +228,7 @@ Partial Public Class ServiceFuncs
                         End Property
 
 
-                        Public ReadOnly Property MatchedTicketsOutDec As Double Implements NMPApp.ICreditedMoney.CreditedMoneyDec
+                        Public ReadOnly Property MatchedTicketsOutDec As Double Implements NMPApp.ICreditedMoney.CreditedMoneyDec, NMPApp.ISessionTotals.MatchedTicketsOutDec
 
                             Get
                                 Return TicketsOut / 100
@@ -240,7 +240,7 @@ Partial Public Class ServiceFuncs
                         ''' This is in dollars, unlike the other meter fields, which are in cents.
                         ''' Non-electronic debits of 15000 with 5000 ticketed give 100.
                         ''' </summary>
-                        Public Property Cash_In As Long Implements IFundHolder.Cash_In, ITotalsLogSource.Cash_In
+                        Public Property Cash_In As Long Implements ITotalsLogSource.Cash_In, NMPApp.IWatchGroupData.Cash_In
                             Get
                                 Return (Debit_Non_Electronic - TicketedFundsIn) / 100
                             End Get
@@ -249,7 +249,7 @@ Partial Public Class ServiceFuncs
                             End Set
                         End Property
 
-                        Public Property ElectronicFundsIn As Long Implements IFundHolder.ElectronicFundsIn, ITotalsLogSource.ElectronicFundsIn
+                        Public Property ElectronicFundsIn As Long Implements ITotalsLogSource.ElectronicFundsIn, NMPApp.IWatchGroupData.ElectronicFundsIn
                             Get
                                 Return Debit_Electronic
                             End Get
@@ -262,7 +262,7 @@ Partial Public Class ServiceFuncs
                         ''' Funds out counts cash, electronic credit and handpays or vouchers
                         ''' together.
                         ''' </summary>
-                        Public Property FundsOut As Long Implements IFundHolder.FundsOut, ITotalsLogSource.FundsOut
+                        Public Property FundsOut As Long Implements ITotalsLogSource.FundsOut, NMPApp.IWatchGroupData.FundsOut
                             Get
                                 Return Credit_Cash + Credit_Electronic + HandpayAndVoucher
                             End Get
@@ -271,7 +271,7 @@ Partial Public Class ServiceFuncs
                             End Set
                         End Property
 
-                        Public ReadOnly Property TotalTicketsIn As Long Implements IFundHolder.TotalTicketsIn
+                        Public ReadOnly Property TotalTicketsIn As Long
                             Get
                                 Return TicketedFundsIn
 
@@ -282,7 +282,7 @@ Partial Public Class ServiceFuncs
                         ''' The keys come back in dictionary order and are copied into a new list,
                         ''' so changing the list leaves this holder unchanged.
                         ''' </summary>
-                        Public Function SessionIdlist() As List(Of Long)
+                        Public Function SessionIdlist() As List(Of Long) Implements NMPApp.PlaySafe.IWatchGroupListData.SessionIdlist
                             Dim ls As New List(Of Long)
                             For Each key In _dict.Keys
                                 ls.Add(key)

@@ -396,7 +396,7 @@ Partial Public Class ServiceFuncs
                         Public Property TicketedFundsIn As Long Implements NMPApp.IAMLSessionTotals.TicketedFundsIn
                         Public Property CashTransferedBeteweenSessions As Long Implements NMPApp.IAMLSessionTotals.CashTransferedBeteweenSessions
                         Public Property LastTicketedFundsOut As Long Implements NMPApp.IAMLSessionTotals.LastTicketedFundsOut
-                        Public Property TotalTicketsIn As Long Implements NMPApp.IAMLSessionTotals.TotalTicketsIn
+                        Public Property TotalTicketsIn As Long
 
                         Private _lstSession As New List(Of Long)
                         Private _lstamc As New List(Of AMC)
@@ -404,7 +404,7 @@ Partial Public Class ServiceFuncs
                         ''' Whole amounts are stored as Long cents. The setter multiplies by 100 and
                         ''' rounds to a Long, so 12.34 becomes 1234.
                         ''' </summary>
-                        Property TotalCashTransferedBeteweenSessionsDec As Double Implements NMPApp.IAMLSessionTotals.TotalCashTransferedBeteweenSessionsDec
+                        Property TotalCashTransferedBeteweenSessionsDec As Double
                             Get
                                 Return CashTransferedBeteweenSessions / 100
                             End Get
@@ -413,7 +413,7 @@ Partial Public Class ServiceFuncs
                             End Set
                         End Property
 
-                        Public ReadOnly Property AverageBet As Double Implements NMPApp.IAMLSessionTotals.AverageBet
+                        Public ReadOnly Property AverageBet As Double
                             Get
                                 ' Zero games returns 0 instead of dividing by zero. For example,
                                 ' turnover 5000 cents over 20 games gives 2.5.
@@ -424,7 +424,7 @@ Partial Public Class ServiceFuncs
                             End Get
                         End Property
 
-                        Property TicketedfundsInDec As Double Implements NMPApp.IAMLSessionTotals.TicketedfundsInDec
+                        Property TicketedfundsInDec As Double
                             Get
                                 Return TicketedFundsIn / 100
                             End Get
@@ -435,7 +435,7 @@ Partial Public Class ServiceFuncs
                             End Set
                         End Property
 
-                        Property TicketedfundsOutDec As Double Implements NMPApp.IAMLSessionTotals.TicketedfundsOutDec
+                        Property TicketedfundsOutDec As Double
                             Get
                                 Return TicketedFundsOut / 100
                             End Get
@@ -444,7 +444,7 @@ Partial Public Class ServiceFuncs
                             End Set
                         End Property
 
-                        Property TurnoverDec As Double Implements NMPApp.IAMLSessionTotals.TurnoverDec
+                        Property TurnoverDec As Double
                             Get
                                 Return TotalTurnover / 100
                             End Get
@@ -453,7 +453,7 @@ Partial Public Class ServiceFuncs
                             End Set
                         End Property
 
-                        Property GameAndSAPWonDec As Double Implements NMPApp.IAMLSessionTotals.GameAndSAPWonDec
+                        Property GameAndSAPWonDec As Double
                             Get
                                 Return TotalGamesandSAPWon / 100
                             End Get
@@ -462,7 +462,7 @@ Partial Public Class ServiceFuncs
                             End Set
                         End Property
 
-                        Property CashInDec As Double Implements NMPApp.IAMLSessionTotals.CashInDec
+                        Property CashInDec As Double
                             Get
                                 Return Cash_In / 100
                             End Get
@@ -471,7 +471,7 @@ Partial Public Class ServiceFuncs
                             End Set
                         End Property
 
-                        Property FundsOutNotToEGMDec As Double Implements NMPApp.IAMLSessionTotals.FundsOutNotToEGMDec
+                        Property FundsOutNotToEGMDec As Double
                             Get
                                 ' The getter reads TotalFundsOut, while the setter writes
                                 ' HandpayAndVoucher. With TicketedFundsOut at 500, setting 3.00
@@ -489,7 +489,7 @@ Partial Public Class ServiceFuncs
                         ''' before Cash_In. The setter folds in the current ticket value, and
                         ''' changing tickets afterwards changes the derived Cash_In.
                         ''' </summary>
-                        Public Property Cash_In As Long Implements NMPApp.IAMLSessionTotals.Cash_In
+                        Public Property Cash_In As Long
                             Get
                                 Return Debit_Non_Electronic - TicketedFundsIn
                             End Get

@@ -108,13 +108,13 @@ Partial Public Class ServiceFuncs
                             End Get
                         End Property
 
-                        Friend ReadOnly Property Sesssionpks As String Implements NMPApp.IAMLSessionTotals.Sesssionpks
+                        Friend ReadOnly Property Sesssionpks As String
                             Get
                                 Return Converter.Tocsvstring(_lstSession)
                             End Get
                         End Property
 
-                        Public ReadOnly Property Session_ID As Long Implements NMPApp.IAMLSessionTotals.Session_ID
+                        Public ReadOnly Property Session_ID As Long
                             Get
                                 If _lstSession.Count > 0 Then
                                     Return _lstSession.Last
@@ -123,7 +123,7 @@ Partial Public Class ServiceFuncs
                             End Get
                         End Property
 
-                        Public ReadOnly Property lastReadTime As Date Implements NMPApp.IAMLSessionTotals.lastReadTime
+                        Public ReadOnly Property lastReadTime As Date
                             Get
                                 If _lstamc.Count > 0 Then
                                     Return _lstamc.Last.ReadTime
@@ -132,7 +132,7 @@ Partial Public Class ServiceFuncs
                             End Get
                         End Property
 
-                        Public ReadOnly Property LongSession_ID As Long Implements NMPApp.IAMLSessionTotals.LongSession_ID
+                        Public ReadOnly Property LongSession_ID As Long
                             Get
                                 If _lstamc.Count > 0 Then
                                     Return _lstamc.Last.LongSession_ID
@@ -233,7 +233,7 @@ Partial Public Class ServiceFuncs
                         ''' <summary>
                         ''' Same sum as FundsOut, exposed under the interface name.
                         ''' </summary>
-                        Private ReadOnly Property TotalFundsOut As Long Implements NMPApp.IAMLSessionTotals.TotalFundsOut
+                        Private ReadOnly Property TotalFundsOut As Long
                             Get
 
 
@@ -294,7 +294,7 @@ Partial Public Class ServiceFuncs
 
                         Public Property LastTicketedFundsOut As Long Implements IAMLSessionTotals.LastTicketedFundsOut
 
-                        Public Property TotalTicketsIn As Long Implements IAMLSessionTotals.TotalTicketsIn
+                        Public Property TotalTicketsIn As Long
                         Public Property TicketedFundsIn As Long Implements IAMLSessionTotals.TicketedFundsIn
                         Private _lstSession As New List(Of Long)
                         Private _lstamc As New List(Of LorbeZo.ReportObjects.WGD)
@@ -358,7 +358,7 @@ Partial Public Class ServiceFuncs
                         ''' 5000 - 2000 = 3000 cents. The result goes negative if tickets in exceed
                         ''' the non-electronic debit. Writes through the interface are discarded.
                         ''' </summary>
-                        Private Property Cash_In As Long Implements IAMLSessionTotals.Cash_In
+                        Private Property Cash_In As Long
                             Get
                                 Return Debit_Non_Electronic - TicketedFundsIn
                             End Get
@@ -537,13 +537,13 @@ Partial Public Class ServiceFuncs
                         ''' <summary>
                         ''' Lists the distinct session IDs in the order they were first seen.
                         ''' </summary>
-                        Friend ReadOnly Property Sesssionpks As String Implements NMPApp.IAMLSessionTotals.Sesssionpks
+                        Friend ReadOnly Property Sesssionpks As String
                             Get
                                 Return Converter.Tocsvstring(_lstSession)
                             End Get
                         End Property
 
-                        Public ReadOnly Property Session_ID As Long Implements NMPApp.IAMLSessionTotals.Session_ID
+                        Public ReadOnly Property Session_ID As Long
                             Get
                                 If _lstSession.Count > 0 Then
                                     Return _lstSession.Last

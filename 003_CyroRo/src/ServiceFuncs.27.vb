@@ -283,7 +283,7 @@ Partial Public Class ServiceFuncs
                     Inherits LorbeZo.Reportmakers.ALMReportMakerBase.SessionHolderbase
                     Implements ServiceFuncs.OutputConnectionHandler2.IAlertInfoAML
                     Private _jobj As Object
-                    Public ReadOnly Property EGM As OBJ.EGM
+                    Public ReadOnly Property EGM As OBJ.EGM Implements ServiceFuncs.OutputConnectionHandler2.IAlertInfoAML.EGM
                         Get
                             Return _egm
                         End Get
@@ -467,7 +467,7 @@ Partial Public Class ServiceFuncs
                         End Get
                     End Property
 
-                    Public Overrides ReadOnly Property OutPutdataType As Output.OutPutdataTypes
+                    Public Overrides ReadOnly Property OutPutdataType As Output.OutPutdataTypes Implements ServiceFuncs.OutputConnectionHandler2.IAlertInfoAML.OutPutdataType
                         Get
                             Return Output.OutPutdataTypes.FundsOut
                         End Get
@@ -499,7 +499,7 @@ Partial Public Class ServiceFuncs
                         End Get
                     End Property
 
-                    Public Overrides ReadOnly Property MemberInfo As NMPApp.IMemberInfo
+                    Public Overrides ReadOnly Property MemberInfo As NMPApp.IMemberInfo Implements ServiceFuncs.OutputConnectionHandler2.IAlertInfoAML.MemberInfo
                         Get
                             Return MyBase.MemberInfo
                         End Get

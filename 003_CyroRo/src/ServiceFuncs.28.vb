@@ -280,7 +280,7 @@ Partial Public Class ServiceFuncs
                     End Function
                     Public Property EgmPk As Integer Implements NMPApp.ICsvMessagewithsiteid.EgmPk
                     Public Property Site_ID As Integer Implements NMPApp.ICsvMessagewithsiteid.Site_ID
-                    Public Overrides Property egmElectronicId As String
+                    Public Overrides Property egmElectronicId As String Implements NMPApp.ICsvMessage.egmElectronicId
                         Get
                             Return MyBase.egmElectronicId
                         End Get
@@ -288,7 +288,7 @@ Partial Public Class ServiceFuncs
                             MyBase.egmElectronicId = value
                         End Set
                     End Property
-                    Public Overrides Property interfaceId As String
+                    Public Overrides Property interfaceId As String Implements NMPApp.ICsvMessage.interfaceId
                         Get
                             Return MyBase.interfaceId
                         End Get
@@ -296,7 +296,7 @@ Partial Public Class ServiceFuncs
                             MyBase.interfaceId = value
                         End Set
                     End Property
-                    Public Overrides Property VenueId As String
+                    Public Overrides Property VenueId As String Implements NMPApp.ICsvMessage.VenueId
                         Get
                             Return MyBase.VenueId
                         End Get
@@ -304,7 +304,7 @@ Partial Public Class ServiceFuncs
                             MyBase.VenueId = value
                         End Set
                     End Property
-                    Public Overrides Property UpdateTime As Date
+                    Public Overrides Property UpdateTime As Date Implements NMPApp.ICsvMessage.updatedTime
                         Get
                             Return MyBase.UpdateTime
                         End Get
@@ -315,7 +315,7 @@ Partial Public Class ServiceFuncs
                     ''' <summary>
                     ''' MsgTypeName is another name for Name, so setting one changes the other.
                     ''' </summary>
-                    Public Property MsgTypeName As String
+                    Public Property MsgTypeName As String Implements NMPApp.ICsvMessage.MsgTypeName
                         Get
                             Return Name
                         End Get
@@ -323,7 +323,7 @@ Partial Public Class ServiceFuncs
                             Name = value
                         End Set
                     End Property
-                    Public Overrides Property Message_ID As Long
+                    Public Overrides Property Message_ID As Long Implements NMPApp.ICsvMessage.Message_ID
                         Get
                             Return MyBase.Message_ID
                         End Get
@@ -331,7 +331,7 @@ Partial Public Class ServiceFuncs
                             MyBase.Message_ID = value
                         End Set
                     End Property
-                    Public Overrides Property ReadTimeDate As Date
+                    Public Overrides Property ReadTimeDate As Date Implements NMPApp.ICsvMessage.ReadTimeDate
                         Get
                             Return MyBase.ReadTimeDate
                         End Get

@@ -339,15 +339,15 @@ Partial Public Class ServiceFuncs
                         End Set
                     End Property
                     Public Property Message_ID As Long Implements ICsvMessage.Message_ID
-                    Public Property MessageGroup_ID As Long Implements ICsvMessage.MessageGroup_ID
-                    Public Property ReadTime As String Implements ICsvMessage.ReadTime
+                    Public Property MessageGroup_ID As Long
+                    Public Property ReadTime As String
                     Public Property VenueId As String = "" Implements ICsvMessage.VenueId
                     ''' <summary>
                     ''' Newtonsoft reads a dotted PropertyName as one literal key, so the JSON must
                     ''' carry a key named "from.scId", not a nested "from" object.
                     ''' </summary>
                     <JsonProperty(PropertyName:="from.scId")>
-                    Public Property scId As String Implements ICsvMessage.scId
+                    Public Property scId As String
                     Public Property interfaceId As String Implements ICsvMessage.interfaceId
                     Public Property egmElectronicId As String Implements ICsvMessage.egmElectronicId
 
@@ -356,8 +356,8 @@ Partial Public Class ServiceFuncs
                     ''' </summary>
                     <JsonProperty(PropertyName:="from.updatedTime")>
                     Public Property UpdateTimeString As String
-                    Public Property EgmPk As Integer
-                    Public Property updatedTime As Date
+                    Public Property EgmPk As Integer Implements NMPApp.ICsvMessage.EgmPk
+                    Public Property updatedTime As Date Implements NMPApp.ICsvMessage.updatedTime
                         Get
                             Dim dump As Date = #1/1/1900#
                             ' On a missing or badly formed string TryParseExact sets dump to
@@ -406,7 +406,7 @@ Partial Public Class ServiceFuncs
                         Return mdn
                     End Function
 
-                    Public Property ReadTimeDate As Date
+                    Public Property ReadTimeDate As Date Implements NMPApp.ICsvMessage.ReadTimeDate
                         Get
                             Dim dump As Date = #1/1/1900#
                             ' Same parsing rule as updatedTime: a failed parse yields
@@ -426,7 +426,7 @@ Partial Public Class ServiceFuncs
                     Public ReadOnly Property GameName As String
                     Public ReadOnly Property ApprovalSpecId As String
 
-                    Function GetCsv() As String Implements ICsvMessage.GetCsv
+                    Function GetCsv() As String
                         ' Every field, the last included, is followed by a comma, so the line ends
                         ' with a trailing comma.
                         Dim s As String = Unique_ID.ToString & ","

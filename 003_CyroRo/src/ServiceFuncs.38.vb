@@ -30,7 +30,7 @@ Partial Public Class ServiceFuncs
                 ''' <summary>
                 ''' Ticketed funds-in is reported as tickets in.
                 ''' </summary>
-                Public ReadOnly Property TotalTicketsIn As Long Implements NMPApp.IWatchGroupData.TotalTicketsIn
+                Public ReadOnly Property TotalTicketsIn As Long
                     Get
                         Return Me.TicketedFundsIn
                     End Get

@@ -498,7 +498,7 @@ Partial Public Class ServiceFuncs
                 ''' Same limits as the overload above, except that zero net funds in returns 1 here
                 ''' rather than 0.
                 ''' </summary>
-                Public Function GetLossToFundsinRatio() As Single Implements ISessionTotalsEX.GetLossToFundsinRatio
+                Public Function GetLossToFundsinRatio() As Single
                     If TotalNetFundsIn Then
                         Dim Frat As Single = NetLoss / TotalNetFundsIn
 

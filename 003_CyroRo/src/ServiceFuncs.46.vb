@@ -558,7 +558,7 @@ Partial Public Class ServiceFuncs
 
             End Sub
 
-            Public Property VenueId As String
+            Public Property VenueId As String Implements NMPApp.ICsvMessage.VenueId
                 Get
                     Return _venueId
                 End Get
@@ -567,7 +567,7 @@ Partial Public Class ServiceFuncs
                 End Set
             End Property
 
-            Public Property Message_ID As Long
+            Public Property Message_ID As Long Implements NMPApp.ICsvMessage.Message_ID
                 Get
                     Return _MessageId
                 End Get
@@ -585,7 +585,7 @@ Partial Public Class ServiceFuncs
                 End Set
             End Property
 
-            Public Property ReadTimeDate As Date
+            Public Property ReadTimeDate As Date Implements NMPApp.ICsvMessage.ReadTimeDate
                 Get
                     Return _ReadTime
                 End Get

@@ -417,7 +417,7 @@ Partial Public Class ServiceFuncs
                 Return _CurrentHolder
             End Get
         End Property
-        Public ReadOnly Property CashOutReceivedOrDormant() As Boolean
+        Public ReadOnly Property CashOutReceivedOrDormant() As Boolean Implements NMPApp.ISessionTotalsEX.CashOutReceivedOrDormant
             Get
                 Return CH.CashOutReceivedOrDormant
             End Get
@@ -665,7 +665,7 @@ Partial Public Class ServiceFuncs
         ''' ignored. The value is converted at run time, so a value that cannot convert to the
         ''' field's type throws.
         ''' </summary>
-        Public Sub UpdateFromPropName(ByVal name As String, ByVal value As Object) Implements ISessionTotalsEX.UpdateFromPropName
+        Public Sub UpdateFromPropName(ByVal name As String, ByVal value As Object)
             Select Case name
                 Case DAL.OBJ.PMMachineInfo.Prop.FundsIn : _FundsIn = value
                 Case DAL.OBJ.PMMachineInfo.Prop.FundsOut : _FundsOut = value

@@ -22,7 +22,7 @@ Partial Public Class ServiceFuncs
         Private Sub New()
         End Sub
 
-        Public Sub Init() Implements NMPApp.MemSess.IMEMberSessionBuilder3.Init
+        Public Sub Init()
             _cfg = DAL.Serv.SiteConfigSettingSv.Inst.ZGetSiteConfig
         End Sub
         ''' <summary>

@@ -186,7 +186,7 @@ Partial Public Class ServiceFuncs
                     ''' Built anew on every read from every record in the chain, earliest first.
                     ''' IsMultisession is set True whatever the chain length.
                     ''' </summary>
-                    ReadOnly Property Sesstotals As NMPApp.ISessionTotalsEX Implements PMMachineInfoHandler.EGMHolder.SessionHandler.IAllSessionData.Sesstotals, NMPApp.PlaySafe.IWatchGroupListData.Sesstotals
+                    ReadOnly Property Sesstotals As NMPApp.ISessionTotalsEX Implements PMMachineInfoHandler.EGMHolder.SessionHandler.IAllSessionData.Sesstotals
                         Get
                             Dim _tsat As New AllSessionResults(_pm)
                             _tsat.IsMultisession = True
@@ -222,12 +222,12 @@ Partial Public Class ServiceFuncs
                             Return cnt
                         End Get
                     End Property
-                    ReadOnly Property PM As PMSLogic Implements PMMachineInfoHandler.EGMHolder.SessionHandler.IAllSessionData.PM, NMPApp.PlaySafe.IWatchGroupListData.PM
+                    ReadOnly Property PM As PMSLogic Implements PMMachineInfoHandler.EGMHolder.SessionHandler.IAllSessionData.PM
                         Get
                             Return _pm
                         End Get
                     End Property
-                    ReadOnly Property SessionId As Long Implements PMMachineInfoHandler.EGMHolder.SessionHandler.IAllSessionData.SessionId, NMPApp.PlaySafe.IWatchGroupListData.SessionId
+                    ReadOnly Property SessionId As Long Implements PMMachineInfoHandler.EGMHolder.SessionHandler.IAllSessionData.SessionId
                         Get
                             If _session Is Nothing Then Return 0
                             Return _session.Session_ID
@@ -237,7 +237,7 @@ Partial Public Class ServiceFuncs
                     ''' Distinct machine IDs taken from the first record of each session, earliest
                     ''' first.
                     ''' </summary>
-                    ReadOnly Property EgMList As List(Of Integer) Implements PMMachineInfoHandler.EGMHolder.SessionHandler.IAllSessionData.EgMList, NMPApp.PlaySafe.IWatchGroupListData.EgMList
+                    ReadOnly Property EgMList As List(Of Integer) Implements PMMachineInfoHandler.EGMHolder.SessionHandler.IAllSessionData.EgMList
                         Get
                             Dim rv As New List(Of Integer)
                             FirstAd.AddToEGMList(rv)
@@ -570,7 +570,7 @@ Partial Public Class ServiceFuncs
                     ''' Walks from this session forward to the latest. The comparison is inclusive:
                     ''' an alert exactly at sev counts.
                     ''' </summary>
-                    Public Function Severityfound(sev As NMPApp.AlertdataReportSeverity) As Boolean Implements NMPApp.ISessionWithStartEnd.Severityfound
+                    Public Function Severityfound(sev As NMPApp.AlertdataReportSeverity) As Boolean
                         For Each ad In _lstad
                             If ad.Severity >= sev Then Return True
                         Next
@@ -580,7 +580,7 @@ Partial Public Class ServiceFuncs
                             Return False
                         End If
                     End Function
-                    Friend ReadOnly Property Lstad As List(Of DAL.OBJ.AlertData) Implements NMPApp.ISessionWithStartEnd.Lstad
+                    Friend ReadOnly Property Lstad As List(Of DAL.OBJ.AlertData)
                         Get
                             Return _lstad
                         End Get
@@ -691,7 +691,7 @@ Partial Public Class ServiceFuncs
                             Return 0
                         End Get
                     End Property
-                    Overridable ReadOnly Property MD As NMPApp.IMemberInfo Implements NMPApp.ISessionWithStartEnd.MD
+                    Overridable ReadOnly Property MD As NMPApp.IMemberInfo
                         Get
                             Dim tots = TryCast(_session, TSSLogic)
                             If tots Is Nothing Then Return Nothing Else Return tots.MD
@@ -1030,12 +1030,12 @@ Partial Public Class ServiceFuncs
                         End Get
 
                     End Property
-                    ReadOnly Property PM As PMSLogic Implements IAllSessionData.PM, NMPApp.PlaySafe.IWatchGroupListData.PM
+                    ReadOnly Property PM As PMSLogic Implements IAllSessionData.PM
                         Get
                             Return _pm
                         End Get
                     End Property
-                    ReadOnly Property SessionId As Long Implements IAllSessionData.SessionId, NMPApp.PlaySafe.IWatchGroupListData.SessionId
+                    ReadOnly Property SessionId As Long Implements IAllSessionData.SessionId
                         Get
                             If _session Is Nothing Then Return 0
                             Return _session.Session_ID
@@ -1072,7 +1072,7 @@ Partial Public Class ServiceFuncs
                     ''' <summary>
                     ''' Distinct machines from this session's own records only.
                     ''' </summary>
-                    ReadOnly Property EgMList As List(Of Integer) Implements IAllSessionData.EgMList, NMPApp.PlaySafe.IWatchGroupListData.EgMList
+                    ReadOnly Property EgMList As List(Of Integer) Implements IAllSessionData.EgMList
                         Get
                             Dim rv As New List(Of Integer)
                             If _lst IsNot Nothing Then
@@ -1146,7 +1146,7 @@ Partial Public Class ServiceFuncs
                     ''' A multi-session object reports its own rebuilt totals; a single session
                     ''' reports the machine's totals from _pm.
                     ''' </summary>
-                    ReadOnly Property Sesstotals As NMPApp.ISessionTotalsEX Implements IAllSessionData.Sesstotals, NMPApp.PlaySafe.IWatchGroupListData.Sesstotals
+                    ReadOnly Property Sesstotals As NMPApp.ISessionTotalsEX Implements IAllSessionData.Sesstotals
                         Get
                             If IsMultiSession Then
                                 Return Me

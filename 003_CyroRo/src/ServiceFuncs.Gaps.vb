@@ -48,6 +48,26 @@ Partial Public Class ServiceFuncs
     End Class
 
     Partial Public Class Overriders
+        Partial Public Class Temp
+            Partial Public Class TSessDirLogic
+                Private _Prevsess As TSessDirLogic
+                Private _NextSess As TSessDirLogic
+                Private _TempSData2 As TempAllsData2
+
+                Partial Public Class TempSData2
+                    ' The session this node holds, its depth in the chain and its neighbours.
+                    Protected _session As NMPApp.ISession
+                    Protected _Index As Integer
+                    Protected _prevsessad As TempSData2
+                    Protected _nextsad As TempSData2
+                End Class
+
+                Partial Public Class TempAllsData2
+                    Private _pm As PMSLogic
+                End Class
+            End Class
+        End Class
+
 
         ''' <summary>Data that says which output data type it is sent as.</summary>
         Public Interface INMsessionviewID
@@ -59,7 +79,21 @@ Partial Public Class ServiceFuncs
     Partial Public Class PMMachineInfoHandler
         Partial Public Class EGMHolder
             Partial Public Class SessionHandler
+                Partial Public Class TempSessionAd
+                    ' The session this node holds, and its neighbours in the chain of sessions.
+                    Protected _session As NMPApp.ISession
+                    Protected _prevsessad As TempSessionAd
+                    Protected _nextsad As TempSessionAd
+                End Class
+
+                Partial Public Class SessionAd
+                    Protected _session As Overriders.ITSess
+                    Protected _prevsessad As SessionAd
+                    Protected _nextsad As SessionAd
+                End Class
+
                 Partial Public Class TempAllsessionData
+                    Private _Last As DAL.OBJ.TempSesDirect
 
                     ''' <summary>The member of the current session, as TempSData2.MD gives it.</summary>
                     Public ReadOnly Property MD As NMPApp.IMemberInfo Implements IAllSessionData.MD

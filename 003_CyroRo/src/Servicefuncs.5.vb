@@ -475,14 +475,14 @@ Partial Public Class ServiceFuncs
         Private _nmconnection As ConImplements.NotifymeJsonTCPIPConnection
         Friend Sub SendPlayerAlerts(ByVal alertinfo As IPlayerAlertInfo)
             For Each AamConx In _lst
-                AamConx.AMCon.CanSend(OutPutdataTypes.PlayerAlerts, alertinfo.psad)
+                AamConx.AMCon.CanSend(NMPApp.Output.OutPutdataTypes.PlayerAlerts, alertinfo.psad)
 
             Next
         End Sub
 
         Friend Sub SendPlayerAlerts(ByVal psad As PSAlertData, ByVal rptMaker As DevReports.IReportmaker, tots As AllAlertBuilder.MemberAlertBuilder.MSTotals, ByVal mlb As AllAlertBuilder.MemberAlertBuilder.MembersessionListBulder)
             For Each AamConx In _lst
-                If AamConx.AMCon.CanSend(OutPutdataTypes.PlayerAlerts, psad) Then
+                If AamConx.AMCon.CanSend(NMPApp.Output.OutPutdataTypes.PlayerAlerts, psad) Then
                     AamConx.SendPlayerReport(psad, rptMaker, mlb.EGM, mlb.latestSession, tots)
 
                 End If
@@ -491,7 +491,7 @@ Partial Public Class ServiceFuncs
         Public Sub SendPlayerAlerts(ByVal ainfo As PSApp.IPSAData, ByVal rptMaker As DevReports.IReportmaker, ByVal egm As EGM, ByVal mi As ServiceFuncs.Overriders.ITLogicMemberInfo, ByVal id As PSAlertBuilder._InputDataBase)
 
             For Each AamConx In _lst
-                If AamConx.AMCon.CanSend(OutPutdataTypes.PlayerAlerts, ainfo) Then
+                If AamConx.AMCon.CanSend(NMPApp.Output.OutPutdataTypes.PlayerAlerts, ainfo) Then
                     AamConx.SendPlayerReport(ainfo, rptMaker, egm, mi, id)
 
                 End If
@@ -505,7 +505,7 @@ Partial Public Class ServiceFuncs
             ad.OutputConnectPKs = Me.GetConnectionPKlistafterfilter(ad)
             For Each c In Me._lst
 
-                If c.AMCon.CanSend(OutPutdataTypes.MachineAlert, ad) Then
+                If c.AMCon.CanSend(NMPApp.Output.OutPutdataTypes.MachineAlert, ad) Then
                     c.SendAMLAlert(ad, alsd, _parent._PMMachineInfoHandler._ReportDicts.lstAnUser)
                 End If
             Next
@@ -516,7 +516,7 @@ Partial Public Class ServiceFuncs
             ad.OutputConnectPKs = Me.GetConnectionPKlistafterfilter(ad)
             For Each c In Me._lst
 
-                If c.AMCon.CanSend(OutPutdataTypes.MachineAlert, ad) Then
+                If c.AMCon.CanSend(NMPApp.Output.OutPutdataTypes.MachineAlert, ad) Then
                     c.SendAMLAlert(ad, alsd, _parent._PMMachineInfoHandler._ReportDicts.lstAnUser)
                 End If
             Next
@@ -671,7 +671,7 @@ Partial Public Class ServiceFuncs
             For Each c In Me._lst
                 ' Only NotifyMe JSON connections that accept the alert and use confirmation add
                 ' their key.
-                If (c.AMCon.ConType = ConnectionTypes.NotifyMeV1Json Or c.AMCon.ConType = ConnectionTypes.NotifyMeJsonTcpip) AndAlso c.AMCon.CanSend(OutPutdataTypes.PlayerAlerts, ainfo) Then
+                If (c.AMCon.ConType = ConnectionTypes.NotifyMeV1Json Or c.AMCon.ConType = ConnectionTypes.NotifyMeJsonTcpip) AndAlso c.AMCon.CanSend(NMPApp.Output.OutPutdataTypes.PlayerAlerts, ainfo) Then
                     If c.AMCon.UseNotifyMeConfirmation Then
                         Lst.Add(DirectCast(c.AMCon, SQLObject).PrimaryKey)
                     End If
@@ -690,7 +690,7 @@ Partial Public Class ServiceFuncs
                     ' Only HTTP outputs that accept this alert and use NotifyMe confirmation add
                     ' their key.
                     Case Output.OutputTypes.HTTP_NoPDF, Output.OutputTypes.HTTP_NMPa_BLStyle
-                        If c.AMCon.CanSend(OutPutdataTypes.MachineAlert, ad) Then
+                        If c.AMCon.CanSend(NMPApp.Output.OutPutdataTypes.MachineAlert, ad) Then
                             If c.AMCon.UseNotifyMeConfirmation Then
                                 Lst.Add(DirectCast(c.AMCon, SQLObject).PrimaryKey)
                             End If
@@ -789,7 +789,7 @@ Partial Public Class ServiceFuncs
             For Each aamconx In _lst
                 ' Returns each message type once, and only for enabled connections that take
                 ' jackpot alerts.
-                If aamconx.AMCon.ContainsType(OutPutdataTypes.JackpotAlert) AndAlso Not ss.Contains(aamconx.AMCon.MessageType) Then
+                If aamconx.AMCon.ContainsType(NMPApp.Output.OutPutdataTypes.JackpotAlert) AndAlso Not ss.Contains(aamconx.AMCon.MessageType) Then
                     If aamconx.AMCon.Enabled Then
                         ss.Add(aamconx.AMCon.MessageType)
                     End If

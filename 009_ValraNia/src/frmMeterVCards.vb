@@ -284,23 +284,23 @@ Public Class frmMeterVCards
             colMemberName.FieldName = TempMemSessDirect.Prop.MemberName
         End If
         Dim dayonly As DateTime = dt.Date
-        Dim vec As List(Of DebugViews.PresMemberSession)
+        Dim vec As List(Of LorbeZo.DebugViews.PresMemberSession)
         ' For a day before the last delete, the query covers one day starting at the delete's time
         ' of day. For example, with a delete at 06:00, it runs from 06:00 on the chosen day to
         ' 06:00 the next day.
         If (dayonly < ttdate.TimeLastDelete.Date) Then
             Dim curtimelong As DateTime = dt.Date + ttdate.TimeLastDelete.TimeOfDay
-            vec = TempMemSessDirectSv.Inst.ZGetAllForView(Of DebugViews.PresMemberSession)(curtimelong, curtimelong.AddDays(1))
+            vec = TempMemSessDirectSv.Inst.ZGetAllForView(Of LorbeZo.DebugViews.PresMemberSession)(curtimelong, curtimelong.AddDays(1))
         Else
-            vec = TempMemSessDirectSv.Inst.ZGetAllForView(Of DebugViews.PresMemberSession)()
+            vec = TempMemSessDirectSv.Inst.ZGetAllForView(Of LorbeZo.DebugViews.PresMemberSession)()
 
         End If
         ' Refreshed here and then reused by the next SetDatasource call.
         _htegm = EGMSv.Inst.ZGetInner()
 
-        Dim ht As New Dictionary(Of String, DebugViews.PresMemberSession)
-        For Each mem As DebugViews.PresMemberSession In vec
-            Dim mem1 As DebugViews.PresMemberSession
+        Dim ht As New Dictionary(Of String, LorbeZo.DebugViews.PresMemberSession)
+        For Each mem As LorbeZo.DebugViews.PresMemberSession In vec
+            Dim mem1 As LorbeZo.DebugViews.PresMemberSession
             ' The first session seen for each MemberId collects every session for that member
             ' through AddPress, including itself. All rows are still bound below.
             If (ht.ContainsKey(mem.MemberId)) Then
@@ -331,7 +331,7 @@ Public Class frmMeterVCards
 
 
         Dim av As DevExpress.XtraGrid.Views.Grid.GridView = gvMemberSessions
-        Dim membersession As DebugViews.PresMemberSession = TryCast(av.GetRow(av.FocusedRowHandle), DebugViews.PresMemberSession)
+        Dim membersession As LorbeZo.DebugViews.PresMemberSession = TryCast(av.GetRow(av.FocusedRowHandle), LorbeZo.DebugViews.PresMemberSession)
         If Not membersession Is Nothing Then
             Dim frm As New frmSessionforMembersData(membersession)
             frm.ShowDialog()

@@ -17,7 +17,7 @@ Public Class AlertReportTests
         Assert.True(DAL.Serv.Sitesv.Inst.SaveObject(site))
         Dim grp As New DAL.OBJ.MachineGroup With {.Name = "Group " & tag, .Site_Parent = site}
         Assert.True(DAL.Serv.MachineGroupSv.Inst.SaveObject(grp))
-        Dim egm As New DAL.OBJ.EGM With {.MachineId = "M" & tag, .GameName = "G1", .MachineGroup_Parent = grp, .Site_Parent = site}
+        Dim egm As New DAL.OBJ.EGM With {.MachineId = "M" & tag, .egmElectronicId = CStr(New Random().Next(1000, 99999)), .GameName = "G1", .MachineGroup_Parent = grp, .Site_Parent = site}
         Assert.True(DAL.Serv.EGMSv.Inst.SaveObject(egm))
         Return egm
     End Function
@@ -50,5 +50,57 @@ Public Class AlertReportTests
         Assert.Contains("1,234.56", pdf)
         Assert.DoesNotContain("9,999.00", pdf)
         Assert.Contains("1234.56", csv)
+    End Sub
+
+    <Fact>
+    Public Sub TheWatchDataReportOfAnAlertHoldsItsSessionsMeterRows()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim egm = NewEgm(tag)
+        Dim sess = New Random().Next(100000, 900000)
+        Dim at = Now.AddMinutes(-10)
+        For Each row In {({31400L, at.AddMinutes(-20)}), ({2700L, at.AddMinutes(-5)})}
+            Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime, Session_ID, LongSession_ID) VALUES (@e, @c, @t, @s, @s)",
+                 P("@e", egm.PrimaryKey), P("@c", row(0)), P("@t", row(1)), P("@s", sess))
+        Next
+        Dim id = CLng(Exec("ValraNia", "INSERT INTO AlertDatas (Severity, AlertType, updatedTime, ReadTime, TotalFundsIn, TotalTurnover, TotalFundsOut, EGM_ID, Session_ID, LongSession_ID, SessionPKS, IsMultiSession) " &
+                           "VALUES (3, 0, @t, @t, 34100, 2000, 0, @e, @s, @s, @sp, 0); SELECT SCOPE_IDENTITY()", P("@t", at), P("@e", egm.PrimaryKey), P("@s", sess), P("@sp", CStr(sess))))
+        Dim ad = DAL.Serv.AlertDataSv.Inst.GetParents(Of DAL.OBJ.AlertData)(DAL.Serv.AlertDataSv.Inst.GetOneByPk(id))
+
+        ' As the service picks and builds it for a single-session alert (ServiceFuncs GetReport).
+        Dim mk As New AMReportLogic.HistoryIncTemp.WatchdataReport(ad, DAL.Serv.SiteConfigSettingSv.Inst.GetOne())
+        mk.Init()
+        mk.BuildReport()
+        Dim serr = ""
+        Dim pdf = Text(mk.GetReportattachmentCreator().CreateAttachment(serr))
+
+        Assert.Equal("", serr)
+        ' The session's cash in, 314.00 + 27.00, in the period total.
+        Assert.Contains("(Period Total | 341 |", pdf)
+    End Sub
+
+    <Fact>
+    Public Sub TheMultiSessionWatchReportTotalsEachOfTheAlertsSessions()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim egm = NewEgm(tag)
+        Dim sess = New Random().Next(100000, 900000)
+        Dim at = Now.AddMinutes(-10)
+        For Each row In {({31400L, at.AddMinutes(-20), sess}), ({2700L, at.AddMinutes(-5), sess + 1})}
+            Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime, Session_ID, LongSession_ID) VALUES (@e, @c, @t, @s, @l)",
+                 P("@e", egm.PrimaryKey), P("@c", row(0)), P("@t", row(1)), P("@s", row(2)), P("@l", sess))
+        Next
+        Dim id = CLng(Exec("ValraNia", "INSERT INTO AlertDatas (Severity, AlertType, updatedTime, ReadTime, TotalFundsIn, TotalTurnover, TotalFundsOut, EGM_ID, Session_ID, LongSession_ID, SessionPKS, IsMultiSession) " &
+                           "VALUES (3, 0, @t, @t, 34100, 2000, 0, @e, @s, @s, @sp, 1); SELECT SCOPE_IDENTITY()", P("@t", at), P("@e", egm.PrimaryKey), P("@s", sess), P("@sp", sess & "," & (sess + 1))))
+        Dim ad = DAL.Serv.AlertDataSv.Inst.GetParents(Of DAL.OBJ.AlertData)(DAL.Serv.AlertDataSv.Inst.GetOneByPk(id))
+
+        ' As the service picks it for a multi-session alert.
+        Dim mk As New AMReportLogic.MultiWatchREport(ad, DAL.Serv.SiteConfigSettingSv.Inst.GetOne())
+        mk.Init()
+        mk.BuildReport()
+        Dim serr = ""
+        Dim pdf = Text(mk.GetReportattachmentCreator().CreateAttachment(serr))
+
+        Assert.Equal("", serr)
+        Assert.Contains("(Session Total | 314 |", pdf)
+        Assert.Contains("(Session Total | 27 |", pdf)
     End Sub
 End Class

@@ -48,4 +48,34 @@ Public Class AlertReportTests
         Assert.Contains("678.00", pdf)
         Assert.Contains("678", csv)
     End Sub
+
+    <Fact>
+    Public Sub TheFundsOutReportShowsTheSessionUpToTheAlertAndTheAlertsFigures()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim egm = NewEgm(tag)
+        Dim sess = New Random().Next(100000, 900000)
+        Dim at = Now.AddMinutes(-10)
+        For Each row In {({25000L, at.AddMinutes(-30)}), ({4200L, at.AddMinutes(-15)}), ({99900L, at.AddMinutes(5)})}
+            Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime, Session_ID, LongSession_ID) VALUES (@e, @c, @t, @s, @s)",
+                 P("@e", egm.PrimaryKey), P("@c", row(0)), P("@t", row(1)), P("@s", sess))
+        Next
+        ' As the service records a funds-out player alert and makes its report (ServiceFuncs.27).
+        Dim psad = New PSDAL.OBJ.PSAlertData With {.EGM_ID = egm.EGM_ID, .Site_ID = egm.Site_ID}
+        psad.UpdateTime = at
+        psad.MemberName = "Bo " & tag
+        psad.Funds_Out = 150000
+        psad.SessionPKs = CStr(sess)
+        psad.SaveMe()
+        Dim mk As New LorbeZo.Reportmakers.FundsoutReportmaker(psad, egm)
+        mk.Init()
+        mk.BuildReport()
+        Dim serr = ""
+        Dim pdf = Text(mk.GetReportattachmentCreator().CreateAttachment(serr))
+
+        Assert.Equal("", serr)
+        Assert.Contains("Bo " & tag, pdf)
+        Assert.Contains("250.00", pdf)
+        Assert.Contains("42.00", pdf)
+        Assert.DoesNotContain("999.00", pdf)
+    End Sub
 End Class

@@ -31,6 +31,8 @@ Public Class ScheduledALMListReportmaker
     ''' Set by SetFromList so that GetDatasource returns the supplied list instead of querying.
     ''' </summary>
     Private _usedirectList As Boolean
+    ''' <summary>Whether ILGA (EFTI failure warning) alerts are listed when the report names no severities.</summary>
+    Public Property ViewILGAAlerts As Boolean = True
 
     Public Sub New(er As EReport, rd As ReportDates)
         _er = er
@@ -212,7 +214,7 @@ Public Class ScheduledALMListReportmaker
                 lstsites = CR.CSV.Converter.Getlist(_er.SitePKs)
             End If
 
-            _lst = DAL.Serv.AlertDataSv.Inst.AlertDataBetweenDesc(Of ADLogic)(dts.ReportStartDate, dts.ReportEndDate, lstseverity, lstsites)
+            _lst = DAL.Serv.AlertDataSv.Inst.AlertDataBetweenDesc(Of ADLogic)(dts.ReportStartDate, dts.ReportEndDate, lstseverity, lstsites, ViewILGAAlerts)
 
 
             ' Attaches the parent record by ID. Rows whose ID is not in the dictionary keep their

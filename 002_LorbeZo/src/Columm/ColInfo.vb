@@ -74,6 +74,15 @@ Public Class ColInfo : Implements IColumn
         SFormat = FormatString
     End Sub
 
+    ''' <summary>The field name, under the name the grid layouts (009 PresColinfo) use.</summary>
+    Public Property Name As String
+        Get
+            Return FieldName
+        End Get
+        Set(value As String)
+            FieldName = value
+        End Set
+    End Property
     Public Property VisibleIndex As Integer Implements IColumn.VisibleIndex
         Get
             Return _VisibleIndex

@@ -32,8 +32,13 @@ Public Class ADLogic
             Return TurnoverDec
         End Get
     End Property
-    ''' <summary>Cashable credit in units at the alert (the AlertDatas table holds no Cashable column, so 0 unless set).</summary>
-    Public Property CashableDec As Double
+    ''' <summary>Cashable credit (cents) of the meter reading that raised the alert; the service sets it (ADLHolder).</summary>
+    Public Property Cashable As Long
+    Public ReadOnly Property CashableDec As Double
+        Get
+            Return Cashable / 100
+        End Get
+    End Property
     ''' <summary>
     ''' Each value equals its field name, so the strings can be used for sorting and grouping by
     ''' property name. Renaming a property means changing its string here too.

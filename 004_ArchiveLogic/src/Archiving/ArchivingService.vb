@@ -410,6 +410,12 @@ Public Class WGDArchiver
     Protected Overrides Function GetArchSettings() As IArchiveSettingsHolder
         Return ArchiveSettings.Inst
     End Function
+    ''' <summary>The archive settings RunArchive reads; the service rereads them before each fallback run.</summary>
+    Public ReadOnly Property reg As ArchiveSettings
+        Get
+            Return ArchiveSettings.Inst
+        End Get
+    End Property
     Protected Overrides Function getMainService() As SQLService(Of WatchGroupDataDirect)
         Return WGDSv.Inst
     End Function
