@@ -21,8 +21,9 @@ Module CommandExtensions
 
         Dim str As string
         Select Case True
-            ' Value must not be Nothing, since GetType is called on it. DBNull falls through to
-            ' Case Else.
+            ' A parameter without a value (an output parameter) prints NULL.
+            Case param.Value Is Nothing OrElse param.Value Is DBNull.Value
+                str = "NULL"
             Case param.Value.GetType Is GetType(Date)
                 str = "'" & SQLDate(CDate(param.Value)) & "'"
             Case param.Value.GetType Is GetType(String)

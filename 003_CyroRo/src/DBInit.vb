@@ -26,7 +26,7 @@ Public Class DBInit
                 ' funds out and turnover, plus wins. For example, previous cashable 100, Cash_In
                 ' 50, TicketedFundsIn 50 and Cashable 150 give a diff of 50, which equals Cash_In.
                 Dim balancediff As Long = prewgd.Cashable + wgd.Cash_In + wgd.ElectronicFundsIn +
-                                          wgd.TicketedFundsIn - wgd.Funds_Out - wgd.Turnover +
+                                          wgd.TicketedFundsIn - wgd.FundsOut - wgd.Turnover +
                                           wgd.GameAndSAPWon - wgd.Cashable
 
                 If balancediff > 0 Then
@@ -477,7 +477,7 @@ Public Class DBInit
             aml.ColourValue = psa.ColourValue
             aml.Enabled = psa.Active
             aml.AlertType = NMPApp.AmlMiscAlertType.FundsOut
-            aml.AlertName = psa.AlertName
+            aml.Name = psa.AlertName
             aml.FundsThreshold = psa.FundsOutThreshhold
             aml.NotificationID = psa.Notification_ID
             aml.MachineType = psa.MachineType

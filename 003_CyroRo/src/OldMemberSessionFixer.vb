@@ -55,7 +55,7 @@ Public Class OldMembersessionFixer
                 For Each wgd In wgds
                     wgd.MemberSession_ID = ms.PrimaryKey
                     WGDSv.Inst.SaveObjectOneProperty(wgd, DAL.OBJ.WatchGroupDataDirect.Prop.MemberSession_ID)
-                    TotalGames += wgd.Games_Played
+                    TotalGames += wgd.GamesPlayed
                     If lasttime = New DateTime(1900, 1, 1) Then
                         lasttime = wgd.UpdateTime
                     ElseIf wgd.UpdateTime < lasttime Then
@@ -85,7 +85,7 @@ Public Class OldMembersessionFixer
                         Dim wgds2 As List(Of DAL.OBJ.WatchGroupDataDirect)
                         wgds2 = WGDSv.Inst.GetFromDatePkSessionEGm(Of DAL.OBJ.WatchGroupDataDirect)(ms.EGM_ID, sd, lasttime, lastSess_Id)
                         For Each wgd2 As DAL.OBJ.WatchGroupDataDirect In wgds2
-                            TotalGames += wgd2.Games_Played
+                            TotalGames += wgd2.GamesPlayed
                             ' Stops before linking a row that would push the total past the
                             ' session's games; rows already saved stay linked. With 100 games and
                             ' 60 guessed, rows of 30 then 20 link the 30 only, and 110 is logged

@@ -290,9 +290,9 @@ Partial Public Class ServiceFuncs
 
 				Public Class Details
 					Public Sub New(ad As AlertData)
-						FundsInAtAlert = ad.AllFundsInAtAlert
-						FundsOutAtAlert = ad.FundsOutAtAlert
-						TurnoverAtAlert = ad.TurnoverAtAlert
+						FundsInAtAlert = ad.AllFundsInDec
+						FundsOutAtAlert = ad.FundOutDec
+						TurnoverAtAlert = ad.TurnoverDec
 						' Wins combine the wins meter with games and SAP won, e.g. 100 + 25 gives
 						' 125.
 						WinsAtAlert = ad.WinsMeteratAlert + ad.GamesandSAPWonAtAlert

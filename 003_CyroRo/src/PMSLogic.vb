@@ -75,13 +75,13 @@ Partial Public Class ServiceFuncs
         End Function
 
         Public Function TotalString() As String
-            Dim str = "Cash_In = " & FundsIn
+            Dim str = "Cash_In = " & Cash_In
             str &= " ElectronicFundsIn = " & ElectronicFundsIn
             str &= " TicketedFundsIn = " & TicketedFundsIn
             str &= " FundsOut = " & FundsOut
             str &= " Turnover = " & Turnover
             str &= " GameAndSAPWon = " & GameAndSAPWon
-            str &= " WinsMeter = " & WinMeter
+            str &= " WinsMeter = " & WinsMeter
             str &= " GamesPlayed = " & GamesPlayed
             Return str
         End Function

@@ -371,7 +371,7 @@ Partial Public Class ServiceFuncs
                 ''' In Visual Basic, "" also matches Nothing, so a missing MemberId or MachineId
                 ''' fails here too.
                 ''' </summary>
-                Public ReadOnly Property IscompletOk As Boolean
+                Public ReadOnly Property IscompletOk As Boolean Implements NMPApp.ITMemberInfo.IscompletOk
                     Get
                         If MemberId = "" Then
                             Return False

@@ -280,7 +280,7 @@ Partial Public Class ServiceFuncs
                 End Sub
 
                 Public Overrides Function ToString() As String
-                    Return "WGD" & " EGM_ID " & EGM_ID & " Update Time " & Format(UpdateTime, DateFMT.LongDate) & " Cash_In " & Cash_In & " TicketedFundsIn " & TicketedFundsIn & " Funds_Out " & Funds_Out & " pk " & PrimaryKey.ToString
+                    Return "WGD" & " EGM_ID " & EGM_ID & " Update Time " & Format(UpdateTime, DateFMT.LongDate) & " Cash_In " & Cash_In & " TicketedFundsIn " & TicketedFundsIn & " Funds_Out " & FundsOut & " pk " & PrimaryKey.ToString
                 End Function
 
                 Private Class spc : Inherits SpCreator
@@ -477,7 +477,7 @@ Partial Public Class ServiceFuncs
                     End Get
                 End Property
 
-                Public ReadOnly Property IscompletOk As Boolean
+                Public ReadOnly Property IscompletOk As Boolean Implements NMPApp.ITMemberInfo.IscompletOk
                     Get
                         ' Checks the backing field directly. A NotifyType of 0 counts as unset.
                         If _MemberId = "" Then Return False

@@ -277,7 +277,7 @@ Partial Public Class ServiceFuncs
             Dim _AverageUploadTimeKeeper As New AverageuploadTimekeeper(Me)
             Dim _dictfd As New Dictionary(Of Integer, PMFieldData)
             Dim _parent As ServiceFuncs
-            Dim _msgcount As Long
+            Friend _msgcount As Long
             Friend _ReportDicts As ReportScheduler.ReportDicts
             Dim _Lastegmhreset As EGMHolder
             ''' <summary>

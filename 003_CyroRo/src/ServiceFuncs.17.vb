@@ -345,14 +345,14 @@ Partial Public Class ServiceFuncs
             ''' </summary>
             Public Sub UpdateFromadl(adl As EGMHolder.ADLHolder.MeterdataLogic)
                 TryAction(Function()
-                              If _dictsegm.ContainsKey(adl.EGM_ID) Then
-                                  Dim hold = _dictsegm(adl.EGM_ID)
+                              If _dictsegm.ContainsKey(adl.EgmPk) Then
+                                  Dim hold = _dictsegm(adl.EgmPk)
                                   If hold IsNot Nothing Then
                                       If Not adl.PMTrans Is Nothing Then
                                           hold.PMMachineInfo = adl.PMTrans
                                           adl.PMTrans.InitNoSave(hold.egm)
                                       End If
-                                      hold.ADL.Init(adl)
+                                      hold.ADL.AddDeserialisedMessagenew(adl)
                                   End If
                               End If
                               Return Nothing
@@ -387,8 +387,8 @@ Partial Public Class ServiceFuncs
             Public Sub Update(msg As NMPApp.ICsvMessage)
 
                 TryAction(Function()
-                              If _dictsegm.ContainsKey(msg.EGM_ID) Then
-                                  _dictsegm(msg.EGM_ID).Init(msg)
+                              If _dictsegm.ContainsKey(msg.EgmPk) Then
+                                  _dictsegm(msg.EgmPk).Init(msg)
                               End If
                               Return Nothing
                           End Function)

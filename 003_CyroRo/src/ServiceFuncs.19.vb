@@ -187,7 +187,7 @@ Partial Public Class ServiceFuncs
                         amcdict = fab.GetAMCDict(EgmDict)
                         ' This severity uses its own limit search. The builder returned for it
                         ' must be a RunDownHighCashableAlertBuilder, or the cast throws.
-                        If sev = NMPApp.AlertdataSeverity.RunDownHighCashable Then
+                        If sev = NMPApp.AlertdataSeverity.RunDownHighCashOnHand Then
                             CType(fab, RunDownHighCashableAlertBuilder).FindLimitsRunDownHighCashable(EgmDict)
                         Else
                             fab.CreateAlerts(EgmDict, amcdict)

@@ -48,7 +48,7 @@ Partial Public Class ServiceFuncs
                                 Dim csin As ServiceFuncs.PMMachineInfoHandler.EGMHolder.GetAdFDH.AddupdaterDict2.ChangeValuesFundsIn.ValueMvtsFundsin = TryCast(vc, ServiceFuncs.PMMachineInfoHandler.EGMHolder.GetAdFDH.AddupdaterDict2.ChangeValuesFundsIn.ValueMvtsFundsin)
                                 If csin IsNot Nothing Then
                                     pms.TicketedFundsIn = csin.SessionTicketsIn
-                                    pms.FundsIn = csin.Sessioncashin
+                                    pms.Cash_In = csin.Sessioncashin
                                     lst.Add(DAL.OBJ.PMMachineInfo.Prop.TicketedFundsIn)
                                     lst.Add(DAL.OBJ.PMMachineInfo.Prop.FundsIn)
                                 Else
@@ -57,7 +57,7 @@ Partial Public Class ServiceFuncs
                                         lst.Add(DAL.OBJ.PMMachineInfo.Prop.TicketedFundsIn)
 
                                     Else
-                                        pms.FundsIn = vc.TotalIncrement
+                                        pms.Cash_In = vc.TotalIncrement
                                         lst.Add(DAL.OBJ.PMMachineInfo.Prop.FundsIn)
 
                                     End If
@@ -137,7 +137,7 @@ Partial Public Class ServiceFuncs
                                 ' in one message. The other groups keep only the last increment of
                                 ' their group.
                                 Case WatchGoups.Funds_Out
-                                    wgd.Funds_Out += i.increment
+                                    wgd.FundsOut += i.increment
                                     bfound = True
                                     totalbalchange -= i.increment
                                 Case WatchGoups.GameAndSAPWon
@@ -147,7 +147,7 @@ Partial Public Class ServiceFuncs
                                 Case WatchGoups.Games_Played
 
 
-                                    wgd.Games_Played = i.increment
+                                    wgd.GamesPlayed = i.increment
                                     bfound = True
 
                                 Case WatchGoups.TicketedFundsIn
@@ -172,7 +172,7 @@ Partial Public Class ServiceFuncs
                         ' NetChange -300, so Funds_Out grows by 300.
                         If CashableFoundinMsg AndAlso (totalbalchange = 0 And (cv.NetChange < 0)) Then
 
-                            wgd.Funds_Out -= cv.NetChange
+                            wgd.FundsOut -= cv.NetChange
                             si.LogAlways("Creating funds out " & egm.ToString & " totalbalchange " & totalbalchange & " " & cv.ToString())
                             bfound = True
                         End If

@@ -365,7 +365,7 @@ Partial Public Class ServiceFuncs
                             Turnover += amc.Turnover
                             GamesPlayed += amc.GamesPlayed
                             Debit_Non_Electronic += amc.Debit_Non_Electronic
-                            Debit_Electronic += amc.Debit_Electronic
+                            Debit_Electronic += amc.ElectronicFundsIn
                             HandpayAndVoucher += amc.HandpayAndVoucher
                             Credit_Cash += amc.Credit_Cash
                             Credit_Electronic += amc.Credit_Electronic

@@ -257,7 +257,7 @@ Partial Public Class ServiceFuncs
                         ''' record, even if it was already held, or -1 when the lookup is empty.
                         ''' </summary>
                         Public Function FindSessionINAdjustLongSessionsAddToDict(longsessionIdin As Long) As Long
-                            Dim lng = DAL.OBJ.AACurrentMeterData.DB.GetDataByLongsession(Of AMC)(longsessionIdin)
+                            Dim lng = DAL.OBJ.AACurrentMeterData.DB.GetDataByLongsession(Of AMC)(longsessionIdin, DAL.OBJ.AACurrentMeterData.DBF.IncludeCurrent.Include)
 
 
                             Dim lastamc As AMC = Nothing
@@ -300,7 +300,7 @@ Partial Public Class ServiceFuncs
                         ''' retagged.
                         ''' </summary>
                         Public Function FindSessionOutAdjustLongSessionsAddToDict(sessionout As Long) As Long
-                            Dim lng = DAL.OBJ.AACurrentMeterData.DB.GetDataByLongsession(Of AMC)(sessionout)
+                            Dim lng = DAL.OBJ.AACurrentMeterData.DB.GetDataByLongsession(Of AMC)(sessionout, DAL.OBJ.AACurrentMeterData.DBF.IncludeCurrent.Include)
 
                             Dim lastamc As AMC = Nothing
 
@@ -396,7 +396,7 @@ Partial Public Class ServiceFuncs
                         Public Property TicketedFundsIn As Long Implements NMPApp.IAMLSessionTotals.TicketedFundsIn
                         Public Property CashTransferedBeteweenSessions As Long Implements NMPApp.IAMLSessionTotals.CashTransferedBeteweenSessions
                         Public Property LastTicketedFundsOut As Long Implements NMPApp.IAMLSessionTotals.LastTicketedFundsOut
-                        Public Property TotalTicketsIn As Long
+                        Public Property TotalTicketsIn As Long Implements NMPApp.IAMLSessionTotals.TotalTicketsIn
 
                         Private _lstSession As New List(Of Long)
                         Private _lstamc As New List(Of AMC)

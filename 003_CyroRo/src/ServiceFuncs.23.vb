@@ -213,7 +213,7 @@ Partial Public Class ServiceFuncs
                         ''' </summary>
                         Public Sub AddToTotals(amc As AMC)
 
-                            ElectronicFundsIn += amc.Debit_Electronic
+                            ElectronicFundsIn += amc.ElectronicFundsIn
                             Debit_Non_Electronic += amc.Debit_Non_Electronic
                             HandpayAndVoucher += amc.HandpayAndVoucher
                             Credit_Cash += amc.Credit_Cash
@@ -294,7 +294,7 @@ Partial Public Class ServiceFuncs
 
                         Public Property LastTicketedFundsOut As Long Implements IAMLSessionTotals.LastTicketedFundsOut
 
-                        Public Property TotalTicketsIn As Long
+                        Public Property TotalTicketsIn As Long Implements IAMLSessionTotals.TotalTicketsIn
                         Public Property TicketedFundsIn As Long Implements IAMLSessionTotals.TicketedFundsIn
                         Private _lstSession As New List(Of Long)
                         Private _lstamc As New List(Of LorbeZo.ReportObjects.WGD)

@@ -60,7 +60,7 @@ Partial Public Class ServiceFuncs
                         ' ticketed and a ticket of 200 gives Cash_In 200 and TicketedFundsIn 300.
                         Cash_In = Debit_Non_Electronic - gg.TicketOutAmount - TicketedFundsIn
                         TicketedFundsIn = gg.TicketOutAmount + TicketedFundsIn
-                        Db.SaveObjectwithProps(Me, DAL.OBJ.AACurrentMeterData.Prop.Cash_In, DAL.OBJ.AACurrentMeterData.Prop.TicketedFundsIn, DAL.OBJ.AACurrentMeterData.Prop.GGPKsIn, DAL.OBJ.AACurrentMeterData.Prop.MeterOutPKs, DAL.OBJ.AACurrentMeterData.Prop.MatchedFundsOut_ID)
+                        Db.SaveObjectwithProps(Me, {DAL.OBJ.AACurrentMeterData.Prop.Cash_In, DAL.OBJ.AACurrentMeterData.Prop.TicketedFundsIn, DAL.OBJ.AACurrentMeterData.Prop.GGPKsIn, DAL.OBJ.AACurrentMeterData.Prop.MeterOutPKs, DAL.OBJ.AACurrentMeterData.Prop.MatchedFundsOut_ID})
                         UpdateTempMembersessionTicketsIn(Me.MemberSession_ID)
                         If amcout IsNot Nothing Then
                             Serv.WatchGroupDataSv.Inst.UpdateTicketsinByPks(TicketedFundsIn, Debit_Non_Electronic - TicketedFundsIn, Me.WatchGroupData_ID, amcout.WatchGroupData_ID)
@@ -122,11 +122,11 @@ Partial Public Class ServiceFuncs
                             WGDCreated = wgd
                             .Cash_In = Debit_Non_Electronic - TicketedFundsIn
                             .TicketedFundsIn = TicketedFundsIn
-                            .ElectronicFundsIn = Debit_Electronic
+                            .ElectronicFundsIn = ElectronicFundsIn
                             ' This is the same sum as TotalFundsOut. For example, 100 electronic
                             ' plus 200 handpay plus 50 cash gives 350.
-                            .Funds_Out = Credit_Electronic + HandpayAndVoucher + Credit_Cash
-                            .Games_Played = GamesPlayed
+                            .FundsOut = Credit_Electronic + HandpayAndVoucher + Credit_Cash
+                            .GamesPlayed = GamesPlayed
                             .GameAndSAPWon = GameAndSAPWon
                             .Turnover = Turnover
                             .EGM_ID = EGM_ID
@@ -180,9 +180,9 @@ Partial Public Class ServiceFuncs
                             .MemberData_ID = sess.MemberData_ID
                             .Cash_In = Debit_Non_Electronic - TicketedFundsIn
                             .TicketedFundsIn = TicketedFundsIn
-                            .ElectronicFundsIn = Debit_Electronic
-                            .Funds_Out = Credit_Electronic + HandpayAndVoucher + Credit_Cash
-                            .Games_Played = GamesPlayed
+                            .ElectronicFundsIn = ElectronicFundsIn
+                            .FundsOut = Credit_Electronic + HandpayAndVoucher + Credit_Cash
+                            .GamesPlayed = GamesPlayed
                             .GameAndSAPWon = GameAndSAPWon
                             .Turnover = Turnover
                             .EGM_ID = EGM_ID
@@ -402,7 +402,7 @@ Partial Public Class ServiceFuncs
                     Public Function Getfundcheckamount(fundtype As NMPApp.Ebet.SelteToEventTypes) As Long
                         ' fundtype can be Fundin, non electronicin , fundout or non electrionic out 
                         If fundtype = NMPApp.Ebet.SelteToEventTypes.FundIn Then
-                            Return Debit_Electronic
+                            Return ElectronicFundsIn
                         End If
                         If fundtype = NMPApp.Ebet.SelteToEventTypes.FundOut Then
                             Return Credit_Electronic
@@ -441,7 +441,7 @@ Partial Public Class ServiceFuncs
                         ' everything over elec in should need to check for match 
                         Select Case SI._reg.CardMatchingType
                             Case CardMatchingTypes.pinpads
-                                If Debit_Electronic > 0 Then
+                                If ElectronicFundsIn > 0 Then
                                     Return True
                                 End If
                             Case CardMatchingTypes.jackpots
@@ -454,10 +454,10 @@ Partial Public Class ServiceFuncs
                                 End If
                             Case CardMatchingTypes.cardless
                                 If Debit_Non_Electronic > 0 Then Return True
-                                If Debit_Electronic > 0 Then Return True
+                                If ElectronicFundsIn > 0 Then Return True
                             Case Else
                                 If Debit_Non_Electronic > 0 Then Return True
-                                If Debit_Electronic > 0 Then Return True
+                                If ElectronicFundsIn > 0 Then Return True
                         End Select
                         Return False
 
@@ -499,7 +499,7 @@ Partial Public Class ServiceFuncs
                                     bresult = True
                                     btestCardin = True
                                 End If
-                                If Debit_Electronic > 0 Then
+                                If ElectronicFundsIn > 0 Then
                                     btestCardin = True
                                 End If
                                 If HandpayAndVoucher > 0 Then
@@ -520,7 +520,7 @@ Partial Public Class ServiceFuncs
 
                     Public ReadOnly Property HasElectronic As Boolean
                         Get
-                            If Debit_Electronic > 0 Then
+                            If ElectronicFundsIn > 0 Then
                                 Return True
                             Else
                                 ' Electronic credit counts only from 1 to 999999. Larger values
@@ -534,7 +534,7 @@ Partial Public Class ServiceFuncs
 
                     Public ReadOnly Property Hasfundsin As Boolean
                         Get
-                            If Debit_Electronic > 0 Then
+                            If ElectronicFundsIn > 0 Then
                                 Return True
                             Else
                                 If Debit_Non_Electronic > 0 Then Return True

@@ -305,7 +305,7 @@ Partial Public Class ServiceFuncs
                         alm.Cashable = cashable
                         ' A row carrying only the ticket as electronic debit and ticketed in.
                         ' Every other meter is zero, and time and ids come from this row.
-                        alm.Debit_Electronic = gg.TicketOutAmount
+                        alm.ElectronicFundsIn = gg.TicketOutAmount
                         alm.TicketedFundsIn = gg.TicketOutAmount
                         alm.UpdateTime = Me.UpdateTime
                         alm.ReadTime = Me.ReadTime
@@ -344,7 +344,7 @@ Partial Public Class ServiceFuncs
                         Get
                             ' This is the change in cashable the meters imply, with wins and
                             ' debits in against turnover and all payouts.
-                            Return Me.GameAndSAPWon + Me.Debit_Electronic + Me.Debit_Non_Electronic - Me.Turnover - Me.Credit_Electronic - Me.Credit_Cash - Me.HandpayAndVoucher
+                            Return Me.GameAndSAPWon + Me.ElectronicFundsIn + Me.Debit_Non_Electronic - Me.Turnover - Me.Credit_Electronic - Me.Credit_Cash - Me.HandpayAndVoucher
                         End Get
                     End Property
 
@@ -361,7 +361,7 @@ Partial Public Class ServiceFuncs
 
                     Private ReadOnly Property allfundsin As Long
                         Get
-                            Return Me.Debit_Electronic + Me.Debit_Non_Electronic
+                            Return Me.ElectronicFundsIn + Me.Debit_Non_Electronic
                         End Get
                     End Property
 
@@ -374,12 +374,12 @@ Partial Public Class ServiceFuncs
                         End Get
                     End Property
                     Public Overrides Function ToString() As String
-                        Return "{ " & Me.UpdateTime.AusShortTime & " egmid " & EGM_ID & " mch " & MachineId & " LS " & Me.LongSession_ID & " sid " & Me.Session_ID & " cash " & Me.Cashable & " cc " & Me.Credit_Cash & " hpv " & Me.HandpayAndVoucher & " tu " & Me.Turnover & " gp " & Me.GamesPlayed & " dne " & Me.Debit_Non_Electronic & " de " & Me.Debit_Electronic & " ce " & Me.Credit_Electronic & " gsw " & Me.GameAndSAPWon & " tin " & Me.TicketedFundsIn.ToString & " tout " & Me.TicketsOut.ToString & "}"
+                        Return "{ " & Me.UpdateTime.AusShortTime & " egmid " & EGM_ID & " mch " & MachineId & " LS " & Me.LongSession_ID & " sid " & Me.Session_ID & " cash " & Me.Cashable & " cc " & Me.Credit_Cash & " hpv " & Me.HandpayAndVoucher & " tu " & Me.Turnover & " gp " & Me.GamesPlayed & " dne " & Me.Debit_Non_Electronic & " de " & Me.ElectronicFundsIn & " ce " & Me.Credit_Electronic & " gsw " & Me.GameAndSAPWon & " tin " & Me.TicketedFundsIn.ToString & " tout " & Me.TicketsOut.ToString & "}"
 
                     End Function
                     Public ReadOnly Property Valuesdata As String
                         Get
-                            Return "" & " cash " & Me.Cashable & " cc " & Me.Credit_Cash & " hpv " & Me.HandpayAndVoucher & " tu " & Me.Turnover & " gp " & Me.GamesPlayed & " dne " & Me.Debit_Non_Electronic & " de " & Me.Debit_Electronic & " ce " & Me.Credit_Electronic & " gsw " & Me.GameAndSAPWon & " ndiff " & Me.Netdiff
+                            Return "" & " cash " & Me.Cashable & " cc " & Me.Credit_Cash & " hpv " & Me.HandpayAndVoucher & " tu " & Me.Turnover & " gp " & Me.GamesPlayed & " dne " & Me.Debit_Non_Electronic & " de " & Me.ElectronicFundsIn & " ce " & Me.Credit_Electronic & " gsw " & Me.GameAndSAPWon & " ndiff " & Me.Netdiff
                         End Get
                     End Property
                     Public Function CompareTo(other As AMC) As Integer Implements IComparable(Of AMC).CompareTo
@@ -404,7 +404,7 @@ Partial Public Class ServiceFuncs
                         alm.HandpayAndVoucher = Me.HandpayAndVoucher - amc.HandpayAndVoucher 'Include the max win on handpays
                         alm.GameAndSAPWon = Me.GameAndSAPWon - amc.GameAndSAPWon
                         alm.Turnover = Me.Turnover - amc.Turnover
-                        alm.Debit_Electronic = Me.Debit_Electronic - amc.Debit_Electronic
+                        alm.ElectronicFundsIn = Me.ElectronicFundsIn - amc.ElectronicFundsIn
                         alm.Debit_Non_Electronic = Me.Debit_Non_Electronic - amc.Debit_Non_Electronic
                         amc = Nothing
                         Return alm
@@ -444,7 +444,7 @@ Partial Public Class ServiceFuncs
                         ' turnover.
                         newTicketfundsOut = tfName - lastcashable
                         winstoGenerate = newTicketfundsOut
-                        Dim dei = Me.Debit_Electronic
+                        Dim dei = Me.ElectronicFundsIn
                         Dim dnei = Me.Debit_Non_Electronic
                         'NOT SURE HOW WE CAN HAVE A SPLIT IF THERE WAS A DEBIT IN
                         'If we have a debit in we will assume the games played balanced against the debit in. Therefore no debit in 
@@ -479,7 +479,7 @@ Partial Public Class ServiceFuncs
                             Me.CreatedAMC = almd
                             Me.Turnover = alm2.Turnover
                             Me.GameAndSAPWon = alm2.GameAndSAPWon
-                            Me.Debit_Electronic = 0
+                            Me.ElectronicFundsIn = 0
                             Me.Debit_Non_Electronic = 0
                             ' The first part's cashable is the old balance moved by alm2's own net
                             ' difference. The original Cashable stays with the later part, almd.

@@ -365,7 +365,7 @@ Partial Public Class ServiceFuncs
                     Friend Function CompareFundsIn(aml As AMC) As Boolean
                         Dim aml_dEbit_Electronic As Long
                         Dim CardAmount As Long? = CLng(MVTAmount)
-                        aml_dEbit_Electronic = aml.Debit_Electronic
+                        aml_dEbit_Electronic = aml.ElectronicFundsIn
                         If CardAmount.HasValue AndAlso aml_dEbit_Electronic >= CardAmount.Value Then
                             If StringExtensions.ComparelastPart(
                                 aml_dEbit_Electronic.ToString, CardAmount.Value.ToString, 3) Then

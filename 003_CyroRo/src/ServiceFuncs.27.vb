@@ -169,7 +169,7 @@ Partial Public Class ServiceFuncs
                         End Function
 
                         Public Overrides Function ToString() As String
-                            Return FundsThreshold.ToString & " " & AlertName & " " & AlertType.ToString
+                            Return FundsThreshold.ToString & " " & Name & " " & AlertType.ToString
                         End Function
                     End Class
 
@@ -399,7 +399,7 @@ Partial Public Class ServiceFuncs
                                 Next
                                 Return egp
                             Else
-                                Return _tms.Games_Played
+                                Return _tms.GamesPlayed
                             End If
                         End Get
                     End Property

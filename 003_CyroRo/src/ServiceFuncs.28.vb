@@ -230,7 +230,7 @@ Partial Public Class ServiceFuncs
                         r.Credit_Electronic = Credit_Electronic - ajustedDownamc.Credit_Electronic
                         r.GamesPlayed = GamesPlayed - ajustedDownamc.GamesPlayed
                         r.Debit_Non_Electronic = Debit_Non_Electronic - ajustedDownamc.Debit_Non_Electronic
-                        r.Debit_Electronic = Debit_Electronic - ajustedDownamc.Debit_Electronic
+                        r.Debit_Electronic = Debit_Electronic - ajustedDownamc.ElectronicFundsIn
                         r.Turnover = Turnover - ajustedDownamc.Turnover
                         r.GameAndSAPWon = GameAndSAPWon - ajustedDownamc.GameAndSAPWon
                         ' Cashable is reduced by the adjustment's Netdiff, not by a cashable

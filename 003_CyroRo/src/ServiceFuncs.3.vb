@@ -664,7 +664,7 @@ Partial Public Class ServiceFuncs
             MapItemHolder.Builder = MapBuilder.Inst
             Dim itmcon As InputConHandler.IStartStop
             Dim decoder As ISplitDecoder
-            For Each cn As AMConnection In DAL.Serv.AMConnectionSv.Inst.GetInputConnections(False)
+            For Each cn As DAL.OBJ.AMConnection In DAL.Serv.AMConnectionSv.Inst.GetConnections(False)
                 If cn.InputType <> ConInputTypes.DataBase Then
                     If cn.SocketType = SocketTypes.Server Then
                         itmcon = New InputServerSock(cn, Me)

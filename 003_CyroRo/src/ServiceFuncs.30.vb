@@ -78,7 +78,7 @@ Partial Public Class ServiceFuncs
 
 							' The timeout length depends on the last cashable value, so it is
 							' worked out again on each call.
-							Dim t As Integer = SI.SCF.Gettimeoutseconds(LastCashable, False)
+							Dim t As Integer = SI.SCF.Gettimeoutseconds(LastCashable)
 
 							If LastWGDUpdateTime <> #1/1/1900# Then
 								If LastWGDUpdateTime.AddSeconds(t) <= updatetime Then
@@ -109,7 +109,7 @@ Partial Public Class ServiceFuncs
 						If LastCashable = 0 Then Return False
 						If LastMemberFundsOut > 0 Then Return False
 
-						Dim t As Integer = SI.SCF.Gettimeoutseconds(LastCashable, False)
+						Dim t As Integer = SI.SCF.Gettimeoutseconds(LastCashable)
 
 						If LastWGDUpdateTime.AddSeconds(t) < amc.UpdateTime Then Return False
 
@@ -176,9 +176,9 @@ Partial Public Class ServiceFuncs
 						End If
 
 						Funds_Out += amc.TotalFundsOut
-						Games_Played += amc.GamesPlayed
+						GamesPlayed += amc.GamesPlayed
 						GameAndSAPWon += amc.GameAndSAPWon
-						ElectronicFundsIn += amc.Debit_Electronic
+						ElectronicFundsIn += amc.ElectronicFundsIn
 						TicketedFundsIn += amc.GetticketedFundsIn
 						Turnover += amc.Turnover
 
@@ -315,7 +315,7 @@ Partial Public Class ServiceFuncs
 					Public ReadOnly Property HasFundsInOrGamesPlayed As Boolean
 						Get
 							If Cash_In + ElectronicFundsIn + TicketedFundsIn > 0 Then Return True
-							If Games_Played > 0 Then Return True
+							If GamesPlayed > 0 Then Return True
 
 							Return False
 						End Get

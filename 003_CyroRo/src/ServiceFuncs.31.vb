@@ -57,7 +57,7 @@ Partial Public Class ServiceFuncs
                                     Dim lastmovement = DAL.OBJ.EbetCardData.DB.GetLastMovementActionedOnMachine(Of EbetCardLogic)(SI.GetDate, egm.PrimaryKey)
                                     If lastmovement IsNot Nothing AndAlso lastmovement.WasanOutMovement Then
                                         cardData.MeterData_ID = lastmovement.MeterData_ID
-                                        cardData.SaveoneProperty(EbetCardData.Prop.MeterData_ID)
+                                        cardData.SaveoneProperty(DAL.OBJ.EbetCardData.Prop.MeterData_ID)
                                         Exit For
                                     Else
                                         ' Looks back 30 minutes from the card's own event time,
@@ -65,7 +65,7 @@ Partial Public Class ServiceFuncs
                                         Dim tms = DAL.Serv.TempMemberSessionSv.Inst.GetLastMovement(Of AllTempMemberSessionhandler.SiteTempsessionHandler.TMSLogic)(egm.PrimaryKey, cardData.EventTime.AddMinutes(-30))
                                         If tms IsNot Nothing AndAlso tms.MovementStatus = CardInOutStatus.MemberCardOut Then
                                             cardData.MeterData_ID = tms.PrimaryKey
-                                            cardData.SaveoneProperty(EbetCardData.Prop.MeterData_ID)
+                                            cardData.SaveoneProperty(DAL.OBJ.EbetCardData.Prop.MeterData_ID)
                                             Exit For
                                         End If
                                     End If
@@ -75,7 +75,7 @@ Partial Public Class ServiceFuncs
                                     If lastmovement IsNot Nothing AndAlso lastmovement.WasanInMovement Then
                                         SI.LogInDebug2("found two ebetcarddata in movements in a row")
                                         cardData.MeterData_ID = lastmovement.MeterData_ID
-                                        cardData.SaveoneProperty(EbetCardData.Prop.MeterData_ID)
+                                        cardData.SaveoneProperty(DAL.OBJ.EbetCardData.Prop.MeterData_ID)
 
                                         Exit For
                                     End If
@@ -93,10 +93,10 @@ Partial Public Class ServiceFuncs
                                 ' otherwise to the meter record.
                                 If ttms IsNot Nothing Then
                                     cardData.MeterData_ID = ttms.PrimaryKey
-                                    cardData.SaveoneProperty(EbetCardData.Prop.MeterData_ID)
+                                    cardData.SaveoneProperty(DAL.OBJ.EbetCardData.Prop.MeterData_ID)
                                 Else
                                     cardData.MeterData_ID = emd.PrimaryKey
-                                    cardData.SaveoneProperty(EbetCardData.Prop.MeterData_ID)
+                                    cardData.SaveoneProperty(DAL.OBJ.EbetCardData.Prop.MeterData_ID)
                                 End If
                                 slocation = "gets here maybe"
                                 Dim pms = holdr._PMS
@@ -105,8 +105,8 @@ Partial Public Class ServiceFuncs
 
                                 ' Each call writes one property, so both parent links are saved
                                 ' separately.
-                                PMMachineInfoSv.Inst.SaveObjectOneProperty(pms, PMMachineInfo.Prop.TempMemData_Parent)
-                                PMMachineInfoSv.Inst.SaveObjectOneProperty(pms, PMMachineInfo.Prop.MemberData_Parent)
+                                PMMachineInfoSv.Inst.SaveObjectOneProperty(pms, DAL.OBJ.PMMachineInfo.Prop.TempMemData_Parent)
+                                PMMachineInfoSv.Inst.SaveObjectOneProperty(pms, DAL.OBJ.PMMachineInfo.Prop.MemberData_Parent)
 
                             Next
                         Catch ex As Exception
@@ -120,7 +120,7 @@ Partial Public Class ServiceFuncs
                         Dim egm = SI.GetEGM(amc.EGM_ID)
                         ' Only meter readings with money in and no handpay, electronic credit or
                         ' zero balance create a test card-in.
-                        If (amc.Debit_Electronic > 0 Or amc.Debit_Non_Electronic > 15000) AndAlso Not (amc.HandpayAndVoucher > 0 Or amc.Credit_Electronic > 0 Or amc.Cashable = 0) Then
+                        If (amc.ElectronicFundsIn > 0 Or amc.Debit_Non_Electronic > 15000) AndAlso Not (amc.HandpayAndVoucher > 0 Or amc.Credit_Electronic > 0 Or amc.Cashable = 0) Then
                             Dim tms = DAL.Serv.TempMemberSessionSv.Inst.GetLastMovement(Of AllTempMemberSessionhandler.SiteTempsessionHandler.TMSLogic)(egm.PrimaryKey, amc.UpdateTime.AddMinutes(-30))
                             Dim doits = False
                             If tms IsNot Nothing Then
@@ -201,7 +201,7 @@ Partial Public Class ServiceFuncs
                         ladl.Credit_Electronic = Me.Credit_Electronic + ajustedDownamc.Credit_Electronic
                         ladl.GamesPlayed = Me.GamesPlayed + ajustedDownamc.GamesPlayed
                         ladl.Debit_Non_Electronic = Me.Debit_Non_Electronic + ajustedDownamc.Debit_Non_Electronic
-                        ladl.Debit_Electronic = Me.Debit_Electronic + ajustedDownamc.Debit_Electronic
+                        ladl.Debit_Electronic = Me.Debit_Electronic + ajustedDownamc.ElectronicFundsIn
                         ladl.Turnover = Me.Turnover + ajustedDownamc.Turnover
                         ladl.GameAndSAPWon = Me.GameAndSAPWon + ajustedDownamc.GameAndSAPWon
                         ' Cashable moves by Netdiff, while the other meters add the matching
@@ -251,7 +251,7 @@ Partial Public Class ServiceFuncs
                         ladl.HandpayAndVoucher = Me.HandpayAndVoucher + amc.HandpayAndVoucher
                         ladl.GameAndSAPWon = Me.GameAndSAPWon + amc.GameAndSAPWon
                         ladl.Turnover = Me.Turnover + amc.Turnover
-                        ladl.Debit_Electronic = Me.Debit_Electronic + amc.Debit_Electronic
+                        ladl.Debit_Electronic = Me.Debit_Electronic + amc.ElectronicFundsIn
                         ladl.Debit_Non_Electronic = Me.Debit_Non_Electronic + amc.Debit_Non_Electronic
                         ladl.egmElectronicId = egm.egmElectronicId
                         ladl.Credit_Electronic = Me.Credit_Electronic + amc.Credit_Electronic

@@ -79,7 +79,7 @@ Partial Public Class ServiceFuncs
                 Next
                 Return g
               Else
-                Return _tms.Games_Played
+                Return _tms.GamesPlayed
               End If
             End Get
           End Property

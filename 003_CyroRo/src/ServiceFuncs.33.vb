@@ -36,9 +36,9 @@ Partial Public Class ServiceFuncs
                     ''' Applies a cash and ticket delta and saves only those two properties.
                     ''' </summary>
                     Public Sub AdjustTicketcash(pmdelelta As AMC.TicketCashResult)
-                        FundsIn += pmdelelta.cash
+                        Cash_In += pmdelelta.cash
                         TicketedFundsIn += pmdelelta.Tickets
-                        SaveObjectwithprops({PMMachineInfo.Prop.TicketedFundsIn, PMMachineInfo.Prop.FundsIn})
+                        SaveObjectwithprops({DAL.OBJ.PMMachineInfo.Prop.TicketedFundsIn, DAL.OBJ.PMMachineInfo.Prop.FundsIn})
                     End Sub
 
                     ''' <summary>
@@ -47,14 +47,14 @@ Partial Public Class ServiceFuncs
                     ''' </summary>
                     Public Sub Setalltozero()
                         ResetCount = 0
-                        FundsIn = 0
+                        Cash_In = 0
                         FundsOut = 0
                         GamesPlayed = 0
                         GameAndSAPWon = 0
                         Turnover = 0
                         TicketedFundsIn = 0
                         ElectronicFundsIn = 0
-                        With PMMachineInfo.Prop
+                        With DAL.OBJ.PMMachineInfo.Prop
                             SaveObjectwithprops({.ResetCount, .FundsIn, .FundsOut, .GamesPlayed, .GameAndSAPWon, .Turnover, .TicketedFundsIn, .ElectronicFundsIn})
                         End With
                     End Sub
@@ -67,9 +67,9 @@ Partial Public Class ServiceFuncs
                         ResetCount = 0
                         If Not adl Is Nothing Then
                             Dim trans = adl.Debit_Non_Electronic
-                            Dim before = PMMachineInfo.Prop.FundsIn
+                            Dim before = DAL.OBJ.PMMachineInfo.Prop.FundsIn
                             Dim tc = AMC.TicketCashResult.getresult(site, adl.Debit_Non_Electronic)
-                            FundsIn = tc.cash
+                            Cash_In = tc.cash
                             TicketedFundsIn = tc.Tickets
                             ElectronicFundsIn = adl.Debit_Electronic
                             FundsOut = adl.Credit_Electronic + adl.Credit_Cash + adl.HandpayAndVoucher
@@ -79,9 +79,9 @@ Partial Public Class ServiceFuncs
                             Cashable = adl.Cashable
                             If Not EGM_Parent Is Nothing Then
                                 EGM_Parent.updatedTime = adl.UpdateTime
-                                EGM_Parent.SaveObjectOneprop(EGM.Prop.updatedTime)
+                                EGM_Parent.SaveObjectOneprop(DAL.OBJ.EGM.Prop.updatedTime)
                             End If
-                            With PMMachineInfo.Prop
+                            With DAL.OBJ.PMMachineInfo.Prop
                                 SaveObjectwithprops({.GameAndSAPWon, .GamesPlayed, .Turnover, .Cashable, .ElectronicFundsIn, .FundsOut, .FundsIn, .TicketedFundsIn})
                             End With
                         End If
@@ -95,11 +95,11 @@ Partial Public Class ServiceFuncs
                         ResetCount = 0
                         If Not adl Is Nothing Then
                             Dim trans = adl.Debit_Non_Electronic
-                            Dim before = PMMachineInfo.Prop.FundsIn
+                            Dim before = DAL.OBJ.PMMachineInfo.Prop.FundsIn
                             Dim tc = AMC.TicketCashResult.getresult(site, adl.Debit_Non_Electronic)
-                            FundsIn = tc.cash
+                            Cash_In = tc.cash
                             TicketedFundsIn = tc.Tickets
-                            ElectronicFundsIn = adl.Debit_Electronic
+                            ElectronicFundsIn = adl.ElectronicFundsIn
                             FundsOut = adl.Credit_Electronic + adl.Credit_Cash + adl.HandpayAndVoucher
                             GameAndSAPWon = adl.GameAndSAPWon
                             GamesPlayed = adl.GamesPlayed
@@ -107,9 +107,9 @@ Partial Public Class ServiceFuncs
                             Cashable = adl.Cashable
                             If Not EGM_Parent Is Nothing Then
                                 EGM_Parent.updatedTime = adl.UpdateTime
-                                EGM_Parent.SaveObjectOneprop(EGM.Prop.updatedTime)
+                                EGM_Parent.SaveObjectOneprop(DAL.OBJ.EGM.Prop.updatedTime)
                             End If
-                            With PMMachineInfo.Prop
+                            With DAL.OBJ.PMMachineInfo.Prop
                                 SaveObjectwithprops({.GameAndSAPWon, .GamesPlayed, .Turnover, .Cashable, .ElectronicFundsIn, .FundsOut, .FundsIn, .TicketedFundsIn})
                             End With
                         End If
@@ -126,10 +126,10 @@ Partial Public Class ServiceFuncs
                         If tc Is Nothing Then
                             tc = AMC.TicketCashResult.getresult(site, adl.Debit_Non_Electronic)
                         End If
-                        FundsIn += tc.cash
+                        Cash_In += tc.cash
                         Dim tickets = tc.Tickets
                         TicketedFundsIn += tc.Tickets
-                        ElectronicFundsIn += adl.Debit_Electronic
+                        ElectronicFundsIn += adl.ElectronicFundsIn
                         ' FundsOut is electronic credit plus cash credit plus handpay and voucher.
                         ' For example 100 + 50 + 25 adds 175.
                         FundsOut += adl.Credit_Electronic + adl.Credit_Cash + adl.HandpayAndVoucher
@@ -137,7 +137,7 @@ Partial Public Class ServiceFuncs
                         GamesPlayed += adl.GamesPlayed
                         Turnover += adl.Turnover
                         Cashable = adl.Cashable
-                        With PMMachineInfo.Prop
+                        With DAL.OBJ.PMMachineInfo.Prop
                             SaveObjectwithprops({.GameAndSAPWon, .GamesPlayed, .Turnover, .Status, .Cashable, .ElectronicFundsIn, .FundsOut, .FundsIn, .TicketedFundsIn})
                         End With
                     End Sub
@@ -150,7 +150,7 @@ Partial Public Class ServiceFuncs
 
                     Public Sub SetstatusSave(statsus As NMPApp.MachineStatus)
                         Status = statsus
-                        SaveOneProperty(PMMachineInfo.Prop.Status)
+                        SaveOneProperty(DAL.OBJ.PMMachineInfo.Prop.Status)
                     End Sub
 
                     ''' <summary>
@@ -159,13 +159,13 @@ Partial Public Class ServiceFuncs
                     Public Sub SetTodormantResetandSave()
                         Status = NMPApp.MachineStatus.Dormant
                         ResetStatus = NMPApp.ResetStatus.Reset
-                        SaveObjectParams({PMMachineInfo.Prop.Status, PMMachineInfo.Prop.ResetStatus})
+                        SaveObjectParams({DAL.OBJ.PMMachineInfo.Prop.Status, DAL.OBJ.PMMachineInfo.Prop.ResetStatus})
                     End Sub
 
                     Public Sub SetToPlayingandSave()
                         Status = NMPApp.MachineStatus.Playing
                         ResetStatus = NMPApp.ResetStatus.No
-                        SaveObjectParams({PMMachineInfo.Prop.Status, PMMachineInfo.Prop.ResetStatus})
+                        SaveObjectParams({DAL.OBJ.PMMachineInfo.Prop.Status, DAL.OBJ.PMMachineInfo.Prop.ResetStatus})
                     End Sub
 
                     Public ReadOnly Property Balancestring As String
@@ -178,7 +178,7 @@ Partial Public Class ServiceFuncs
 
                     Public Function allvaluesstring() As String
                         Dim s As String
-                        s = " fundsIn " & FundsIn
+                        s = " fundsIn " & Cash_In
                         s &= " TicketedFundsIn " & TicketedFundsIn
                         s &= " ElectronicFundsIn " & ElectronicFundsIn
                         s &= " FundsOut " & FundsOut
@@ -478,7 +478,7 @@ Partial Public Class ServiceFuncs
                             ' The member name and id are filled only when a temp member session
                             ' matches this time and machine; otherwise the jackpot keeps its own
                             ' values.
-                            Dim retrieve = TempMemSessDirectSv.Inst.TempMemSessDirectSv(Of TempMemSessDirect)(updatetime, _parent.egm)
+                            Dim retrieve = TempMemSessDirectSv.Inst.Get1stsession(Of TempMemSessDirect)(updatetime, _parent.egm)
                             If Not retrieve Is Nothing Then
                                 jp.MemberName = retrieve.MemberName
                                 jp.MemberId = retrieve.MemberId

@@ -423,7 +423,7 @@ Partial Public Class ServiceFuncs
                         With EGMJackpotLevelSv.Inst
                             ' Only the three meters and LastUpdateTime are written, so other
                             ' fields changed in memory are not saved here.
-                            .SaveObjectprops(_ejl, {plev.currentValueGauge, plev.WinsMeter, plev.hitsCounter, plev.LastUpdateTime})
+                            .SaveObjectprops(_ejl, {plev.currentValueGauge, plev.WinsMeter, plev.hitsCounter, plev.LastUpdateTime}, Nothing)
                         End With
                     End Sub
                     Public Class Jackpot

@@ -724,7 +724,7 @@ Partial Public Class ServiceFuncs
 
                         If Not binsess Then
                             binsess = IsInSession(wg)
-                            FundsOutTotal += wg.Funds_Out
+                            FundsOutTotal += wg.FundsOut
                         End If
                         If binsess Then
                             SI.LastAction = "CreateNewDataUpdatetms"

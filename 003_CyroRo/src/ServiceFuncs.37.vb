@@ -160,7 +160,7 @@ Partial Public Class ServiceFuncs
                     ' An exception here is swallowed. FundsIn may already be written when the
                     ' ticketed part fails.
                     Try
-                        ui.pminfo.FundsIn = _mdd.DH.TotalDiff
+                        ui.pminfo.Cash_In = _mdd.DH.TotalDiff
                         Dim ticketed = _mdd.DH.TicketedDiff
                         ui.pminfo.TicketedFundsIn = _mdd.DH.TicketedDiff
                     Catch ex As Exception

@@ -93,7 +93,7 @@ Partial Public Class ServiceFuncs
 
                     Dim ret As New PMWatchData
                     With ui.md
-                        If SI.processingmmessages = 0 Then Log("full path not found " & .FullPath)
+                        If SI.processingmmessages = 0 Then SI.LogAlways("full path not found " & .FullPath)
                         ret.WatchGroup = Me._parent.GetWatchgroup(wi.bWasTicketed)
                         ret.Message_ID = .Message.Message_ID
                         ret.MessageGroup_ID = .Message.MessageGroupId
@@ -487,7 +487,7 @@ Partial Public Class ServiceFuncs
                 Inherits ObjBase
                 Protected ph As TDWrapper = Discover.GetWrapper(Of PMSLogic)()
                 Protected _dict As New Dictionary(Of Object, ObjBase)
-                Protected prop As PMMachineInfo.lProp = PMMachineInfo.Prop
+                Protected prop As PMMachineInfo.lProp = DAL.OBJ.PMMachineInfo.Prop
                 Protected _parent As EGMHolder
                 Private _GetNames() As Object
                 Public MustOverride Sub BuildChildren()
@@ -683,7 +683,7 @@ Partial Public Class ServiceFuncs
 
 
                     If HasProperty Then
-                        For Each obj In ui.values
+                        For Each obj As Object In ui.values
                             newf = TryCast(obj, EGMHolder.UpdateObject)
                             If newf IsNot Nothing Then
                                 ' The first updater whose totals are ready supplies the value, and

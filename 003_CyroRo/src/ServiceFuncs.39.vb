@@ -209,7 +209,7 @@ Partial Public Class ServiceFuncs
                     m &= pprop.GamesPlayed & " = " & GamesPlayed.ToString & ", "
                     m &= pprop.FundsIn & " = " & Cash.ToString & ", "
                     m &= pprop.TicketedFundsIn & " = " & TFIN.ToString & ", "
-                    m &= pprop.ElectronicFundsIn & " = " & Debit_Electronic.ToString & ", "
+                    m &= pprop.ElectronicFundsIn & " = " & ElectronicFundsIn.ToString & ", "
                     m &= pprop.ResetNo & " = " & ResetNo.ToString & ", "
                     m &= pprop.Session_ID & " = " & Session_ID.ToString
                     m &= " Where EGM_ID = " & EGM_ID.ToString
@@ -345,21 +345,21 @@ Partial Public Class ServiceFuncs
                 SI.LastAction = "TotalFundKeeper3 addwgd"
                 TryAction(Function()
                               Dim fit = GetFit(wgd.UpdateTime, egm)
-                              fit.IncrementStatsCMD(wgd)
+                              fit.AddwgSave(wgd, egm)
                               Return Nothing
                           End Function)
             End Sub
             Public Sub IncrementSessionCount(egm As DAL.OBJ.EGM)
                 SI.LastAction = "Reset"
                 TryAction(Function()
-                              GetFit(Now(), egm).IncrementReset()
+                              GetFit(Now(), egm).IncrementSessionCount()
                               Return Nothing
                           End Function)
             End Sub
 
             Public Sub IncJackpot(egm As DAL.OBJ.EGM, updatetime As Date, Jackpotinc As Long, hitIncrement As Integer)
                 TryAction(Function()
-                              GetFit(updatetime, egm).IncrementJackpot(Jackpotinc, hitIncrement)
+                              GetFit(updatetime, egm).SaveIncJackpotData(Jackpotinc, hitIncrement, egm, updatetime)
                               Return Nothing
                           End Function)
             End Sub
@@ -375,7 +375,7 @@ Partial Public Class ServiceFuncs
                 ' latest stored fit is loaded. A group with none gets a new fit starting one
                 ' second after the last value reset. That fit is not saved here, unlike in
                 ' Init.
-                If Not _dictstmg.TryGetValue(egm.MachinGroup_ID, fit) Then
+                If Not _dictstmg.TryGetValue(egm.MachineGroupPK, fit) Then
                     fit = DAL.Serv.FundsInTurnoverSv.Inst.GetlatestFromMachineGroup(Of FundsInTurnoverLGC)(egm.MachineGroup_Parent)
                     If fit Is Nothing Then
                         fit = New FundsInTurnoverLGC
@@ -384,7 +384,7 @@ Partial Public Class ServiceFuncs
                         fit.MachineType = egm.MachineType
                         fit.FundsInDate = SI.SCF.LastTimeForValueReset(updatetime).AddSeconds(1)
                     End If
-                    _dictstmg.TryAdd(egm.MachinGroup_ID, fit)
+                    _dictstmg.TryAdd(egm.MachineGroupPK, fit)
                 End If
                 Dim endtime As Date
 

@@ -82,11 +82,11 @@ Partial Public Class ServiceFuncs : Inherits CR.ThreadClasses.SafeThread : Imple
                 End Sub
                 Public Function AddwgSave(wgd As TWGDLogic, egm As DAL.OBJ.EGM) As FundsInTurnoverLGC
                     FiveMinuteTurnoverInc += wgd.Turnover
-                    Me.TotalCashOut += wgd.Funds_Out
+                    Me.TotalCashOut += wgd.FundsOut
                     Me.TotalFundsIn += wgd.Cash_In
                     Me.TicketedFundsIn += wgd.TicketedFundsIn
                     Me.ElectronicFundsIn += wgd.ElectronicFundsIn
-                    Me.TotalGamesPlayed += wgd.Games_Played
+                    Me.TotalGamesPlayed += wgd.GamesPlayed
                     Me.TotalTurnover += wgd.Turnover
                     Me.TotalWins += wgd.GameAndSAPWon
                     ' The service instance is shared, so its Logger is set on every save.
@@ -200,7 +200,7 @@ Partial Public Class ServiceFuncs : Inherits CR.ThreadClasses.SafeThread : Imple
                     gg.SaveMetedataIn(matchedAMCin)
                 End If
                 If matchedAMCOut IsNot Nothing Then
-                    If Not matchedAMCOut(gg) Then
+                    If Not matchedAMCOut.AddGGOutSaveTicketsout(gg) Then
                         matchedAMCOut = Nothing
                     End If
                 End If
@@ -464,7 +464,7 @@ Partial Public Class ServiceFuncs : Inherits CR.ThreadClasses.SafeThread : Imple
                 If matchedAMCOut Is Nothing Then
                     matchedAMCOut = GetggMatchingFundsout2(gg, acceptabledif)
                     If matchedAMCOut IsNot Nothing Then
-                        If Not matchedAMCOut(gg) Then
+                        If Not matchedAMCOut.AddGGOutSaveTicketsout(gg) Then
                             matchedAMCOut = Nothing
                         End If
                     End If

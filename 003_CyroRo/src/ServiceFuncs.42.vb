@@ -488,7 +488,7 @@ Partial Public Class ServiceFuncs
                     End If
 
 
-                    Dim PMI_Props As PMMachineInfo.lProp = PMMachineInfo.Prop
+                    Dim PMI_Props As PMMachineInfo.lProp = DAL.OBJ.PMMachineInfo.Prop
 
                     Dim Akl As String
                     Dim ares As String
@@ -514,7 +514,7 @@ Partial Public Class ServiceFuncs
                     ares &= NVL(Akl, adl.Credit_Cash, True)
 
                     Akl = "protocol.FundsOut.Credit.HandpayAndVoucher"
-                    ares &= NVL(Akl, adl.HandpayAndVoucher + wgd.Funds_Out, True)
+                    ares &= NVL(Akl, adl.HandpayAndVoucher + wgd.FundsOut, True)
                     Akl = "protocol.FundsOut.Credit.Electronic"
                     ares &= NVL(Akl, adl.Credit_Electronic, True)
 
@@ -525,7 +525,7 @@ Partial Public Class ServiceFuncs
                     ares &= NVL(Akl, adl.Turnover + wgd.Turnover, True)
 
                     Akl = "protocol.GamePlay.NonMonetary.GamesPlayedCount"
-                    ares &= NVL(Akl, adl.GamesPlayed + wgd.Games_Played, True)
+                    ares &= NVL(Akl, adl.GamesPlayed + wgd.GamesPlayed, True)
 
                     Akl = "protocol.Credit.Credit.Cashable"
                     ' The last entry is written without a trailing comma so the closing brace
@@ -607,7 +607,7 @@ Partial Public Class ServiceFuncs
 
                     Dim cFactory As CSVTranslater.MachineData.IUpgdaterGetter = CType(Holder.MetersDH, EGMHolder.GetAdFDH).GetUpdateHolder()
                     Dim cupdater As EGMHolder.ObjBase
-                    Dim PMI_Props As PMMachineInfo.lProp = PMMachineInfo.Prop
+                    Dim PMI_Props As PMMachineInfo.lProp = DAL.OBJ.PMMachineInfo.Prop
                     Dim Akl As String
                     Dim ares As String
                     ares = "{" & vbCr
@@ -641,7 +641,7 @@ Partial Public Class ServiceFuncs
                     Akl = "protocol.FundsOut.Credit.HandpayAndVoucher"
                     cupdater = cFactory.GetUpdateobject(Akl, PMI_Props.FundsOut)
 
-                    ares &= NVL(Akl, cupdater.GetcurrentPlus(wgd.Funds_Out), True)
+                    ares &= NVL(Akl, cupdater.GetcurrentPlus(wgd.FundsOut), True)
                     Akl = "protocol.FundsOut.Credit.Electronic"
                     cupdater = cFactory.GetUpdateobject(Akl, PMI_Props.FundsOut)
 
@@ -661,7 +661,7 @@ Partial Public Class ServiceFuncs
                     Akl = "protocol.GamePlay.NonMonetary.GamesPlayedCount"
                     cupdater = cFactory.GetUpdateobject(Akl, PMI_Props.GamesPlayed)
 
-                    ares &= NVL(Akl, cupdater.GetcurrentPlus(wgd.Games_Played), True)
+                    ares &= NVL(Akl, cupdater.GetcurrentPlus(wgd.GamesPlayed), True)
 
                     Akl = "protocol.Credit.Credit.Cashable"
                     cupdater = cFactory.GetUpdateobject(Akl, PMI_Props.Cashable)

@@ -293,7 +293,7 @@ Partial Public Class ServiceFuncs
             StartDateTime = er.StartDateTime
             Filter1PKs = er.Filter1PKs
             Filter2PKs = er.Filter2PKs
-            ERName = er.ERName
+            Name = er.Name
             ActiveFilter = er.ActiveFilter
 
             ' The primary key is copied so saves made through this wrapper go to the stored report

@@ -203,7 +203,7 @@ Partial Public Class ServiceFuncs
             alertdata.LastWgd_ID = AT.LastWatchGroupData_ID
             alertdata.LastMeterData_ID = AT.LastMeterData_ID
             ' Saved here so the primary key is set for the sent record and the log line.
-            alertdata.SaveMe()
+            DAL.Serv.AlertDataSv.Inst.SaveObject(alertdata)
             SI.LogAML("after create alert  long sessionid " & adm1.LongSession_ID & " " & rs.SeverityType.ToString() & " alertpk " & alertdata.PrimaryKey)
             Return alertdata
         End Function
@@ -255,7 +255,7 @@ Partial Public Class ServiceFuncs
             alertdata.TicketedFundsOut = tots.TicketsOut
             alertdata.LastWgd_ID = tots.LastWatchGroupData_ID
             alertdata.LastMeterData_ID = tots.LastMeterData_ID
-            alertdata.SaveMe()
+            DAL.Serv.AlertDataSv.Inst.SaveObject(alertdata)
             Return alertdata
         End Function
 
@@ -415,6 +415,18 @@ Partial Public Class ServiceFuncs
                         Return FundsOut - _MatchedTicketsOut
                     End Get
                 End Property
+                ''' <summary>
+                ''' TicketsOut of the last added member session that had one; 0 when none did.
+                ''' </summary>
+                Public ReadOnly Property LastTicketedFundsOut As Long Implements ISessionTotalsEX.LastTicketedFundsOut
+                    Get
+                        Dim r As Long = 0
+                        For Each tms In _lst
+                            If tms.TicketsOut > 0 Then r = tms.TicketsOut
+                        Next
+                        Return r
+                    End Get
+                End Property
                 Friend Sub New()
 
                 End Sub
@@ -452,7 +464,7 @@ Partial Public Class ServiceFuncs
                     GameAndSAPWon += tms.GameAndSAPWon
                     WinsMeter += tms.WinsMeter
 
-                    GamesPlayed += tms.Games_Played
+                    GamesPlayed += tms.GamesPlayed
                     ' Builds a comma-separated list of primary keys, such as "12,15,20".
                     If TempmembersessionPKs = "" Then
                         TempmembersessionPKs = tms.PrimaryKey.ToString

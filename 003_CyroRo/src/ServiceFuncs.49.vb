@@ -229,7 +229,7 @@ Partial Public Class ServiceFuncs
                     ' Existing controllers are moved into the site's default Link group. This
                     ' reads mgdef.PrimaryKey, so a site with no default Link group reaches here
                     ' with mgdef as Nothing.
-                    If .MachinGroup_ID <> mgdef.PrimaryKey Then .MachineGroup_Parent = mgdef : proplist.Add(p.MachineGroup_Parent)
+                    If .MachineGroupPK <> mgdef.PrimaryKey Then .MachineGroup_Parent = mgdef : proplist.Add(p.MachineGroup_Parent)
 
                     If index = 1 Then
                         ' A blank serial in the import never overwrites the stored serial. Index 1
@@ -531,7 +531,7 @@ Partial Public Class ServiceFuncs
             _FundsOut = 0
             _FundsIn = 0
             Turnover = 0
-            WinMeter = 0
+            WinsMeter = 0
             CValueGauge = 0
             DValueGauge = 0
             GameAndSAPWon = 0
@@ -631,7 +631,7 @@ Partial Public Class ServiceFuncs
             Dim res As Long = ResetNo
             ResetNo += 1
             ResetCount += 1
-            FundsIn = 0
+            Cash_In = 0
             FundsOut = 0
             GamesPlayed = 0
             GameAndSAPWon = 0
@@ -689,7 +689,7 @@ Partial Public Class ServiceFuncs
 
         Public Function GetStatusString() As String
             Return CStr(Status) & " Ticketed funds in " & CStr(TicketedFundsIn) & " CashIn " & CStr(_FundsIn) & " FundsOut " & CStr(_FundsOut) &
-                " Turnover " & CStr(Turnover) & " GameAndSAPWon " & CStr(GameAndSAPWon) & " Winmeters " & CStr(WinMeter) &
+                " Turnover " & CStr(Turnover) & " GameAndSAPWon " & CStr(GameAndSAPWon) & " Winmeters " & CStr(WinsMeter) &
                 " Cashable " & CStr(Cashable) & " Status  " & CStr(Status.ToString)
         End Function
 

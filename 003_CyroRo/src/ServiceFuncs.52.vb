@@ -320,8 +320,8 @@ Partial Public Class ServiceFuncs
 		Public Sub Init()
 			For Each spec In Serv.ApprovalSpecSv.Inst.Getall
 				' The first spec loaded for each SpecId is kept, and later duplicates are ignored.
-				If Not _dict.ContainsKey(spec.SpecId) Then
-					_dict.Add(spec.SpecId, spec)
+				If Not _dict.ContainsKey(spec.Name) Then
+					_dict.Add(spec.Name, spec)
 				End If
 			Next
 		End Sub

@@ -353,7 +353,7 @@ Partial Public Class ServiceFuncs
                         lstprop.Add(OBJ.TempMemSessDirect.Prop.Funds_Out)
 
 
-                        Games_Played += amc.GamesPlayed
+                        GamesPlayed += amc.GamesPlayed
 
                         lstprop.Add(OBJ.TempMemSessDirect.Prop.Games_Played)
 
@@ -361,7 +361,7 @@ Partial Public Class ServiceFuncs
                         GameAndSAPWon += amc.GameAndSAPWon
 
                         lstprop.Add(OBJ.TempMemSessDirect.Prop.GameAndSAPWon)
-                        ElectronicFundsIn += amc.Debit_Electronic
+                        ElectronicFundsIn += amc.ElectronicFundsIn
 
                         lstprop.Add(OBJ.TempMemSessDirect.Prop.ElectronicFundsIn)
                         TicketedFundsIn += amc.TotalTicketsIn

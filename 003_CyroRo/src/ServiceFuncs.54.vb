@@ -43,11 +43,11 @@ Partial Public Class ServiceFuncs
                     Funds_Out += amc.TotalFundsOut
                     li.Add(Prop.Funds_Out)
 
-                    Games_Played += amc.GamesPlayed
+                    GamesPlayed += amc.GamesPlayed
                     li.Add(Prop.Games_Played)
                     GameAndSAPWon += amc.GameAndSAPWon
                     li.Add(Prop.GameAndSAPWon)
-                    ElectronicFundsIn += amc.Debit_Electronic
+                    ElectronicFundsIn += amc.ElectronicFundsIn
                     li.Add(Prop.ElectronicFundsIn)
 
                     TicketedFundsIn += amc.TicketedFundsIn

@@ -141,6 +141,23 @@ Partial Public Class ServiceFuncs
                             Return 0
                         End Get
                     End Property
+                    ReadOnly Property NetFundsOut As Long Implements NMPApp.ISessionTotalsEX.NetFundsOut
+                        Get
+                            Return FundsOut
+                        End Get
+                    End Property
+                    ''' <summary>
+                    ''' The last positive TicketsOut of the records added; 0 when none.
+                    ''' </summary>
+                    ReadOnly Property LastTicketedFundsOut As Long Implements NMPApp.ISessionTotalsEX.LastTicketedFundsOut
+                        Get
+                            Dim r As Long = 0
+                            For Each wgd In _lst
+                                If wgd.TicketsOut > 0 Then r = wgd.TicketsOut
+                            Next
+                            Return r
+                        End Get
+                    End Property
                 End Class
 
                 Partial Public Class TempAllsData2
@@ -389,6 +406,28 @@ Partial Public Class ServiceFuncs
                         Loop
                         Return rv
                     End Function
+
+                    ''' <summary>
+                    ''' Tickets in of a later session in the chain that match a funds-out of the session
+                    ''' before it (equal amounts), i.e. money carried over by ticket.
+                    ''' </summary>
+                    ReadOnly Property PreviousSessionTicketsIn As Long Implements NMPApp.PlaySafe.IWatchGroupListData.PreviousSessionTicketsIn
+                        Get
+                            Dim r As Long = 0
+                            Dim cur = FirstAd
+                            Do Until cur Is Nothing
+                                If cur._prevsessad IsNot Nothing Then
+                                    For Each wgd In cur._lst
+                                        If wgd.TicketedFundsIn > 0 AndAlso cur._prevsessad._lst.Exists(Function(p) p.FundsOut = wgd.TicketedFundsIn) Then
+                                            r += wgd.TicketedFundsIn
+                                        End If
+                                    Next
+                                End If
+                                cur = cur._nextsad
+                            Loop
+                            Return r
+                        End Get
+                    End Property
 
                     Sub New(currentsession As DAL.OBJ.TempSesDirect, pm As PMSLogic)
                         MyBase.New(currentsession, 0)
@@ -1324,6 +1363,54 @@ Partial Public Class ServiceFuncs
                         Return GetFirst.GetSessIonIdList
 
                     End Function
+                    ''' <summary>
+                    ''' FundsOut as totalled; with earlier sessions AddsessionTotals has already taken
+                    ''' the funds carried over by ticket off it.
+                    ''' </summary>
+                    ReadOnly Property NetFundsOut As Long Implements NMPApp.ISessionTotalsEX.NetFundsOut
+                        Get
+                            Return FundsOut
+                        End Get
+                    End Property
+                    ''' <summary>
+                    ''' The last positive TicketsOut of the records of the whole chain; 0 when none.
+                    ''' </summary>
+                    ReadOnly Property LastTicketedFundsOut As Long Implements NMPApp.ISessionTotalsEX.LastTicketedFundsOut
+                        Get
+                            Dim r As Long = 0
+                            For Each wgd In Lstall
+                                If wgd.TicketsOut > 0 Then r = wgd.TicketsOut
+                            Next
+                            Return r
+                        End Get
+                    End Property
+                    ''' <summary>
+                    ''' The tickets in that FindLinkedfunds matches to a funds-out of the session before.
+                    ''' </summary>
+                    ReadOnly Property PreviousSessionTicketsIn As Long Implements NMPApp.PlaySafe.IWatchGroupListData.PreviousSessionTicketsIn
+                        Get
+                            Dim totala As Double
+                            FindLinkedfunds(totala)
+                            Return CLng(totala)
+                        End Get
+                    End Property
+                    ''' <summary>
+                    ''' One entry per session in the chain, earliest first; IDs the getter cannot
+                    ''' resolve are skipped.
+                    ''' </summary>
+                    Public Function GetEgmList() As List(Of NMPApp.PlaySafe.IEGM) Implements NMPApp.PlaySafe.IWatchGroupListData.GetEgmList
+                        Dim rv As New List(Of NMPApp.PlaySafe.IEGM)
+                        Dim cur As TempSessionAd = FirstAd
+                        Do Until cur Is Nothing
+                            Dim wgd = cur.LastTempWGDataDirecta
+                            If wgd IsNot Nothing Then
+                                Dim egm = SI._EgmPkGetter.Getegm(wgd.EGM_ID)
+                                If egm IsNot Nothing Then rv.Add(egm)
+                            End If
+                            cur = cur._nextsad
+                        Loop
+                        Return rv
+                    End Function
 
                 End Class
 
@@ -1553,7 +1640,7 @@ Partial Public Class ServiceFuncs
 
                                 Dim wgdo = _prevsessad.FindFundsout(wgd.TicketedFundsIn)
                                 If Not wgdo Is Nothing Then
-                                    fototal += wgdo.Funds_Out
+                                    fototal += wgdo.FundsOut
                                     ' Only the first match per pair counts; further equal amounts
                                     ' in this session are not looked up.
                                     Exit For
@@ -1571,7 +1658,7 @@ Partial Public Class ServiceFuncs
                     ''' </summary>
                     Private Function FindFundsout(ticketsin As Double) As DAL.OBJ.TempWGDataDirect
                         For Each wgd In _lst
-                            If ticketsin = wgd.Funds_Out Then Return wgd
+                            If ticketsin = wgd.FundsOut Then Return wgd
                         Next
                         Return Nothing
                     End Function
@@ -1753,7 +1840,7 @@ Partial Public Class ServiceFuncs
 
                                 Dim wgdo = _prevsessad.FindFundsout(wgd.TicketedFundsIn)
                                 If Not wgdo Is Nothing Then
-                                    fototal += wgdo.Funds_Out
+                                    fototal += wgdo.FundsOut
                                     Exit For
                                 End If
                             Next
@@ -1768,7 +1855,7 @@ Partial Public Class ServiceFuncs
                     ''' </summary>
                     Private Function FindFundsout(ticketsin As Double) As DAL.OBJ.WatchGroupDataDirect
                         For Each wgd In _lstWGD
-                            If ticketsin = wgd.Funds_Out Then Return wgd
+                            If ticketsin = wgd.FundsOut Then Return wgd
                         Next
                         Return Nothing
                     End Function

@@ -132,7 +132,7 @@ Partial Public Class ServiceFuncs
                     str &= GetGMIDString(egms) & vbCrLf
                     str = str & " Cash In: " & Format(ad.FundsInAtAlert, "0,0.00") & vbCrLf
                     str = str & " Ticketed Funds In: " & Format(ad.TicketedFundsIn, "0,0.00") & vbCrLf
-                    str = str & " Funds Out: " & Format(ad.FundsOutAtAlert, "0,0.00") & vbCrLf
+                    str = str & " Funds Out: " & Format(ad.FundOutDec, "0,0.00") & vbCrLf
                     str = str & " Games Played: " & CStr(ad.TotalGamesPlayed) & vbCrLf
                     str = str & " Turnover: " & Format(ad.TotalTurnover, "0,0.00") & vbCrLf
                     str = str & " GamesandSAPWon: " & Format(ad.GamesandSAPWonAtAlert, "0,0.00") & vbCrLf
@@ -293,7 +293,7 @@ Partial Public Class ServiceFuncs
                     str &= GetGMIDString(egms) & vbCrLf
                     str = str & " Cash In: " & Format(ad.FundsInAtAlert, "0,0.00") & vbCrLf
                     str = str & " Ticketed Funds In: " & Format(ad.TicketedFundsIn, "0,0.00") & vbCrLf
-                    str = str & " Funds Out: " & Format(ad.FundsOutAtAlert, "0,0.00") & vbCrLf
+                    str = str & " Funds Out: " & Format(ad.FundOutDec, "0,0.00") & vbCrLf
                     str = str & " Games Played: " & CStr(ad.TotalGamesPlayed) & vbCrLf
                     str = str & " Turnover: " & Format(ad.TotalTurnover, "0,0.00") & vbCrLf
                     str = str & " GamesandSAPWon: " & Format(ad.GamesandSAPWonAtAlert, "0,0.00") & vbCrLf

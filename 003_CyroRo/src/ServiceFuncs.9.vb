@@ -278,7 +278,7 @@ Partial Public Class ServiceFuncs
           ' or queuing, and callers still get a task back.
           If _con.IsConnectedandRunning Then
             Logsession(jasonstr)
-            Dim ba As New BawithSoc
+            Dim ba As New TComm.ANewHope.BawithSoc
             ba.Append(jasonstr)
             ' ETX (0x03) follows every JSON string to mark where one message ends on the stream,
             ' so it must be appended after the text.

@@ -10,9 +10,73 @@ Partial Public Class ServiceFuncs
         If _registration IsNot Nothing Then _registration.Deregister()
     End Sub
 
+    Private ReadOnly _loggedFirst As New HashSet(Of String)
+    ''' <summary>Logs a message the first time it comes; its repeats are not logged again.</summary>
+    Friend Sub LogFirst(msg As String)
+        SyncLock _loggedFirst
+            If Not _loggedFirst.Add(msg) Then Return
+        End SyncLock
+        LogAlways(msg)
+    End Sub
+
+    ''' <summary>The meter messages handled so far in the group being processed (0 between groups).</summary>
+    Friend ReadOnly Property processingmmessages As Long
+        Get
+            If _PMMachineInfoHandler Is Nothing Then Return 0
+            Return _PMMachineInfoHandler._msgcount
+        End Get
+    End Property
+
+    Partial Public Class Erex
+        ''' <summary>The users of lst whose keys the comma separated ids name.</summary>
+        Protected Function GetChosenFromlist(ids As String, lst As List(Of DAL.OBJ.AnUser)) As List(Of DAL.OBJ.AnUser)
+            Dim keys = CR.CSV.Converter.Getlist(ids)
+            Return lst.Where(Function(u) keys.Contains(CInt(u.PrimaryKey))).ToList
+        End Function
+    End Class
+
+    Partial Class Rundates
+        ''' <summary>The machine whose run gap this is (EgmDictionary.SetRuntimeDiffs looks it up).</summary>
+        Public Property EGM_ID As Integer
+    End Class
+
+    ''' <summary>Does nothing: a place to stop in a debugger.</summary>
+    Friend Shared Sub Nop()
+    End Sub
+
     Partial Public Class OutputConnectionHandler2
 
         Partial Public Class ConImplements
+            Partial Public Class HTTpConnectionWithPDF
+                ' What the last alert sent through this connection was about.
+                Protected _SessionAlert As DAL.OBJ.AlertData
+                Protected _SessionData As Object
+                Protected _SessionUsers As List(Of DAL.OBJ.AnUser)
+                Protected _PlayerAlert As Object
+                Protected _PlayerReport As DevReports.IReportmaker
+                Protected _PlayerEgm As DAL.OBJ.EGM
+                Protected _PlayerMember As Overriders.ITLogicMemberInfo
+                Protected _PlayerTotals As Object
+
+                Protected Sub SetSessionData(ad As DAL.OBJ.AlertData, alsd As Object, allusers As List(Of DAL.OBJ.AnUser))
+                    _SessionAlert = ad
+                    _SessionData = alsd
+                    _SessionUsers = allusers
+                End Sub
+
+                Protected Sub SetPlayerReportData(alert As Object, rptMaker As DevReports.IReportmaker, egm As DAL.OBJ.EGM, mi As Overriders.ITLogicMemberInfo, tots As Object)
+                    _PlayerAlert = alert
+                    _PlayerReport = rptMaker
+                    _PlayerEgm = egm
+                    _PlayerMember = mi
+                    _PlayerTotals = tots
+                End Sub
+
+                Protected Sub SetPlayerReportData(ainfo As IPlayerAlertInfo)
+                    SetPlayerReportData(ainfo, ainfo.rptMaker, ainfo.EGM, Nothing, Nothing)
+                End Sub
+            End Class
+
             Partial Public Class ConnectEachTimeClient
 
                 ''' <summary>
@@ -58,8 +122,8 @@ Partial Public Class ServiceFuncs
                     ' The session this node holds, its depth in the chain and its neighbours.
                     Protected _session As NMPApp.ISession
                     Protected _Index As Integer
-                    Protected _prevsessad As TempSData2
-                    Protected _nextsad As TempSData2
+                    Friend _prevsessad As TempSData2
+                    Friend _nextsad As TempSData2
                 End Class
 
                 Partial Public Class TempAllsData2
@@ -78,18 +142,30 @@ Partial Public Class ServiceFuncs
 
     Partial Public Class PMMachineInfoHandler
         Partial Public Class EGMHolder
+            Partial Public Class ADLHolder
+                Partial Public Class MeterdataLogic
+                    ''' <summary>Machine totals a message may carry; they replace the holder's before it takes the message.</summary>
+                    Public Property PMTrans As ADLPMSLogic
+
+                    ''' <summary>A new meter record for this message; the callers fill its values.</summary>
+                    Public Function ToAMC() As AMC
+                        Return New AMC
+                    End Function
+                End Class
+            End Class
+
             Partial Public Class SessionHandler
                 Partial Public Class TempSessionAd
                     ' The session this node holds, and its neighbours in the chain of sessions.
                     Protected _session As NMPApp.ISession
-                    Protected _prevsessad As TempSessionAd
-                    Protected _nextsad As TempSessionAd
+                    Friend _prevsessad As TempSessionAd
+                    Friend _nextsad As TempSessionAd
                 End Class
 
                 Partial Public Class SessionAd
                     Protected _session As Overriders.ITSess
-                    Protected _prevsessad As SessionAd
-                    Protected _nextsad As SessionAd
+                    Friend _prevsessad As SessionAd
+                    Friend _nextsad As SessionAd
                 End Class
 
                 Partial Public Class TempAllsessionData
@@ -108,4 +184,49 @@ Partial Public Class ServiceFuncs
         End Class
     End Class
 
+End Class
+
+Partial Public Class SessionTotalBuilder
+    ''' <summary>
+    ''' One result over the sessions in the order given: their meters added up, the card times of the
+    ''' first and the last, and the sessions themselves in FinalSessList.
+    ''' </summary>
+    Public Function GetTotalsFromList(lst As IList, lstegm As List(Of NMPApp.PlaySafe.IEGM), als As NMPApp.MultiSessionStat) As AllSessionTotalResults
+        Dim r As New AllSessionTotalResults(lst, lstegm, als)
+        For Each s As NMPApp.ISessionWithStartEnd In lst
+            r.Cash_In += s.Cash_In
+            r.ElectronicFundsIn += s.ElectronicFundsIn
+            r.TicketedFundsIn += s.TicketedFundsIn
+            r.TotalFundsIn += s.TotalFundsIn
+            r.FundsOut += s.FundsOut
+            r.Turnover += s.Turnover
+            r.GameAndSAPWon += s.GameAndSAPWon
+            r.WinsMeter += s.WinsMeter
+            r.GamesPlayed += s.GamesPlayed
+            r.FinalSessList.Add(s)
+        Next
+        If lst.Count > 0 Then
+            r.CardTimeStart = CType(lst(0), NMPApp.ISessionWithStartEnd).CardTimeStart
+            r.CardTimeFinish = CType(lst(lst.Count - 1), NMPApp.ISessionWithStartEnd).CardTimeFinish
+        End If
+        Return r
+    End Function
+End Class
+
+Partial Public Class ImportSpecLogic
+    ''' <summary>
+    ''' One import column for each header field whose name is a column of c (case ignored), at that
+    ''' field's index; other header fields get none.
+    ''' </summary>
+    Private Function lAutoCreateLineColumns(Of c As Structure)(colnameline As String) As List(Of DAL.OBJ.ImportCol)
+        Dim lst As New List(Of DAL.OBJ.ImportCol)
+        Dim names = colnameline.Split(Chr(Me.ColDelimiter))
+        For i = 0 To names.Length - 1
+            Dim ct As c
+            If [Enum].TryParse(Of c)(names(i).Trim, True, ct) Then
+                lst.Add(New DAL.OBJ.ImportCol With {.ImportSpec_Parent = Me, .ColIndex = i, .ColType = Convert.ToInt16(ct)})
+            End If
+        Next
+        Return lst
+    End Function
 End Class

@@ -36,12 +36,12 @@ Partial Public Class ServiceFuncs
                             For Each wgd In lst
                                 ' A positive nbm means part of Funds_Out was not paid by ticket,
                                 ' and that part can be carried into a later session.
-                                Dim nbm As Long = CType(wgd, DAL.OBJ.WatchGroupDataDirect).Funds_Out - CType(wgd, DAL.OBJ.WatchGroupDataDirect).TicketsOut
+                                Dim nbm As Long = CType(wgd, DAL.OBJ.WatchGroupDataDirect).FundsOut - CType(wgd, DAL.OBJ.WatchGroupDataDirect).TicketsOut
                                 If nbm > 0 Then
                                     ' wgdc keeps the latest reading so far that had such an
                                     ' untaken cash out.
                                     wgdc = wgd
-                                    wgdc.UnallocatedCashOutFornextSession = CType(wgd, DAL.OBJ.WatchGroupDataDirect).Funds_Out - CType(wgd, DAL.OBJ.WatchGroupDataDirect).TicketsOut
+                                    wgdc.UnallocatedCashOutFornextSession = CType(wgd, DAL.OBJ.WatchGroupDataDirect).FundsOut - CType(wgd, DAL.OBJ.WatchGroupDataDirect).TicketsOut
                                 End If
 
                                 If Not _lstSession.Contains(wgd.Session_ID) Then _lstSession.Add(wgd.Session_ID)
@@ -70,13 +70,13 @@ Partial Public Class ServiceFuncs
                             ' Debit_Non_Electronic is the sum of cash and ticket money in; 200
                             ' cash plus 50 in tickets adds 250.
                             Debit_Non_Electronic += CType(WGD, DAL.OBJ.WatchGroupDataDirect).Cash_In + WGD.TicketedFundsIn
-                            HandpayAndVoucher += CType(WGD, DAL.OBJ.WatchGroupDataDirect).Funds_Out
+                            HandpayAndVoucher += CType(WGD, DAL.OBJ.WatchGroupDataDirect).FundsOut
                             TotalGamesandSAPWon += CType(WGD, DAL.OBJ.WatchGroupDataDirect).GameAndSAPWon
                             TicketedFundsOut += CType(WGD, DAL.OBJ.WatchGroupDataDirect).TicketsOut
-                            TotalTicketsIn += CType(WGD, DAL.OBJ.WatchGroupDataDirect).TotalTicketsIn
+                            TotalTicketsIn += WGD.TicketedFundsIn
                             TicketedFundsIn += WGD.TicketedFundsIn
                             TotalTurnover += CType(WGD, DAL.OBJ.WatchGroupDataDirect).Turnover
-                            TotalGamesPlayed += CType(WGD, DAL.OBJ.WatchGroupDataDirect).Games_Played
+                            TotalGamesPlayed += CType(WGD, DAL.OBJ.WatchGroupDataDirect).GamesPlayed
                         End Sub
 
                         Private ReadOnly Property TotalFundsOut As Long
@@ -116,12 +116,12 @@ Partial Public Class ServiceFuncs
                     Public Function GetwgdSavenew(ByVal ticketsin As Long) As Overriders.Temp.TWGDLogic
                         Dim ret As New Overriders.Temp.TWGDLogic With {.AMC = Me}
                         With ret
-                            With CType(ret, DAL.OBJ.WatchGroupDataDirect)
+                            With CType(ret, DAL.OBJ.TempWGDataDirect)
                                 .Cash_In = Debit_Non_Electronic - ticketsin
                                 .TicketedFundsIn = ticketsin
-                                .ElectronicFundsIn = Debit_Electronic
-                                .Funds_Out = (Credit_Electronic + HandpayAndVoucher + Credit_Cash)
-                                .Games_Played = GamesPlayed
+                                .ElectronicFundsIn = ElectronicFundsIn
+                                .FundsOut = (Credit_Electronic + HandpayAndVoucher + Credit_Cash)
+                                .GamesPlayed = GamesPlayed
                                 .GameAndSAPWon = GameAndSAPWon
                                 .Turnover = Turnover
                                 .EGM_ID = EGM_ID
@@ -213,7 +213,7 @@ Partial Public Class ServiceFuncs
                     ''' </summary>
                     Public Function IsClosestHP(ByVal lastamc As AMC, ByVal currentamc As AMC) As AMC
                         If lastamc Is Nothing Then Return currentamc
-                        Dim he As Long = Me.Debit_Electronic
+                        Dim he As Long = Me.ElectronicFundsIn
 
                         Dim nbm As Long = he - lastamc.HandpayAndVoucher
                         Dim nbm2 As Long = he - currentamc.HandpayAndVoucher

@@ -23,7 +23,7 @@ Partial Public Class ServiceFuncs
 				Protected _parent As EGMHolder
 				Protected _dict As New Dictionary(Of String, EGMHolder.MDDiff)  'updates per specific object for a specific pmid
 				Protected _lstAddupdater As List(Of CSVTranslater.MachineData.IUpdater)
-                Protected prop As PMMachineInfo.lProp = PMMachineInfo.Prop
+                Protected prop As PMMachineInfo.lProp = DAL.OBJ.PMMachineInfo.Prop
                 Private _msgType As String
                 Protected MustOverride Function GetAddUpdaters() As List(Of CSVTranslater.MachineData.IUpdater)
                 ''' <summary>
@@ -295,7 +295,7 @@ Partial Public Class ServiceFuncs
                         End Sub
                         Friend Function GetWatchgroup() As WatchGoups
                             'add as needed.
-                            With PMMachineInfo.Prop
+                            With DAL.OBJ.PMMachineInfo.Prop
                                 If _pd IsNot Nothing Then
                                     Select Case _pd.Name
                                         Case .WinMeter
@@ -359,7 +359,7 @@ Partial Public Class ServiceFuncs
                                     'default: OnIncrement is called with an increment when an increment is detected
                                     'override only if needed for something else.
                                     'since there is no change in cashable and the onincrement is otherwise not overridden for cashable, onincrement is always called.
-                                    If PDName = PMMachineInfo.Prop.Cashable Then
+                                    If PDName = DAL.OBJ.PMMachineInfo.Prop.Cashable Then
                                         OnIncrement(ui, vm)
                                     Else
                                         If vm.increment <> 0 Then

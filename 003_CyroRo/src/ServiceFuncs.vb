@@ -689,7 +689,7 @@ Partial Public Class ServiceFuncs
         End If
 
         _reg.ShouldWrite = False
-        Dim Vsettings = AMConnectionSv.Inst.GetInputConnections(False)
+        Dim Vsettings = AMConnectionSv.Inst.GetConnections(False)
         For Each we As AMConnection In Vsettings
             we.ListeningPort = _NewPort
             AMConnectionSv.Inst.SaveObjectOneProperty(we, AMConnection.Prop.ListeningPort)

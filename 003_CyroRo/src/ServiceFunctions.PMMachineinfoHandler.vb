@@ -275,7 +275,7 @@ Partial Public Class ServiceFuncs
                         If _LastMeterData.Cashable > cfg.UpperDormancyThreshold * 100 Then
                             Return bshouldrestartDomedata
                         End If
-                        Dim timeout = cfg.Gettimeoutseconds(_LastMeterData.Cashable, _LastMeterData.HadFundsOut)
+                        Dim timeout = cfg.Gettimeoutseconds(_LastMeterData.Cashable)
                         ' Only reached once the configured timeout for this balance and funds-out
                         ' state has passed. Inside the timeout the result stays False.
                         If _LastMeterData.LastUpdatedTime.AddSeconds(timeout) < amresult.UpdateTime Then
@@ -498,7 +498,7 @@ Partial Public Class ServiceFuncs
                         md.Credit_Cash = currentdiffs.Credit_Cash
                         md.Credit_Electronic = currentdiffs.Credit_Electronic
                         md.Debit_Non_Electronic = currentdiffs.Debit_Non_Electronic
-                        md.Debit_Electronic = currentdiffs.Debit_Electronic
+                        md.ElectronicFundsIn = currentdiffs.Debit_Electronic
                         md.HandpayAndVoucher = currentdiffs.HandpayAndVoucher
                         md.Turnover = currentdiffs.Turnover
                         md.GameAndSAPWon = currentdiffs.GameAndSAPWon
@@ -533,7 +533,7 @@ Partial Public Class ServiceFuncs
                             md.Credit_Cash = Credit_Cash - .Credit_Cash
                             md.Credit_Electronic = Credit_Electronic - .Credit_Electronic
                             md.Debit_Non_Electronic = Debit_Non_Electronic - .Debit_Non_Electronic
-                            md.Debit_Electronic = Debit_Electronic - .Debit_Electronic
+                            md.ElectronicFundsIn = Debit_Electronic - .Debit_Electronic
                             md.HandpayAndVoucher = HandpayAndVoucher - .HandpayAndVoucher
                             md.Turnover = Turnover - .Turnover
                             md.GameAndSAPWon = GameAndSAPWon - .GameAndSAPWon

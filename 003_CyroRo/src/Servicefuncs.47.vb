@@ -328,7 +328,7 @@ Partial Public Class ServiceFuncs
                                 ' replaces an earlier one.
                                 Select Case Inc.wg
                                     Case NMPApp.WatchGoups.ecbillin
-                                        pms.FundsIn = Inc.Totalincrement
+                                        pms.Cash_In = Inc.Totalincrement
                                         lst.Add(.FundsIn)
                                     Case NMPApp.WatchGoups.BILLOUT
                                         If fundsout = -1 Then
@@ -448,7 +448,7 @@ Partial Public Class ServiceFuncs
                             Return True
                         ElseIf HasFundsOut Then
                             Return True
-                        ElseIf _WatchdataBuilder(CashableValue) Then
+                        ElseIf _WatchdataBuilder.HasdataChanges(CashableValue) Then
                             Return True
                         End If
                         Return False

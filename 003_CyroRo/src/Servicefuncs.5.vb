@@ -671,7 +671,7 @@ Partial Public Class ServiceFuncs
             For Each c In Me._lst
                 ' Only NotifyMe JSON connections that accept the alert and use confirmation add
                 ' their key.
-                If (c.AMCon.ConType = ConnectionTypes.NotifyMeV1Json Or c.AMCon.ConType = ConnectionTypes.NotifyMeJsonTcpip) AndAlso c.AMCon.CanSend(NMPApp.Output.OutPutdataTypes.PlayerAlerts, ainfo) Then
+                If (c.AMCon.ConType = NMPApp.ConnectionTypes.NotifyMeV1Json Or c.AMCon.ConType = NMPApp.ConnectionTypes.NotifyMeJsonTcpip) AndAlso c.AMCon.CanSend(NMPApp.Output.OutPutdataTypes.PlayerAlerts, ainfo) Then
                     If c.AMCon.UseNotifyMeConfirmation Then
                         Lst.Add(DirectCast(c.AMCon, SQLObject).PrimaryKey)
                     End If

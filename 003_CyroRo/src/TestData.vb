@@ -22,8 +22,8 @@ Public Class TestData
             wgd.Turnover = testwgd.Turnover
             With testwgd
                 wgd.GameAndSAPWon = .GameAndSAPWon
-                wgd.Games_Played = .Games_Played
-                wgd.Funds_Out = .Funds_Out
+                wgd.GamesPlayed = .Games_Played
+                wgd.FundsOut = .Funds_Out
                 wgd.ElectronicFundsIn = .ElectronicFundsIn
                 wgd.Cash_In = .TicketedFundsIn + .Cash_In
                 wgd.UpdateTime = .UpdateTime.AddYears(1)

@@ -72,7 +72,7 @@ Public Class frmAllsessions
             If cp IsNot Nothing Then
                 If psal IsNot Nothing Then
                     ' The single-row path passes the session list from cp.so and no readings list.
-                    PMMachineInfoHandler.EGMHolder.ADLHolder.CheckNonMemberAlertsTest(cp.so.SessionidList, psal.AlertType, Nothing)
+                    PMMachineInfoHandler.EGMHolder.ADLHolder.CheckNonMemberAlertsTest(Of AlertTest.AmcPres)(cp.so.SessionidList, psal.AlertType, Nothing)
                 End If
 
             End If

@@ -242,7 +242,7 @@ Public Class frmMemberSummary
         _rmaker.ReportPeriods = DateFinder1.RDdates
         Dim rcols = _ReportcolumnBuilder.BuildReportColumns2
         _rmaker.SetColumns(rcols.Values.ToList)
-        _rmaker.Activefilter = GridView1.ActiveFilterString
+        _rmaker.Filter = GridView1.ActiveFilterString
         Dim ss As String() = GridView1.ActiveFilterString.Split("["c)
         Dim fs As New List(Of sFilter)
         For Each s In ss
@@ -270,7 +270,7 @@ Public Class frmMemberSummary
     Private Sub barScheduleReport_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barScheduleReport.ItemClick
         Dim rcols = _ReportcolumnBuilder.BuildReportColumns2
         _rmaker.SetColumns(rcols.Values.ToList)
-        _rmaker.Activefilter = GridView1.ActiveFilterString
+        _rmaker.Filter = GridView1.ActiveFilterString
         Dim frm As New frmGridReportAddEdit(_rmaker.ERI, True)
         frm.ShowDialog()
     End Sub

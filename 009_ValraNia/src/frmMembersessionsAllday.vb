@@ -60,7 +60,7 @@ Public Class frmMembersessionsAllday
 
         ' Only group rows on the session column get custom text, taken from the WGDMS at that row
         ' handle.
-        If (info.Column.FieldName = MemberSession_ID) Then
+        If (info.Column.FieldName = DAL.OBJ.WatchGroupDataDirect.Prop.MemberSession_ID) Then
             info.GroupText = wg.GroupHeaderString
 
         End If
@@ -370,7 +370,7 @@ Public Class frmMembersessionsAllday
 
         Public Function Getdatasource() As List(Of WGDMS)
 
-            For Each ms In _lstd.msList
+            For Each ms As NMPApp.MemSess.IMemberSessionEx In _lstd.msList
                 ' Add throws on a duplicate MemberSession_ID. Because _dictmso is never cleared,
                 ' calling Getdatasource a second time on the same builder also throws.
                 _dictmso.Add(ms.MemberSession_ID, New MSObject(ms))

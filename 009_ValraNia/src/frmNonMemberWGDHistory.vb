@@ -53,25 +53,25 @@ Public Class frmNonMemberWGDHistory
         End Sub
 
         Private _wgd As WGDMS
-        Public Property CardTimeStart As Date Implements NMPApp.MemSess.IMemberSessionBasic.CardTimeStart
-        Public Property CardTimeFinish As Date Implements NMPApp.MemSess.IMemberSessionBasic.CardTimeFinish
+        Public Property CardTimeStart As Date Implements NMPApp.MemSess.IMemberSessionEx.CardTimeStart
+        Public Property CardTimeFinish As Date Implements NMPApp.MemSess.IMemberSessionEx.CardTimeFinish
 
 
-        Public Property MemberId As String Implements NMPApp.MemSess.IMemberSessionBasic.MemberId
-        Property CardOutTime As Date Implements NMPApp.MemSess.IMemberSessionBasic.CardOutTime
-        Property NetTotalFundsInd As Double Implements NMPApp.MemSess.IMemberSessionBasic.NetTotalFundsInd
-        ReadOnly Property NetWinLoss As Long Implements NMPApp.MemSess.IMemberSessionBasic.NetWinLoss
-        ReadOnly Property TotaFundsIn As Long Implements NMPApp.MemSess.IMemberSessionBasic.TotaFundsIn
-        Public Property FundsOut As Long Implements NMPApp.MemSess.IMemberSessionBasic.FundsOut
-        Public Property TempMember_ID As Long Implements NMPApp.MemSess.IMemberSessionBasic.TempMember_ID
-        Public Property EGM_ID As Integer Implements NMPApp.MemSess.IMemberSessionBasic.EGM_ID
-        Public Property MemberSession_ID As Long Implements NMPApp.MemSess.IMemberSessionBasic.MemberSession_ID
-        ReadOnly Property HasCardOut As Boolean Implements NMPApp.MemSess.IMemberSessionBasic.HasCardOut
-        Public Property LastWatchGroupData_ID As Long Implements NMPApp.MemSess.IMemberSessionBasic.LastWatchGroupData_ID
-        Public Property LastWGDUpdateTime As Date Implements NMPApp.MemSess.IMemberSessionBasic.LastWGDUpdateTime
-        Public Property MemberName As String Implements NMPApp.MemSess.IMemberSessionBasic.MemberName
-        Public Property TimedOutLowCashable As Boolean Implements NMPApp.MemSess.IMemberSessionBasic.TimedOutLowCashable
-        Public Property FirstUpdateTime As Date Implements NMPApp.MemSess.IMemberSessionBasic.FirstUpdateTime
+        Public Property MemberId As String Implements NMPApp.MemSess.IMemberSessionEx.MemberId
+        Property CardOutTime As Date Implements NMPApp.MemSess.IMemberSessionEx.CardOutTime
+        Property NetTotalFundsInd As Double Implements NMPApp.MemSess.IMemberSessionEx.NetTotalFundsInd
+        ReadOnly Property NetWinLoss As Long Implements NMPApp.MemSess.IMemberSessionEx.NetWinLoss
+        ReadOnly Property TotaFundsIn As Long Implements NMPApp.MemSess.IMemberSessionEx.TotaFundsIn
+        Public Property FundsOut As Long Implements NMPApp.MemSess.IMemberSessionEx.FundsOut
+        Public Property TempMember_ID As Long Implements NMPApp.MemSess.IMemberSessionEx.TempMember_ID
+        Public Property EGM_ID As Integer Implements NMPApp.MemSess.IMemberSessionEx.EGM_ID
+        Public Property MemberSession_ID As Long Implements NMPApp.MemSess.IMemberSessionEx.MemberSession_ID
+        ReadOnly Property HasCardOut As Boolean Implements NMPApp.MemSess.IMemberSessionEx.HasCardOut
+        Public Property LastWatchGroupData_ID As Long Implements NMPApp.MemSess.IMemberSessionEx.LastWatchGroupData_ID
+        Public Property LastWGDUpdateTime As Date Implements NMPApp.MemSess.IMemberSessionEx.LastWGDUpdateTime
+        Public Property MemberName As String Implements NMPApp.MemSess.IMemberSessionEx.MemberName
+        Public Property TimedOutLowCashable As Boolean Implements NMPApp.MemSess.IMemberSessionEx.TimedOutLowCashable
+        Public Property FirstUpdateTime As Date Implements NMPApp.MemSess.IMemberSessionEx.FirstUpdateTime
     End Class
 
 
@@ -109,25 +109,25 @@ Public Class frmNonMemberWGDHistory
         End Sub
 
         Private _wgd As WGDMS
-        Public Property CardTimeStart As Date Implements NMPApp.MemSess.IMemberSessionBasic.CardTimeStart
-        Property CardTimeFinish As Date Implements NMPApp.MemSess.IMemberSessionBasic.CardTimeFinish
+        Public Property CardTimeStart As Date Implements NMPApp.MemSess.IMemberSessionEx.CardTimeStart
+        Property CardTimeFinish As Date Implements NMPApp.MemSess.IMemberSessionEx.CardTimeFinish
 
 
-        Public Property MemberId As String Implements NMPApp.MemSess.IMemberSessionBasic.MemberId
-        Public Property CardOutTime As Date Implements NMPApp.MemSess.IMemberSessionBasic.CardOutTime
-        Public Property NetTotalFundsInd As Double Implements NMPApp.MemSess.IMemberSessionBasic.NetTotalFundsInd
-        ReadOnly Property NetWinLoss As Long Implements NMPApp.MemSess.IMemberSessionBasic.NetWinLoss
-        ReadOnly Property TotaFundsIn As Long Implements NMPApp.MemSess.IMemberSessionBasic.TotaFundsIn
-        Public Property FundsOut As Long Implements NMPApp.MemSess.IMemberSessionBasic.FundsOut
-        Public Property TempMember_ID As Long Implements NMPApp.MemSess.IMemberSessionBasic.TempMember_ID
-        Public Property EGM_ID As Integer Implements NMPApp.MemSess.IMemberSessionBasic.EGM_ID
-        Public Property MemberSession_ID As Long Implements NMPApp.MemSess.IMemberSessionBasic.MemberSession_ID
-        ReadOnly Property HasCardOut As Boolean Implements NMPApp.MemSess.IMemberSessionBasic.HasCardOut
-        Public Property LastWatchGroupData_ID As Long Implements NMPApp.MemSess.IMemberSessionBasic.LastWatchGroupData_ID
-        Public Property LastWGDUpdateTime As Date Implements NMPApp.MemSess.IMemberSessionBasic.LastWGDUpdateTime
-        Public Property MemberName As String Implements NMPApp.MemSess.IMemberSessionBasic.MemberName
-        Public Property TimedOutLowCashable As Boolean Implements NMPApp.MemSess.IMemberSessionBasic.TimedOutLowCashable
-        Public Property FirstUpdateTime As Date Implements NMPApp.MemSess.IMemberSessionBasic.FirstUpdateTime
+        Public Property MemberId As String Implements NMPApp.MemSess.IMemberSessionEx.MemberId
+        Public Property CardOutTime As Date Implements NMPApp.MemSess.IMemberSessionEx.CardOutTime
+        Public Property NetTotalFundsInd As Double Implements NMPApp.MemSess.IMemberSessionEx.NetTotalFundsInd
+        ReadOnly Property NetWinLoss As Long Implements NMPApp.MemSess.IMemberSessionEx.NetWinLoss
+        ReadOnly Property TotaFundsIn As Long Implements NMPApp.MemSess.IMemberSessionEx.TotaFundsIn
+        Public Property FundsOut As Long Implements NMPApp.MemSess.IMemberSessionEx.FundsOut
+        Public Property TempMember_ID As Long Implements NMPApp.MemSess.IMemberSessionEx.TempMember_ID
+        Public Property EGM_ID As Integer Implements NMPApp.MemSess.IMemberSessionEx.EGM_ID
+        Public Property MemberSession_ID As Long Implements NMPApp.MemSess.IMemberSessionEx.MemberSession_ID
+        ReadOnly Property HasCardOut As Boolean Implements NMPApp.MemSess.IMemberSessionEx.HasCardOut
+        Public Property LastWatchGroupData_ID As Long Implements NMPApp.MemSess.IMemberSessionEx.LastWatchGroupData_ID
+        Public Property LastWGDUpdateTime As Date Implements NMPApp.MemSess.IMemberSessionEx.LastWGDUpdateTime
+        Public Property MemberName As String Implements NMPApp.MemSess.IMemberSessionEx.MemberName
+        Public Property TimedOutLowCashable As Boolean Implements NMPApp.MemSess.IMemberSessionEx.TimedOutLowCashable
+        Public Property FirstUpdateTime As Date Implements NMPApp.MemSess.IMemberSessionEx.FirstUpdateTime
     End Class
 
     ''' <summary>

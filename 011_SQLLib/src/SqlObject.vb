@@ -463,6 +463,11 @@ Public MustInherit Class SqlObject
             Return cmd
         End Function
 
+        ''' <summary>Sets obj's values from a row this query's SQL returned (read by the caller).</summary>
+        Public Sub SetCurrentvalues(dr As DataRow, obj As SqlObject)
+            Fill(obj, dr)
+        End Sub
+
         ''' <summary>Fills a new object of type g (or the root type) from a row of this query.</summary>
         Friend Function Fill(obj As SqlObject, dr As DataRow) As SqlObject
             If Source IsNot Nothing AndAlso Source.GetTableName <> obj.GetTableName Then obj.SetTableName(Source.GetTableName)

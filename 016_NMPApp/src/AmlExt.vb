@@ -53,6 +53,16 @@ Public Enum AlertdataSeverity
     RunDownHighCashOnHand = 30
     Minor = 31
     EFTIFailureWarning = 32
+    ' The service's misc alert builders (003) raise these.
+    DisableNonLoggernHang = 33
+    JustDiscoveredMachineOutOfService = 34
+    AutoUnLockCardNotAtAllGamesMutigame = 35
+    MachinesetupReviewrequired = 36
+    EGM_FundsOut_Alerts = 37
+    PriceAnomaly = 38
+    ' The service's AMLAlertKeeper files these under the AlertdataReportSeverity of the same name.
+    Funds_out_immediately = AlertdataReportSeverity.Funds_out_immediately
+    Duration = AlertdataReportSeverity.Duration
 End Enum
 
 Public Enum AlertdataType

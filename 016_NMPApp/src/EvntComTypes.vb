@@ -30,6 +30,9 @@ Public Enum ConnectionTypes
     Neogate = 16
     Tito = 17
     Server = 18
+    ' The NotifyMe JSON outputs whose confirmation keys the service's output handler collects (003).
+    NotifyMeV1Json = 19
+    NotifyMeJsonTcpip = 20
 End Enum
 
 Public Enum ConnectionAlertType

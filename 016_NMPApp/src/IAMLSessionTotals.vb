@@ -39,6 +39,10 @@ Public Interface IAMLSessionTotals
     ''' </summary>
     Property TicketedFundsOut As Long
     Property TicketedFundsIn As Long
+    ''' <summary>
+    ''' All ticket money in (the AML factors take it off the non-electronic debit).
+    ''' </summary>
+    Property TotalTicketsIn As Long
 
 
 #Region "AML Report AMJ sessions"

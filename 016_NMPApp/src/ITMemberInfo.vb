@@ -19,5 +19,9 @@ Public Interface ITMemberInfo
     Property CardFinishTime As DateTime
 
     Sub CheckMachineId()
+    ''' <summary>
+    ''' The decoded card line holds all that a member line needs (the file decoder reads it).
+    ''' </summary>
+    ReadOnly Property IscompletOk As Boolean
 
 End Interface

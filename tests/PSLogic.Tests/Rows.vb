@@ -30,6 +30,7 @@ Public Class TMember
     Public Property NotifyChars As String Implements ITMemberInfo.NotifyChars
     Public Property ResetNo As Long Implements ITMemberInfo.ResetNo
     Public Property CardFinishTime As Date Implements ITMemberInfo.CardFinishTime
+    Public ReadOnly Property IscompletOk As Boolean = True Implements ITMemberInfo.IscompletOk
     Public Sub SaveMe() Implements ITMemberInfo.SaveMe
     End Sub
     Public Sub SaveSessionId() Implements ITMemberInfo.SaveSessionId

@@ -40,7 +40,7 @@ Public Class Importer
                 For Each a In l
                     Dim bool = False
                     For Each ex In exrows
-                        If a.SubType = ex.SubType AndAlso a.EventCode = ex.EventCode Then
+                        If a.SubType = ex.SubType AndAlso a.DBVal = ex.DBVal Then
                             bool = True
                             Exit For
                         End If

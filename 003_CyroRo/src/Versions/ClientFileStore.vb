@@ -434,9 +434,9 @@ Namespace Versions
             End If
 
             Dim check = FileList.Check(c.Folder)
-            If check.State <> FileList.States.Match Then
+            If check.State <> FileList.States.Ok Then
                 r.Outcome = Outcomes.FolderMismatch
-                r.Detail = If(check.State = FileList.States.Different,
+                r.Detail = If(check.State = FileList.States.Mismatch,
                               check.Summary() & " (" & check.Detail(10) & ")",
                               check.Summary() & " " & check.ErrorText)
                 Exit Sub

@@ -59,7 +59,7 @@ Public Class PresColinfo
         Else
             col.Caption = Name
         End If
-        If FormatType <> DevReportSettings.FormatType.None Then
+        If FormatType <> MivaLio.Columns.FormatType.None Then
             col.DisplayFormat.FormatType = FormatType
             col.DisplayFormat.FormatString = SFormat
         End If

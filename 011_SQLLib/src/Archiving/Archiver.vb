@@ -172,6 +172,7 @@ Public MustInherit Class ArchiveReporter(Of T As {New, SqlObject}, c As {New, Sq
 
     Private ReadOnly Property Holder As ReportArchHolder
         Get
+            If _ArchHolder Is Nothing Then Init()
             Return CType(_ArchHolder, ReportArchHolder)
         End Get
     End Property

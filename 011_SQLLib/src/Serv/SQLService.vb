@@ -51,7 +51,7 @@ Public MustInherit Class SQLService(Of T As {New, SqlObject})
         Dim lst As New List(Of g)
         Dim dt = GetDataTableWithErr(sqldata.GetMe)
         If dt Is Nothing Then Return lst
-        Dim ot = If(GetType(g).IsInterface OrElse GetType(g).IsAbstract, sqldata.GetMe.ObjectType, GetType(g))
+        Dim ot = If(GetType(g).IsInterface OrElse GetType(g).IsAbstract OrElse (sqldata.GetMe.ObjectType IsNot Nothing AndAlso GetType(g).IsAssignableFrom(sqldata.GetMe.ObjectType)), sqldata.GetMe.ObjectType, GetType(g))
         For Each dr As DataRow In dt.Rows
             lst.Add(CType(CObj(sqldata.GetMe.Fill(CType(Activator.CreateInstance(ot), SqlObject), dr)), g))
         Next
@@ -68,6 +68,11 @@ Public MustInherit Class SQLService(Of T As {New, SqlObject})
 
     Public Function GetListFromQueryGeneric(Of g As {New, SqlObject})(sqldata As JoinInfo(Of g)) As List(Of g)
         Return GetListFromQuery(Of g)(CType(sqldata, JoinInfo))
+    End Function
+
+    ''' <summary>Every row of this service's table, read as objects of type g.</summary>
+    Public Function GetAllOf(Of g As {New, SqlObject})() As List(Of g)
+        Return GetListFromQuery(GetNonInheritedJoin(Of g)())
     End Function
 
     ''' <summary>The first object the query gives, or Nothing.</summary>

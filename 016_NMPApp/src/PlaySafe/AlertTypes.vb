@@ -55,6 +55,24 @@ Namespace PlaySafe
         BigJackPot = 39
         SmallJackpot = 40
         ProgessiveJackpot = 41
+        ' The service (003) checks and raises these.
+        ImmediateTicketIn = 42
+        PlayerInactivity = 43
+        ExtendedPlay = 44
+        CardoutZeroCredits = 45
+        NoActivtyHandpay = 46
+        MultiSessionOver3Hours = 47
+        MultiSessionBreak = 48
+        ExceedLoss = 49
+        ExceedTimeatMachine = 50
+        MultiSessionExceedNetLoss = 51
+        ExceedFunds = 52
+        Excessive_play_without_resting = 53
+        Multi_Excessive_play_without_resting = 54
+        High_loss_per_deposit_ratio = 55
+        Multi_High_loss_per_deposit_ratio = 56
+        Maximum_depletion_and_resting_time = 57
+        Multi_Maximum_depletion_and_resting_time = 58
     End Enum
 
 End Namespace

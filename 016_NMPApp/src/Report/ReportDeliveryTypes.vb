@@ -59,6 +59,10 @@ Namespace Output
         PlayerTrax = 25
         MIN_JACKPOT_DEC = 26
         SentinelMachineMeters = 27
+        ' The data types the service's output connections check before sending (003).
+        PlayerAlerts = 28
+        MachineAlert = 29
+        JackpotAlert = 30
     End Enum
 
     ''' <summary>

@@ -29,6 +29,23 @@ Namespace Serv
         Public Sub New()
             MyBase.New()
         End Sub
+
+        ''' <summary>Sets a member session's ticketed funds in and cash in (the service recounts them from its meter rows).</summary>
+        Public Sub UpdateTicketsIn(memberSessionId As Long, ticketsin As Long, cashin As Long)
+            Dim ji As JoinInfo = Me.GetNewJoin
+            ji.Where(prop.PrimaryKey, memberSessionId)
+            ji.AddUpdate(prop.TicketedFundsIn, ticketsin)
+            ji.AddUpdate(prop.Cash_In, cashin)
+            Me.PerformActionQuery(ji.GetMe, SqlObject.JoinInfo.queryTypes.UPDATE)
+        End Sub
+
+        ''' <summary>Sets a member session's tickets out.</summary>
+        Public Sub UpdateTicketsout(memberSessionId As Long, ticketsout As Long)
+            Dim ji As JoinInfo = Me.GetNewJoin
+            ji.Where(prop.PrimaryKey, memberSessionId)
+            ji.AddUpdate(prop.TicketsOut, ticketsout)
+            Me.PerformActionQuery(ji.GetMe, SqlObject.JoinInfo.queryTypes.UPDATE)
+        End Sub
         ''' <summary>
         ''' Latest row of any status for this member on this machine. Latest means highest primary
         ''' key, which assumes keys rise in insertion order. Returns Nothing when no row matches.

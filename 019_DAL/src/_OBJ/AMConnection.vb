@@ -593,13 +593,22 @@ Public Class AMConnection
     End Property
 
 
-    Public Property ImportDirectory As String
+    Public Overridable Property ImportDirectory As String
         Get
             If AMCFileMapInfo_Parent IsNot Nothing Then Return AMCFileMapInfo_Parent.ImportDirectory
             Return ""
         End Get
         Set(ByVal value As String)
             If AMCFileMapInfo_Parent IsNot Nothing Then AMCFileMapInfo_Parent.ImportDirectory = value
+        End Set
+    End Property
+    Public Overridable Property ArchiveDeletionDays As Integer
+        Get
+            If AMCFileMapInfo_Parent IsNot Nothing Then Return AMCFileMapInfo_Parent.ArchiveDeletionDays
+            Return 0
+        End Get
+        Set(ByVal value As Integer)
+            If AMCFileMapInfo_Parent IsNot Nothing Then AMCFileMapInfo_Parent.ArchiveDeletionDays = value
         End Set
     End Property
     Public Property ImportFilePattern As String

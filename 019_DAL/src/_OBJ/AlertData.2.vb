@@ -28,6 +28,16 @@ Namespace OBJ
             End Set
         End Property
 
+        Public Property TotalTicketsIn As Long Implements IAMLSessionTotals.TotalTicketsIn
+            Get
+                ' Another name for TicketedFundsIn, in cents.
+                Return TicketedFundsIn
+            End Get
+            Set(ByVal value As Long)
+                TicketedFundsIn = value
+            End Set
+        End Property
+
         ''' <summary>
         ''' Reads as TotalFundsIn plus TicketedFundsIn, but the setter stores the value minus the
         ''' current TicketedFundsIn. Set TicketedFundsIn first. For example, with TicketedFundsIn =

@@ -295,6 +295,14 @@ Namespace OBJ
       End Set
     End Property
 
+    Public Property VenueGroup As String
+      Get
+        Return _VenueGroup
+      End Get
+      Set(value As String)
+        _VenueGroup = value
+      End Set
+    End Property
     Private Property ISiteNameHolder_SiteName As String Implements ISiteNameHolder.SiteName
       Get
         ' The encrypter's site name is the venue group field. It is separate from the public

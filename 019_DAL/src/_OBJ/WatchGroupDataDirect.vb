@@ -138,7 +138,7 @@ Namespace OBJ
             End Set
         End Property
 
-        Public Property MatchedFundInWGD_ID() As Long
+        Public Overridable Property MatchedFundInWGD_ID() As Long
             Get
                 Return GetValue(0, Prop.MatchedFundInWGD_ID)
             End Get
@@ -163,7 +163,7 @@ Namespace OBJ
                 SetValue(value, Prop.LongSession_ID)
             End Set
         End Property
-        Public Property PreviousWGD_ID() As Long Implements IWGDWithMatching.PreviousWGD_ID
+        Public Overridable Property PreviousWGD_ID() As Long Implements IWGDWithMatching.PreviousWGD_ID
 
             Set(value As Long)
                 SetValue(value, Prop.PreviousWGD_ID)

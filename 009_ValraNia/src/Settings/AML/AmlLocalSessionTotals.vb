@@ -17,7 +17,7 @@ Public Class AmlLocalSessionTotals
     ''' The result is in dollars: turnover cents divided by games times 100. For example, 5000 cents
     ''' over 20 games gives 2.5. A zero game count yields 0 instead of dividing by zero.
     ''' </summary>
-    Public ReadOnly Property AverageBet As Double Implements IAMLSessionTotals.AverageBet
+    Public ReadOnly Property AverageBet As Double
         Get
             Dim TGp = TotalGamesPlayed * 100
             ' A nonzero Long converts to True, so a negative count also goes through the division.
@@ -31,7 +31,7 @@ Public Class AmlLocalSessionTotals
 #End Region
 
 #Region "Decimal properties"
-    Public Property TurnoverDec As Double Implements IAMLSessionTotals.TurnoverDec
+    Public Property TurnoverDec As Double
         Get
             TurnoverDec = TotalTurnover / 100
         End Get
@@ -41,7 +41,7 @@ Public Class AmlLocalSessionTotals
         End Set
     End Property
 
-    Public Property GameAndSAPWonDec As Double Implements IAMLSessionTotals.GameAndSAPWonDec
+    Public Property GameAndSAPWonDec As Double
         Get
             GameAndSAPWonDec = TotalGamesandSAPWon / 100
         End Get
@@ -50,7 +50,7 @@ Public Class AmlLocalSessionTotals
         End Set
     End Property
 
-    Public Property TicketedfundsOutDec As Double Implements IAMLSessionTotals.TicketedfundsOutDec
+    Public Property TicketedfundsOutDec As Double
         Get
             TicketedfundsOutDec = TicketedFundsOut / 100
         End Get
@@ -62,9 +62,17 @@ Public Class AmlLocalSessionTotals
     ''' <summary>
     ''' Auto-property stored in dollars on its own, not linked to any cents field.
     ''' </summary>
-    Public Property TicketedfundsInDec As Double Implements IAMLSessionTotals.TicketedfundsInDec
+    Public Property TicketedfundsInDec As Double
+    Public Property TicketedFundsIn As Long Implements IAMLSessionTotals.TicketedFundsIn
+        Get
+            Return CLng(TicketedfundsInDec * 100)
+        End Get
+        Set(value As Long)
+            TicketedfundsInDec = value / 100
+        End Set
+    End Property
 
-    Public Property TotalCashTransferedBeteweenSessionsDec As Double Implements IAMLSessionTotals.TotalCashTransferedBeteweenSessionsDec
+    Public Property TotalCashTransferedBeteweenSessionsDec As Double
         Get
             TotalCashTransferedBeteweenSessionsDec = CashTransferedBeteweenSessions / 100
         End Get
@@ -76,12 +84,12 @@ Public Class AmlLocalSessionTotals
     ''' <summary>
     ''' Independent of Cash_In, so setting one leaves the other unchanged.
     ''' </summary>
-    Public Property CashInDec As Double Implements IAMLSessionTotals.CashInDec
+    Public Property CashInDec As Double
 
     ''' <summary>
     ''' Reads the same field as Debit_ElectronicDec, so setting that property changes this one.
     ''' </summary>
-    Public ReadOnly Property ElectronicFundsInDec As Double Implements IAMLSessionTotals.ElectronicFundsInDec
+    Public ReadOnly Property ElectronicFundsInDec As Double
         Get
             ElectronicFundsInDec = ElectronicFundsIn / 100
         End Get
@@ -90,13 +98,13 @@ Public Class AmlLocalSessionTotals
     ''' <summary>
     ''' Same source as TicketedfundsOutDec, since both report TicketedFundsOut.
     ''' </summary>
-    Public ReadOnly Property TicketsToEGMDec As Double Implements IAMLSessionTotals.TicketsToEGMDec
+    Public ReadOnly Property TicketsToEGMDec As Double
         Get
             TicketsToEGMDec = TicketedFundsOut / 100
         End Get
     End Property
 
-    Public Property Debit_ElectronicDec As Double Implements IAMLSessionTotals.Debit_ElectronicDec
+    Public Property Debit_ElectronicDec As Double
         Get
             Debit_ElectronicDec = ElectronicFundsIn / 100
         End Get
@@ -106,7 +114,7 @@ Public Class AmlLocalSessionTotals
         End Set
     End Property
 
-    Public Property Debit_Non_ElectronicDec As Double Implements IAMLSessionTotals.Debit_Non_ElectronicDec
+    Public Property Debit_Non_ElectronicDec As Double
         Get
             Debit_Non_ElectronicDec = Debit_Non_Electronic / 100
         End Get
@@ -116,7 +124,7 @@ Public Class AmlLocalSessionTotals
         End Set
     End Property
 
-    Public Property HandpayAndVoucherDec As Double Implements IAMLSessionTotals.HandpayAndVoucherDec
+    Public Property HandpayAndVoucherDec As Double
         Get
             HandpayAndVoucherDec = HandpayAndVoucher / 100
         End Get
@@ -125,7 +133,7 @@ Public Class AmlLocalSessionTotals
         End Set
     End Property
 
-    Public Property Credit_CashDec As Double Implements IAMLSessionTotals.Credit_CashDec
+    Public Property Credit_CashDec As Double
         Get
             Credit_CashDec = Credit_Cash / 100
         End Get
@@ -134,7 +142,7 @@ Public Class AmlLocalSessionTotals
         End Set
     End Property
 
-    Public Property Credit_ElectronicDec As Double Implements IAMLSessionTotals.Credit_ElectronicDec
+    Public Property Credit_ElectronicDec As Double
         Get
             Credit_ElectronicDec = Credit_Electronic / 100
         End Get
@@ -143,7 +151,7 @@ Public Class AmlLocalSessionTotals
         End Set
     End Property
 
-    Public Property LastTicketedfundsoutDec As Double Implements IAMLSessionTotals.LastTicketedfundsoutDec
+    Public Property LastTicketedfundsoutDec As Double
         Get
             LastTicketedfundsoutDec = LastTicketedFundsOut / 100
         End Get
@@ -176,9 +184,9 @@ Public Class AmlLocalSessionTotals
     ''' <summary>
     ''' Held in dollars directly, with no cents counterpart.
     ''' </summary>
-    Public Property FundsOutNotToEGMDec As Double Implements IAMLSessionTotals.FundsOutNotToEGMDec
+    Public Property FundsOutNotToEGMDec As Double
 
-    Public Property Cash_In As Long Implements IAMLSessionTotals.Cash_In
+    Public Property Cash_In As Long
 #End Region
 
 #End Region
