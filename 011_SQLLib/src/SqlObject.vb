@@ -291,9 +291,46 @@ Public MustInherit Class SqlObject
             For Each j In Joins
                 If String.Equals(j.ParentProp, sprop, StringComparison.OrdinalIgnoreCase) Then Return j
             Next
+            For Each c In ChildLists
+                If String.Equals(c.ListProp.Name, sprop, StringComparison.OrdinalIgnoreCase) Then Return c.Query
+            Next
+            Dim cl = NewChildList(sprop, outer)
+            If cl IsNot Nothing Then Return cl.Query
             Dim jn As New JoinInfo(Me, sprop, outer)
             Joins.Add(jn)
             Return jn
+        End Function
+
+        ''' <summary>The children of the root's rows in a List(Of X) property; SQLService fills them after the rows are read.</summary>
+        Friend Class ChildList
+            Public ListProp As PropertyInfo
+            ''' <summary>The child's _Parent column that points at the root's row.</summary>
+            Public ParentCol As ColMap
+            ''' <summary>The children's own query (further joins are made on it).</summary>
+            Public Query As JoinInfo
+        End Class
+        Friend ChildLists As New List(Of ChildList)
+
+        ''' <summary>
+        ''' A List(Of X) property of the root, X a SqlObject with a _Parent property of the root's type, joins the
+        ''' root's children; an inner join keeps only the rows that have children.
+        ''' </summary>
+        Private Function NewChildList(sprop As String, outer As Boolean) As ChildList
+            If Me IsNot Root Then Return Nothing
+            Dim pi = Map.ObjType.GetProperty(sprop, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
+            If pi Is Nothing OrElse Not pi.PropertyType.IsGenericType OrElse Not GetType(IList).IsAssignableFrom(pi.PropertyType) Then Return Nothing
+            Dim ct = pi.PropertyType.GetGenericArguments()(0)
+            If Not GetType(SqlObject).IsAssignableFrom(ct) Then Return Nothing
+            Dim cm = TableMap.Get(ct)
+            Dim fk As ColMap = Nothing
+            For Each c In cm.Cols
+                If c.IsParent AndAlso c.PI.PropertyType.IsAssignableFrom(Map.ObjType) Then fk = c : Exit For
+            Next
+            If fk Is Nothing Then Return Nothing
+            Dim cl As New ChildList With {.ListProp = pi, .ParentCol = fk, .Query = New JoinInfo(ct)}
+            If Not outer Then Wheres.Add("EXISTS (SELECT 1 FROM [" & cm.TableName & "] ch WHERE ch.[" & fk.ColName & "] = tab0.[" & PKName & "])")
+            ChildLists.Add(cl)
+            Return cl
         End Function
 
         Friend Function Col(sprop As String) As String

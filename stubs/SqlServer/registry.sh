@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
 # Points a run at the SQL Server stand-in (stubs/SqlServer) through Mono's file registry: writes the
 # key HKLM\SOFTWARE\ValraNia\DataBase (ServerName 127.0.0.1,PORT, Database ValraNia) in $MONO_REGISTRY_PATH,
+# and HKLM\SOFTWARE\ValraNia\Archive for the archive service (database ValraNiaArchive),
 # then lets the launcher's own --save-sql-login store the login in it (UserId, Password encrypted as
 # the back office and the service read it). Login: BACKEND_SQL_USER / BACKEND_SQL_PASSWORD, by default
 # sa / StandIn#1 (a password under 50 characters: the login file hands it on as plain text, which the
@@ -22,3 +23,8 @@ login=$(mktemp)
 trap 'rm -f "$login"' EXIT
 printf '%s\n%s\n' "${BACKEND_SQL_USER:-sa}" "$(printf %s "${BACKEND_SQL_PASSWORD:-StandIn#1}" | base64 -w0)" > "$login"
 MONO_IOMAP=all mono "$here/../../012_CTLauncher/src/bin/Debug/SelteToLauncher.exe" --save-sql-login "$login" --data-folder "$data"
+# The archive service's key HKLM\SOFTWARE\ValraNia\Archive: the same server and login, database ValraNiaArchive.
+arch="$key/../archive"
+mkdir -p "$arch"
+sed -e 's/>ValraNia</>ValraNiaArchive</' -e 's/name="UserId"/name="User_Id"/' \
+    -e 's#</values>#<value name="AllowArchiving" type="string">True</value>\n</values>#' "$key/values.xml" > "$arch/values.xml"

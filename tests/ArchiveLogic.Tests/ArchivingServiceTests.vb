@@ -61,5 +61,34 @@ Public Class ArchivingServiceTests
         Assert.StartsWith("WGD_", table)
         Assert.Equal(500L, CLng(Scalar("ValraNiaArchive", "SELECT Cash_In FROM [" & table & "] WHERE WatchGroupData_ID = @id", New SqlParameter("@id", oldId))))
     End Sub
+
+    ' The service host as the service control manager drives it: OnStart (WinServiceWithSqlInit) and OnStop.
+    Private Class Host
+        Inherits ArchiveLogic.SelteToArchiveService
+        Sub StartIt()
+            OnStart(Nothing)
+        End Sub
+        Sub StopIt()
+            OnStop()
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub TheHostStartsTheCycleAndStopsIt()
+        Dim oldId = NewRow(Now.AddDays(-40))
+        Dim host As New Host
+        Assert.Equal("SelteTo Archive Service", host.ServiceName)
+        host.StartIt()
+        Dim waited = 0
+        While CInt(Scalar("ValraNia", "SELECT COUNT(*) FROM WatchGroupDatas WHERE WatchGroupData_ID = @id", New SqlParameter("@id", oldId))) > 0 AndAlso waited < 30000
+            Threading.Thread.Sleep(250) : waited += 250
+        End While
+        host.StopIt()
+        Assert.Equal(0, CInt(Scalar("ValraNia", "SELECT COUNT(*) FROM WatchGroupDatas WHERE WatchGroupData_ID = @id", New SqlParameter("@id", oldId))))
+        Threading.Thread.Sleep(1000)
+        Dim afterStop = NewRow(Now.AddDays(-40))
+        Threading.Thread.Sleep(12000)
+        Assert.Equal(1, CInt(Scalar("ValraNia", "SELECT COUNT(*) FROM WatchGroupDatas WHERE WatchGroupData_ID = @id", New SqlParameter("@id", afterStop))))
+    End Sub
 End Class
 

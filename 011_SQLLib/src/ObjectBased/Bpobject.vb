@@ -476,11 +476,16 @@ Public MustInherit Class BPDRObject
             _owner = owner
         End Sub
 
-        Default Public ReadOnly Property Item(colname As String) As Object
+        Default Public Property Item(colname As String) As Object
             Get
                 If Row Is Nothing OrElse Not Row.Table.Columns.Contains(colname) Then Return DBNull.Value
                 Return Row(colname)
             End Get
+            Set(value As Object)
+                ' A column the select did not bring stays out of the row.
+                If Row Is Nothing OrElse Not Row.Table.Columns.Contains(colname) Then Return
+                Row(colname) = If(value, DBNull.Value)
+            End Set
         End Property
 
         ''' <summary>The value a property of type t takes for a NULL column.</summary>

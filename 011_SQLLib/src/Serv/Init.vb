@@ -61,6 +61,8 @@ Public Class WinServiceInit
         If _sqlservice IsNot Nothing Then _sqlservice.EH.Logger = Logger
         _funcs.IsStarting = True
         LogAlways("Init " & _funcs.GetType.Name)
+        ' The work logs where its host does (ArchivingService and ServiceFuncs hand it on to their parts).
+        If TypeOf _funcs Is CR.Logging.LoggingClass Then CType(_funcs, CR.Logging.LoggingClass).Logger = Logger
         _funcs.InitFunctions()
     End Sub
 

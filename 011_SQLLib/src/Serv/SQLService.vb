@@ -55,8 +55,35 @@ Public MustInherit Class SQLService(Of T As {New, SqlObject})
         For Each dr As DataRow In dt.Rows
             lst.Add(CType(CObj(sqldata.GetMe.Fill(CType(Activator.CreateInstance(ot), SqlObject), dr)), g))
         Next
+        For Each cl In sqldata.GetMe.ChildLists
+            FillChildren(cl, lst.Select(Function(o) CType(CObj(o), SqlObject)).ToList)
+        Next
         Return lst
     End Function
+
+    ''' <summary>Reads the children of all the rows in one query and puts each row's own into its list property.</summary>
+    Private Sub FillChildren(cl As JoinInfo.ChildList, parents As List(Of SqlObject))
+        If parents.Count = 0 Then Return
+        Dim q = cl.Query
+        Dim nw = q.Wheres.Count, np = q.Params.Count
+        q.WhereIn(cl.ParentCol.PropName, parents.Select(Function(p) p.PrimaryKey).ToList)
+        Dim dt = GetDataTableWithErr(q)
+        q.Wheres.RemoveRange(nw, q.Wheres.Count - nw)
+        q.Params.RemoveRange(np, q.Params.Count - np)
+        Dim bykey As New Dictionary(Of String, IList)
+        For Each p In parents
+            Dim l = CType(Activator.CreateInstance(cl.ListProp.PropertyType), IList)
+            cl.ListProp.SetValue(p, l, Nothing)
+            bykey(CStr(p.PrimaryKey)) = l
+        Next
+        If dt Is Nothing Then Return
+        For Each dr As DataRow In dt.Rows
+            Dim ch = q.Fill(CType(Activator.CreateInstance(q.ObjectType), SqlObject), dr)
+            Dim po = TryCast(cl.ParentCol.PI.GetValue(ch, Nothing), SqlObject)
+            Dim l As IList = Nothing
+            If po IsNot Nothing AndAlso po.PrimaryKey IsNot Nothing AndAlso bykey.TryGetValue(CStr(po.PrimaryKey), l) Then l.Add(ch)
+        Next
+    End Sub
 
     Public Function GetListFromQuery(Of g As {New, SqlObject})(sqldata As JoinInfo(Of g)) As List(Of g)
         Return GetListFromQuery(Of g)(CType(sqldata, JoinInfo))
