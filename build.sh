@@ -53,6 +53,7 @@ for proj in tests/*/*.Tests.vbproj; do
   if [ -z "$dll" ] || [ -z "$runner" ]; then echo "$name: not built"; failed=$((failed+1)); continue; fi
   out=$(cd "$(dirname "$dll")" && timeout 900 xvfb-run -a mono "$runner" "$(basename "$dll")" -noshadow -noappdomain 2>&1)
   echo "$out" | grep -E "\[FAIL\]|Total:" | sed "s/^/$name: /"
+  echo "$out" | grep -q "\[FAIL\]" && echo "$out" | grep -A12 "\[FAIL\]" | head -60
   line=$(echo "$out" | grep -E "Total: [0-9]+" | tail -1)
   if [ -z "$line" ]; then echo "$out" | tail -20; echo "$name: the runner did not finish"; failed=$((failed+1)); continue; fi
   t=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/'); e=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+).*/\1/')

@@ -388,7 +388,7 @@ Partial Public Class ServiceFuncs
 
                 TryAction(Function()
                               If _dictsegm.ContainsKey(msg.EgmPk) Then
-                                  _dictsegm(msg.EgmPk).Init(msg)
+                                  _dictsegm(msg.EgmPk).AddMessage(msg)
                               End If
                               Return Nothing
                           End Function)

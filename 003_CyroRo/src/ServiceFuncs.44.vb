@@ -136,7 +136,7 @@ Partial Public Class ServiceFuncs
                             If _lastLog.AddSeconds(10) < Now Then
                                 bawt.CompletionInfo.Log()
                                 Dim s = ("Timeout on handling data received thread blocked " & bawt.ToString & " count left " & _parent.Que.Count)
-                                s &= " Is Service Stopped = " & NewHopeErrorHandler.Inst.IsServiceStopped
+                                s &= " Is Service Stopped = " & (Not SI.IsRunningorStarting)
                                 sf._sf.LogAlways(s)
                                 If SI.LastAction <> "" Then
                                     sf._sf.LogAlways("Last si action was " & SI.LastAction)

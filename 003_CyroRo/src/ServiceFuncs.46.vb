@@ -503,7 +503,7 @@ Partial Public Class ServiceFuncs
             If strblock.EndsWith(ChrW(ETX)) Then
                 strblock = strblock.Remove(strblock.Length - 1)
             End If
-            _parent.Rundelegate(AddressOf bas.GetString)
+            _parent.Rundelegate(bas.GetString)
             Try
                 jobj = JObject.Parse(strblock)
             Catch ex As Exception

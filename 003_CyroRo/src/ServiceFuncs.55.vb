@@ -1438,7 +1438,7 @@ Partial Public Class ServiceFuncs
                         _session = isess
                         If getsession AndAlso isess IsNot Nothing Then
                             If isess.Session_ID Then
-                                GetSession(isess.Session_ID)
+                                Me.GetSession(isess.Session_ID)
                             Else
                                 If Not SI Is Nothing Then
                                     SI.LogAlways("sessionId 0 of isess creating new tempSessionAd " & isess.ToString)

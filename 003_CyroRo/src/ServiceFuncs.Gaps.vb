@@ -143,6 +143,11 @@ Partial Public Class ServiceFuncs
     Partial Public Class PMMachineInfoHandler
         Partial Public Class EGMHolder
             Partial Public Class ADLHolder
+                ''' <summary>Hands a run interruption to the last meter values (their times move by the gap).</summary>
+                Friend Sub Initrundiffs(rd As Rundates)
+                    If _LastValuesHolder IsNot Nothing Then _LastValuesHolder.SetRuntimeDiffs(rd)
+                End Sub
+
                 Partial Public Class MeterdataLogic
                     ''' <summary>Machine totals a message may carry; they replace the holder's before it takes the message.</summary>
                     Public Property PMTrans As ADLPMSLogic
@@ -230,3 +235,38 @@ Partial Public Class ImportSpecLogic
         Return lst
     End Function
 End Class
+
+Namespace Ebet
+    Partial Public Class EbetObject
+        ''' <summary>
+        ''' The ticket record of a ticket event: a ticket in (Cmd Ticket_In, matched afterwards to its
+        ''' ticket out by barcode) or a ticket out (Cmd Ticket_Out) on this machine, with the barcode and
+        ''' the amount (in cents) from the fields the config names. Other event types give Nothing.
+        ''' </summary>
+        Public Function GetNewGlobalGaming(venueid As String, egm As DAL.OBJ.EGM, efg As DAL.OBJ.EbetConfig) As DAL.OBJ.tgg
+            Dim evtime As Date = If(EventTime, Now)
+            Dim amount As Long
+            Dim ov As Object = GetPropvalue(efg.AmountField)
+            If ov IsNot Nothing AndAlso IsNumeric(ov.ToString.Trim) Then amount = CLng(CDbl(ov.ToString.Trim) * 100)
+            Dim tg As New DAL.OBJ.tgg With {.VenueId = venueid, .Readtime = Now, .RecordedDateTime = evtime,
+                .TicketOutBarcode = CStr(GetPropvalue(efg.BarCodeField)).Trim}
+            Select Case efg.SelteToEventType
+                Case NMPApp.Ebet.SelteToEventTypes.Ticket_In
+                    tg.Cmd = NMPApp.Tickets.Commands.Ticket_In
+                    tg.TicketinMachineNo = egm.MachineId
+                    tg.TicketInGMID = egm.egmElectronicId
+                    tg.TicketInDateTime = evtime
+                    tg.TicketInMeter = amount
+                Case NMPApp.Ebet.SelteToEventTypes.Ticket_Out
+                    tg.Cmd = NMPApp.Tickets.Commands.Ticket_Out
+                    tg.TicketOutMachineNo = egm.MachineId
+                    tg.TicketOutGMID = egm.egmElectronicId
+                    tg.TicketOutDateTime = evtime
+                    tg.TicketOutAmount = amount
+                Case Else
+                    Return Nothing
+            End Select
+            Return tg
+        End Function
+    End Class
+End Namespace

@@ -19,7 +19,7 @@ Public Class frmInputConnections
             End Get
         End Property
         Protected Overrides Function GetDataSource() As System.Collections.IList
-            Return DAL.Serv.AMConnectionSv.Inst.GetInputConnections(True)
+            Return DAL.Serv.AMConnectionSv.Inst.GetConnections(True)
         End Function
         Protected Overrides Sub SetFocusData(Optional ByVal rowindex As Integer = -1)
             MyBase.SetFocusData(rowindex)

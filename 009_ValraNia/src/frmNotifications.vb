@@ -34,7 +34,7 @@ Public Class frmNotifications
         ' Only the Input Connection column takes its lookup list from the input connections; every
         ' other lookup keeps the list the base builder gives.
         If sproperty = DAL.OBJ.Notification.Prop.AMConnection_Parent Then
-          ls = DAL.Serv.AMConnectionSv.Inst.GetInputConnections(True)
+          ls = DAL.Serv.AMConnectionSv.Inst.GetConnections(True)
         Else
           ls = MyBase.GetList(service, iname, sproperty)
         End If

@@ -102,7 +102,7 @@ Public Class frmViewAMLAlertwithCols
     Private Sub setDataSource()
         Dim rd As ReportDates = DateFinder1.RDdates
         Dim l = DAL.Serv.AlertDataSv.Inst.AlertDataBetweenDesc(Of ADLogic)(rd.ReportStartDate, rd.ReportEndDate, Nothing, Nothing, _regIlga.ViewILGAAlerts)
-        Dim amld = DAL.OBJ.AMLMiscAlert.DB.GetAlldict
+        Dim amld = DAL.OBJ.AMLMiscAlert.DB.GetDictAll(Of DAL.OBJ.AMLMiscAlert)()
         ' Alerts whose AMLMiscAlert_ID is not in the dictionary keep their existing parent.
         For Each it In l
             If amld.ContainsKey(it.AMLMiscAlert_ID) Then

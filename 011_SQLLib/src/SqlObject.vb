@@ -9,6 +9,7 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public MustInherit Class SqlObject
     Implements INotifyPropertyChanged
+    Implements CR.IUniqueIDObject
 
     Protected _TableName As String = ""
     Private _PrimaryKey As Object = 0
@@ -28,7 +29,7 @@ Public MustInherit Class SqlObject
     ''' <summary>
     ''' 0 means the object has no row yet: SaveObject inserts it and writes the new identity here.
     ''' </summary>
-    Public Overridable Property PrimaryKey As Object
+    Public Overridable Property PrimaryKey As Object Implements CR.IUniqueIDObject.PrimaryKey
         Get
             Return _PrimaryKey
         End Get
@@ -88,7 +89,11 @@ Public MustInherit Class SqlObject
     End Function
 
     ''' <summary>A shallow copy of the object, key included, without the original's listeners.</summary>
-    Public Function DBCloneMe() As Object
+    Public Overridable Function DBCloneMe() As SqlObject
+        Return ShallowClone()
+    End Function
+
+    Friend Function ShallowClone() As SqlObject
         Dim c = CType(MemberwiseClone(), SqlObject)
         c.PropertyChangedEvent = Nothing
         Return c

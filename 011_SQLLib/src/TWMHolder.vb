@@ -23,6 +23,6 @@ Public Class TWMHolder
     End Sub
 
     Public Function DBCloneobject(obj As SqlObject) As SqlObject
-        Return CType(obj.DBCloneMe, SqlObject)
+        Return obj.ShallowClone()
     End Function
 End Class

@@ -53,6 +53,18 @@ Public Class AmRegistry
         End Set
     End Property
 
+    ''' <summary>
+    ''' The last member session the service's old-member-session fixer has mended; it goes on after it.
+    ''' </summary>
+    Public Property LastMemberSessionIdFixed As Long
+        Get
+            Return ReadLong(0, NameOf(LastMemberSessionIdFixed))
+        End Get
+        Set(ByVal value As Long)
+            Write(value, NameOf(LastMemberSessionIdFixed))
+        End Set
+    End Property
+
     Public Property AMLReportStyle As AMLReportStyles
         Get
             Return ReadEnum(Of AMLReportStyles)(AMLReportStyles.NewMoreModern, NameOf(AMLReportStyle))
@@ -314,6 +326,15 @@ Public Class AmRegistry
             End Get
             Set(value As String)
                 Write(value, NameOf(Database))
+            End Set
+        End Property
+
+        Public Overridable Property CashTaxRootPath As String
+            Get
+                Return ReadString("", NameOf(CashTaxRootPath))
+            End Get
+            Set(value As String)
+                Write(value, NameOf(CashTaxRootPath))
             End Set
         End Property
 

@@ -21,7 +21,9 @@ CREATE TABLE [dbo].[PSAlertDatas] (
     [TotalTimatMachineSeconds] BIGINT NULL,
     [LastWatchGroupData_ID] BIGINT NULL,
     [SessionPKs] NVARCHAR(MAX) NULL,
-    [LastMeterData_ID] BIGINT NULL
+    [LastMeterData_ID] BIGINT NULL,
+    [LongSession_ID] BIGINT NULL,
+    [FirstUpdateTime] DATETIME NULL
 )
 GO
 

@@ -37,6 +37,7 @@ Public Class DateFinder
         _dtpEnd.Value = _rd.ReportEndDate
         AddHandler _dtpStart.ValueChanged, AddressOf OnPickerChanged
         AddHandler _dtpEnd.ValueChanged, AddressOf OnPickerChanged
+        AddHandler _rd.DatesChanged, AddressOf OnDatesSet
     End Sub
 
     Public ReadOnly Property RDdates As ReportDates
@@ -65,6 +66,14 @@ Public Class DateFinder
         _dtpEnd.Value = enddate
         _setting = False
         OnPickerChanged(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub OnDatesSet(rd As ReportDates, update As Boolean)
+        _setting = True
+        _dtpStart.Value = rd.ReportStartDate
+        _dtpEnd.Value = rd.ReportEndDate
+        _setting = False
+        If update Then RaiseEvent DateChanged(Me, _rd)
     End Sub
 
     Private Sub OnPickerChanged(sender As Object, e As EventArgs)

@@ -100,7 +100,16 @@ Namespace DevExpress.XtraBars
         Public Property DockCol As Integer
         Public Property DockRow As Integer
         Public Property DockStyle As BarDockStyle = BarDockStyle.Top
-        Public Property Visible As Boolean = True
+        Private _visible As Boolean = True
+        Public Property Visible As Boolean
+            Get
+                Return _visible
+            End Get
+            Set(value As Boolean)
+                _visible = value
+                If Strip IsNot Nothing Then Strip.Visible = value
+            End Set
+        End Property
         Public ReadOnly Property LinksPersistInfo As New ItemList(Of LinkPersistInfo)
         Public ReadOnly Property OptionsBar As New BarOptions
         Public Property Manager As BarManager

@@ -22,6 +22,27 @@ Namespace DateTimes
         End Property
 
         ''' <summary>
+        ''' Raised when a Set... method moves the period. update is False for the noUpdate setters: a
+        ''' listener shows the new dates but does not act on them.
+        ''' </summary>
+        Public Event DatesChanged(rd As ReportDates, update As Boolean)
+
+        Public Sub SetStartDate(dt As Date)
+            ReportStartDate = dt
+            RaiseEvent DatesChanged(Me, True)
+        End Sub
+
+        Public Sub SetStartDatenoUpdate(dt As Date)
+            ReportStartDate = dt
+            RaiseEvent DatesChanged(Me, False)
+        End Sub
+
+        Public Sub SetendDatenoUpdate(dt As Date)
+            ReportEndDate = dt
+            RaiseEvent DatesChanged(Me, False)
+        End Sub
+
+        ''' <summary>
         ''' The period starts at dtfrom and lasts count intervals.
         ''' </summary>
         Public Sub SetstartDateandInterval(dtfrom As Date, interval As DateInterval, count As Integer)

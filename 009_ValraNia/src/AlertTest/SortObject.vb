@@ -81,7 +81,7 @@ Public Class SortObject
             Dim t As New AmcPres
             Dim _tcash As Long
             For Each amc In _lst
-                _tcash += amc.Debit_Non_Electronic + amc.Debit_Electronic - amc.TicketedFundsIn
+                _tcash += amc.Debit_Non_Electronic + amc.ElectronicFundsIn - amc.TicketedFundsIn
             Next
             ' Summed as Long, but CInt throws OverflowException if the total exceeds Integer
             ' range.

@@ -29,7 +29,7 @@ Public Class PresAMC
 
     Public ReadOnly Property DebitElectronicDec As Decimal
         Get
-            Return Debit_Electronic / 100
+            Return ElectronicFundsIn / 100
         End Get
     End Property
 

@@ -84,7 +84,7 @@ Namespace MeterIxlero
 
         Public ReadOnly Property DebitElectronicDec As Decimal
             Get
-                Return Debit_Electronic / 100
+                Return ElectronicFundsIn / 100
             End Get
         End Property
 
@@ -259,7 +259,7 @@ Namespace MeterIxlero
         ''' </summary>
         Public ReadOnly Property DebitElectronicDec As Double
             Get
-                Return Debit_Electronic / 100
+                Return ElectronicFundsIn / 100
 
             End Get
         End Property

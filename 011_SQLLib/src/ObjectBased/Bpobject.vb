@@ -35,6 +35,18 @@ Public MustInherit Class Bpobject
         Return Nothing
     End Function
 
+    Public Overridable ReadOnly Property [Error] As String
+        Get
+            Return ""
+        End Get
+    End Property
+
+    Public Overridable ReadOnly Property IsValid As Boolean
+        Get
+            Return String.IsNullOrEmpty([Error])
+        End Get
+    End Property
+
     ''' <summary>One column: its property name and, once bound to a type, its property.</summary>
     Public Class BuilderProp
         Public ReadOnly PropName As String
@@ -362,7 +374,7 @@ Public MustInherit Class BPDRObject
     Protected _dr As DRHolder
     Protected _insertstat As InsertStat = InsertStat.None
     Private _holder As BPHolder
-    Private ReadOnly _values As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+    Private _values As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 
     ''' <summary>The row the object was read from (empty for a new object).</summary>
     Protected ReadOnly Property Dr As DRHolder
@@ -465,6 +477,13 @@ Public MustInherit Class BPDRObject
     Friend Sub MarkSaved()
         _insertstat = InsertStat.None
     End Sub
+
+    ''' <summary>A copy of the object, key included, whose values change apart from the original's.</summary>
+    Public Function DBCloneMe() As Object
+        Dim c = CType(MemberwiseClone(), BPDRObject)
+        c._values = New Dictionary(Of String, Object)(_values, StringComparer.OrdinalIgnoreCase)
+        Return c
+    End Function
 
     ''' <summary>A row of a select, read by column name.</summary>
     Public Class DRHolder

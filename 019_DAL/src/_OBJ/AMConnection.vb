@@ -544,6 +544,12 @@ Public Class AMConnection
         End If
         Return False
     End Function
+    ''' <summary>
+    ''' The same check as ShouldSendPrecision, from the type values (jackpot outputs hold only those).
+    ''' </summary>
+    Public Function SendMachineTypeAndLinkType(mtype As NMPApp.MachineTypes, ltype As NMPApp.LinkTypes) As Boolean
+        Return CSV.Converter.Contains(Me.MachineTypes, mtype) AndAlso CSV.Converter.Contains(Me.LinkTypes, ltype)
+    End Function
 #End Region
 #Region "File Input Settings"
     Public AMCONSettings_Child As AMConSetting
@@ -609,6 +615,16 @@ Public Class AMConnection
         End Get
         Set(ByVal value As Integer)
             If AMCFileMapInfo_Parent IsNot Nothing Then AMCFileMapInfo_Parent.ArchiveDeletionDays = value
+        End Set
+    End Property
+    ''' <summary>The site of the file mapping; Nothing for files that hold several sites.</summary>
+    Public Property FileImportSiteParent As Site
+        Get
+            If AMCFileMapInfo_Parent IsNot Nothing Then Return AMCFileMapInfo_Parent.Site_Parent
+            Return Nothing
+        End Get
+        Set(ByVal value As Site)
+            If AMCFileMapInfo_Parent IsNot Nothing Then AMCFileMapInfo_Parent.Site_Parent = value
         End Set
     End Property
     Public Property ImportFilePattern As String

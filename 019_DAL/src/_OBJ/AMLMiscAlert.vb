@@ -249,6 +249,15 @@ Namespace OBJ
             End Set
         End Property
 
+        Public Property AlertName() As String
+            Get
+                Return GetPropertyvalue(Nothing, "AlertName")
+            End Get
+            Set(ByVal value As String)
+                Setvalue(value, "AlertName")
+            End Set
+        End Property
+
         Public Property Name() As String Implements IAlertSourceType.AlertName, INameObject.Name
             Get
                 Return GetPropertyvalue(Nothing, "AlertName")

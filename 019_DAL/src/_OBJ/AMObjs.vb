@@ -735,13 +735,15 @@ Public Class ERIColumn
     Protected _SumType As Short
 
     ''' <summary>
-    ''' Read-only. The Short field is converted to SummaryItemType on each read, so the value is set
-    ''' only through the protected field.
+    ''' The Short field is converted to SummaryItemType on each read.
     ''' </summary>
-    Public Overridable ReadOnly Property SumType() As DevReportSettings.SummaryItemType Implements DevReportSettings.IColumn.SumType
+    Public Overridable Property SumType() As DevReportSettings.SummaryItemType Implements DevReportSettings.IColumn.SumType
         Get
             Return _SumType
         End Get
+        Set(ByVal value As DevReportSettings.SummaryItemType)
+            _SumType = value
+        End Set
     End Property
 
 

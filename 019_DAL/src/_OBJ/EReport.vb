@@ -189,6 +189,15 @@ Namespace OBJ
     End Property
 
 
+    Public Property ERName() As String
+        Get
+            Return _ERName
+        End Get
+        Set(ByVal Value As String)
+            _ERName = Value
+        End Set
+    End Property
+
     ''' <summary>
     ''' explicit mandatory interface property to Name
     ''' </summary>

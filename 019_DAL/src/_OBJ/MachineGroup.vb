@@ -55,6 +55,15 @@ Public Class MachineGroup
     #End Region
     Protected _GroupName as String = ""
     Protected _MachineType As MachineTypes
+    Public Property GroupName As String
+        Get
+            Return Me._GroupName
+        End Get
+        Set(ByVal Value As String)
+            Me._GroupName = Value
+        End Set
+    End Property
+
     Public overridable Property Name As String Implements CR.INameObject.Name
         Get
             Return Me._GroupName

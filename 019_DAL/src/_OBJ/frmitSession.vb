@@ -576,6 +576,15 @@ Public Class Splitter
     ''' </summary>
     Protected _MinLength As Integer = -1
 
+    Public Property SplitName As String
+        Get
+            Return Me._SplitName
+        End Get
+        Set(value As String)
+            _SplitName = value
+        End Set
+    End Property
+
     Public Property Name As String Implements CR.INameObject.Name
         Get
             Return Me._SplitName

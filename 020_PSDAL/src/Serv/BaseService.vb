@@ -153,6 +153,16 @@ Namespace Serv
 			PerformActionQuery(nn.GetMe, JoinInfo.queryTypes.QueryUpdate)
 			nn = Nothing
 		End Sub
+		''' <summary>
+		''' Moves the alerts of the old long session to the new long session id (as the meter data move).
+		''' </summary>
+		Public Sub UpdateLongSessionids(newlongsessionid As Long, oldlongsessionid As Long)
+			Dim nn As JoinInfo = GetNewJoin()
+			nn.AddUpdate(prop.LongSession_ID, newlongsessionid)
+			nn.Where(prop.LongSession_ID, oldlongsessionid)
+			PerformActionQuery(nn.GetMe, JoinInfo.queryTypes.QueryUpdate)
+			nn = Nothing
+		End Sub
 		Public Sub DeletFromEGM(egm As IEGM)
 			Dim nn As JoinInfo = GetNewJoin()
 			' Deletes all alerts of this machine in one statement. If none match, nothing is
@@ -216,6 +226,12 @@ Namespace Serv
 			Dim ji As JoinInfo(Of t) = GetNewJoin(Of t)
 			ji.Where(prop.AlertType, atype)
 			Return GetOne(ji.GetMe)
+		End Function
+		''' <summary>The alert definitions that apply to play without a card (uncarded, or both).</summary>
+		Public Function GetallNonCardedAlerts(Of t As {PSAlert, New})() As List(Of t)
+			Dim ji As JoinInfo(Of t) = GetNewJoin(Of t)
+			ji.WhereIn(prop.CardedUncarded, New List(Of Integer) From {CInt(IsCardedPlay.UnCarded), CInt(IsCardedPlay.CardedandUnCarded)})
+			Return GetListFromQuery(ji.GetMe)
 		End Function
 		Public Function GetNonFundsoutAlerts(Of t As {PSAlert, New})() As List(Of t)
 			Dim ji As JoinInfo(Of t) = GetNewJoin(Of t)

@@ -22,6 +22,10 @@ Public Class PSAlertData
             _LastMeterData_ID = value
         End Set
     End Property
+    ''' <summary>The long session (chain of sessions) the alert was raised in.</summary>
+    Public Property LongSession_ID As Long
+    ''' <summary>The first meter reading of the sessions the alert covers.</summary>
+    Public Property FirstUpdateTime As DateTime = #1/1/1900#
     Property SessionPKs As String = "" Implements IPSAData.SessionPKs 'These are the Sessions at this Site & Member for this Alert if Multiple
     Property LastWatchGroupData_ID As Long Implements IPSAData.LastWatchGroupData_ID
 
@@ -588,6 +592,8 @@ Public Class PSAlertData
         Public LastWatchGroupData_ID As String = "LastWatchGroupData_ID"
         Public SessionPKs As String = "SessionPKs"
         Public LastMeterData_ID As String = "LastMeterData_ID"
+        Public LongSession_ID As String = "LongSession_ID"
+        Public FirstUpdateTime As String = "FirstUpdateTime"
 
     End Class
 End Class
