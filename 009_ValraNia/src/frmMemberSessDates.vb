@@ -233,7 +233,7 @@ Public Class frmMemberSessDates
                 Case DevExpress.Data.CustomSummaryProcess.Calculate
                     Dim _x = TryCast(e.Row, LorbeZo.DebugViews.PresMemberSession)
                     If _x Is Nothing Then Exit Sub
-                    _totalgp += _x.Games_Played
+                    _totalgp += _x.GamesPlayed
                     _totalturnover += _x.Turnover
                 Case DevExpress.Data.CustomSummaryProcess.Finalize
                     ' A nonzero game count counts as True here, so an empty group or one with no

@@ -75,7 +75,7 @@ Public Class frmUpdateMembersessions
 
         AllowLog = True
 
-        InitFormLogger(Me)
+        CyroRo.DBInit.STF.InitFormLogger(Me)
 
         ' The fix runs on its own thread, so the window stays responsive.
         Dim _SessionFixThread As New Threading.Thread(AddressOf runme)
@@ -86,9 +86,9 @@ Public Class frmUpdateMembersessions
     Private Sub runme()
 
         If _sobj IsNot Nothing Then
-            FixMembersessionTotals(_sobj.Serobj)
+            CyroRo.DBInit.STF.FixMembersessionTotals(_sobj.Serobj)
         Else
-            FixMembersessionTotals(Nothing)
+            CyroRo.DBInit.STF.FixMembersessionTotals(Nothing)
         End If
 
     End Sub
@@ -112,7 +112,7 @@ Public Class frmUpdateMembersessions
     End Sub
 
     Private Sub barstopupdate_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barstopupdate.ItemClick
-        StopUpdate()
+        CyroRo.DBInit.STF.StopUpdate()
     End Sub
 
     Private Sub BarDeleteserial_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarDeleteserial.ItemClick

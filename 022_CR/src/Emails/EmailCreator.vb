@@ -101,11 +101,29 @@ Namespace Emails
             End Sub
         End Class
 
-        Private ReadOnly _settings As IEmailserverSettings
+        Private _settings As IEmailserverSettings
 
         Public Sub New(settings As IEmailserverSettings)
             _settings = settings
         End Sub
+
+        ''' <summary>
+        ''' The server settings later sends use (a settings screen tests its unsaved settings so).
+        ''' </summary>
+        Public Sub SetSettings(settings As IEmailserverSettings)
+            _settings = settings
+        End Sub
+
+        ''' <summary>
+        ''' Sends a test message from sitename to address now: True when it went, else serr tells why.
+        ''' </summary>
+        Public Function SendTest(sitename As String, address As String, ByRef serr As String, sfooter As String) As Boolean
+            Dim msg As New Message With {.Subject = "Test email from " & sitename, .Footer = sfooter}
+            If Not String.IsNullOrWhiteSpace(address) Then msg.Destinations.Add(address)
+            serr = ""
+            Send(msg, serr)
+            Return serr = ""
+        End Function
 
         ''' <summary>
         ''' Sends the message now. On failure serr tells why and the error is logged.

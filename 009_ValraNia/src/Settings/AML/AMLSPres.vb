@@ -64,7 +64,7 @@ Public Class AMLSPres
 
     Public ReadOnly Property TurnoverFundsInFactorResult As Double
         Get
-            Return _amlr.GetFactor(FactorTypes.TurnoverFundsIn)
+            Return _amlr.GetFactor(FactorTypes.TurnFi)
         End Get
     End Property
 
@@ -88,7 +88,7 @@ Public Class AMLSPres
 
     Public ReadOnly Property AverageBetFactorResult As Double
         Get
-            Return _amlr.GetFactor(FactorTypes.AverageBet)
+            Return _amlr.GetFactor(FactorTypes.AveBet)
         End Get
     End Property
 
@@ -128,13 +128,13 @@ Public Class AMLSPres
     ''' </summary>
     Public ReadOnly Property FundsInOutProximityFactorResult As Double
         Get
-            Return _amlr.GetFactorbase(FactorTypes.FundsInOutProximity).GetWeightedValue
+            Return _amlr.GetFactorbase(FactorTypes.FundInOutProximity).GetWeightedValue
         End Get
     End Property
 
     Public ReadOnly Property FundsInOutProximityString As String
         Get
-            Return _amlr.GetFactorbase(FactorTypes.FundsInOutProximity).ToString
+            Return _amlr.GetFactorbase(FactorTypes.FundInOutProximity).ToString
         End Get
     End Property
 
