@@ -103,4 +103,26 @@ Public Class AlertReportTests
         Assert.Contains("(Session Total | 314 |", pdf)
         Assert.Contains("(Session Total | 27 |", pdf)
     End Sub
+    <Fact>
+    Public Sub TheIlgaWatchDataReportPutsTheIlgaAlertBlockAboveTheMachineHistory()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim egm = NewEgm(tag)
+        Dim sess = New Random().Next(100000, 900000)
+        Dim at = Now.AddMinutes(-10)
+        Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime, Session_ID, LongSession_ID) VALUES (@e, 31400, @t, @s, @s)",
+             P("@e", egm.PrimaryKey), P("@t", at.AddMinutes(-20)), P("@s", sess))
+        Dim id = CLng(Exec("ValraNia", "INSERT INTO AlertDatas (Severity, AlertType, updatedTime, ReadTime, TotalFundsIn, TotalTurnover, TotalFundsOut, EGM_ID, Session_ID, LongSession_ID, SessionPKS, IsMultiSession) " &
+                           "VALUES (4, 0, @t, @t, 31400, 2000, 0, @e, @s, @s, @sp, 0); SELECT SCOPE_IDENTITY()", P("@t", at), P("@e", egm.PrimaryKey), P("@s", sess), P("@sp", CStr(sess))))
+        Dim ad = DAL.Serv.AlertDataSv.Inst.GetParents(Of DAL.OBJ.AlertData)(DAL.Serv.AlertDataSv.Inst.GetOneByPk(id))
+
+        ' As the service picks it for an ILGA alert.
+        Dim mk As New AMReportLogic.HistoryIncTemp.IlgaWatchDataReport(ad, DAL.Serv.SiteConfigSettingSv.Inst.GetOne())
+        mk.Init()
+        mk.BuildReport()
+        Dim csv = mk.GetCSVdata().Csv
+
+        Assert.StartsWith(DAL.OBJ.AlertData.IlgaCSVColumns() & vbCrLf, csv)
+        Assert.Contains(LorbeZo.ReportObjects.WGD.Getcolumns(), csv)
+        Assert.Contains("ILGA Alert for", mk.Header)
+    End Sub
 End Class
