@@ -1,3 +1,6 @@
+' The service runs once in a process at a time: its settings (registry) and singletons are shared.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ' The SQL Server stand-in (stubs/SqlServer with 019_DAL/Schema), reached through the registry settings the service
 ' reads (DataBaseSettings; Mono keeps them in MONO_REGISTRY_PATH).
 Friend Module Db
@@ -14,5 +17,23 @@ Friend Module Db
         reg.User_Id = If(Environment.GetEnvironmentVariable("BACKEND_SQL_USER"), "sa")
         reg.Password = If(Environment.GetEnvironmentVariable("BACKEND_SQL_PASSWORD"), "StandIn#1")
         _done = True
+        ' The service reads the mail settings once, when it first starts: they point at the SMTP sink.
+        Dim smtp = Environment.GetEnvironmentVariable("BACKEND_SMTP_PORT")
+        If Not String.IsNullOrEmpty(smtp) Then
+            If CInt(Scalar("SELECT COUNT(*) FROM EmailSettings")) = 0 Then Scalar("INSERT INTO EmailSettings (AddressFrom, Hostname, UserName, Port, IsGmail) VALUES ('service@venue.test', '127.0.0.1', '', 0, 0)")
+            Scalar("UPDATE EmailSettings SET Hostname = '127.0.0.1', UserName = '', IsGmail = 0, Port = @p", New Data.SqlClient.SqlParameter("@p", CInt(smtp)))
+        End If
     End Sub
+
+    Function Scalar(sql As String, ParamArray ps() As Data.SqlClient.SqlParameter) As Object
+        UseStandIn()
+        Dim reg = NMPApp.AmRegistry.DataBaseSettings.Inst
+        Using con As New Data.SqlClient.SqlConnection("Server=" & reg.ServerName & ";Database=ValraNia;User Id=" & reg.User_Id & ";Password=" & reg.Password)
+            con.Open()
+            Using cmd As New Data.SqlClient.SqlCommand(sql, con)
+                cmd.Parameters.AddRange(ps)
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
 End Module

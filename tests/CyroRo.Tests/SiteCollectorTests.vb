@@ -1,3 +1,4 @@
+Imports System.Data.SqlClient
 Imports System.Net
 Imports System.Net.Sockets
 
@@ -14,14 +15,10 @@ Public Class SiteCollectorTests
         Return p
     End Function
 
-    ''' <summary>
-    ''' The service started as its host starts it (WinServiceInit: Init, then the start-up functions) listens on the
-    ''' registry's IPAddress/ListeningPort; a site collector sends a JSON MeterReading frame (ETX-terminated) and the
-    ''' service answers ACK.
-    ''' </summary>
-    <Fact>
-    Public Sub MeterReadingFrameIsAnsweredWithAck()
-        Dim port = FreePort()
+    ' The service as its host starts it (WinServiceInit: Init, then the start-up functions), listening on the registry's
+    ' IPAddress/ListeningPort (a free port of 127.0.0.1).
+    Friend Shared Function StartService(ByRef port As Integer) As SQLLib.Serv.Init.WinServiceInit
+        port = FreePort()
         Dim reg As New NMPApp.AmRegistry
         reg.IPAddress = "127.0.0.1"
         reg.ListeningPort = port
@@ -29,18 +26,79 @@ Public Class SiteCollectorTests
         Dim ws As New SQLLib.Serv.Init.WinServiceInit(DAL.Serv.PMFieldDataSv.Inst, CyroRo.Logging.NMLogger.Inst, New CyroRo.ServiceFuncs)
         ws.Init()
         ws.RunStartupFunctions(True)
+        Return ws
+    End Function
+
+    ' A collector's frame: the event byte (DataSent), the event time, the JSON, ETX; returns the service's reply byte.
+    Private Shared Function SendFrame(c As TcpClient, json As String) As Byte
+        Dim frame = {CByte(NMPApp.DataEvent.DataSent)}.Concat(Text.Encoding.ASCII.GetBytes(Now.ToString(CR.DateFMT.LongDate) & json)).Concat({CByte(3)}).ToArray()
+        c.GetStream().Write(frame, 0, frame.Length)
+        Dim reply(0) As Byte
+        Assert.Equal(1, c.GetStream().Read(reply, 0, 1))
+        Return reply(0)
+    End Function
+
+    Private Shared Function UpdatedTime() As String
+        Return Now.ToString("dd/MM/yyyy HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>
+    ''' A site collector sends a JSON MeterReading frame (ETX-terminated) and the service answers ACK.
+    ''' </summary>
+    <Fact>
+    Public Sub MeterReadingFrameIsAnsweredWithAck()
+        Dim port As Integer
+        Dim ws = StartService(port)
         Try
             Using c As New TcpClient("127.0.0.1", port)
                 c.ReceiveTimeout = 5000
                 Dim json = "{""MsgTypeName"":""MeterReading"",""from.venueId"":""V1"",""from.egmElectronicId"":""123456""," &
-                           """from.updatedTime"":""" & Now.ToString("dd/MM/yyyy HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & """}"
-                ' A collector's frame: the event byte (DataSent), the event time, the JSON, ETX.
-                Dim frame = {CByte(NMPApp.DataEvent.DataSent)}.Concat(Text.Encoding.ASCII.GetBytes(Now.ToString(CR.DateFMT.LongDate) & json)).Concat({CByte(3)}).ToArray()
-                c.GetStream().Write(frame, 0, frame.Length)
-                Dim reply(0) As Byte
-                Assert.Equal(1, c.GetStream().Read(reply, 0, 1))
-                Assert.Equal(CByte(6), reply(0))
+                           """from.updatedTime"":""" & UpdatedTime() & """}"
+                Assert.Equal(CByte(6), SendFrame(c, json))
             End Using
+        Finally
+            ws.StopMe()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A known site's collector sends MeterReading frames with rising meters: the service makes the machine, its session
+    ''' and its watch-group rows (what the meters moved between readings) in the database.
+    ''' </summary>
+    <Fact>
+    Public Sub MeterReadingsLandInTheDatabase()
+        Dim venue = "V" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim siteId = CInt(Db.Scalar("INSERT INTO Sites (SiteName, VenueId, IpAddress, CherryCheckVenueId, NonElectronicFundsInAreCash, JackpotWarnPercent, GamingImportType, TicketingImport) " &
+                                    "VALUES (@n, @v, '', '', 0, 0.95, 0, 7); SELECT SCOPE_IDENTITY()",
+                                    New SqlParameter("@n", "Site " & venue), New SqlParameter("@v", venue)))
+        Dim port As Integer
+        Dim ws = StartService(port)
+        Try
+            Using c As New TcpClient("127.0.0.1", port)
+                c.ReceiveTimeout = 5000
+                For i = 1 To 3
+                    Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""55443322""," &
+                               """from.venueId"":""" & venue & """,""from.egmElectronicId"":""55443322""," &
+                               """from.updatedTime"":""" & UpdatedTime() & """," &
+                               """protocol.FundsIn.Debit.NonElectronic"":" & (5000 * i) & ",""protocol.GamePlay.Credit.Turnover"":" & (2000 * i) & "," &
+                               """protocol.GamePlay.Debit.GameAndSAPWon"":" & (1000 * i) & ",""protocol.GamePlay.NonMonetary.GamesPlayedCount"":" & (10 * i) & "," &
+                               """protocol.Credit.Credit.Cashable"":" & (2000 * i) & "}"
+                    Assert.Equal(CByte(6), SendFrame(c, json))
+                    Threading.Thread.Sleep(1500)
+                Next
+            End Using
+            Dim egm = "(SELECT EGM_ID FROM EGMs WHERE Site_ID = @s AND egmElectronicId = '55443322')"
+            Dim count = Function(sql As String) CInt(Db.Scalar(sql, New SqlParameter("@s", siteId)))
+            Dim waited = 0
+            While count("SELECT COUNT(*) FROM WatchGroupDatas WHERE EGM_ID IN " & egm) < 2 AndAlso waited < 30000
+                Threading.Thread.Sleep(500) : waited += 500
+            End While
+            Assert.Equal(1, count("SELECT COUNT(*) FROM EGMs WHERE Site_ID = @s AND egmElectronicId = '55443322'"))
+            Assert.True(count("SELECT COUNT(*) FROM Sessions WHERE EGM_ID IN " & egm) > 0)
+            ' The first reading is the base; each later one is a watch-group row of what the meters moved since.
+            Assert.Equal(2, count("SELECT COUNT(*) FROM WatchGroupDatas WHERE EGM_ID IN " & egm))
+            Assert.Equal(4000, count("SELECT SUM(Turnover) FROM WatchGroupDatas WHERE EGM_ID IN " & egm))
+            Assert.Equal(10000, count("SELECT SUM(Cash_In) FROM WatchGroupDatas WHERE EGM_ID IN " & egm))
         Finally
             ws.StopMe()
         End Try
