@@ -22,7 +22,7 @@ Public Class frmAlertChecking
 
         ' Choice lists are filled before binding so saved selections have items to match.
         Me.IPlayerAlertBindingSource.DataSource = PSDAL.Serv.PSAlertSv.Inst.GetAllByName
-        CRD.Redesign.FormBuilderBB.SetCheckBox(Of AlertChecking)(AmlAlertsToCheckCheckedComboBoxEdit, Nothing)
+        CRD.Redesign.FormBuilderBB.SetCheckBox(Of NMPApp.AlertdataSeverity)(AmlAlertsToCheckCheckedComboBoxEdit, Nothing)
 
         Me.AlertCheckingBindingSource.DataSource = retfilter
         _AlertCheckingFilter = retfilter

@@ -21,6 +21,7 @@ Public Enum MultiSessionStat
 End Enum
 
 Public Enum UserAcess
+    NmpNoAccess = 0
     Viewer = 1
     Admin = 9
     SuperUser = 10
@@ -31,7 +32,6 @@ Public Enum UserAcess
     GaldaTiaAdmin = 15
     Add_Connections = 16
     Cleanup = 17
-    NmpNoAccess = 18
     AMLSettings = 19
 End Enum
 

@@ -95,7 +95,7 @@ Public Class MarCrypt
         Dim tbuff() As Byte
         Dim pos As Int32 = 0
 
-        If buff.Length < LENPOS Then Return ""
+        If buff Is Nothing OrElse buff.Length < LENPOS Then Return ""
         Dim intlen As Int32 = buff(LENPOS)
         ReDim tbuff(intlen - 1)
         For Each bt As Byte In getRand256Bytes

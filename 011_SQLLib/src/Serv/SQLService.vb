@@ -165,11 +165,12 @@ Public MustInherit Class SQLService(Of T As {New, SqlObject})
         Return GetHashTableFromQuery(GetNewJoin())
     End Function
 
-    ''' <summary>All rows by key, with the parents named in sjoins joined one from the other.</summary>
+    ''' <summary>All rows by key, with the parents named in sjoins joined one from the other ("" joins nothing).</summary>
     Public Function GetAllDictPK(ParamArray sjoins() As String) As Dictionary(Of Integer, T)
         Dim j = GetNewJoin()
         Dim cur As JoinInfo = j
         For Each s In sjoins
+            If String.IsNullOrEmpty(s) Then Continue For
             cur = cur.OuterJoin(s)
         Next
         Dim dict As New Dictionary(Of Integer, T)

@@ -27,7 +27,7 @@ Namespace Logging
             Try
                 SyncLock _lock
                     Dim fname = GetChangingFileName(Now, "")
-                    Directory.CreateDirectory(Path.GetDirectoryName(fname))
+                    FilesandDir.DirectoryCreator.CreateDirectory(fname)
                     File.AppendAllText(fname, line & Environment.NewLine)
                 End SyncLock
             Catch ex As IOException

@@ -1,0 +1,18 @@
+' The SQL Server stand-in (stubs/SqlServer with 019_DAL/Schema), reached through the registry settings the back
+' office reads (DataBaseSettings; Mono keeps them in MONO_REGISTRY_PATH).
+Friend Module Db
+    Private ReadOnly Port As String = Environment.GetEnvironmentVariable("BACKEND_SQL_PORT")
+    Private _done As Boolean
+
+    Sub UseStandIn()
+        If _done Then Return
+        Assert.False(String.IsNullOrEmpty(Port), "BACKEND_SQL_PORT is not set: start stubs/SqlServer first")
+        Dim reg = NMPApp.AmRegistry.DataBaseSettings.Inst
+        reg.ServerName = "127.0.0.1," & Port
+        reg.Database = "ValraNia"
+        reg.UseWindowsAuthentication = False
+        reg.User_Id = If(Environment.GetEnvironmentVariable("BACKEND_SQL_USER"), "sa")
+        reg.Password = If(Environment.GetEnvironmentVariable("BACKEND_SQL_PASSWORD"), "StandIn#1")
+        _done = True
+    End Sub
+End Module
