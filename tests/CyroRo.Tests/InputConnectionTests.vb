@@ -1,0 +1,79 @@
+Imports System.Data.SqlClient
+Imports System.Net.Sockets
+
+Public Class InputConnectionTests
+    Public Sub New()
+        Db.UseStandIn()
+    End Sub
+
+    ''' <summary>
+    ''' An input connection listens on its AMConnection port; each line is decoded by the scanner connection's map
+    ''' (comma-delimited: notify chars, member id, machine id) and a card-in then a card-out line become member data
+    ''' rows (member data) of the machine.
+    ''' </summary>
+    <Fact>
+    Public Sub CardInAndOutLinesBecomeMemberData()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim venue = "V" & tag
+        Dim machine = CStr(New Random().Next(100000, 999999))
+        Dim member = "C" & tag
+        Db.Scalar("INSERT INTO Sites (SiteName, VenueId, IpAddress, CherryCheckVenueId, NonElectronicFundsInAreCash, JackpotWarnPercent, GamingImportType, TicketingImport) " &
+                  "VALUES (@n, @v, '', '', 0, 0.95, 0, 7)", New SqlParameter("@n", "Site " & venue), New SqlParameter("@v", venue))
+        Dim inPort = New TcpListener(Net.IPAddress.Loopback, 0)
+        inPort.Start() : Dim port = CType(inPort.LocalEndpoint, Net.IPEndPoint).Port : inPort.Stop()
+        Dim srv = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, ListeningPort, IPAddress, Enabled) VALUES ('0 Scanner in', @c, @s, @p, '127.0.0.1', 1); SELECT SCOPE_IDENTITY()",
+                                 New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Persentec)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server)), New SqlParameter("@p", port)))
+        Dim scan = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, Enabled) VALUES ('0 Scanner map', @c, @s, 1); SELECT SCOPE_IDENTITY()",
+                                  New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Member_Pass_Through_Scanner)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server))))
+        Dim top = CInt(Db.Scalar("INSERT INTO MapItems (Delimiter, DelimitedFixed, Expectedlength, GeneralPartName, MapParent_ID, MessageLen, MessageStart, PartName, Orientation, ItemIndex, AMConnection_ID) " &
+                                 "VALUES (44, @d, 3, 'line', 0, -1, 0, -1, 0, 0, @a); SELECT SCOPE_IDENTITY()",
+                                 New SqlParameter("@d", CInt(DecodeSettings.MSGStructure.Delimited)), New SqlParameter("@a", scan)))
+        Dim parts = {NMPApp.MessageParts.NotifyChars, NMPApp.MessageParts.MemberId, NMPApp.MessageParts.MachineId}
+        For i = 0 To 2
+            Db.Scalar("INSERT INTO MapItems (Delimiter, DelimitedFixed, Expectedlength, GeneralPartName, MapParent_ID, MessageLen, MessageStart, PartName, Orientation, ItemIndex, AMConnection_ID) " &
+                      "VALUES (-1, 0, -1, @g, @t, -1, @i, @n, 0, @i, @a)",
+                      New SqlParameter("@g", parts(i).ToString()), New SqlParameter("@t", top), New SqlParameter("@i", i), New SqlParameter("@n", CInt(parts(i))), New SqlParameter("@a", scan))
+        Next
+        Db.Scalar("INSERT INTO Notifications (InputField, NotifyType, AMConnection_ID) VALUES ('IN', @t1, @a), ('OUT', @t2, @a)",
+                  New SqlParameter("@t1", CInt(NMPApp.NotifyTypes.ACTIVATE)), New SqlParameter("@t2", CInt(NMPApp.NotifyTypes.DEACIVATE)), New SqlParameter("@a", scan))
+        Dim collectorPort As Integer
+        Dim ws = SiteCollectorTests.StartService(collectorPort)
+        Try
+            ' The machine comes from its collector's first reading; the scanner knows it by its machine number.
+            Using c As New TcpClient("127.0.0.1", collectorPort)
+                c.ReceiveTimeout = 5000
+                Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""66" & tag.Substring(0, 4) & """," &
+                           """from.venueId"":""" & venue & """,""from.egmElectronicId"":""66" & tag.Substring(0, 4) & """," &
+                           """from.updatedTime"":""" & Now.ToString("dd/MM/yyyy HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & """}"
+                Dim frame = {CByte(NMPApp.DataEvent.DataSent)}.Concat(Text.Encoding.ASCII.GetBytes(Now.ToString(CR.DateFMT.LongDate) & json)).Concat({CByte(3)}).ToArray()
+                c.GetStream().Write(frame, 0, frame.Length)
+                Dim reply(0) As Byte
+                c.GetStream().Read(reply, 0, 1)
+            End Using
+            Dim egm = "(SELECT EGM_ID FROM EGMs WHERE egmElectronicId = '66" & tag.Substring(0, 4) & "')"
+            Dim waited = 0
+            While CInt(Db.Scalar("SELECT COUNT(*) FROM EGMs WHERE EGM_ID IN " & egm)) = 0 AndAlso waited < 20000
+                Threading.Thread.Sleep(500) : waited += 500
+            End While
+            Db.Scalar("UPDATE EGMs SET MachineID = @m WHERE EGM_ID IN " & egm, New SqlParameter("@m", machine))
+            Threading.Thread.Sleep(1500)
+            Using c As New TcpClient("127.0.0.1", port)
+                For Each line In {"IN," & member & "," & machine, "OUT," & member & "," & machine}
+                    Dim b = Text.Encoding.ASCII.GetBytes(line)
+                    c.GetStream().Write(b, 0, b.Length)
+                    Threading.Thread.Sleep(2000)
+                Next
+            End Using
+            Dim count = Function(sql As String) CInt(Db.Scalar(sql, New SqlParameter("@m", member)))
+            waited = 0
+            While count("SELECT COUNT(*) FROM MemberDatas WHERE MemberId = @m") < 2 AndAlso waited < 20000
+                Threading.Thread.Sleep(500) : waited += 500
+            End While
+            Assert.Equal(1, count("SELECT COUNT(*) FROM MemberDatas WHERE MemberId = @m AND NotifyType = " & CInt(NMPApp.NotifyTypes.ACTIVATE) & " AND EGM_ID IN " & egm))
+            Assert.Equal(1, count("SELECT COUNT(*) FROM MemberDatas WHERE MemberId = @m AND NotifyType = " & CInt(NMPApp.NotifyTypes.DEACIVATE) & " AND EGM_ID IN " & egm))
+        Finally
+            ws.StopMe()
+            Db.Scalar("DELETE FROM AMConnections WHERE AMConnection_ID IN (@s, @c)", New SqlParameter("@s", srv), New SqlParameter("@c", scan))
+        End Try
+    End Sub
+End Class
