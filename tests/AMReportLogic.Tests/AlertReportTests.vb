@@ -58,9 +58,9 @@ Public Class AlertReportTests
         Dim egm = NewEgm(tag)
         Dim sess = New Random().Next(100000, 900000)
         Dim at = Now.AddMinutes(-10)
-        For Each row In {({31400L, at.AddMinutes(-20)}), ({2700L, at.AddMinutes(-5)})}
-            Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime, Session_ID, LongSession_ID) VALUES (@e, @c, @t, @s, @s)",
-                 P("@e", egm.PrimaryKey), P("@c", row(0)), P("@t", row(1)), P("@s", sess))
+        For Each row In {({31400L, at.AddMinutes(-20), 50000L, 10L}), ({2700L, at.AddMinutes(-5), 18200L, 20L})}
+            Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime, Session_ID, LongSession_ID, Turnover, Games_Played) VALUES (@e, @c, @t, @s, @s, @to, @g)",
+                 P("@e", egm.PrimaryKey), P("@c", row(0)), P("@t", row(1)), P("@s", sess), P("@to", row(2)), P("@g", row(3)))
         Next
         Dim id = CLng(Exec("ValraNia", "INSERT INTO AlertDatas (Severity, AlertType, updatedTime, ReadTime, TotalFundsIn, TotalTurnover, TotalFundsOut, EGM_ID, Session_ID, LongSession_ID, SessionPKS, IsMultiSession) " &
                            "VALUES (3, 0, @t, @t, 34100, 2000, 0, @e, @s, @s, @sp, 0); SELECT SCOPE_IDENTITY()", P("@t", at), P("@e", egm.PrimaryKey), P("@s", sess), P("@sp", CStr(sess))))
@@ -74,8 +74,11 @@ Public Class AlertReportTests
         Dim pdf = Text(mk.GetReportattachmentCreator().CreateAttachment(serr))
 
         Assert.Equal("", serr)
-        ' The session's cash in, 314.00 + 27.00, in the period total.
-        Assert.Contains("(Period Total | 341 |", pdf)
+        ' The period totals in their summaries' formats (cash in 314.00 + 27.00), the average bet from its
+        ' calculated field and the turnover/funds-in field embedded in the cell's text ("[TotTurnOverFundsIn!#,0.00]").
+        Assert.Contains("(Period Total | 341.00 | 0.00 | 0.00 | 0.00 | 682.00 | 0.00 | 0.00 |  | 30 | 22.733 | 0.02)", pdf)
+        ' The alert's own figures, bound to the report's second source (the alert).
+        Assert.Contains("(341)", pdf)
     End Sub
 
     <Fact>
@@ -100,8 +103,8 @@ Public Class AlertReportTests
         Dim pdf = Text(mk.GetReportattachmentCreator().CreateAttachment(serr))
 
         Assert.Equal("", serr)
-        Assert.Contains("(Session Total | 314 |", pdf)
-        Assert.Contains("(Session Total | 27 |", pdf)
+        Assert.Contains("(Session Total | 314.00 |", pdf)
+        Assert.Contains("(Session Total | 27.00 |", pdf)
     End Sub
     <Fact>
     Public Sub TheIlgaWatchDataReportPutsTheIlgaAlertBlockAboveTheMachineHistory()

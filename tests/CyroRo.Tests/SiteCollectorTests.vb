@@ -7,7 +7,7 @@ Public Class SiteCollectorTests
         Db.UseStandIn()
     End Sub
 
-    Private Shared Function FreePort() As Integer
+    Friend Shared Function FreePort() As Integer
         Dim l As New TcpListener(IPAddress.Loopback, 0)
         l.Start()
         Dim p = CType(l.LocalEndpoint, IPEndPoint).Port
@@ -30,7 +30,7 @@ Public Class SiteCollectorTests
     End Function
 
     ' A collector's frame: the event byte (DataSent), the event time, the JSON, ETX; returns the service's reply byte.
-    Private Shared Function SendFrame(c As TcpClient, json As String) As Byte
+    Friend Shared Function SendFrame(c As TcpClient, json As String) As Byte
         Dim frame = {CByte(NMPApp.DataEvent.DataSent)}.Concat(Text.Encoding.ASCII.GetBytes(Now.ToString(CR.DateFMT.LongDate) & json)).Concat({CByte(3)}).ToArray()
         c.GetStream().Write(frame, 0, frame.Length)
         Dim reply(0) As Byte
@@ -82,7 +82,7 @@ Public Class SiteCollectorTests
                                """from.updatedTime"":""" & UpdatedTime() & """," &
                                """protocol.FundsIn.Debit.NonElectronic"":" & (5000 * i) & ",""protocol.GamePlay.Credit.Turnover"":" & (2000 * i) & "," &
                                """protocol.GamePlay.Debit.GameAndSAPWon"":" & (1000 * i) & ",""protocol.GamePlay.NonMonetary.GamesPlayedCount"":" & (10 * i) & "," &
-                               """protocol.Credit.Credit.Cashable"":" & (2000 * i) & "}"
+                               """protocol.Credit.Credit.Cashable"":" & (2000 * i) & If(i = 3, ",""protocol.FundsOut.Credit.Cash"":9000", "") & "}"
                     Assert.Equal(CByte(6), SendFrame(c, json))
                     Threading.Thread.Sleep(1500)
                 Next
@@ -99,6 +99,8 @@ Public Class SiteCollectorTests
             Assert.Equal(2, count("SELECT COUNT(*) FROM WatchGroupDatas WHERE EGM_ID IN " & egm))
             Assert.Equal(4000, count("SELECT SUM(Turnover) FROM WatchGroupDatas WHERE EGM_ID IN " & egm))
             Assert.Equal(10000, count("SELECT SUM(Cash_In) FROM WatchGroupDatas WHERE EGM_ID IN " & egm))
+            Assert.Equal(20, count("SELECT SUM(Games_Played) FROM WatchGroupDatas WHERE EGM_ID IN " & egm))
+            Assert.Equal(9000, count("SELECT SUM(Funds_Out) FROM WatchGroupDatas WHERE EGM_ID IN " & egm))
         Finally
             ws.StopMe()
         End Try

@@ -372,7 +372,8 @@ Public MustInherit Class BPDRObject
     Inherits Bpobject
 
     Protected _dr As DRHolder
-    Protected _insertstat As InsertStat = InsertStat.None
+    ' A new object stands like a row not saved yet: its key decides (a subclass may ask its row for it).
+    Protected _insertstat As InsertStat = InsertStat.DBReader
     Private _holder As BPHolder
     Private _values As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 
@@ -489,6 +490,8 @@ Public MustInherit Class BPDRObject
     Public Class DRHolder
         Public ReadOnly Row As DataRow
         Private ReadOnly _owner As BPDRObject
+        ' Without a row (a new object), the columns set here, such as the key an insert gives back.
+        Private ReadOnly _set As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
 
         Public Sub New(row As DataRow, owner As BPDRObject)
             Me.Row = row
@@ -497,12 +500,14 @@ Public MustInherit Class BPDRObject
 
         Default Public Property Item(colname As String) As Object
             Get
-                If Row Is Nothing OrElse Not Row.Table.Columns.Contains(colname) Then Return DBNull.Value
+                If Row Is Nothing Then Return If(_set.ContainsKey(colname), _set(colname), DBNull.Value)
+                If Not Row.Table.Columns.Contains(colname) Then Return DBNull.Value
                 Return Row(colname)
             End Get
             Set(value As Object)
                 ' A column the select did not bring stays out of the row.
-                If Row Is Nothing OrElse Not Row.Table.Columns.Contains(colname) Then Return
+                If Row Is Nothing Then _set(colname) = If(value, DBNull.Value) : Return
+                If Not Row.Table.Columns.Contains(colname) Then Return
                 Row(colname) = If(value, DBNull.Value)
             End Set
         End Property
