@@ -90,7 +90,7 @@ Partial Class frmSessionsDailyForMembers
         Me.GridView1.Columns.AddRange(New DevExpress.XtraGrid.Columns.GridColumn() {Me.colSiteName, Me.colMemberName, Me.colMemberId, Me.colActiveSessionCount, Me.colSessionCount, Me.colMachineId, Me.colCardStartView, Me.colCardFinishView, Me.colTotalFundsInDec, Me.colTicketFundsinDec, Me.colTotalFundsOutDec, Me.colTicketFundsOutDec, Me.colTurnoverDec, Me.colGamesandSAPWonDec, Me.colGames_Played, Me.colCardStatus, Me.colMemberSession_ID, Me.colSession_ID, Me.colResetNo, Me.colLastWatchGroupData_ID, Me.colLastWGDUpdateTime, Me.colLastCashableDec, Me.colTimedOutLowCashable})
         Me.GridView1.GridControl = Me.GridControl1
         Me.GridView1.GroupCount = 1
-        Me.GridView1.GroupSummary.AddRange(New DevExpress.XtraGrid.GridSummaryItem() {New DevExpress.XtraGrid.GridGroupSummaryItem(DevExpress.Data.SummaryItemType.Sum, "TotalFundsInDec", Me.colTotalFundsInDec, " {0:0.00}"), New DevExpress.XtraGrid.GridGroupSummaryItem(DevExpress.Data.SummaryItemType.Sum, "TotalFundsOutDec", Me.colTotalFundsOutDec, "{0:0.00}"), New DevExpress.XtraGrid.GridGroupSummaryItem(DevExpress.Data.SummaryItemType.Sum, "TurnoverDec", Nothing, "{0:0.00}"), New DevExpress.XtraGrid.GridGroupSummaryItem(DevExpress.Data.SummaryItemType.Sum, "GamesandSAPWonDec", Me.colGamesandSAPWonDec, "{0:0.00}"), New DevExpress.XtraGrid.GridGroupSummaryItem(DevExpress.Data.SummaryItemType.Sum, "Games_Played", Me.colGames_Played, "{0:0}")})
+        Me.GridView1.GroupSummary.AddRange(New DevExpress.XtraGrid.GridSummaryItem() {New DevExpress.XtraGrid.GridGroupSummaryItem(DevExpress.Data.SummaryItemType.Sum, "TotalFundsInDec", Me.colTotalFundsInDec, " {0:0.00}"), New DevExpress.XtraGrid.GridGroupSummaryItem(DevExpress.Data.SummaryItemType.Sum, "TotalFundsOutDec", Me.colTotalFundsOutDec, "{0:0.00}"), New DevExpress.XtraGrid.GridGroupSummaryItem(DevExpress.Data.SummaryItemType.Sum, "TurnoverDec", Nothing, "{0:0.00}"), New DevExpress.XtraGrid.GridGroupSummaryItem(DevExpress.Data.SummaryItemType.Sum, "GamesandSAPWonDec", Me.colGamesandSAPWonDec, "{0:0.00}"), New DevExpress.XtraGrid.GridGroupSummaryItem(DevExpress.Data.SummaryItemType.Sum, "GamesPlayed", Me.colGames_Played, "{0:0}")})
         Me.GridView1.Name = "GridView1"
         Me.GridView1.OptionsView.GroupDrawMode = DevExpress.XtraGrid.Views.Grid.GroupDrawMode.Standard
         Me.GridView1.OptionsView.ShowFooter = True
@@ -223,9 +223,9 @@ Partial Class frmSessionsDailyForMembers
         '
         'colGames_Played
         '
-        Me.colGames_Played.FieldName = "Games_Played"
+        Me.colGames_Played.FieldName = "GamesPlayed"
         Me.colGames_Played.Name = "colGames_Played"
-        Me.colGames_Played.Summary.AddRange(New DevExpress.XtraGrid.GridSummaryItem() {New DevExpress.XtraGrid.GridColumnSummaryItem(DevExpress.Data.SummaryItemType.Sum, "Games_Played", "{0:0}")})
+        Me.colGames_Played.Summary.AddRange(New DevExpress.XtraGrid.GridSummaryItem() {New DevExpress.XtraGrid.GridColumnSummaryItem(DevExpress.Data.SummaryItemType.Sum, "GamesPlayed", "{0:0}")})
         Me.colGames_Played.Visible = True
         Me.colGames_Played.VisibleIndex = 14
         '

@@ -26,7 +26,8 @@ Public Enum AlertdataSeverity
     AmlTotalSession = 7
     Approaching_Threshold = 8
     LargeWin = 9
-    NoAlert = 10
+    ' A rating under every threshold (ServiceFuncs.45 raises an alert only for a severity <> 0).
+    NoAlert = Normal
     greenalert = Green
     orangeAlert = Orange
     RedAlert = Red
@@ -137,8 +138,9 @@ End Enum
 Public Enum AdminLimitedUserAccess
     Viewer = NMPApp.UserAcess.Viewer
     Admin = NMPApp.UserAcess.Admin
-    Administrator = 1
-    SuperAdmin = 2
+    ' AnUserSv's limit for the users a LimitedadminUser lists ("at or below Administrator").
+    Administrator = Admin
+    SuperAdmin = Admin
 End Enum
 
 Public Enum ViewerLimitedUserAccess

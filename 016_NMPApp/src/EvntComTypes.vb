@@ -7,8 +7,9 @@ Public Enum ConInputTypes
     Input = 4     'tservercommand
     FileInput = 5
     DataBase = 6
-    File = 7
-    CsvFile = 8
+    ' A file connection's InputType is its ConType: the file names below are all FileInput.
+    File = FileInput
+    CsvFile = FileInput
 End Enum
 
 Public Enum ConnectionTypes
@@ -20,11 +21,11 @@ Public Enum ConnectionTypes
     AmCtrlInput = 6
     InputConnection = 7
     Persentec = 8
-    File = 9
+    File = FileInput     ' the file-input connections (AMConnectionSv.GetFileInputConnections), read as ConInputTypes.FileInput
     Member_Pass_Through_Scanner = 10
-    FileConnection = 11
-    FILE_IMPORT = 12
-    ImportFileInput = 13
+    FileConnection = FileInput
+    FILE_IMPORT = FileInput
+    ImportFileInput = FileInput
     InputDevice = 14
     OutputDevice = 15
     Neogate = 16

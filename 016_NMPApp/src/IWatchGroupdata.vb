@@ -20,19 +20,29 @@ Public Enum MultiSessionStat
     Inactive = 14
 End Enum
 
+''' <summary>
+''' Ordered: frmlogin lets a user pass when AccessLevel >= the level asked for.
+''' Viewer, Admin and SuperUser are the first values; the others are placed by their callers:
+''' NmpNoAccess is frmlogin's default minimum, so every user may sign in; the levels 2-8 are
+''' asked for by the AML settings screens (AMLSettings, Edit_AMLSettings, Add_Connections) and the
+''' jackpot links' EGM delete (Cleanup), each below Admin, which frmTestImport asks for to delete
+''' everything; limitedViewer lists and grants only viewers (frmUsers); LimitedadminUser lists and
+''' grants up to Admin (AdminLimitedUserAccess); GaldaTiaAdmin lists and grants every level;
+''' NmpAcessSoftwareHouse, the built-in login, is above all, as frmlogin asks it nothing.
+''' </summary>
 Public Enum UserAcess
     NmpNoAccess = 0
     Viewer = 1
+    limitedViewer = 2
+    AMLSettings = 3
+    Edit_AMLSettings = 4
+    Add_Connections = 5
+    Cleanup = 6
     Admin = 9
     SuperUser = 10
-    NmpAcessSoftwareHouse = 11
-    Edit_AMLSettings = 12
-    LimitedadminUser = 13
-    limitedViewer = 14
-    GaldaTiaAdmin = 15
-    Add_Connections = 16
-    Cleanup = 17
-    AMLSettings = 19
+    LimitedadminUser = 11
+    GaldaTiaAdmin = 12
+    NmpAcessSoftwareHouse = 13
 End Enum
 
 Public Enum LinkTypes

@@ -58,6 +58,12 @@ Namespace DXStandIn
         Public Property StyleController As Object
         Public Sub New()
             Size = New Size(100, 20)
+            ' An empty EditValue (Nothing) goes back to the data as Nothing: Mono's Binding would hand the
+            ' property DBNull instead, fail, and cancel the Validating that closing the form runs.
+            AddHandler DataBindings.CollectionChanged, Sub(s, e)
+                                                           Dim b = TryCast(e.Element, Binding)
+                                                           If b IsNot Nothing Then b.DataSourceNullValue = Nothing
+                                                       End Sub
         End Sub
         Protected Sub SetInner(c As Control)
             Inner = c

@@ -15,4 +15,16 @@ Friend Module Db
         reg.Password = If(Environment.GetEnvironmentVariable("BACKEND_SQL_PASSWORD"), "StandIn#1")
         _done = True
     End Sub
+
+    Function Scalar(sql As String, ParamArray ps() As Data.SqlClient.SqlParameter) As Object
+        UseStandIn()
+        Dim reg = NMPApp.AmRegistry.DataBaseSettings.Inst
+        Using con As New Data.SqlClient.SqlConnection("Server=" & reg.ServerName & ";Database=ValraNia;User Id=" & reg.User_Id & ";Password=" & reg.Password)
+            con.Open()
+            Using cmd As New Data.SqlClient.SqlCommand(sql, con)
+                cmd.Parameters.AddRange(ps)
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
 End Module

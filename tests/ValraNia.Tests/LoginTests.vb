@@ -4,14 +4,15 @@ Imports ValraNia
 ''' The back office's start: frmlogin checks the typed user against the AnUser table, opens frmMain, and each item of
 ''' frmMain's menus opens its screen as frmMain's MDI child. (frmlogin starts frmMain once a program: one test.)
 ''' </summary>
+<Collection("Back office")>
 Public Class LoginTests
     Public Sub New()
         Db.UseStandIn()
     End Sub
 
-    Private Shared Function AddUser() As String
+    Private Shared Function AddUser(Optional level As NMPApp.UserAcess = NMPApp.UserAcess.Admin) As String
         Dim id = "op" & Guid.NewGuid().ToString("N").Substring(0, 8)
-        Dim u As New DAL.OBJ.AnUser With {.UserID = id, .DecryptedPassword = "pw1", .AccessLevel = NMPApp.UserAcess.Admin}
+        Dim u As New DAL.OBJ.AnUser With {.UserID = id, .DecryptedPassword = "pw1", .AccessLevel = level}
         Assert.True(DAL.Serv.AnUserSv.Inst.SaveObject(u))
         Return id
     End Function
@@ -68,7 +69,8 @@ Public Class LoginTests
                     failed.Add(current & ": " & ex.Message)
                 End Try
                 For Each c In main.MdiChildren
-                    c.Dispose()
+                    c.Close()
+                    If Not c.IsDisposed Then failed.Add(current & ": " & c.Name & " stays open after Close()") : c.Dispose()
                 Next
             Next
         Finally
@@ -77,5 +79,46 @@ Public Class LoginTests
             login.Dispose()
         End Try
         Assert.Empty(failed)
+    End Sub
+
+    ''' <summary>
+    ''' frmlogin.ShowmeGetAccess, the gate the AML settings screen's Edit and Delete ask: the signed-in user logs in
+    ''' again in a dialog, and passes when the level is high enough. An Admin may edit AML settings, a Viewer is refused.
+    ''' </summary>
+    <Fact>
+    Public Sub AmlSettingsEditGateLetsAdminInAndRefusesViewer()
+        Dim admin = AddUser(NMPApp.UserAcess.Admin), viewer = AddUser(NMPApp.UserAcess.Viewer)
+        Dim startup = frmlogin.StartupComplete, first = frmlogin.Firstuser, last = frmlogin.LastUser
+        frmlogin.StartupComplete = True ' the back office is already open
+        frmlogin.Firstuser = New DAL.OBJ.AnUser With {.UserID = "x", .AccessLevel = NMPApp.UserAcess.Viewer}
+        Try
+            Dim errorShown = ""
+            Dim ask = Function(user As String) As Boolean
+                          errorShown = ""
+                          Dim tm As New Timer With {.Interval = 200}
+                          AddHandler tm.Tick, Sub()
+                                                  Dim dlg = Application.OpenForms.OfType(Of frmlogin)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                                  If dlg Is Nothing Then Return
+                                                  tm.Stop()
+                                                  TypeAndOk(dlg, user, "pw1")
+                                                  If Not dlg.IsDisposed AndAlso dlg.Visible Then
+                                                      errorShown = dlg.Controls.Find("lblError", True).Single().Text
+                                                      CType(dlg.Controls.Find("Cancel", True).Single(), Button).PerformClick()
+                                                  End If
+                                              End Sub
+                          tm.Start()
+                          Try
+                              Return frmlogin.ShowmeGetAccess(NMPApp.UserAcess.Edit_AMLSettings)
+                          Finally
+                              tm.Dispose()
+                          End Try
+                      End Function
+            Assert.True(ask(admin))
+            Assert.Equal("", errorShown)
+            Assert.False(ask(viewer))
+            Assert.Equal("Insufficient Access Rights", errorShown)
+        Finally
+            frmlogin.StartupComplete = startup : frmlogin.Firstuser = first : frmlogin.LastUser = last
+        End Try
     End Sub
 End Class

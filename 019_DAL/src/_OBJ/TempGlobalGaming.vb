@@ -301,7 +301,7 @@ Public Class TempGlobalGaming
 
     Public Overrides Property PrimaryKey As Object
         Get
-            Return MyBase.GetPropertyvalue("PrimaryKey", "PrimaryKey")
+            Return MyBase.GetPropertyvalue(Nothing, "PrimaryKey")
         End Get
         Set(value As Object)
             MyBase.Setvalue(value, "PrimaryKey")
