@@ -136,7 +136,7 @@ Public MustInherit Class SqlObject
             PKName = o.PrimaryKeyName
             For Each sprop In PropListBase.GetNames(t)
                 If String.Equals(sprop, PKName, StringComparison.OrdinalIgnoreCase) Then Continue For
-                Dim pi = t.GetProperty(sprop, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
+                Dim pi = If(t.GetProperty(sprop, BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase), ColumnProperty(t, sprop))
                 If pi Is Nothing OrElse Not pi.CanRead OrElse Not pi.CanWrite OrElse pi.GetIndexParameters.Length > 0 Then Continue For
                 Dim c As New ColMap With {.PropName = sprop, .PI = pi}
                 If GetType(SqlObject).IsAssignableFrom(pi.PropertyType) Then
@@ -151,6 +151,34 @@ Public MustInherit Class SqlObject
                 Cols.Add(c)
             Next
         End Sub
+
+        ''' <summary>
+        ''' The property of a column that no property is named after (FundsOut for Funds_Out): the one
+        ''' that reads back a value stored under the column, by SetValue on a direct object, else in
+        ''' the field _column of a new object.
+        ''' </summary>
+        Private Shared Function ColumnProperty(t As Type, col As String) As PropertyInfo
+            Dim o = CType(Activator.CreateInstance(t), SqlObject)
+            Dim direct = TryCast(o, SQlDirectObject)
+            Dim fi As FieldInfo = Nothing
+            Dim bt = o.GetType
+            Do While fi Is Nothing AndAlso bt IsNot Nothing
+                fi = bt.GetField("_" & col, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.IgnoreCase Or BindingFlags.DeclaredOnly)
+                bt = bt.BaseType
+            Loop
+            If direct Is Nothing AndAlso fi Is Nothing Then Return Nothing
+            For Each pi In o.GetType.GetProperties(BindingFlags.Public Or BindingFlags.Instance)
+                If Not pi.CanRead OrElse Not pi.CanWrite OrElse pi.GetIndexParameters.Length > 0 OrElse Not IsValueType(pi.PropertyType) Then Continue For
+                Try
+                    Dim u = If(Nullable.GetUnderlyingType(pi.PropertyType), pi.PropertyType)
+                    Dim v = If(u Is GetType(Date), CObj(#2/3/1901#), Convert.ChangeType(12345, u))
+                    If direct IsNot Nothing Then direct.SetValue(v, col) Else fi.SetValue(o, v)
+                    If Equals(pi.GetValue(o, Nothing), v) Then Return pi
+                Catch
+                End Try
+            Next
+            Return Nothing
+        End Function
 
         ''' <summary>The column for a property name; "PrimaryKey" and the key name give the key.</summary>
         Public Function ColumnOf(sprop As String) As String

@@ -29,6 +29,11 @@ Public Class ArchiveSettings
         End Get
     End Property
 
+    ''' <summary>An encrypted value not in the registry (Password) reads as "", as the DataBase key's does.</summary>
+    Protected Overrides Function DecryptFromReg(KeyName As String) As String
+        Return If(MyBase.DecryptFromReg(KeyName), "")
+    End Function
+
     Public Property SQLServiceName As String = "MSSQL$NOTIFYME"
     Public Property ServerName As String = "" Implements CR.Connections.IConnectionData.ServerName
     Public Property Database As String = "ValraNiaArchive" Implements CR.Connections.IConnectionData.Database

@@ -11,14 +11,15 @@ Public Enum NotifyTypes
     Ticket_Out = 4
 
     Unknown = 0
-    ECard = 5
+    ECard = cardin     ' TMemberInfo's card-in (another version of it reads cardin/cardout)
     CardOut = 6
     NOT_SET_ = 7
     None = 8
     cardin = 9
     MechLogIn = 10
     MechLogOut = 11
-    ACTIVATE = 12
+    ' An input connection's card-in and card-out (InputConHandler) are the card movements the member sessions take.
+    ACTIVATE = cardin
     NotifyIn = 13
     [Event] = 14
     NotSet = 15
@@ -27,7 +28,7 @@ Public Enum NotifyTypes
     CardsOut = 18
     carded_out = 19
     LockCard = 20
-    DEACIVATE = 21
+    DEACIVATE = CardOut
     ntCardOut = 22
     EvenRefused = 23
     ResetDown = 24
@@ -35,7 +36,7 @@ Public Enum NotifyTypes
     TicketIn = 26
     Ticketout = 27
     DataNotSupplied = 28
-    EAlert = 29
+    EAlert = CardOut
     EUnknown = 30
     UnlockCard = 31
     NotifyOut = 32

@@ -9,7 +9,7 @@ Public Class InputConnectionTests
     ''' <summary>
     ''' An input connection listens on its AMConnection port; each line is decoded by the scanner connection's map
     ''' (comma-delimited: notify chars, member id, machine id) and a card-in then a card-out line become member data
-    ''' rows (member data) of the machine.
+    ''' rows (member data) of the machine and the member's session on it.
     ''' </summary>
     <Fact>
     Public Sub CardInAndOutLinesBecomeMemberData()
@@ -57,9 +57,11 @@ Public Class InputConnectionTests
             End While
             Db.Scalar("UPDATE EGMs SET MachineID = @m WHERE EGM_ID IN " & egm, New SqlParameter("@m", machine))
             Threading.Thread.Sleep(1500)
+            Dim sent As New List(Of Date)
             Using c As New TcpClient("127.0.0.1", port)
                 For Each line In {"IN," & member & "," & machine, "OUT," & member & "," & machine}
                     Dim b = Text.Encoding.ASCII.GetBytes(line)
+                    sent.Add(Now)
                     c.GetStream().Write(b, 0, b.Length)
                     Threading.Thread.Sleep(2000)
                 Next
@@ -71,6 +73,12 @@ Public Class InputConnectionTests
             End While
             Assert.Equal(1, count("SELECT COUNT(*) FROM MemberDatas WHERE MemberId = @m AND NotifyType = " & CInt(NMPApp.NotifyTypes.ACTIVATE) & " AND EGM_ID IN " & egm))
             Assert.Equal(1, count("SELECT COUNT(*) FROM MemberDatas WHERE MemberId = @m AND NotifyType = " & CInt(NMPApp.NotifyTypes.DEACIVATE) & " AND EGM_ID IN " & egm))
+            ' The card-in opens the member's session on the machine and the card-out closes it, both at their lines' times.
+            Assert.Equal(1, count("SELECT COUNT(*) FROM TempMemberSessions WHERE MemberId = @m AND MachineId = '" & machine & "' AND EGM_ID IN " & egm))
+            Dim cardIn = CDate(Db.Scalar("SELECT CardTimeStart FROM TempMemberSessions WHERE MemberId = @m", New SqlParameter("@m", member)))
+            Dim cardOut = CDate(Db.Scalar("SELECT CardOutTime FROM TempMemberSessions WHERE MemberId = @m", New SqlParameter("@m", member)))
+            Assert.InRange(cardIn, sent(0).AddSeconds(-1), sent(1))
+            Assert.InRange(cardOut, sent(1).AddSeconds(-1), sent(1).AddSeconds(2))
         Finally
             ws.StopMe()
             Db.Scalar("DELETE FROM AMConnections WHERE AMConnection_ID IN (@s, @c)", New SqlParameter("@s", srv), New SqlParameter("@c", scan))

@@ -37,4 +37,20 @@ Public Class DalServiceTests
         Assert.True(DAL.Serv.EGMSv.Inst.Delete(egm))
         Assert.Null(DAL.Serv.EGMSv.Inst.GetOneByPk(egm.PrimaryKey))
     End Sub
+
+    ''' <summary>
+    ''' Columns whose property has another name (FundsIn of Cash_In, WinMeter of WinsMeter) are saved
+    ''' and read, as PMSLogic.Reset saves Prop.FundsIn.
+    ''' </summary>
+    <Fact>
+    Public Sub MetersStoredUnderAnotherColumnNameAreSavedAndRead()
+        Dim pm As New DAL.OBJ.PMMachineInfo With {.Cash_In = 700, .WinsMeter = 300}
+        Assert.True(DAL.Serv.PMMachineInfoSv.Inst.SaveObject(pm))
+        Dim back = DAL.Serv.PMMachineInfoSv.Inst.GetOneByPk(pm.PrimaryKey)
+        Assert.Equal(700L, back.Cash_In)
+        Assert.Equal(300L, back.WinsMeter)
+        pm.Cash_In = 50
+        Assert.True(DAL.Serv.PMMachineInfoSv.Inst.SaveObjectwithprops(pm, DAL.OBJ.PMMachineInfo.Prop.FundsIn))
+        Assert.Equal(50L, DAL.Serv.PMMachineInfoSv.Inst.GetOneByPk(pm.PrimaryKey).Cash_In)
+    End Sub
 End Class

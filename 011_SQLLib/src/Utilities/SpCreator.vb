@@ -15,8 +15,58 @@ Public Class SpCreator
         _obj = obj
         Me.ProcedureName = procedureName
         Me.sqlservice = sqlservice
-        tw = New MivaLio.STypes.TDWrapper(TypeDescriptor.GetProperties(obj))
+        Dim pdc = TypeDescriptor.GetProperties(obj)
+        ' A column whose property has another name (Funds_Out of FundsOut) is found under the column name too.
+        If TypeOf obj Is SqlObject Then
+            Dim lst = pdc.Cast(Of PropertyDescriptor).ToList
+            For Each c In SqlObject.TableMap.Get(CType(obj, SqlObject).GetTypeLookup).Cols
+                If pdc.Find(c.PropName, False) Is Nothing AndAlso pdc.Find(c.PI.Name, False) IsNot Nothing Then lst.Add(New ColumnPD(c.PropName, pdc.Find(c.PI.Name, False)))
+            Next
+            pdc = New PropertyDescriptorCollection(lst.ToArray)
+        End If
+        tw = New MivaLio.STypes.TDWrapper(pdc)
     End Sub
+
+    ''' <summary>A property's descriptor under the name of the column it stores.</summary>
+    Private Class ColumnPD
+        Inherits PropertyDescriptor
+        Private ReadOnly _pd As PropertyDescriptor
+
+        Public Sub New(col As String, pd As PropertyDescriptor)
+            MyBase.New(col, Nothing)
+            _pd = pd
+        End Sub
+
+        Public Overrides ReadOnly Property ComponentType As Type
+            Get
+                Return _pd.ComponentType
+            End Get
+        End Property
+        Public Overrides ReadOnly Property IsReadOnly As Boolean
+            Get
+                Return _pd.IsReadOnly
+            End Get
+        End Property
+        Public Overrides ReadOnly Property PropertyType As Type
+            Get
+                Return _pd.PropertyType
+            End Get
+        End Property
+        Public Overrides Function CanResetValue(component As Object) As Boolean
+            Return False
+        End Function
+        Public Overrides Function GetValue(component As Object) As Object
+            Return _pd.GetValue(component)
+        End Function
+        Public Overrides Sub ResetValue(component As Object)
+        End Sub
+        Public Overrides Sub SetValue(component As Object, value As Object)
+            _pd.SetValue(component, value)
+        End Sub
+        Public Overrides Function ShouldSerializeValue(component As Object) As Boolean
+            Return False
+        End Function
+    End Class
 
     ''' <summary>
     ''' The SQL type of an output parameter for a property of type t; an Object property (a key such
