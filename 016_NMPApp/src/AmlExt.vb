@@ -13,7 +13,8 @@ Public Enum AlertdataReportSeverity
     Funds_out_immediately = 8
     Duration = 9
     all = 10
-    EFTIFailureWarning = 11
+    ' The alert list hides these when ILGA alerts are not viewed (DAL Serv/DBFGen.vb:518; AlertDataSv.vb:168 names ILGA there).
+    EFTIFailureWarning = ILGA
 End Enum
 Public Enum AlertdataSeverity
     Normal = 0
@@ -23,8 +24,10 @@ Public Enum AlertdataSeverity
     ILGA = 4
     Funds_Out = 5   ' severity is alerttype for amlmiscalerts
     Misc = 6
-    AmlTotalSession = 7
-    Approaching_Threshold = 8
+    ' The misc alert's severity in AlertData.vb (AlertDescription, Threshold), which AlertData.2.vb names Misc.
+    AmlTotalSession = Misc
+    ' AlertData.vb's ILGA branches (AlertName, Threshold, Notification_ID) where AlertData.2.vb names ILGA.
+    Approaching_Threshold = ILGA
     LargeWin = 9
     ' A rating under every threshold (ServiceFuncs.45 raises an alert only for a severity <> 0).
     NoAlert = Normal
@@ -33,7 +36,8 @@ Public Enum AlertdataSeverity
     RedAlert = Red
     Critical = 11
     Medium = 12
-    OTHERILGA = 13
+    ' The service's ILGA alerts (ServiceFuncs.45 BuildILGAAlert), which the ILGA queries find at Severity = 4 (DBFGen FindBadIlgas).
+    OTHERILGA = ILGA
     AMLMiscAlert = 14
     FundsOutAlert = 15
     Low = 16
@@ -53,13 +57,15 @@ Public Enum AlertdataSeverity
     HighCashOnHand = 29
     RunDownHighCashOnHand = 30
     Minor = 31
-    EFTIFailureWarning = 32
+    ' DBFGen.vb GetIlgaAlerts reads these where AlertDataSv.vb's GetIlgaAlerts reads ILGA.
+    EFTIFailureWarning = ILGA
     ' The service's misc alert builders (003) raise these.
     DisableNonLoggernHang = 33
     JustDiscoveredMachineOutOfService = 34
     AutoUnLockCardNotAtAllGamesMutigame = 35
     MachinesetupReviewrequired = 36
-    EGM_FundsOut_Alerts = 37
+    ' The funds-out misc alerts (ServiceFuncs.27): a misc alert's severity is its type, Funds_Out for funds out (see Funds_Out).
+    EGM_FundsOut_Alerts = Funds_Out
     PriceAnomaly = 38
     ' The service's AMLAlertKeeper files these under the AlertdataReportSeverity of the same name.
     Funds_out_immediately = AlertdataReportSeverity.Funds_out_immediately
@@ -70,20 +76,25 @@ Public Enum AlertdataType
     AML = 1
     ILGA = 2
     FundsOut = 3
-    Approaching_Threshold = 4
+    ' AlertData.vb's AML alert (default type, Notification_ID, user filter) where AlertData.2.vb names AML.
+    Approaching_Threshold = AML
     NMSessionRead = 5
     NMSessionClosed = 6
     NMSessionStarted = 7
     WashdaySales = 8
-    AMLAlert = 9
+    ' The rated AML alert whose AML setting the alert list opens (frmViewAMLAlertwithCols), AML in AlertData.2.vb.
+    AMLAlert = AML
     Immediate_RaisedPlayer = 10
     CardingPlayerInactivity_RaisedPlayer = 11
     ExtendedPlay_RaisedPlayer = 12
     EGM_FundsOut = 13
-    IlgaWatchData = 14
-    RatingExceed = 15
-    AmlHit = 16
-    IlgaEvent = 17
+    ' The service's ILGA report is for the ILGA alerts it raises as ILGA (ServiceFuncs.43 GetReport, ServiceFuncs.45 BuildILGAAlert).
+    IlgaWatchData = ILGA
+    ' The service's rated alert (ServiceFuncs.45 BuildAmlAlert): AlertData.2.vb sends and numbers rated alerts as AML.
+    RatingExceed = AML
+    ' frmAlertmachineHistoryTest picks a report for the three types AML, ILGA (the ILGA report) and funds out (FundOut).
+    AmlHit = AML
+    IlgaEvent = ILGA
     FundOut = FundsOut
     TripleI = 18
     Test = 19
@@ -120,10 +131,11 @@ Public Enum SplitterTypes
     End_And_StartChar = 3
     End_String = 4
     Start_and_End_String = 6
-    EndCharacter = 7
-    EndString = 8
-    StartEndString = 9
-    StartEndChar = 10
+    ' The service's splitters for these types (ServiceFuncs.5 GetNewSplitter) are the types above.
+    EndCharacter = End_Character
+    EndString = End_String
+    StartEndString = Start_and_End_String
+    StartEndChar = End_And_StartChar
     SingleByte = 11
     StartEnd = 12
     StartCharsEndByte = 13

@@ -24,10 +24,11 @@ Public Enum DataEvent
     Data = 18
     [Nothing] = 19
     StDebug = 20
-    ClientConnection = 21
-    DataReceivedAtServer = 22
-    HeartBeatReceived = 23
-    MaxGamingClientData = 24
-    MaxGamingConnected = 25
-    MaxGamingException = 26
+    ' The events a site's connection data records (PMConnection_Data.Update) are the collector events above.
+    ClientConnection = Client_Connection
+    DataReceivedAtServer = Data_Received_at_Server
+    HeartBeatReceived = Heartbeat_From_Client
+    MaxGamingClientData = MaxGaming_Client_Data
+    MaxGamingConnected = Maxgaming_Connection
+    MaxGamingException = MaxGaming_Exception
 End Enum

@@ -18,22 +18,27 @@ Public Enum ConnectionTypes
     SMS = 3
     Input = 4
     FileInput = 5
-    AmCtrlInput = 6
-    InputConnection = 7
-    Persentec = 8
+    ' ConType is one column for input and output types (AMConnection.OutputType/InputType), so an input type keeps off
+    ' the output types' numbers (Output.OutputTypes 1-3, 6-49).
+    Persentec = 50
+    ' The back office adds its input connections as AmCtrlInput to the list that AMConnectionSv.GetConnections
+    ' reads as Persentec (frmInputConnections); AMConnectionSv.2.vb's GetConnections and GetOutputConnections name it InputConnection.
+    AmCtrlInput = Persentec
+    InputConnection = Persentec
     File = FileInput     ' the file-input connections (AMConnectionSv.GetFileInputConnections), read as ConInputTypes.FileInput
-    Member_Pass_Through_Scanner = 10
+    Member_Pass_Through_Scanner = 51     ' an input: off Output.OutputTypes.Passthrough (10), which GetPassthroughConnections reads
     FileConnection = FileInput
     FILE_IMPORT = FileInput
     ImportFileInput = FileInput
     InputDevice = 14
     OutputDevice = 15
-    Neogate = 16
+    ' The back office's SMS connection (frmOutputConnections) that the service builds as OutputTypes.Neogate (ServiceFuncs.5 Getconnection).
+    Neogate = Output.OutputTypes.Neogate
     Tito = 17
     Server = 18
     ' The NotifyMe JSON outputs whose confirmation keys the service's output handler collects (003).
     NotifyMeV1Json = 19
-    NotifyMeJsonTcpip = 20
+    NotifyMeJsonTcpip = Output.OutputTypes.NotifyMeJsonTcpip     ' the same ConType as the output type of that name
 End Enum
 
 Public Enum ConnectionAlertType
@@ -44,8 +49,10 @@ Public Enum ConnectionAlertType
     ''' SMS_and_Email (3) equals SMS Or Email (1 Or 2).
     ''' </summary>
     SMS_and_Email = 3
-    SMSAndEmail = 4
-    Both = 5
+    ' A user who takes connection alerts by SMS and e-mail: the e-mail sender (ServiceFuncs.5) takes SMSAndEmail or Email,
+    ' the SMS sender (ServiceFuncs.8) SMS or Both.
+    SMSAndEmail = SMS_and_Email
+    Both = SMS_and_Email
 End Enum
 
 Public Enum ChangeOverMode

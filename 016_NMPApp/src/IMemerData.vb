@@ -12,26 +12,33 @@ Public Enum NotifyTypes
 
     Unknown = 0
     ECard = cardin     ' TMemberInfo's card-in (another version of it reads cardin/cardout)
-    CardOut = 6
-    NOT_SET_ = 7
+    ' A member card-out row: the report makers write card-outs as 2 (FundsoutReportMakerALM.AddTolist).
+    CardOut = Card_Out
+    ' A decoded line with no notify type: FileInputHandler.Decode tests it as 0 where InputConHandler.Decode tests NOT_SET_.
+    NOT_SET_ = Unknown
     None = 8
-    cardin = 9
+    ' A member card-in row: the report makers write card-ins as 1 (FundsoutReportMakerALM.AddTolist).
+    cardin = Card_In
     MechLogIn = 10
     MechLogOut = 11
     ' An input connection's card-in and card-out (InputConHandler) are the card movements the member sessions take.
     ACTIVATE = cardin
-    NotifyIn = 13
+    ' frmMemberData checks that member rows alternate card in, card out.
+    NotifyIn = cardin
     [Event] = 14
     NotSet = 15
     Ends = 16
-    CardsIn = 17
-    CardsOut = 18
+    ' ALMReportMakerBase.AddTolist writes what FundsoutReportMakerALM.AddTolist writes as 1 and 2.
+    CardsIn = Card_In
+    CardsOut = Card_Out
     carded_out = 19
     LockCard = 20
     DEACIVATE = CardOut
-    ntCardOut = 22
-    EvenRefused = 23
-    ResetDown = 24
+    ' TempMemDataDirectSv.2.vb reads the card-outs that TempMemDataDirectSv.vb reads as cardout.
+    ntCardOut = CardOut
+    ' TempSesDirectSv.2.vb's card-out window (GetPrevSssionIdByTime, GetDataAfter), CardOut in TempSesDirectSv.vb.
+    EvenRefused = CardOut
+    ResetDown = SiteUnKnown     ' WGD.2.vb CheckUpdateSessionId, SiteUnKnown in WGD.vb
     SiteUnKnown = 25
     TicketIn = 26
     Ticketout = 27
@@ -39,12 +46,12 @@ Public Enum NotifyTypes
     EAlert = CardOut
     EUnknown = 30
     UnlockCard = 31
-    NotifyOut = 32
+    NotifyOut = CardOut
     added = 33
     all = 34
     closed = 35
     ncautobarcode = 36
-    sessionstart = 37
+    sessionstart = cardin     ' TempMemDatasSv.2.vb UpdateSessionId, cardin in TempMemDatasSv.vb
     Persist = 38
     CreditsFunds = 39
 End Enum

@@ -9,7 +9,7 @@ Public Enum ImportTypes
     NewEGMsCleanIt = 4
     JackpotLink = 5
     EJournalLevel = 6
-    EGM = 7
+    EGM = EGMimport     ' frmImportFiles's machine import (EGMImportColumns), EGMimport in ImportSpecLogic and ImportSpec
 End Enum
 
 ''' <summary>

@@ -10,7 +10,9 @@ Public Enum MachineStatus
     Redundant = 5
     Deactivated = 6
     Online = 7
-    Idle = 8
-    NotCommunicating = 9
     Offline = 10
+    ' The status a machine's cleared meters are saved with: Offline in PMMachineInfoSv.vb, NotCommunicating in its .2.vb,
+    ' Idle in EGMService.vb.
+    NotCommunicating = Offline
+    Idle = Offline
 End Enum

@@ -5,14 +5,17 @@ Public Enum MachineTypes
     EGM = 1
     MTGM = 2
     Jackpot_Link_Controller = 3
-    LinkedController = 4
-    LinkController = 5
+    ' The jackpot link controllers: EGMSv.ZGetUnlinked leaves out "MachineType <> 3" where Configs.vb's and
+    ' EGMJackpotLevelSv's ZGetUnlinked leave out LinkedController and LinkController; the link import (ServiceFuncs.49)
+    ' makes its controllers Link machines, as ImportSpecLogic makes them Jackpot_Link_Controller.
+    LinkedController = Jackpot_Link_Controller
+    LinkController = Jackpot_Link_Controller
     SGM = 6
     SSM = 7
-    Link = 8
+    Link = Jackpot_Link_Controller
     Slot = 9
-    JPPort = 10
     _NonJackpot = 11
+    JPPort = _NonJackpot     ' EGMSv.2.vb ZGetnullupdatTime, ZGetBefore; _NonJackpot in EGMSv.vb
     Linked = 12
     SAPS = 13
     Poker = 14
@@ -20,7 +23,7 @@ Public Enum MachineTypes
     FTG = 16
     EBT = 17
     AGM = 18
-    MGTM = 19
+    MGTM = MTGM     ' a site's default groups are one each of EGM, MGTM and LinkedController (Configs.vb BuildDefaultgroups)
     LargeLink_Machine = 20
     Bank = 21
     MobileAuthentication = 22
@@ -29,9 +32,9 @@ Public Enum MachineTypes
     DScale = 25
     VFM = 26
     eCONN_Control = 27
-    jcp = 28
     EGMs = 29
-    JPlink = 30
+    jcp = EGMs     ' EGMSv.2.vb ZGetFirstEGMType, EGMs in EGMSv.vb
+    JPlink = JackpotLink     ' FundsInTurnoverSv.2.vb, JackpotLink in FundsInTurnoverSv.vb
     Other = 31
     Fixed = 32
     jackpotlink = 33

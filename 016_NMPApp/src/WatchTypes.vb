@@ -48,36 +48,41 @@ Public Enum WatchGoups
     TicketedFundsIn = 8
     HistoryOnly = 9
     Cashable = 10
-    Cashin = 11
-    Ticketsin = 12
-    Cash_In = 13
-    FundsIn = 14
-    Cashdrop = 15
-    GameWon = 16
-    Games = 17
+    ' A machine's meter increments are grouped by the service (ServiceFuncs.PMMachineInfoHandler GetWatchgroup and
+    ' OnIncrement) and read back under other names by the watch data builder (ServiceFuncs.2.2 BuildWgd, UpdatePMS) and
+    ' the machine totals updater (Servicefuncs.47 PmUpdater); the stored watch rows are grouped by ServiceFuncs.39
+    ' GetWatchgroup and read by WatchReportData, which adds Cash_In to its funds in. Each name below is one of these groups.
+    Cash_In = Funds_In
+    Cashin = Cash_In
+    FundsIn = Cash_In
+    ecbillin = Cash_In
+    Ticketsin = TicketedFundsIn
+    TicketIn = TicketedFundsIn
+    EFundsIn = ElectronicFundsIn
+    EFT_FundsIn = ElectronicFundsIn
+    hpin = ElectronicFundsIn
+    Cashdrop = Funds_Out
+    Fundout = Funds_Out
+    BILLOUT = Funds_Out
+    FundsOut = Funds_Out     ' PmWatchdataDirectSv's funds-out search of the stored rows
+    GameWon = GameAndSAPWon
+    sapaftgames = GameAndSAPWon
+    Games = Games_Played
+    Wins = Games     ' PmUpdater's games played (its gamesplayed case sets turnover, so GamesPlayed keeps a number of its own)
+    WinMeter = WinsMeter
+    Meters = WinMeter
     Ignore = 18
     Ticket_Creation = 19
     TicketEgm = 20
-    GraphicalNotPresent = 21
-    EFT_FundsIn = 22
-    WinMeter = 23
-    Fundout = 24
+    GraphicalNotPresent = TicketEgm     ' PmWatchdataDirectSv.vb, TicketEgm in its .2.vb
     GamesPlayed = 25
-    TicketIn = 26
-    EFundsIn = 27
     ChangeVersion = 28
     [Nothing] = 29
-    ecbillin = 30
-    BILLOUT = 31
-    sapaftgames = 32
-    Wins = 33
-    hpin = 34
-    Meters = 35
     FundsinCalculated = 36
-    FundsOut = 37
     FundsTransferFromEgm = 38
-    CardOut = 39
-    CardIn = 40
-    ManualPreSet = 41
+    ' PmWatchdataDirectSv.vb's funds searches, FundsOut, FundsIn and FundsTransferFromEgm in its .2.vb.
+    CardOut = FundsOut
+    CardIn = FundsIn
+    ManualPreSet = FundsTransferFromEgm
     ManualIn = 42
 End Enum

@@ -39,6 +39,8 @@ Namespace AlertReportBuilders
                 Dim lst = PSDAL.Serv.PSAlertDataDirSv.Inst.GetAlerts(Of ObjectOverrides.PSADD)(rd.ReportStartDate, rd.ReportEndDate)
                 ' GMID, MachineId and SiteName print from the alert's machine.
                 If _egms IsNot Nothing Then lst.ForEach(Sub(a) a.EGM = _egms.GetEgm(a.EGM_ID))
+                ' AlertName and the row colour print from the alert's rule (GetAlerts reads PSAlertDatas alone).
+                lst.ForEach(Sub(a) a.PSAlert_Parent = PSDAL.Serv.PSAlertSv.Inst.GetOneByPk(a.PSAlert_ID))
                 Return lst
             End Function
 

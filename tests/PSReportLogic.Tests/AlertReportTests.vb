@@ -6,7 +6,7 @@ Public Class AlertReportTests
     End Sub
 
     <Fact>
-    Public Sub ThePlaySafeAlertsReportShowsEachAlertsMachineAndSite()
+    Public Sub ThePlaySafeAlertsReportShowsEachAlertsRuleMachineAndSite()
         Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim site As New DAL.OBJ.Site With {.SiteName = "Site " & tag, .VenueId = tag}
         Assert.True(DAL.Serv.Sitesv.Inst.SaveObject(site))
@@ -15,8 +15,9 @@ Public Class AlertReportTests
         Dim egm As New DAL.OBJ.EGM With {.MachineId = "M" & tag, .GameName = "G1", .MachineGroup_Parent = grp, .Site_Parent = site}
         Assert.True(DAL.Serv.EGMSv.Inst.SaveObject(egm))
         Dim at = Now.AddMinutes(-10)
-        Exec("ValraNia", "INSERT INTO PSAlertDatas (UpdateTime, MemberName, EGM_ID, Funds_In) VALUES (@t, @n, @e, 5000)",
-             P("@t", at), P("@n", "Cy " & tag), P("@e", egm.PrimaryKey))
+        Dim rule = CInt(Exec("ValraNia", "INSERT INTO PSAlerts (AlertType, AlertName, Active) VALUES (2, @n, 1); SELECT SCOPE_IDENTITY()", P("@n", "Rule " & tag)))
+        Exec("ValraNia", "INSERT INTO PSAlertDatas (UpdateTime, MemberName, EGM_ID, Funds_In, PSAlert_ID) VALUES (@t, @n, @e, 5000, @r)",
+             P("@t", at), P("@n", "Cy " & tag), P("@e", egm.PrimaryKey), P("@r", rule))
         Dim id = CInt(Exec("ValraNia", "INSERT INTO EReports (ERepType, ERName, Enabled) VALUES (14, @n, 1); SELECT SCOPE_IDENTITY()", P("@n", "PS " & tag)))
         Dim er = DAL.Serv.EReportSv.Inst.GetOneByPk(id)
 
@@ -34,5 +35,7 @@ Public Class AlertReportTests
         Assert.Contains("| M" & tag & " |", pdf)
         Assert.Contains("Cy " & tag, pdf)
         Assert.Contains("Site " & tag, pdf)
+        ' The Alert Name column: the name of the alert's rule.
+        Assert.Contains("Rule " & tag, pdf)
     End Sub
 End Class

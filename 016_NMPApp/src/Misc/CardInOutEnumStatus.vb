@@ -13,25 +13,32 @@ Namespace Misc
         CardIn = Card_In_Only
         None = 10
         sclosedthroughbutton = Complete_OK
-        Card_In = 12
-        Session_Complete = 13
-        MemberCardOut = 14
-        cardinmachoutmemb = 15
-        cardoutnomove = 16
-        unknownmachinemember = 17
+        ' The open and closed member session as PresMemberSession shows it (TempMemSessDirect).
+        Card_In = Card_In_Only
+        Session_Complete = Complete_OK
+        ' A member session closed by its card-out (ServiceFuncs.31 reads what TMSLogic.SetCardOutSave writes as OutNowOn).
+        MemberCardOut = Complete_OK
+        ' A card movement (ServiceFuncs.51 CardMvtLogic): a card-in matched to an earlier card-out, a card-out with no
+        ' card-in, a card-in with no card-out yet.
+        cardinmachoutmemb = Card_Out_Before_Card_In
+        cardoutnomove = Card_Out_Only
+        unknownmachinemember = Card_In_Only
         Open = Card_In_Only
         InNowOn = Card_In_Only
         OutNowOn = Complete_OK
         CurrentlyIn = Card_In_Only
-        Card_Out = 22
+        Card_Out = Complete_OK     ' CardMovement.SetCardOutSave closes a card-in with its card-out
         NotDefined = 23
-        ands_OK = 24
-        Incomplete = 25
+        ' GetAllOkorIncomplete (CardMovementDirectSv.vb; ands_OK in its .2.vb) takes every movement from this one up: the
+        ' complete ones and those still without a card-out, which CardMovementDirect.AddToTime counts up to now.
+        Incomplete = Card_In_Only
+        ands_OK = Incomplete
         CardOut = Complete_OK
-        carded = 27
-        cardoutforsure = 28
-        closed = 29
-        nocardout = 30
+        ' TempMemSessDirectSv.2.vb and .3.vb name the open (6) and closed (7) sessions of TempMemSessDirectSv.vb so.
+        carded = Card_In_Only
+        cardoutforsure = Complete_OK
+        closed = Complete_OK
+        nocardout = Card_In_Only
     End Enum
 
     Public Enum CardMatchingTypes

@@ -10,8 +10,10 @@ Namespace Report
         AMLAlerts = 4
         MSessWGD = 5
         AML = 6
-        memSummary = 7
-        MemberSummaryReport = 8
+        ' The member summary set up in the back office (frmEReports opens memSummary in frmGridReportAddEdit, which saves and
+        ' tests it as MemberSummaryReport) is the one the service makes and sends as MemberSummary (ServiceFuncs.43).
+        memSummary = MemberSummary
+        MemberSummaryReport = MemberSummary
         NonMemberSessions = 9
         SeptXAlarmlogXXX_Scheduled = 10
         Alerts = 11
@@ -21,11 +23,13 @@ Namespace Report
         amlReport = 15
         PlayerAlertReport = 16
         DailyAlert = 17
-        AlertsFilter = 18
-        AMLD_Scheduled = 19
-        AMLD = 20
-        ScheduledReport = 21
-        AMLChange = 22
+        AlertsFilter = Alerts     ' ReportItem.FilterString, Alerts in EReport.FilterString
+        ' GetoneScheduledamlreport and getamlreports in EReportSv.vb (AML, AMLChange), EReportSv.2.vb (ScheduledReport,
+        ' amlReport) and EGMService.vb (AMLD_Scheduled, AMLD).
+        AMLD_Scheduled = AML
+        ScheduledReport = AML
+        AMLChange = amlReport
+        AMLD = amlReport
     End Enum
 End Namespace
 
@@ -93,7 +97,7 @@ Namespace Output
         NotifyMeJsonTcpip = 24
         Neogate = 25
         HttpConnectEachTime = 26
-        NeogateSMSModem = 27
+        NeogateSMSModem = Neogate     ' frmOutputConnections edits it in the SMS connection's form, frmNeogateSettings
         CustomHTTP = 28
         WebService = 29
         CustomTCPIP = 30

@@ -7,9 +7,11 @@ Namespace Report
         manual = 5
         IsNonMember = 6
         Personal = 7
-        schedule = 8
-        scheduledReports = 9
-        onChange = 10
+        ' GetoneScheduledamlreport reads Scheduled in EReportSv.2.vb, scheduledReports in EReportSv.vb, schedule in EGMService.vb;
+        ' getamlreports reads manual where EReportSv.vb reads onChange.
+        schedule = Scheduled
+        scheduledReports = Scheduled
+        onChange = manual
     End Enum
 
     ''' <summary>

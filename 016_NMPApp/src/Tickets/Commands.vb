@@ -23,8 +23,11 @@ Namespace Tickets
         Funds_In_Member_To_EGM = 11
         Funds_Out_EGM_To_Member = 12
 
-        TicketIn = 13
-        Ticketout = 14
+        ' A ticket row's command: TempGlobalGaming.SetCommand parses the text "Ticket In" as Ticket_In, and the ticket
+        ' searches (FindFromTickeInTimeTo, FindFromTickeOutTimeTo) read these rows as TICKETIN/TICKETOUT in
+        ' TempGlobalGaming.3.vb, cashableticketin/out in its .2.vb and receiptprinted/receiptscanned in TempGlobalGaming.vb.
+        TicketIn = Ticket_In
+        Ticketout = Ticket_Out
         TicketOutVoid = 15
         Insert_Ticket_In_Barcode_to_Machine = 16
         Print_Existing_Ticket_Barcode = 17
@@ -32,8 +35,8 @@ Namespace Tickets
         TicketOutResponse = 19
         TickOut = 20
         cashablepclose = 21
-        cashableticketin = 22
-        cashableticketout = 23
+        cashableticketin = TicketIn
+        cashableticketout = Ticketout
         changemade = 24
         crosscreditticket = 25
         egmmovement = 26
@@ -42,9 +45,9 @@ Namespace Tickets
         playermovement = 29
         queuedforprint = 30
         receiptcashed = 31
-        receiptprinted = 32
-        receiptscanned = 33
-        TestWatchFail = 34
+        receiptprinted = TicketIn
+        receiptscanned = Ticketout
+        TestWatchFail = InsertExactGTup     ' AACurrentMeterData.vb's inserted ticket, InsertExactGTup in its .3.vb
     End Enum
 
 End Namespace

@@ -664,6 +664,7 @@ Namespace OBJ
             Inherits SQLLib.PropListBase
 
             Public PSAlert_Parent As String = "PSAlert_Parent"
+            Public PSAlert_ID As String = "PSAlert_ID"
             Public UpdateTime As String = "UpdateTime"
             Public Site_ID As String = "Site_ID"
             Public MemberId As String = "MemberId"

@@ -1,0 +1,41 @@
+Imports System.Data.SqlClient
+
+Public Class PlaySafeAlertTests
+    Public Sub New()
+        Db.UseStandIn()
+    End Sub
+
+    ''' <summary>
+    ''' A carded funds-in rule of 500.00 (PSAlerts, the back office's One_Session_Funds_In) and a member's open session of
+    ''' 600.00 in on a machine known before the start: the worker loop's member alert step raises the PlaySafe alert, a
+    ''' PSAlertDatas row of that rule for the member.
+    ''' </summary>
+    <Fact>
+    Public Sub MemberSessionOverAFundsInRuleRaisesAPlaySafeAlert()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim siteId = CInt(Db.Scalar("INSERT INTO Sites (SiteName, VenueId, IpAddress, CherryCheckVenueId, NonElectronicFundsInAreCash, JackpotWarnPercent, GamingImportType, TicketingImport) " &
+                                    "VALUES (@n, @v, '', '', 0, 0.95, 0, 7); SELECT SCOPE_IDENTITY()", New SqlParameter("@n", "Site " & tag), New SqlParameter("@v", "V" & tag)))
+        Dim mgId = CInt(Db.Scalar("INSERT INTO MachineGroups (MachineType, IsDefault, Site_ID, GroupName) VALUES (9, 1, @s, 'Slots'); SELECT SCOPE_IDENTITY()", New SqlParameter("@s", siteId)))
+        Dim egmId = CInt(Db.Scalar("INSERT INTO EGMs (egmElectronicId, MachineID, MachineType, MachineGroup_ID, IsActive, Site_ID, updatedTime, CreationTime) VALUES (@m, @m, 9, @g, 1, @s, @d, @d); SELECT SCOPE_IDENTITY()",
+                                   New SqlParameter("@m", "77" & tag.Substring(0, 4)), New SqlParameter("@g", mgId), New SqlParameter("@s", siteId), New SqlParameter("@d", Now.AddMinutes(-20))))
+        Dim rule = CInt(Db.Scalar("INSERT INTO PSAlerts (AlertType, MaxThreshold, AlertName, MachineType, CardedUncarded, ReservedInt1, Active) VALUES (@t, 500, @n, @mt, 0, 0, 1); SELECT SCOPE_IDENTITY()",
+                                  New SqlParameter("@t", CInt(NMPApp.PlaySafe.AlertTypes.One_Session_Funds_In)), New SqlParameter("@n", "Funds in " & tag),
+                                  New SqlParameter("@mt", CInt(NMPApp.PlaySafe.MachineAlertTypes.All))))
+        Db.Scalar("INSERT INTO TempMemberSessions (TempMember_ID, MemberId, MemberName, EGM_ID, CardTimeStart, FirstUpdateTime, LastWGDUpdateTime, Cash_In, ElectronicFundsIn, TicketedFundsIn, " &
+                  "Funds_Out, Turnover, GameAndSAPWon, WinsMeter, Games_Played, MovementStatus) VALUES (@tm, @m, 'Pat', @e, @s, @s, @u, 60000, 0, 0, 0, 20000, 10000, 10000, 40, 6)",
+                  New SqlParameter("@tm", New Random().Next(100000, 999999)), New SqlParameter("@m", "P" & tag), New SqlParameter("@e", egmId),
+                  New SqlParameter("@s", Now.AddMinutes(-30)), New SqlParameter("@u", Now.AddMinutes(-1)))
+        Dim alerts = Function() CInt(Db.Scalar("SELECT COUNT(*) FROM PSAlertDatas WHERE PSAlert_ID = @r AND MemberId = @m", New SqlParameter("@r", rule), New SqlParameter("@m", "P" & tag)))
+        Dim port As Integer
+        Dim ws = SiteCollectorTests.StartService(port)
+        Try
+            Dim waited = 0
+            While alerts() = 0 AndAlso waited < 40000
+                Threading.Thread.Sleep(500) : waited += 500
+            End While
+        Finally
+            ws.StopMe()
+        End Try
+        Assert.Equal(1, alerts())
+    End Sub
+End Class
