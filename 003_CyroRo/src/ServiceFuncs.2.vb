@@ -367,7 +367,7 @@ Partial Public Class ServiceFuncs
             End Function
             Public Overrides ReadOnly Property InAlert As Boolean
                 Get
-                    If _MainStat.InAlert = False AndAlso _DateReceived <> #1/1/1900# Then
+                    If _MainStat.InAlert = False AndAlso _DateReceived <> DATENOTSET Then
                         ' This timeout is read as seconds, not minutes, so the 120 passed in means
                         ' two minutes. Example: main status recovers with a receipt at 10:00:00;
                         ' the resumed alert becomes due on the first check after 10:02:00,

@@ -12,7 +12,7 @@ Public Module DateFMT
     Public Const NewDate As Date = DATENOTSET
 
     Public Const LongDate As String = "yyyy-MM-dd HH:mm:ss"
-    Public Const ExtraLongDate As String = "yyyy-MM-dd HH:mm:ss.fff"
+    Public Const ExtraLongDate As String = "dd/MM/yyyy HH:mm:ss.fff" ' as collectors send times (from.updatedTime, ReadTime)
     Public Const ShortDate As String = "yyyy-MM-dd"
     Public Const ShortTime As String = "HH:mm"
     ''' <summary>
