@@ -240,12 +240,20 @@ Partial Public Class ServiceFuncs
                         ''' This is in dollars, unlike the other meter fields, which are in cents.
                         ''' Non-electronic debits of 15000 with 5000 ticketed give 100.
                         ''' </summary>
-                        Public Property Cash_In As Long Implements ITotalsLogSource.Cash_In, NMPApp.IWatchGroupData.Cash_In
+                        Public Property Cash_In As Long Implements ITotalsLogSource.Cash_In
                             Get
                                 Return (Debit_Non_Electronic - TicketedFundsIn) / 100
                             End Get
                             Set(value As Long)
 
+                            End Set
+                        End Property
+                        ' IWatchGroupData.Cash_In is in cents like its other meters: PSLogic's PSAlertBuilder (CheckfundsIn, GetNetFundsIn) and OutputConnectionHandler2 read it so.
+                        Private Property Cash_InCents As Long Implements NMPApp.IWatchGroupData.Cash_In
+                            Get
+                                Return Debit_Non_Electronic - TicketedFundsIn
+                            End Get
+                            Set(value As Long)
                             End Set
                         End Property
 

@@ -38,4 +38,45 @@ Public Class PlaySafeAlertTests
         End Try
         Assert.Equal(1, alerts())
     End Sub
+
+    ''' <summary>
+    ''' An uncarded funds-in rule of 500.00 and a collector's readings of 5000.00 in on a machine with no card in: the
+    ''' worker loop's non-member alert pass (PSAlertBuilder.CheckAlert with the service's session types) raises it.
+    ''' </summary>
+    <Fact>
+    Public Sub ReadingsWithoutACardOverAnUncardedRuleRaiseAPlaySafeAlert()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim siteId = CInt(Db.Scalar("INSERT INTO Sites (SiteName, VenueId, IpAddress, CherryCheckVenueId, NonElectronicFundsInAreCash, JackpotWarnPercent, GamingImportType, TicketingImport) " &
+                                    "VALUES (@n, @v, '', '', 0, 0.95, 0, 7); SELECT SCOPE_IDENTITY()", New SqlParameter("@n", "Site " & tag), New SqlParameter("@v", "V" & tag)))
+        Dim mgId = CInt(Db.Scalar("INSERT INTO MachineGroups (MachineType, IsDefault, Site_ID, GroupName) VALUES (9, 1, @s, 'Slots'); SELECT SCOPE_IDENTITY()", New SqlParameter("@s", siteId)))
+        Dim machine = "88" & tag.Substring(0, 6)
+        Db.Scalar("INSERT INTO EGMs (egmElectronicId, MachineID, MachineType, MachineGroup_ID, IsActive, Site_ID, updatedTime, CreationTime) VALUES (@m, @m, 9, @g, 1, @s, @d, @d)",
+                  New SqlParameter("@m", machine), New SqlParameter("@g", mgId), New SqlParameter("@s", siteId), New SqlParameter("@d", Now.AddMinutes(-20)))
+        Dim rule = CInt(Db.Scalar("INSERT INTO PSAlerts (AlertType, MaxThreshold, AlertName, MachineType, CardedUncarded, ReservedInt1, Active) VALUES (@t, 500, @n, @mt, 1, 0, 1); SELECT SCOPE_IDENTITY()",
+                                  New SqlParameter("@t", CInt(NMPApp.PlaySafe.AlertTypes.One_Session_Funds_In)), New SqlParameter("@n", "Uncarded " & tag),
+                                  New SqlParameter("@mt", CInt(NMPApp.PlaySafe.MachineAlertTypes.All))))
+        Dim alerts = Function() CInt(Db.Scalar("SELECT COUNT(*) FROM PSAlertDatas WHERE PSAlert_ID = @r", New SqlParameter("@r", rule)))
+        Dim port As Integer
+        Dim ws = SiteCollectorTests.StartService(port)
+        Try
+            Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
+                c.ReceiveTimeout = 5000
+                For i = 1 To 2
+                    Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""V" & tag & """,""egmElectronicId"":""" & machine & """,""from.venueId"":""V" & tag & """," &
+                               """from.egmElectronicId"":""" & machine & """,""from.updatedTime"":""" & Now.AddMinutes(i - 10).ToString("dd/MM/yyyy HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & """," &
+                               """protocol.FundsIn.Debit.NonElectronic"":" & (500000 * (i - 1)) & ",""protocol.GamePlay.Credit.Turnover"":" & (100000 * (i - 1)) & "," &
+                               """protocol.GamePlay.NonMonetary.GamesPlayedCount"":" & (10 * (i - 1)) & ",""protocol.Credit.Credit.Cashable"":0}"
+                    Assert.Equal(CByte(6), SiteCollectorTests.SendFrame(c, json))
+                    Threading.Thread.Sleep(1500)
+                Next
+            End Using
+            Dim waited = 0
+            While alerts() = 0 AndAlso waited < 40000
+                Threading.Thread.Sleep(500) : waited += 500
+            End While
+        Finally
+            ws.StopMe()
+        End Try
+        Assert.Equal(1, alerts())
+    End Sub
 End Class
