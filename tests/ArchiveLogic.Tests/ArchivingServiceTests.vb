@@ -36,7 +36,7 @@ Public Class ArchivingServiceTests
     End Function
 
     Private Shared Function NewRow(updated As Date) As Long
-        Return CLng(Scalar("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime) VALUES (7, 500, @t); SELECT SCOPE_IDENTITY()",
+        Return CLng(Scalar("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime) VALUES (0, 500, @t); SELECT SCOPE_IDENTITY()",
                            New SqlParameter("@t", updated)))
     End Function
 

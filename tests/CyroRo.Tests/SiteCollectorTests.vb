@@ -105,4 +105,41 @@ Public Class SiteCollectorTests
             ws.StopMe()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The first reading of a machine the service loaded at start brings funds in and a handpay out together (the service
+    ''' splits it at the payout, timing the first part from the seeded last meter): its watch-group rows keep the funds out.
+    ''' </summary>
+    <Fact>
+    Public Sub ReadingWithFundsInAndOutIsStored()
+        Dim venue = "V" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim siteId = CInt(Db.Scalar("INSERT INTO Sites (SiteName, VenueId, IpAddress, CherryCheckVenueId, NonElectronicFundsInAreCash, JackpotWarnPercent, GamingImportType, TicketingImport) " &
+                                    "VALUES (@n, @v, '', '', 0, 0.95, 0, 7); SELECT SCOPE_IDENTITY()",
+                                    New SqlParameter("@n", "Site " & venue), New SqlParameter("@v", venue)))
+        ' The machine is known before the service starts (its last meter is seeded, with no time yet).
+        Dim mgId = CInt(Db.Scalar("INSERT INTO MachineGroups (MachineType, IsDefault, Site_ID, GroupName) VALUES (9, 1, @s, 'Slots'); SELECT SCOPE_IDENTITY()", New SqlParameter("@s", siteId)))
+        Db.Scalar("INSERT INTO EGMs (egmElectronicId, MachineID, MachineType, MachineGroup_ID, IsActive, Site_ID, updatedTime, CreationTime) VALUES ('44332211', '44332211', 9, @g, 1, @s, @d, @d)",
+                  New SqlParameter("@g", mgId), New SqlParameter("@s", siteId), New SqlParameter("@d", Now.AddMinutes(-20)))
+        Dim port As Integer
+        Dim ws = StartService(port)
+        Try
+            Using c As New TcpClient("127.0.0.1", port)
+                c.ReceiveTimeout = 5000
+                Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""44332211""," &
+                           """from.venueId"":""" & venue & """,""from.egmElectronicId"":""44332211""," &
+                           """from.updatedTime"":""" & UpdatedTime() & """,""protocol.FundsIn.Debit.NonElectronic"":5000," &
+                           """protocol.GamePlay.Credit.Turnover"":2000,""protocol.GamePlay.Debit.GameAndSAPWon"":9000,""protocol.GamePlay.NonMonetary.GamesPlayedCount"":10," &
+                           """protocol.FundsOut.Credit.HandpayAndVoucher"":8000,""protocol.Credit.Credit.Cashable"":4000}"
+                Assert.Equal(CByte(6), SendFrame(c, json))
+            End Using
+            Dim sum = Function() Db.Scalar("SELECT SUM(Funds_Out) FROM WatchGroupDatas WHERE EGM_ID IN (SELECT EGM_ID FROM EGMs WHERE Site_ID = @s)", New SqlParameter("@s", siteId))
+            Dim waited = 0
+            While IsDBNull(sum()) AndAlso waited < 20000
+                Threading.Thread.Sleep(500) : waited += 500
+            End While
+            Assert.Equal(8000L, CLng(sum()))
+        Finally
+            ws.StopMe()
+        End Try
+    End Sub
 End Class

@@ -450,7 +450,8 @@ Public MustInherit Class BPDRObject
     End Function
 
     ''' <summary>
-    ''' The value set last, else the row's column, else defaultval (or the type's default).
+    ''' The value set last, else the row's column, else defaultval (or the type's default; 1/1/1900 for a date, the empty
+    ''' date the callers test for).
     ''' </summary>
     Public Function GetPropertyvalue(Optional defaultval As Object = Nothing, <System.Runtime.CompilerServices.CallerMemberName> Optional sprop As String = "") As Object
         Dim key = If(String.Equals(sprop, PrimaryKeyName, StringComparison.OrdinalIgnoreCase), "PrimaryKey", sprop)
@@ -460,6 +461,7 @@ Public MustInherit Class BPDRObject
             v = GetDBObject(FindProp(key))
             If v IsNot Nothing AndAlso Not IsDBNull(v) Then Return v
         End If
+        If defaultval Is Nothing AndAlso FindProp(key).PD?.PropertyType Is GetType(Date) Then Return #1/1/1900#
         Return defaultval
     End Function
 
