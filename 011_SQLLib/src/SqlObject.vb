@@ -558,6 +558,10 @@ Public MustInherit Class SqlObject
                 For Each sprop In PropListBase.GetNames(obj.GetType)
                     lst(sprop) = New ColInfo(ColName(prefix, node.Map.ColumnOf(sprop)))
                 Next
+                ' The row's other columns are read by their own names (WGDAmdN reads AACurrentMeterData's meter columns).
+                For Each c As DataColumn In tb.Columns
+                    If prefix = "" AndAlso Not lst.ContainsKey(c.ColumnName) Then lst(c.ColumnName) = New ColInfo(c.ColumnName)
+                Next
                 lst("PrimaryKey") = New ColInfo(pkcol)
                 direct.SetData(lst, dr, lst("PrimaryKey"))
             Else

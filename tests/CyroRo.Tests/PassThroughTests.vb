@@ -45,4 +45,42 @@ Public Class PassThroughTests
         End Try
         Assert.Contains(json, got)
     End Sub
+
+    ''' <summary>
+    ''' An input connection listens on its port (each socket decoded with the scanner connection's map); an enabled member
+    ''' pass-through connection points at a peer on 127.0.0.1: a card line sent to the input reaches that peer as sent.
+    ''' </summary>
+    <Fact>
+    Public Sub InputCardLineIsForwardedToTheMemberPassThroughPeer()
+        Dim peer As New TcpListener(IPAddress.Loopback, 0)
+        peer.Start()
+        Dim inPort = SiteCollectorTests.FreePort()
+        Dim ids = {NMPApp.ConnectionTypes.Persentec, NMPApp.ConnectionTypes.Member_Pass_Through_Scanner, CType(NMPApp.Output.OutputTypes.MemberPassThrough, NMPApp.ConnectionTypes)}.
+            Select(Function(t) CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, ListeningPort, IPAddress, RemotePort, Enabled) VALUES ('Member pass', @c, @s, @p, '127.0.0.1', @r, 1); SELECT SCOPE_IDENTITY()",
+                New SqlParameter("@c", CInt(t)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server)), New SqlParameter("@p", inPort),
+                New SqlParameter("@r", CType(peer.LocalEndpoint, IPEndPoint).Port)))).ToList()
+        Dim port As Integer
+        Dim ws = SiteCollectorTests.StartService(port)
+        Dim line = "IN,C" & ids(0) & ",123456"
+        Dim got As String = ""
+        Try
+            Dim accepted = peer.AcceptTcpClientAsync()
+            Assert.True(accepted.Wait(40000), "the service did not connect to the member pass-through peer")
+            Using fwd = accepted.Result, c As New TcpClient("127.0.0.1", inPort)
+                fwd.ReceiveTimeout = 10000
+                c.GetStream().Write(Text.Encoding.ASCII.GetBytes(line), 0, line.Length)
+                Dim buf(4095) As Byte
+                While Not got.Contains(line)
+                    Dim n = fwd.GetStream().Read(buf, 0, buf.Length)
+                    If n = 0 Then Exit While
+                    got &= Text.Encoding.ASCII.GetString(buf, 0, n)
+                End While
+            End Using
+        Finally
+            ws.StopMe()
+            peer.Stop()
+            Db.Scalar("DELETE FROM AMConnections WHERE AMConnection_ID IN (" & String.Join(",", ids) & ")")
+        End Try
+        Assert.Contains(line, got)
+    End Sub
 End Class

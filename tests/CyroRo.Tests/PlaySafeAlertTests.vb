@@ -35,6 +35,7 @@ Public Class PlaySafeAlertTests
             End While
         Finally
             ws.StopMe()
+            Db.Scalar("UPDATE PSAlerts SET Active = 0 WHERE PSAlert_ID = @r", New SqlParameter("@r", rule)) ' the rule stays off the later tests' machines
         End Try
         Assert.Equal(1, alerts())
     End Sub
@@ -50,12 +51,12 @@ Public Class PlaySafeAlertTests
                                     "VALUES (@n, @v, '', '', 0, 0.95, 0, 7); SELECT SCOPE_IDENTITY()", New SqlParameter("@n", "Site " & tag), New SqlParameter("@v", "V" & tag)))
         Dim mgId = CInt(Db.Scalar("INSERT INTO MachineGroups (MachineType, IsDefault, Site_ID, GroupName) VALUES (9, 1, @s, 'Slots'); SELECT SCOPE_IDENTITY()", New SqlParameter("@s", siteId)))
         Dim machine = "88" & tag.Substring(0, 6)
-        Db.Scalar("INSERT INTO EGMs (egmElectronicId, MachineID, MachineType, MachineGroup_ID, IsActive, Site_ID, updatedTime, CreationTime) VALUES (@m, @m, 9, @g, 1, @s, @d, @d)",
-                  New SqlParameter("@m", machine), New SqlParameter("@g", mgId), New SqlParameter("@s", siteId), New SqlParameter("@d", Now.AddMinutes(-20)))
+        Dim egmId = CInt(Db.Scalar("INSERT INTO EGMs (egmElectronicId, MachineID, MachineType, MachineGroup_ID, IsActive, Site_ID, updatedTime, CreationTime) VALUES (@m, @m, 9, @g, 1, @s, @d, @d); SELECT SCOPE_IDENTITY()",
+                  New SqlParameter("@m", machine), New SqlParameter("@g", mgId), New SqlParameter("@s", siteId), New SqlParameter("@d", Now.AddMinutes(-20))))
         Dim rule = CInt(Db.Scalar("INSERT INTO PSAlerts (AlertType, MaxThreshold, AlertName, MachineType, CardedUncarded, ReservedInt1, Active) VALUES (@t, 500, @n, @mt, 1, 0, 1); SELECT SCOPE_IDENTITY()",
                                   New SqlParameter("@t", CInt(NMPApp.PlaySafe.AlertTypes.One_Session_Funds_In)), New SqlParameter("@n", "Uncarded " & tag),
                                   New SqlParameter("@mt", CInt(NMPApp.PlaySafe.MachineAlertTypes.All))))
-        Dim alerts = Function() CInt(Db.Scalar("SELECT COUNT(*) FROM PSAlertDatas WHERE PSAlert_ID = @r", New SqlParameter("@r", rule)))
+        Dim alerts = Function() CInt(Db.Scalar("SELECT COUNT(*) FROM PSAlertDatas WHERE PSAlert_ID = @r AND EGM_ID = @e", New SqlParameter("@r", rule), New SqlParameter("@e", egmId)))
         Dim port As Integer
         Dim ws = SiteCollectorTests.StartService(port)
         Try
@@ -76,6 +77,7 @@ Public Class PlaySafeAlertTests
             End While
         Finally
             ws.StopMe()
+            Db.Scalar("UPDATE PSAlerts SET Active = 0 WHERE PSAlert_ID = @r", New SqlParameter("@r", rule)) ' the rule stays off the later tests' machines
         End Try
         Assert.Equal(1, alerts())
     End Sub

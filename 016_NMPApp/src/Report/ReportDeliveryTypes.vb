@@ -53,10 +53,11 @@ Namespace Output
         AlertData = 15
         AMLAlert = 16
         PlayerAlertdata = 17
-        TrueSummaryFund = 18
         FundsOut = 19
         psodata = 20
         FITSummary = 21
+        ' The fund summary FundSmmaryOutputData sends (ServiceFuncs.6) is the one Wirely's ManipulateObjForSending fills (OutputConnectionHandler2).
+        TrueSummaryFund = FITSummary
         turnoversummary = 22
         Debug = 23
         Balance = 24
