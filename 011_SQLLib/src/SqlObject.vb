@@ -577,7 +577,10 @@ Public MustInherit Class SqlObject
                         For Each j In node.Joins
                             If String.Equals(j.ParentProp, c.PropName, StringComparison.OrdinalIgnoreCase) Then jn = j
                         Next
-                        ' A joined parent without a row stays Nothing; one not joined gets its key only.
+                        ' A parent not joined here is filled from a join of its table elsewhere in the query with the same key
+                        ' (an EGM's group site is the site joined on the EGM); otherwise it gets its key only.
+                        If jn Is Nothing Then jn = node.Root.AllJoins.FirstOrDefault(Function(j) j IsNot node AndAlso j.Map Is TableMap.Get(c.PI.PropertyType) AndAlso dr(j.Alias & "_" & j.PKName).ToString() = v.ToString())
+                        ' A joined parent without a row stays Nothing.
                         If jn IsNot Nothing AndAlso IsDBNull(dr(jn.Alias & "_" & jn.PKName)) Then Continue For
                         Dim po = CType(obj.CreatePropertyObject(c.PropName, c.PI.PropertyType), SqlObject)
                         If jn IsNot Nothing Then

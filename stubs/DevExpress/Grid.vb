@@ -627,10 +627,13 @@ Namespace DevExpress.XtraGrid.Views.Grid
             _loading = False
             RefreshData()
         End Sub
+        Private _initDone As Boolean
+        ''' A BeginInit after the designer's init (frmViewAMLAlertwithCols.ExtraInit, with no EndInit) does not stop the rows loading.
         Public Overrides Sub BeginInit()
-            _loading = True
+            If Not _initDone Then _loading = True
         End Sub
         Public Overrides Sub EndInit()
+            _initDone = True
             _loading = False
             RefreshData()
         End Sub

@@ -21,7 +21,8 @@ Namespace Report
         AllAlertMessages = 13
         PlaySafeAlerts = 14
         amlReport = 15
-        PlayerAlertReport = 16
+        ' The player alert report frmEReports opens in frmPlayerAlertReportEdit, whose test send and the service's scheduler make as PlaySafeAlerts (ServiceFuncs.43 Getreportmaker).
+        PlayerAlertReport = PlaySafeAlerts
         DailyAlert = 17
         AlertsFilter = Alerts     ' ReportItem.FilterString, Alerts in EReport.FilterString
         ' GetoneScheduledamlreport and getamlreports in EReportSv.vb (AML, AMLChange), EReportSv.2.vb (ScheduledReport,

@@ -1,0 +1,59 @@
+Imports System.Data.SqlClient
+Imports ValraNia
+
+<Collection("Back office")>
+Public Class AmlAlertViewTests
+    ''' <summary>
+    ''' AML > Alerts: today's alerts as the service stores them (a green rating alert and an ILGA alert) show in the grid
+    ''' unless the ILGA setting hides ILGA alerts; the AML setting button is enabled only on the AML alert's row.
+    ''' </summary>
+    <Fact>
+    Public Sub ServiceAlertsShowWithIlgaFilterAndAmlOnlyButton()
+        Dim venue = "A" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim egm = CInt(Db.Scalar("INSERT INTO Sites (SiteName, VenueId) VALUES (@v, @v); INSERT INTO MachineGroups (MachineType, IsDefault, Site_ID, GroupName) VALUES (9, 1, SCOPE_IDENTITY(), 'Slots'); " &
+                                 "INSERT INTO EGMs (egmElectronicId, MachineID, MachineType, MachineGroup_ID, IsActive, Site_ID) SELECT @v, @v, 9, MachineGroup_ID, 1, Site_ID FROM MachineGroups WHERE MachineGroup_ID = SCOPE_IDENTITY(); SELECT SCOPE_IDENTITY()",
+                                 New SqlParameter("@v", venue)))
+        For Each a In {({NMPApp.AlertdataType.RatingExceed, NMPApp.AlertdataSeverity.Green}), ({NMPApp.AlertdataType.ILGA, NMPApp.AlertdataSeverity.OTHERILGA})}
+            Db.Scalar("INSERT INTO AlertDatas (AlertType, Severity, ReadTime, updatedTime, TotalRating, EGM_ID) VALUES (@t, @s, @d, @d, 6, @e)",
+                      New SqlParameter("@t", CInt(a(0))), New SqlParameter("@s", CInt(a(1))), New SqlParameter("@d", Now), New SqlParameter("@e", egm))
+        Next
+        Dim ilga = DAL.OBJ.ILGASetting.DB.GetSettings(), was = ilga.ViewILGAAlerts
+        Try
+            For Each view In {False, True}
+                ilga.ViewILGAAlerts = view
+                DAL.OBJ.ILGASetting.DB.SaveObject(ilga)
+                Using frm As New frmViewAMLAlertwithCols
+                    frm.Show()
+                    Dim gv As Object = CObj(frm.Controls.Find("GridControl1", True).Single()).MainView
+                    Dim type = Function(i As Integer) CInt(gv.GetRowCellValue(i, "AlertType"))
+                    Dim rows = Enumerable.Range(0, gv.RowCount).Where(Function(i) CStr(gv.GetRowCellValue(i, "VenueId")) = venue).ToList()
+                    Dim aml = CInt(NMPApp.AlertdataType.AMLAlert)
+                    Assert.Equal(If(view, {CInt(NMPApp.AlertdataType.ILGA), aml}, {aml}), rows.Select(type))
+                    For Each i In rows
+                        gv.FocusedRowHandle = i
+                        Assert.Equal(type(i) = aml, Ui.Item(frm, "Test AML Results").Enabled)
+                    Next
+                End Using
+            Next
+        Finally
+            ilga.ViewILGAAlerts = was
+            DAL.OBJ.ILGASetting.DB.SaveObject(ilga)
+        End Try
+    End Sub
+End Class
+
+Friend Module Ui
+    ''' <summary>The toolbar or menu item of a form that shows the given caption.</summary>
+    Function Item(c As Control, caption As String) As ToolStripItem
+        For Each s In c.Controls.OfType(Of ToolStrip)()
+            For Each it As ToolStripItem In s.Items
+                If it.Text = caption Then Return it
+            Next
+        Next
+        For Each k As Control In c.Controls
+            Dim it = Item(k, caption)
+            If it IsNot Nothing Then Return it
+        Next
+        Return Nothing
+    End Function
+End Module
