@@ -222,6 +222,16 @@ Namespace DevExpress.XtraBars
             OnClick(Nothing)
         End Sub
         Protected Overridable Sub OnClick(link As LinkPersistInfo)
+            ' CausesValidation: the focused editor hands its value to its binding before the click (a Save item);
+            ' Mono's ContainerControl.Validate is not implemented.
+            Dim c As Control = If(CausesValidation, Views.Select(Function(v) v.Owner?.FindForm()).FirstOrDefault(Function(f) f IsNot Nothing), Nothing)
+            Do While TypeOf c Is ContainerControl AndAlso DirectCast(c, ContainerControl).ActiveControl IsNot Nothing
+                c = DirectCast(c, ContainerControl).ActiveControl
+            Loop
+            Do While c IsNot Nothing
+                For Each b As Binding In c.DataBindings : b.WriteValue() : Next
+                c = c.Parent
+            Loop
             RaiseEvent ItemClick(Me, New ItemClickEventArgs(Me, link))
         End Sub
         Public Overridable Sub Refresh()

@@ -41,19 +41,3 @@ Public Class AmlAlertViewTests
         End Try
     End Sub
 End Class
-
-Friend Module Ui
-    ''' <summary>The toolbar or menu item of a form that shows the given caption.</summary>
-    Function Item(c As Control, caption As String) As ToolStripItem
-        For Each s In c.Controls.OfType(Of ToolStrip)()
-            For Each it As ToolStripItem In s.Items
-                If it.Text = caption Then Return it
-            Next
-        Next
-        For Each k As Control In c.Controls
-            Dim it = Item(k, caption)
-            If it IsNot Nothing Then Return it
-        Next
-        Return Nothing
-    End Function
-End Module

@@ -100,8 +100,9 @@ Namespace Output
         Neogate = 25
         HttpConnectEachTime = 26
         NeogateSMSModem = Neogate     ' frmOutputConnections edits it in the SMS connection's form, frmNeogateSettings
-        CustomHTTP = 28
-        WebService = 29
+        ' frmOutputConnections opens its HTTP editor (frmHttpOutput) for these; the service builds them (ServiceFuncs.5 Getconnection).
+        CustomHTTP = HTTP_NMPa_BLStyle
+        WebService = HTTP_NoPDF
         CustomTCPIP = 30
         JackpotsAndPSO = 31
         AccountStmtAndExtAcc = 32

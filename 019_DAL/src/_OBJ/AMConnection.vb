@@ -152,7 +152,7 @@ Public Class AMConnection
 #End Region
 #Region "IClientRegularConnectSettingsProperties"
     Protected _RegularWaitSecs As Integer = 300
-    Public Overridable Property RegularConnectSeconds As Integer
+    Public Overridable Property RegularWaitSecs As Integer
         Get
             Return _RegularWaitSecs
         End Get

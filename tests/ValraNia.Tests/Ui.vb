@@ -1,0 +1,46 @@
+' What a user does on a screen: types into an editor, clicks a bar item by its caption, answers a dialog.
+Friend Module Ui
+    Sub Enter(frm As Control, editor As String, value As Object)
+        Dim c As Object = frm.Controls.Find(editor, True).Single()
+        c.Focus()
+        c.EditValue = value
+    End Sub
+
+    Sub Click(frm As Control, caption As String)
+        Dim it = Items(frm).First(Function(i) i.Text = caption)
+        Assert.True(it.Enabled, caption & " is disabled")
+        it.PerformClick()
+    End Sub
+
+    ''' <summary>The toolbar or menu item of a form that shows the given caption.</summary>
+    Function Item(c As Control, caption As String) As ToolStripItem
+        Return Items(c).FirstOrDefault(Function(i) i.Text = caption)
+    End Function
+
+    Private Iterator Function Items(c As Control) As IEnumerable(Of ToolStripItem)
+        For Each s As ToolStrip In c.Controls.OfType(Of ToolStrip)()
+            For Each i In s.Items.OfType(Of ToolStripItem)()
+                Yield i
+                Dim dd = TryCast(i, ToolStripDropDownItem)
+                If dd IsNot Nothing Then
+                    For Each d In dd.DropDownItems.OfType(Of ToolStripItem)() : Yield d : Next
+                End If
+            Next
+        Next
+        For Each k As Control In c.Controls
+            For Each i In Items(k) : Yield i : Next
+        Next
+    End Function
+
+    ''' <summary>Runs act on the modal T that the next step opens (ShowDialog blocks the test's thread); closes another.</summary>
+    Sub OnDialog(Of T As Form)(act As Action(Of T))
+        Dim tm As New Timer With {.Interval = 200}
+        AddHandler tm.Tick, Sub()
+                                Dim dlg = Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                If dlg Is Nothing Then Return
+                                tm.Dispose()
+                                If TypeOf dlg Is T Then act(dlg) Else dlg.Close()
+                            End Sub
+        tm.Start()
+    End Sub
+End Module
