@@ -288,6 +288,7 @@ CREATE TABLE [dbo].[AnUsers] (
     [MinAlertSeverity] INT NULL,
     [AlertTypes] NVARCHAR(255) NULL,
     [ReceiveConnectionDataAlerts] INT NULL,
+    [ReceivePlayerTraxAlerts] BIT NULL,
     [PlayerTraxFilter] NVARCHAR(255) NULL,
     [SitePKs] NVARCHAR(MAX) NULL
 )

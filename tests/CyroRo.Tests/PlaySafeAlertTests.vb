@@ -42,7 +42,8 @@ Public Class PlaySafeAlertTests
 
     ''' <summary>
     ''' An uncarded funds-in rule of 500.00 and a collector's readings of 5000.00 in on a machine with no card in: the
-    ''' worker loop's non-member alert pass (PSAlertBuilder.CheckAlert with the service's session types) raises it.
+    ''' worker loop's non-member alert pass (PSAlertBuilder.CheckAlert with the service's session types) raises it and
+    ''' e-mails its non-member session report (PDF) to the user of that site who takes player alerts.
     ''' </summary>
     <Fact>
     Public Sub ReadingsWithoutACardOverAnUncardedRuleRaiseAPlaySafeAlert()
@@ -57,6 +58,11 @@ Public Class PlaySafeAlertTests
                                   New SqlParameter("@t", CInt(NMPApp.PlaySafe.AlertTypes.One_Session_Funds_In)), New SqlParameter("@n", "Uncarded " & tag),
                                   New SqlParameter("@mt", CInt(NMPApp.PlaySafe.MachineAlertTypes.All))))
         Dim alerts = Function() CInt(Db.Scalar("SELECT COUNT(*) FROM PSAlertDatas WHERE PSAlert_ID = @r AND EGM_ID = @e", New SqlParameter("@r", rule), New SqlParameter("@e", egmId)))
+        Dim addr = "ps" & tag & "@venue.test"
+        Db.Scalar("INSERT INTO AnUsers (UserID, FirstName, LastName, EmailAddress, AccessLevel, ShouldRecieveEmail, AlertTypes, ReceivePlayerTraxAlerts, PlayerTraxFilter, SitePKs) VALUES (@u, 'Ps', 'A', @u, 0, 0, '', 1, '', @s)",
+                  New SqlParameter("@u", addr), New SqlParameter("@s", CStr(siteId)))
+        Dim box = IO.Path.Combine(Environment.GetEnvironmentVariable("BACKEND_SMTP_DIR"), "box", "new")
+        Dim mail As String = Nothing
         Dim port As Integer
         Dim ws = SiteCollectorTests.StartService(port)
         Try
@@ -72,7 +78,8 @@ Public Class PlaySafeAlertTests
                 Next
             End Using
             Dim waited = 0
-            While alerts() = 0 AndAlso waited < 40000
+            While mail Is Nothing AndAlso waited < 60000
+                If IO.Directory.Exists(box) Then mail = IO.Directory.GetFiles(box).Select(Function(f) IO.File.ReadAllText(f)).FirstOrDefault(Function(t) t.Contains(addr))
                 Threading.Thread.Sleep(500) : waited += 500
             End While
         Finally
@@ -80,5 +87,7 @@ Public Class PlaySafeAlertTests
             Db.Scalar("UPDATE PSAlerts SET Active = 0 WHERE PSAlert_ID = @r", New SqlParameter("@r", rule)) ' the rule stays off the later tests' machines
         End Try
         Assert.Equal(1, alerts())
+        Assert.NotNull(mail)
+        Assert.Matches("(?i)content-type: application/pdf; name=""Uncarded " & tag & "_[0-9_-]+\.pdf""", mail)
     End Sub
 End Class

@@ -215,7 +215,7 @@ Public Class AnUser
 
         Public MinAlertSeverity As String = "MinAlertSeverity"
         Public AlertTypes As String = "AlertTypes"
-        Public ReceivePlayerTraxAlerts As String
+        Public ReceivePlayerTraxAlerts As String = "ReceivePlayerTraxAlerts"
         Public ReceiveConnectionDataAlerts As String = "ReceiveConnectionDataAlerts"
         Public PlayerTraxFilter As String = "PlayerTraxFilter"
         Public SitePKs As String = "SitePKs"
