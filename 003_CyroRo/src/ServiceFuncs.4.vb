@@ -49,7 +49,7 @@ Partial Public Class ServiceFuncs
                         ' entry. For example, a record from 01:00 is dropped when dtnow is 11:30.
                         If i.RecordedDateTime.Value.AddHours(10) < dtnow Then Continue For
 
-                        If i.Cmd = NMPApp.Tickets.Commands.TicketOut Then
+                        If i.Cmd = NMPApp.Tickets.Commands.TicketIn Then
                             Dim t = DAL.OBJ.TempGlobalGaming.DB.GetTicketoutFromBarcode(Of PMMachineInfoHandler.EGMHolder.ADLHolder.GGLogic)(i.TicketOutBarcode, _VenueId)
                             If t IsNot Nothing Then
                                 i.SetTicketOut(t)

@@ -11,7 +11,7 @@ Public Class FileImportTests
         Return dir
     End Function
 
-    Private Shared Function WaitFor(check As Func(Of Boolean)) As Boolean
+    Friend Shared Function WaitFor(check As Func(Of Boolean)) As Boolean
         Dim waited = 0
         While Not check() AndAlso waited < 30000
             Threading.Thread.Sleep(500) : waited += 500
