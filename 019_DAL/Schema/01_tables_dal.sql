@@ -1070,7 +1070,7 @@ CREATE TABLE [dbo].[TestWGDatas] (
 GO
 
 CREATE TABLE [dbo].[UnmatchedMeterTickets] (
-    [MeterData_ID] BIGINT IDENTITY(1,1) PRIMARY KEY,
+    [MeterData_ID] BIGINT PRIMARY KEY,
     [ReadTime] DATETIME NULL,
     [UpdateTime] DATETIME NULL,
     [MachineID] NVARCHAR(255) NULL,

@@ -25,11 +25,12 @@ Namespace Report
         PlayerAlertReport = PlaySafeAlerts
         DailyAlert = 17
         AlertsFilter = Alerts     ' ReportItem.FilterString, Alerts in EReport.FilterString
-        ' GetoneScheduledamlreport and getamlreports in EReportSv.vb (AML, AMLChange), EReportSv.2.vb (ScheduledReport,
-        ' amlReport) and EGMService.vb (AMLD_Scheduled, AMLD).
+        ' GetoneScheduledamlreport and getamlreports in EReportSv.2.vb (ScheduledReport, amlReport) and EGMService.vb
+        ' (AMLD_Scheduled, AMLD).
         AMLD_Scheduled = AML
         ScheduledReport = AML
-        AMLChange = amlReport
+        ' frmAlertmachineHistoryTest saves its AML report layout as AML; getamlreports (EReportSv.vb) reads it as AMLChange.
+        AMLChange = AML
         AMLD = amlReport
     End Enum
 End Namespace

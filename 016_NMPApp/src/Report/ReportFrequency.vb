@@ -6,12 +6,12 @@ Namespace Report
         ReportCoulmn = 4
         manual = 5
         IsNonMember = 6
-        Personal = 7
+        ' frmAlertmachineHistoryTest saves its AML report layout as Personal; getamlreports (EReportSv.vb, for AMLReportMaker.Init and that screen) reads it as onChange, and GetScheduledreports leaves these out as 1 ("not AMLChangeReports").
+        Personal = OnAlert
         ' GetoneScheduledamlreport reads Scheduled in EReportSv.2.vb, scheduledReports in EReportSv.vb, schedule in EGMService.vb;
-        ' getamlreports reads manual where EReportSv.vb reads onChange.
         schedule = Scheduled
         scheduledReports = Scheduled
-        onChange = manual
+        onChange = Personal
     End Enum
 
     ''' <summary>
