@@ -23,7 +23,7 @@ Public NotInheritable Class EnumWrapper
     End Class
 
     Public Shared Function CreateListFromEnum(enumtype As Type) As List(Of EnumWrapp)
-        Return [Enum].GetValues(enumtype).Cast(Of Object).Select(Function(v) New EnumWrapp(v)).ToList()
+        Return [Enum].GetValues(enumtype).Cast(Of Object).Distinct().Select(Function(v) New EnumWrapp(v)).ToList() ' a value with aliases (NMPApp's OutputTypes, AdminLimitedUserAccess) is listed once
     End Function
 End Class
 

@@ -76,6 +76,21 @@ Public Class EditorBuilder
         Next
     End Sub
 
+    ''' <summary>
+    ''' Fills the grid's lookup columns that have no list, from the type of the property each shows (FormGridH.Load).
+    ''' </summary>
+    Public Sub BuildGridLookups(Of t)(gv As DevExpress.XtraGrid.Views.Grid.GridView)
+        Dim pdcol = System.ComponentModel.TypeDescriptor.GetProperties(GetType(t))
+        For Each col As DevExpress.XtraGrid.Columns.GridColumn In gv.Columns
+            Dim rile = TryCast(col.ColumnEdit, Repository.RepositoryItemLookUpEdit)
+            Dim pd = If(rile Is Nothing OrElse rile.DataSource IsNot Nothing, Nothing, pdcol(col.FieldName))
+            Dim ld = If(pd Is Nothing, Nothing, GetTypeList(pd.PropertyType, col.FieldName))
+            If ld Is Nothing OrElse ld.Lst Is Nothing Then Continue For
+            rile.DataSource = ld.Lst : rile.DisplayMember = ld.DisplayMember : rile.ValueMember = ld.ValueMember
+            rile.Columns.Clear() : rile.Columns.Add(New Controls.LookUpColumnInfo(ld.DisplayMember, ""))
+        Next
+    End Sub
+
     Private Function GetTypeList(ptype As Type, sproperty As String) As ListData
         If ptype.IsEnum Then
             Return New ListData With {.Lst = CR.EnumWrapper.CreateListFromEnum(ptype),

@@ -62,6 +62,47 @@ Public Class SettingsEditTests
     End Sub
 
     ''' <summary>
+    ''' Output Connections: Add, pick the Wirely TCP/IP type (listed as "WirelessLCD Txeltek") from the row's output list, then
+    ''' Edit opens its editor (frmWirelyOutputTCPIP); what is saved there the service builds as a Wirely TCP/IP connection.
+    ''' </summary>
+    <Fact>
+    Public Sub WirelyTcpipOutputPickedInTheGridIsBuiltByTheService()
+        Dim name = NewName("wy")
+        Using frm As New frmOutputConnections
+            frm.Show()
+            Ui.Click(frm, "AddLinkEgm Connection")
+            Ui.Pick(frm.GridView, "OutputType", "WirelessLCD Txeltek")
+            Ui.OnDialog(Of frmWirelyOutputTCPIP)(Sub(dlg)
+                                                     Ui.Enter(dlg, "AMNameTextEdit", name)
+                                                     Ui.Enter(dlg, "IPAddressTextEdit", "127.0.0.1")
+                                                     Ui.Enter(dlg, "RemotePortTextEdit", 9100)
+                                                     Ui.Click(dlg, "Save")
+                                                 End Sub)
+            Ui.Click(frm, "Edit Connection")
+        End Using
+        Dim con = DAL.Serv.AMConnectionSv.Inst.GetOutputConnections().Single(Function(c) c.AMName = name)
+        Assert.Equal({"127.0.0.1", "9100"}, {con.IPAddress, CStr(con.RemotePort)})
+        Assert.IsType(Of CyroRo.ServiceFuncs.OutputConnectionHandler2.ConImplements.WirelyTcpipConnection)(New CyroRo.ServiceFuncs.OutputConnectionHandler2(Nothing).Getconnection(con))
+    End Sub
+
+    ''' <summary>
+    ''' Users opened by a limited admin: the access level picked from the row's list (the levels such an admin gives) is
+    ''' saved, and the user is one the limited admin's list reads (AnUserSv.GetAdminorLessUsers).
+    ''' </summary>
+    <Fact>
+    Public Sub AccessLevelPickedByALimitedAdminIsSaved()
+        Dim id = NewName("u")
+        Using frm As New frmUsers(New DAL.OBJ.AnUser With {.UserID = "x", .AccessLevel = NMPApp.UserAcess.LimitedadminUser})
+            frm.Show()
+            Ui.Click(frm, "AddLinkEgm Connection")
+            frm.GridView.SetRowCellValue(frm.GridView.FocusedRowHandle, frm.GridView.Columns.Single(Function(c) c.FieldName = "UserID"), id)
+            Ui.Pick(frm.GridView, "AdminLimitedAccessLevel", "Admin")
+        End Using
+        Dim u = DAL.Serv.AnUserSv.Inst.GetAdminorLessUsers().Single(Function(x) x.UserID = id)
+        Assert.Equal(NMPApp.UserAcess.Admin, CType(u.AccessLevel, NMPApp.UserAcess))
+    End Sub
+
+    ''' <summary>
     ''' Users: Add, then the new row's cells (id, e-mail, access level, alert types, connection alerts by e-mail) are
     ''' saved as the user the service's alert mail reads (AnUserSv.GetEmailUsers).
     ''' </summary>

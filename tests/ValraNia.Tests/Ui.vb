@@ -32,6 +32,14 @@ Friend Module Ui
         Next
     End Function
 
+    ''' <summary>On the focused row, chooses the item shown as text in the list of the column's lookup editor.</summary>
+    Sub Pick(view As DevExpress.XtraGrid.Views.Grid.GridView, field As String, text As String)
+        Dim col = view.Columns.Single(Function(c) c.FieldName = field), lk As Object = col.ColumnEdit
+        Assert.True(lk.DataSource IsNot Nothing, field & " lists nothing")
+        Dim it = DirectCast(lk.DataSource, IEnumerable).Cast(Of Object)().Single(Function(i) CStr(CallByName(i, lk.DisplayMember, CallType.Get)) = text)
+        view.SetRowCellValue(view.FocusedRowHandle, col, If(lk.ValueMember = "", it, CallByName(it, lk.ValueMember, CallType.Get)))
+    End Sub
+
     ''' <summary>Runs act on the modal T that the next step opens (ShowDialog blocks the test's thread); closes another.</summary>
     Sub OnDialog(Of T As Form)(act As Action(Of T))
         Dim tm As New Timer With {.Interval = 200}

@@ -110,7 +110,7 @@ Namespace Output
         LiveMonitor = 33
         NMPRaw = 34
         GameSales = 35
-        WirelyTCPIP = 36
+        WirelyTCPIP = WirelessLCD_Txeltek     ' frmOutputConnections opens frmWirelyOutputTCPIP for it, whose test send builds WirelyTcpipConnection as the service does (ServiceFuncs.5 Getconnection)
         SkyCasino = 37
         SkyCasinoV2 = 38
         SetXmlAll = 39

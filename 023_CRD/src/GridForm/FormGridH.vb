@@ -56,6 +56,7 @@ Namespace GridForm
             _gv = _frm.GridView
             _add = _frm.AddButton
             _delete = _frm.DeleteButton
+            If _eb IsNot Nothing Then _eb.BuildGridLookups(Of T)(_gv)
             SetDataSourceRefresh()
         End Sub
 
