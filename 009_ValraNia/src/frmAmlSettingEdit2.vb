@@ -37,6 +37,7 @@ Partial Public Class frmAmlSettingEdit2
     _OldAMlSetting = aml
     AMlSettingBindingSource.DataSource = aml
     FrmAmlSettingEdit2_iamlBindingSource.DataSource = New Settings.AML.AmlLocalSessionTotals
+    barefreshvalues_ItemClick(Nothing, Nothing)
   End Sub
 
   ''' <summary>Edits the AML setting of the alert's machine.</summary>
@@ -48,6 +49,13 @@ Partial Public Class frmAmlSettingEdit2
   Public Sub New(totals As NMPApp.IAMLSessionTotals, egm As DAL.OBJ.EGM)
     Me.New(DAL.Serv.AMLSettingSv.Inst.GetAML(Of ServiceFuncs.AMLS)(egm))
     FrmAmlSettingEdit2_iamlBindingSource.DataSource = totals
+    barefreshvalues_ItemClick(Nothing, Nothing)
+  End Sub
+
+  ''' <summary>The factors and rating of the setting for the session totals shown, which the result fields read.</summary>
+  Private Sub barefreshvalues_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barefreshvalues.ItemClick
+    Dim pres = TryCast(_OldAMlSetting, Settings.AML.AMLSPres), r = _OldAMlSetting.Getamlresults2()
+    If pres IsNot Nothing Then pres.Setresult(r, r.GetTotalRating(FrmAmlSettingEdit2_iamlBindingSource.DataSource))
   End Sub
 
   Public Property User As DAL.OBJ.AnUser Implements frmMain.IUserAccessForm.User
