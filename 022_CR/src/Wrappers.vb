@@ -5,11 +5,13 @@ Public Class EnumWrapp
     Public ReadOnly Property EnumValue As Object
     Public ReadOnly Property SpacedString As String
     Public ReadOnly Property IntString As String
+    Public ReadOnly Property StrValue As String ' the number under StringWrapper.prop.Value, the ValueMember of frmImportFiles's column types
 
     Public Sub New(value As Object)
         EnumValue = value
         SpacedString = value.ToString().Replace("_", " ")
         IntString = Convert.ToInt64(value).ToString()
+        StrValue = IntString
     End Sub
 End Class
 

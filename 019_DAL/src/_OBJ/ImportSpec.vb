@@ -86,7 +86,7 @@ Public Class ImportSpec
     Protected _ColDelimiter As NMPApp.ColumnDelimiters = ColumnDelimiters.Comma
     Protected _RowDelimiter As NMPApp.RowDelimiters
     Protected _FileExtension As String
-    Public overridable Property Name As String Implements CR.INameObject.Name
+    Public overridable Property SpecName As String Implements CR.INameObject.Name
         Get
             Return Me._SpecName
         End Get
