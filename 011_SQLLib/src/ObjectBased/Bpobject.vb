@@ -457,11 +457,12 @@ Public MustInherit Class BPDRObject
         Dim key = If(String.Equals(sprop, PrimaryKeyName, StringComparison.OrdinalIgnoreCase), "PrimaryKey", sprop)
         Dim v As Object = Nothing
         If _values.TryGetValue(key, v) Then Return v
+        Dim bp = FindProp(key)
         If _dr IsNot Nothing AndAlso _dr.Row IsNot Nothing Then
-            v = GetDBObject(FindProp(key))
+            v = GetDBObject(bp)
             If v IsNot Nothing AndAlso Not IsDBNull(v) Then Return v
         End If
-        If defaultval Is Nothing AndAlso FindProp(key).PD?.PropertyType Is GetType(Date) Then Return #1/1/1900#
+        If defaultval Is Nothing AndAlso bp.PD?.PropertyType Is GetType(Date) Then Return #1/1/1900#
         Return defaultval
     End Function
 
