@@ -17,6 +17,9 @@ Friend Module Db
         reg.User_Id = If(Environment.GetEnvironmentVariable("BACKEND_SQL_USER"), "sa")
         reg.Password = If(Environment.GetEnvironmentVariable("BACKEND_SQL_PASSWORD"), "StandIn#1")
         _done = True
+        ' The venue is open round the clock: the service refuses collector readings from ClosingTime to the opening time.
+        Dim opening = CDate(DAL.Serv.SiteConfigSettingSv.Inst.ZGetSiteConfig().SiteOpeningDT)
+        Scalar("UPDATE SiteConfigSettings SET ClosingTime = @c", New Data.SqlClient.SqlParameter("@c", opening.AddSeconds(-1)))
         ' The service reads the mail settings once, when it first starts: they point at the SMTP sink.
         Dim smtp = Environment.GetEnvironmentVariable("BACKEND_SMTP_PORT")
         If Not String.IsNullOrEmpty(smtp) Then

@@ -14,6 +14,9 @@ Friend Module Db
         reg.User_Id = If(Environment.GetEnvironmentVariable("BACKEND_SQL_USER"), "sa")
         reg.Password = If(Environment.GetEnvironmentVariable("BACKEND_SQL_PASSWORD"), "StandIn#1")
         _done = True
+        ' The venue is open round the clock: the service refuses collector readings from ClosingTime to the opening time.
+        Dim opening = CDate(DAL.Serv.SiteConfigSettingSv.Inst.ZGetSiteConfig().SiteOpeningDT)
+        Scalar("UPDATE SiteConfigSettings SET ClosingTime = @c", New Data.SqlClient.SqlParameter("@c", opening.AddSeconds(-1)))
     End Sub
 
     Function Scalar(sql As String, ParamArray ps() As Data.SqlClient.SqlParameter) As Object
