@@ -454,6 +454,7 @@ Namespace DevExpress.XtraBars
                 c = t
             End If
             c.Width = If(link IsNot Nothing AndAlso link.Width > 0, link.Width, EditWidth)
+            c.MinimumSize = New Size(c.Width, 0) ' Mono sizes a hosted text box to its text
             Dim host As New ToolStripControlHost(c)
             AddHandler c.Click, Sub() OnClick(link)
             Views.Add(host)

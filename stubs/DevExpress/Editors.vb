@@ -102,9 +102,17 @@ Namespace DXStandIn
         Protected Overridable Sub Display(v As Object)
             If Inner IsNot Nothing Then Inner.Text = Convert.ToString(v)
         End Sub
-        ''' The user changed the inner control.
+        ''' The user changed the inner control: the value goes to the bindings at once (Mono's BindingSource.EndEdit
+        ''' pulls nothing, and a number box commits its text after the form has validated the editor).
         Protected Sub FromUser(v As Object)
-            If Not _setting Then EditValue = v
+            If _setting Then Return
+            EditValue = v
+            For Each b As Binding In DataBindings
+                Try
+                    If b.IsBinding Then b.WriteValue()
+                Catch ex As ArgumentException ' text not (yet) a value of the property: the data keeps its value
+                End Try
+            Next
         End Sub
         Public Overrides Property Text As String
             Get

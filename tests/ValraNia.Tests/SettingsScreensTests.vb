@@ -8,12 +8,12 @@ Public Class SettingsScreensTests
         Db.UseStandIn()
     End Sub
 
-    Private Shared Function Snapshot(path As String) As Dictionary(Of String, Object)
+    Friend Shared Function Snapshot(path As String) As Dictionary(Of String, Object)
         Dim k = Registry.LocalMachine.CreateSubKey(path)
         Return k.GetValueNames().ToDictionary(Function(n) n, Function(n) k.GetValue(n))
     End Function
 
-    Private Shared Sub Restore(path As String, snap As Dictionary(Of String, Object))
+    Friend Shared Sub Restore(path As String, snap As Dictionary(Of String, Object))
         Dim k = Registry.LocalMachine.CreateSubKey(path)
         For Each n In k.GetValueNames().Where(Function(x) Not snap.ContainsKey(x)) : k.DeleteValue(n) : Next
         For Each kv In snap : k.SetValue(kv.Key, kv.Value) : Next
