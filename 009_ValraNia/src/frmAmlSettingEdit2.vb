@@ -81,9 +81,10 @@ Partial Public Class frmAmlSettingEdit2
     Close()
   End Sub
 
-  ''' <summary>Shows the venue's current averages (bet size, funds in, turnover to funds in) beside the thresholds.</summary>
+  ''' <summary>Opens the averages (bet size, funds in, turnover to funds in) of the setting's machine group.</summary>
   Private Sub barshowAverages_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barshowAverages.ItemClick
-    FundsInTurnover_AveragesBindingSource.DataSource = DAL.OBJ.FundsInTurnover.GetAverages(DAL.Serv.FundsInTurnoverSv.Inst.GetcurrentFundsInturnover(Now))
+    Dim fr As New frmMachineGroupAverages(_OldAMlSetting.MachineGroup_Parent)
+    fr.ShowDialog(Me)
   End Sub
 
 End Class

@@ -487,7 +487,7 @@ Namespace DXStandIn
         Public Event SelectedIndexChanged As EventHandler
         Public Sub New()
             SetInner(Box)
-            AddHandler Box.SelectionChangeCommitted, Sub() FromUser(ValueOf(Box.SelectedItem))
+            AddHandler Box.SelectionChangeCommitted, Sub() FromUser(ValueOf(SelectedItem))
             AddHandler Box.SelectedIndexChanged, Sub(s, e) RaiseEvent SelectedIndexChanged(Me, e)
             AddHandler Box.DropDown, Sub() LoadItems()
             AddHandler HandleCreated, Sub() LoadItems()
@@ -550,6 +550,13 @@ Namespace DXStandIn
         Protected Overrides Function TextOf(item As Object) As String
             Return Convert.ToString(If(Properties.DisplayMember = "", item, RowAccess.GetValue(item, Properties.DisplayMember)))
         End Function
+        ''' The list is read again once its source has been filled; an object value read apart from the list (another
+        ''' copy of a listed row) shows as the row of its text.
+        Protected Overrides Sub Display(v As Object)
+            If Box.Items.Count <> SourceItems().Count Then LoadItems() : Return
+            MyBase.Display(v)
+            If Box.SelectedIndex < 0 AndAlso v IsNot Nothing AndAlso Properties.ValueMember = "" Then Box.SelectedIndex = Box.FindStringExact(TextOf(v))
+        End Sub
         Public Function GetSelectedDataRow() As Object
             Return Properties.GetDataSourceRowByKeyValue(EditValue)
         End Function

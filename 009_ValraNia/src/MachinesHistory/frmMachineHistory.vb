@@ -54,7 +54,7 @@ Public Class frmMachineHistory
         newlist.Sort()
         EgmMachineIdBindingSource.DataSource = newlist
         If newlist.Count > 0 Then
-            egm.EGM_Parent = newlist(0)
+            setEgmParent(newlist(0))
         End If
 
 

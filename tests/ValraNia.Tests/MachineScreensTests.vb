@@ -1,0 +1,80 @@
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports ValraNia
+
+''' <summary>Screens of a machine group's averages and of a machine's history.</summary>
+<Collection("Back office")>
+Public Class MachineScreensTests
+    Public Sub New()
+        Db.UseStandIn()
+    End Sub
+
+    ''' <summary>A new site with a default slot group; returns the group's key.</summary>
+    Private Shared Function NewGroup(name As String) As Integer
+        Return CInt(Db.Scalar("INSERT INTO Sites (SiteName, VenueId) VALUES (@v, @v); INSERT INTO MachineGroups (MachineType, IsDefault, Site_ID, GroupName) VALUES (9, 1, SCOPE_IDENTITY(), @v); SELECT SCOPE_IDENTITY()",
+                              New SqlParameter("@v", name)))
+    End Function
+
+    ''' <summary>
+    ''' AML setting editor (frmAmlSettingEdit2, opened on a setting as the settings list reads it): Show Averages
+    ''' opens frmMachineGroupAverages for the setting's machine group, showing the group's funds-in average
+    ''' ((3000 + 1000) / (4 + 1) cents = 8.00).
+    ''' </summary>
+    <Fact>
+    Public Sub ShowAveragesOpensTheAveragesOfTheSettingsGroup()
+        Dim name = "A" & Guid.NewGuid().ToString("N").Substring(0, 8), mgId = NewGroup(name)
+        Dim mg = DAL.Serv.MachineGroupSv.Inst.GetAllByName().Single(Function(g) CInt(g.PrimaryKey) = mgId)
+        DAL.Serv.AMLSettingSv.Inst.SaveObject(New CyroRo.ServiceFuncs.AMLS With {.MachineGroup_Parent = mg})
+        For Each f In {New Long() {3000, 4}, New Long() {1000, 1}}
+            DAL.Serv.FundsInTurnoverSv.Inst.SaveObject(New DAL.OBJ.FundsInTurnover With {.MachineGroup_Parent = mg, .TotalFundsIn = f(0), .FundsInCount = f(1), .FundsInDate = Now})
+        Next
+        Dim aml = DAL.Serv.AMLSettingSv.Inst.GetallOf(Of ValraNia.Settings.AML.AMLSPres)().Single(Function(a) CInt(a.MachineGroup_Parent.PrimaryKey) = mgId)
+        Dim shown As String() = Nothing
+        Using frm As New frmAmlSettingEdit2(aml)
+            frm.Show()
+            Ui.OnDialog(Of frmMachineGroupAverages)(Sub(dlg)
+                                                        shown = {dlg.Text, CStr(CObj(dlg.Controls.Find("AverageFundsIndecTextEdit", True).Single()).EditValue)}
+                                                        dlg.Close()
+                                                    End Sub)
+            Ui.Click(frm, "Show Averages")
+        End Using
+        Assert.Equal({"Machine Group Averages " & name, "8"}, shown)
+    End Sub
+
+    ''' <summary>
+    ''' Machine History opens on a machine (both lookups on it); choosing a machine's GMID in its list moves the Machine ID
+    ''' lookup to it, and with Yesterday chosen, Update View lists that machine's row of yesterday only.
+    ''' </summary>
+    <Fact>
+    Public Sub MachineHistoryListsTheChosenMachinesRowsOfTheChosenDay()
+        Dim id = Guid.NewGuid().ToString("N").Substring(0, 6), mgId = NewGroup("H" & id), yesterday = Today.AddHours(-2)
+        ' The machine chosen, and one listed before it by Machine ID, each with a row yesterday (and the chosen one today).
+        For Each m In {New Object() {"M", yesterday, Today.AddHours(1)}, New Object() {"A", yesterday.AddMinutes(30)}}
+            Dim egmId = CInt(Db.Scalar("INSERT INTO EGMs (egmElectronicId, MachineID, MachineType, MachineGroup_ID, Site_ID, IsActive) SELECT @g, @m, 9, MachineGroup_ID, Site_ID, 1 FROM MachineGroups WHERE MachineGroup_ID = @mg; SELECT SCOPE_IDENTITY()",
+                                       New SqlParameter("@mg", mgId), New SqlParameter("@g", If(m(0) = "M", "E", "D") & id), New SqlParameter("@m", m(0) & id)))
+            For Each t In m.Skip(1)
+                Db.Scalar("INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, Turnover, UpdateTime, Session_ID) VALUES (@e, 500, 1200, @t, 1)", New SqlParameter("@e", egmId), New SqlParameter("@t", t))
+            Next
+        Next
+        Using frm As New MachinesHistory.frmMachineHistory
+            frm.Show()
+            Dim gmid As Object = frm.Controls.Find("EGM_ParentLookUpEdit", True).Single(), machine As Object = frm.Controls.Find("EGM_Parent2LookUpEdit", True).Single()
+            Assert.Equal(CStr(machine.EditValue.egmElectronicId), CStr(gmid.Text))
+            Choose(gmid, "E" & id)
+            Assert.Equal("M" & id, CStr(machine.Text))
+            Ui.Click(frm, "Yesterday")
+            Ui.Click(frm, "Update View")
+            Dim gv As Object = CObj(frm.Controls.Find("gcGroupData", True).Single()).MainView
+            Assert.Equal({yesterday}, Enumerable.Range(0, gv.RowCount).Select(Function(i) CDate(gv.GetRowCellValue(i, "UpdateTime"))).ToArray())
+        End Using
+    End Sub
+
+    ''' <summary>Chooses, as the user does in the list of a lookup editor, the entry shown as text.</summary>
+    Private Shared Sub Choose(editor As Control, text As String)
+        Dim cb = editor.Controls.OfType(Of ComboBox)().Single()
+        cb.DroppedDown = True
+        cb.SelectedIndex = cb.FindStringExact(text)
+        cb.DroppedDown = False
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cb, {EventArgs.Empty})
+    End Sub
+End Class
