@@ -38,12 +38,57 @@ Namespace DXStandIn
             Next
             Return Nothing
         End Function
-        Public Function GetDisplayValue(key As Object) As Object
+        Public Overridable Function GetDisplayValue(key As Object) As Object
             If key Is Nothing OrElse DataSource Is Nothing Then Return key
             Dim r = GetDataSourceRowByKeyValue(key)
             If r Is Nothing Then Return key
             Return If(DisplayMember = "", r, RowAccess.GetValue(r, DisplayMember))
         End Function
+        ''' The list's items, each as its stored value and its display text.
+        Friend Function Entries() As List(Of ListEntry)
+            Return RowAccess.ToList(DataSource).Cast(Of Object)().Select(Function(r) New ListEntry(If(ValueMember = "", r, RowAccess.GetValue(r, ValueMember)),
+                Convert.ToString(If(DisplayMember = "", r, RowAccess.GetValue(r, DisplayMember))))).ToList()
+        End Function
+    End Class
+
+    ''' The drop-down of a lookup under an editor or a grid cell: its items in a list. A single pick hands back the
+    ''' item's value; a checked lookup shows the stored values checked and hands back the checked ones as "1,4,7".
+    Public Class ListPopup
+        Inherits Form
+        Private ReadOnly _list As ListBox
+        Private Sub New(lk As LookupProperties, value As Object, commit As Action(Of Object))
+            FormBorderStyle = FormBorderStyle.None : ShowInTaskbar = False : StartPosition = FormStartPosition.Manual
+            Dim multi = TypeOf lk Is RepositoryItemCheckedComboBoxEdit
+            _list = If(multi, New CheckedListBox With {.CheckOnClick = True}, New ListBox)
+            _list.Dock = DockStyle.Fill
+            Controls.Add(_list)
+            Dim stored = RepositoryItemCheckedComboBoxEdit.Keys(value)
+            For Each en In lk.Entries()
+                Dim i = _list.Items.Add(en)
+                If multi AndAlso stored.Contains(Convert.ToString(en.Item)) Then DirectCast(_list, CheckedListBox).SetItemChecked(i, True)
+                If Not multi AndAlso value IsNot Nothing AndAlso Convert.ToString(en.Item) = Convert.ToString(value) Then _list.SelectedIndex = i
+            Next
+            If multi Then
+                Dim cl = DirectCast(_list, CheckedListBox)
+                AddHandler cl.ItemCheck, Sub(s, e)
+                                             Dim ticked = Enumerable.Range(0, cl.Items.Count).Where(Function(i) If(i = e.Index, e.NewValue = CheckState.Checked, cl.GetItemChecked(i)))
+                                             commit(String.Join(",", ticked.Select(Function(i) Convert.ToString(DirectCast(cl.Items(i), ListEntry).Item))))
+                                         End Sub
+            Else
+                AddHandler _list.SelectedIndexChanged, Sub() If _list.SelectedIndex >= 0 Then commit(DirectCast(_list.SelectedItem, ListEntry).Item)
+                AddHandler _list.MouseClick, Sub() Close()
+            End If
+            AddHandler _list.KeyDown, Sub(s, e) If e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Escape Then Close()
+            AddHandler Deactivate, Sub() Close()
+            Height = Math.Max(1, Math.Min(_list.Items.Count, 20)) * _list.ItemHeight + 6
+        End Sub
+        ''' Opens the list under area (in owner's coordinates).
+        Friend Shared Sub Open(lk As LookupProperties, value As Object, commit As Action(Of Object), owner As Control, area As Rectangle)
+            Dim p As New ListPopup(lk, value, commit)
+            p.Location = owner.PointToScreen(New Point(area.Left, area.Bottom))
+            p.Width = Math.Max(area.Width, 200)
+            p.Show(owner.FindForm())
+        End Sub
     End Class
 
     ''' An editor: an EditValue shown by an inner WinForms control.
@@ -116,7 +161,7 @@ Namespace DXStandIn
         End Property
         Public Sub ClosePopup()
         End Sub
-        Public Sub ShowPopup()
+        Public Overridable Sub ShowPopup()
         End Sub
     End Class
     Public Class EditBase(Of P As {RepositoryItem, New})
@@ -306,6 +351,15 @@ Namespace DevExpress.XtraEditors.Repository
     End Class
     Public Class RepositoryItemCheckedComboBoxEdit
         Inherits DXStandIn.LookupProperties
+        ''' The checked values ("1,4,7") shown as their items' texts.
+        Public Overrides Function GetDisplayValue(key As Object) As Object
+            If DataSource Is Nothing Then Return key
+            Dim ks = Keys(key)
+            Return String.Join(", ", Entries().Where(Function(en) ks.Contains(Convert.ToString(en.Item))).Select(Function(en) en.Text))
+        End Function
+        Friend Shared Function Keys(value As Object) As List(Of String)
+            Return Convert.ToString(value).Split(","c).Select(Function(k) k.Trim()).Where(Function(k) k <> "").ToList()
+        End Function
     End Class
     Public Class RepositoryItemGridLookUpEdit
         Inherits DXStandIn.LookupProperties
@@ -447,8 +501,25 @@ Namespace DevExpress.XtraEditors
     Public Class LookUpEdit
         Inherits DXStandIn.LookupListEdit(Of RepositoryItemLookUpEdit)
     End Class
+    ''' Shows the checked items' texts; a click opens the list with the stored values checked. Each check stores the
+    ''' checked values and writes them to the bound property.
     Public Class CheckedComboBoxEdit
-        Inherits DXStandIn.LookupListEdit(Of RepositoryItemCheckedComboBoxEdit)
+        Inherits DXStandIn.EditBase(Of RepositoryItemCheckedComboBoxEdit)
+        Public Sub New()
+            Dim tb As New TextBox With {.ReadOnly = True}
+            SetInner(tb)
+            AddHandler tb.Click, Sub() ShowPopup()
+            AddHandler HandleCreated, Sub() ShowValue()
+        End Sub
+        Protected Overrides Sub Display(v As Object)
+            Inner.Text = Convert.ToString(Properties.GetDisplayValue(v))
+        End Sub
+        Public Overrides Sub ShowPopup()
+            DXStandIn.ListPopup.Open(Properties, EditValue, Sub(v)
+                                                               FromUser(v)
+                                                               For Each b As Binding In DataBindings : b.WriteValue() : Next
+                                                           End Sub, Me, ClientRectangle)
+        End Sub
     End Class
 
     Public Class LabelControl

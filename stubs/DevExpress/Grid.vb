@@ -480,6 +480,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             AddHandler g.CellFormatting, AddressOf CellFormatting
             AddHandler g.CellMouseClick, AddressOf CellMouseClick
             AddHandler g.CellMouseDoubleClick, AddressOf CellMouseDoubleClick
+            AddHandler g.CellBeginEdit, AddressOf CellBeginEdit
             AddHandler g.CellEndEdit, AddressOf CellEndEdit
             AddHandler g.ColumnHeaderMouseClick, AddressOf HeaderClick
         End Sub
@@ -489,6 +490,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             RemoveHandler g.CellFormatting, AddressOf CellFormatting
             RemoveHandler g.CellMouseClick, AddressOf CellMouseClick
             RemoveHandler g.CellMouseDoubleClick, AddressOf CellMouseDoubleClick
+            RemoveHandler g.CellBeginEdit, AddressOf CellBeginEdit
             RemoveHandler g.CellEndEdit, AddressOf CellEndEdit
             RemoveHandler g.ColumnHeaderMouseClick, AddressOf HeaderClick
         End Sub
@@ -527,7 +529,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Return DisplayText(column, GetRowCellValue(rowHandle, column))
         End Function
         Public Sub SetRowCellValue(rowHandle As Integer, column As Columns.GridColumn, value As Object)
-            SetValue(GetRow(rowHandle), column.FieldName, value)
+            If Not SetValue(GetRow(rowHandle), column.FieldName, value) Then Return
             RaiseEvent CellValueChanged(Me, New Base.CellValueChangedEventArgs(rowHandle, column, value))
             RefreshRowCell(rowHandle, column)
         End Sub
@@ -615,7 +617,10 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If i >= 0 AndAlso _gc IsNot Nothing Then _gc.Grid.Rows(i).Selected = True
         End Sub
         Public Sub RefreshRowCell(rowHandle As Integer, column As Columns.GridColumn)
-            _gc?.Grid.Invalidate()
+            If _gc Is Nothing Then Return
+            Dim i = _handles.IndexOf(rowHandle), dc = _gc.Grid.Columns.Cast(Of DataGridViewColumn)().FirstOrDefault(Function(x) x.Tag Is column)
+            If i >= 0 AndAlso dc IsNot Nothing Then _gc.Grid.Rows(i).Cells(dc.Index).Value = DisplayText(column, GetRowCellValue(rowHandle, column))
+            _gc.Grid.Invalidate()
         End Sub
         Public Sub RefreshRow(rowHandle As Integer)
             _gc?.Grid.Invalidate()
@@ -762,15 +767,21 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If lk IsNot Nothing Then v = lk.GetDisplayValue(v)
             Return c.DisplayFormat.Format(v)
         End Function
-        Private Shared Sub SetValue(row As Object, field As String, value As Object)
-            If row Is Nothing Then Return
+        ''' False when the field cannot take the value: the value is refused.
+        Private Shared Function SetValue(row As Object, field As String, value As Object) As Boolean
+            If row Is Nothing Then Return True
             Dim drv = TryCast(row, DataRowView)
-            If drv IsNot Nothing Then drv(field) = If(value, DBNull.Value) : Return
-            Dim pd = TypeDescriptor.GetProperties(row).Find(field, True)
-            If pd Is Nothing OrElse pd.IsReadOnly Then Return
-            If value IsNot Nothing AndAlso Not pd.PropertyType.IsInstanceOfType(value) Then value = pd.Converter.ConvertFrom(value)
+            Dim pd = If(drv Is Nothing, TypeDescriptor.GetProperties(row).Find(field, True), Nothing)
+            If drv Is Nothing AndAlso (pd Is Nothing OrElse pd.IsReadOnly) Then Return True
+            Try
+                If drv IsNot Nothing Then drv(field) = If(value, DBNull.Value) : Return True
+                If value IsNot Nothing AndAlso Not pd.PropertyType.IsInstanceOfType(value) Then value = pd.Converter.ConvertFrom(value)
+            Catch ex As Exception ' the column's type or the property's converter refuses it
+                Return False
+            End Try
             pd.SetValue(row, value)
-        End Sub
+            Return True
+        End Function
 
         ' Grid events turned into view events
         Private Sub CurrentCellChanged(sender As Object, e As EventArgs)
@@ -802,11 +813,20 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Dim pt = _gc.Grid.PointToClient(Cursor.Position)
             RaiseEvent DoubleClick(Me, New Utils.DXMouseEventArgs(e.Button, e.Clicks, pt.X, pt.Y, 0))
         End Sub
+        ''' A lookup column is edited in its list (ListPopup), not as text.
+        Private Sub CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs)
+            Dim h = HandleAt(e.RowIndex), c = ColumnAt(e.ColumnIndex)
+            Dim lk = TryCast(c?.ColumnEdit, DXStandIn.LookupProperties)
+            If h < 0 OrElse lk Is Nothing Then Return
+            e.Cancel = True
+            DXStandIn.ListPopup.Open(lk, GetRowCellValue(h, c), Sub(v) SetRowCellValue(h, c, v), _gc.Grid, _gc.Grid.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, False))
+        End Sub
+        ''' A typed value the field cannot take is refused: the cell shows the row's value again.
         Private Sub CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
             Dim h = HandleAt(e.RowIndex), c = ColumnAt(e.ColumnIndex)
             If h < 0 OrElse c Is Nothing Then Return
             Dim v = _gc.Grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
-            SetValue(_rows(h), c.FieldName, v)
+            If Not SetValue(_rows(h), c.FieldName, v) Then RefreshRowCell(h, c) : Return
             RaiseEvent CellValueChanged(Me, New Base.CellValueChangedEventArgs(h, c, v))
         End Sub
         Private Sub HeaderClick(sender As Object, e As DataGridViewCellMouseEventArgs)

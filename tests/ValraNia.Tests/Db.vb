@@ -14,6 +14,12 @@ Friend Module Db
         reg.User_Id = If(Environment.GetEnvironmentVariable("BACKEND_SQL_USER"), "sa")
         reg.Password = If(Environment.GetEnvironmentVariable("BACKEND_SQL_PASSWORD"), "StandIn#1")
         _done = True
+        ' The mailer (AnEmailCreator2) reads the mail settings once, when first used: they point at the SMTP sink.
+        Dim smtp = Environment.GetEnvironmentVariable("BACKEND_SMTP_PORT")
+        If Not String.IsNullOrEmpty(smtp) Then
+            If CInt(Scalar("SELECT COUNT(*) FROM EmailSettings")) = 0 Then Scalar("INSERT INTO EmailSettings (AddressFrom, Hostname, UserName, Port, IsGmail) VALUES ('office@venue.test', '127.0.0.1', '', 0, 0)")
+            Scalar("UPDATE EmailSettings SET Hostname = '127.0.0.1', UserName = '', IsGmail = 0, Port = @p", New Data.SqlClient.SqlParameter("@p", CInt(smtp)))
+        End If
     End Sub
 
     Function Scalar(sql As String, ParamArray ps() As Data.SqlClient.SqlParameter) As Object
