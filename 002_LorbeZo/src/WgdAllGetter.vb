@@ -461,7 +461,7 @@ Public Class WgdAllGetter
             rval.Add(item)
         Next
         ' List.Sort is not stable, so rows with equal UpdateTime may come back in any order.
-        rval.Sort(New wgdirectsorter())
+        rval.Sort(New wgdsorter())
         Return rval
     End Function
     Public Function GetFrompkAnddateStart(Of t As {New, ReportObjects.WGD}, C As {New, ReportObjects.WGD, IOverridesCashAndFundsOut})(msid As Long, CardTimeStart As Date) As List(Of ReportObjects.WGD)

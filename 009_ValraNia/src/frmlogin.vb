@@ -128,7 +128,7 @@ Public Class frmlogin
 
 
         For Each anuser In lis
-            If anuser.DecryptedPassword = PasswordTextBox.Text AndAlso anuser.UserID.ToUpper = UsernameTextBox.Text.ToUpper Then
+            If anuser.DecryptedPassword = PasswordTextBox.Text AndAlso String.Equals(anuser.UserID, UsernameTextBox.Text, StringComparison.CurrentCultureIgnoreCase) Then
                 If (anuser.AccessLevel >= minALevel) Then
                     OnOK(anuser)
 

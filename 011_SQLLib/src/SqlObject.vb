@@ -62,9 +62,21 @@ Public MustInherit Class SqlObject
 
     Public Overridable Property TAG As Object
 
+    ''' <summary>
+    ''' The messages of the rules the class declares on its properties (DataAnnotations: Required ...)
+    ''' that the object breaks, one a line; "" when it passes them all.
+    ''' </summary>
     Public Overridable ReadOnly Property [Error] As String
         Get
-            Return ""
+            Dim msgs As New List(Of String)
+            For Each pi In Me.GetType.GetProperties(BindingFlags.Public Or BindingFlags.Instance)
+                Dim rules = pi.GetCustomAttributes(GetType(DataAnnotations.ValidationAttribute), True).Cast(Of DataAnnotations.ValidationAttribute)
+                If Not rules.Any Then Continue For
+                Dim res As New List(Of DataAnnotations.ValidationResult)
+                DataAnnotations.Validator.TryValidateValue(pi.GetValue(Me, Nothing), New DataAnnotations.ValidationContext(Me) With {.MemberName = pi.Name}, res, rules)
+                msgs.AddRange(res.Select(Function(r) r.ErrorMessage))
+            Next
+            Return String.Join(Environment.NewLine, msgs)
         End Get
     End Property
 

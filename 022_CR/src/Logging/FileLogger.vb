@@ -50,9 +50,12 @@ Namespace Logging
             DeleteOldlogs(days)
         End Sub
 
+        ''' <summary>
+        ''' The folder is the one LogMessage writes into (the current folder for an empty Directorypath).
+        ''' </summary>
         Public Sub DeleteOldlogs(days As Long)
             Try
-                Dim di As New DirectoryInfo(LocalPath(Directorypath))
+                Dim di = New FileInfo(GetChangingFileName(Now, "")).Directory
                 If Not di.Exists Then Return
                 Dim oldest = Now.AddDays(-days)
                 For Each fi In di.GetFiles(GetfileNameNoex & "_*.txt")

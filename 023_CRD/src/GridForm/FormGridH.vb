@@ -17,7 +17,8 @@ Namespace GridForm
 
     ''' <summary>
     ''' Runs a list screen of T objects kept by a service: loads the rows, adds a new object, saves
-    ''' a row when a cell is changed and deletes the focused row when the service allows it.
+    ''' a row when a cell is changed and the row passes the rules its class declares, and deletes
+    ''' the focused row when the service allows it.
     ''' </summary>
     Public MustInherit Class FormGridH(Of T As {Class, New})
         Protected _frm As IGridForm
@@ -98,10 +99,18 @@ Namespace GridForm
             Return New T
         End Function
 
-        ''' <summary>Saves the new object and shows it in the list.</summary>
+        ''' <summary>
+        ''' Shows the new object in the list, saved when it passes the rules its class declares; else
+        ''' it is saved by the first edit that makes it pass (OnValueChangedSave).
+        ''' </summary>
         Protected Overridable Sub OnAddnew(obj As T)
-            _service.SaveObject(obj)
+            Dim valid = RuleErrors(obj) = ""
+            If valid Then _service.SaveObject(obj)
             SetDataSourceRefresh()
+            If Not valid Then
+                _frm.BindingSource.Add(obj)
+                _frm.GridView.RefreshData()
+            End If
             Dim i = _frm.GridView.DataRowCount - 1
             For r = 0 To _frm.GridView.DataRowCount - 1
                 If _frm.GridView.GetRow(r) Is obj Then i = r
@@ -110,9 +119,20 @@ Namespace GridForm
             SetFocusData(-1)
         End Sub
 
+        ''' <summary>Saves the object when it passes the rules its class declares, else shows their messages.</summary>
         Protected Overridable Sub OnValueChangedSave(obj As T)
+            Dim msg = RuleErrors(obj)
+            If msg <> "" Then
+                MsgBox(msg, MsgBoxStyle.Exclamation)
+                Return
+            End If
             _service.SaveObject(obj)
         End Sub
+
+        Private Shared Function RuleErrors(obj As T) As String
+            Dim so = TryCast(obj, SQLLib.SqlObject)
+            Return If(so Is Nothing, "", so.Error)
+        End Function
 
         Public Overridable Function AllowDelete(obj As T) As CR.NMAllowDelete
             Return CType(_service.AllowDelete(obj), CR.NMAllowDelete)
