@@ -95,6 +95,7 @@ Public Class SettingsEditTests
         Using frm As New frmUsers(New DAL.OBJ.AnUser With {.UserID = "x", .AccessLevel = NMPApp.UserAcess.LimitedadminUser})
             frm.Show()
             Ui.Click(frm, "AddLinkEgm Connection")
+            frm.GridView.SetRowCellValue(frm.GridView.FocusedRowHandle, frm.GridView.Columns.Single(Function(c) c.FieldName = "DecryptedPassword"), "pw1")
             frm.GridView.SetRowCellValue(frm.GridView.FocusedRowHandle, frm.GridView.Columns.Single(Function(c) c.FieldName = "UserID"), id)
             Ui.Pick(frm.GridView, "AdminLimitedAccessLevel", "Admin")
         End Using
@@ -103,7 +104,7 @@ Public Class SettingsEditTests
     End Sub
 
     ''' <summary>
-    ''' Users: Add, then the new row's cells (id, e-mail, access level, alert types, connection alerts by e-mail) are
+    ''' Users: Add, then the new row's cells (password, id, e-mail, access level, alert types, connection alerts by e-mail) are
     ''' saved as the user the service's alert mail reads (AnUserSv.GetEmailUsers).
     ''' </summary>
     <Fact>
@@ -113,7 +114,7 @@ Public Class SettingsEditTests
             frm.Show()
             Ui.Click(frm, "AddLinkEgm Connection")
             Dim view = frm.GridView, row = view.FocusedRowHandle
-            For Each cell In {("UserID", CObj(id)), ("EmailAddress", id & "@venue.test"), ("AccessLevel", NMPApp.UserAcess.Admin), ("AlertTypes", "13"),
+            For Each cell In {("DecryptedPassword", CObj("pw1")), ("UserID", id), ("EmailAddress", id & "@venue.test"), ("AccessLevel", NMPApp.UserAcess.Admin), ("AlertTypes", "13"),
                               ("ShouldRecieveEmail", True), ("ReceiveConnectionDataAlerts", NMPApp.ConnectionAlertType.Email)}
                 view.SetRowCellValue(row, view.Columns.Single(Function(c) c.FieldName = cell.Item1), cell.Item2)
             Next
