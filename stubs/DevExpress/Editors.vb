@@ -510,7 +510,7 @@ Namespace DevExpress.XtraEditors
         Inherits DXStandIn.LookupListEdit(Of RepositoryItemLookUpEdit)
     End Class
     ''' Shows the checked items' texts; a click opens the list with the stored values checked. Each check stores the
-    ''' checked values and writes them to the bound property.
+    ''' checked values (FromUser writes them to the bound property).
     Public Class CheckedComboBoxEdit
         Inherits DXStandIn.EditBase(Of RepositoryItemCheckedComboBoxEdit)
         Public Sub New()
@@ -523,10 +523,7 @@ Namespace DevExpress.XtraEditors
             Inner.Text = Convert.ToString(Properties.GetDisplayValue(v))
         End Sub
         Public Overrides Sub ShowPopup()
-            DXStandIn.ListPopup.Open(Properties, EditValue, Sub(v)
-                                                               FromUser(v)
-                                                               For Each b As Binding In DataBindings : b.WriteValue() : Next
-                                                           End Sub, Me, ClientRectangle)
+            DXStandIn.ListPopup.Open(Properties, EditValue, AddressOf FromUser, Me, ClientRectangle)
         End Sub
     End Class
 
