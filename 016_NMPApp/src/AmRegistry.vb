@@ -239,6 +239,18 @@ Public Class AmRegistry
     End Property
 
 
+    ''' <summary>
+    ''' The port of the client file store's HTTP route for the launchers; 0 (unset) leaves it off.
+    ''' </summary>
+    Public Property ClientStoreHttpPort As Integer
+        Get
+            Return ReadInt(0, NameOf(ClientStoreHttpPort))
+        End Get
+        Set(value As Integer)
+            Write(value, NameOf(ClientStoreHttpPort))
+        End Set
+    End Property
+
     Public Property IPAddress As String Implements IServerSettings.IPAddress
         Get
             Return ReadString("", NameOf(IPAddress))

@@ -161,6 +161,8 @@ Public Class ClientFileStoreListener
             Case "release"
                 ' Which release is current for this component, plus its listing.
                 Dim component = If(request.QueryString("component"), "")
+                ' Read before the reply closes the response, which disposes the request's endpoint.
+                Dim client = request.RemoteEndPoint.Address.ToString
                 ' Exact, case-sensitive match, so a differently cased name gets 400.
                 If Not Components.Contains(component) Then
                     Reply(ctx, 400, "unknown component")
@@ -187,9 +189,9 @@ Public Class ClientFileStoreListener
                         End Using
                     End Using
                 End Using
-                Log(AppLogLevel.Debug, "CLIENT_STORE_HTTP_RELEASE: " & request.RemoteEndPoint.Address.ToString &
+                Log(AppLogLevel.Debug, "CLIENT_STORE_HTTP_RELEASE: " & client &
                     " read the " & component & " release.", AppLogFields.Build(
-                        "component", component, "client", request.RemoteEndPoint.Address.ToString))
+                        "component", component, "client", client))
 
             Case "blob", "chunk"
                 ' Lower-cased before the check, so mixed-case hex is accepted and looked up in

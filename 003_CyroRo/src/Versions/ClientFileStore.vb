@@ -873,9 +873,9 @@ Namespace Versions
                     pl.ListSha256 = Hex(sha.ComputeHash(utf8.GetBytes(pl.Text)))
                 End Using
                 Dim seen As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
-                ' The trailing backslash stops a sibling folder such as App2 from passing as
+                ' The trailing separator stops a sibling folder such as App2 from passing as
                 ' inside App.
-                Dim root As String = Path.GetFullPath(folder).TrimEnd("\"c) & "\"
+                Dim root As String = Path.GetFullPath(folder).TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
                 ' Trim removes a trailing CR, so CRLF lists parse the same as LF lists.
                 For Each raw In pl.Text.Split(New String() {vbLf}, StringSplitOptions.None)
                     Dim line As String = raw.Trim()
