@@ -51,11 +51,14 @@ Namespace DXStandIn
         End Function
     End Class
 
-    ''' The drop-down of a lookup under an editor or a grid cell: its items in a list. A single pick hands back the
-    ''' item's value; a checked lookup shows the stored values checked and hands back the checked ones as "1,4,7".
+    ''' The drop-down of a lookup under an editor or a grid cell: its items in a list. A single pick selects the first
+    ''' item whose text begins with all that is typed, and hands back the chosen item's value when the list closes
+    ''' (Return, a click), Escape leaves the value as it was; a checked lookup shows the stored values checked and hands
+    ''' back the checked ones as "1,4,7".
     Public Class ListPopup
         Inherits Form
         Private ReadOnly _list As ListBox
+        Private _typed As String = ""
         Private Sub New(lk As LookupProperties, value As Object, commit As Action(Of Object))
             FormBorderStyle = FormBorderStyle.None : ShowInTaskbar = False : StartPosition = FormStartPosition.Manual
             Dim multi = TypeOf lk Is RepositoryItemCheckedComboBoxEdit
@@ -75,20 +78,33 @@ Namespace DXStandIn
                                              commit(String.Join(",", ticked.Select(Function(i) Convert.ToString(DirectCast(cl.Items(i), ListEntry).Item))))
                                          End Sub
             Else
-                AddHandler _list.SelectedIndexChanged, Sub() If _list.SelectedIndex >= 0 Then commit(DirectCast(_list.SelectedItem, ListEntry).Item)
+                Dim first = _list.SelectedIndex, escaped = False
                 AddHandler _list.MouseClick, Sub() Close()
+                ' Letters are the list's typed text, not the ListBox's own search by first letter.
+                AddHandler _list.KeyDown, Sub(s, e) e.Handled = e.KeyCode = Keys.Space OrElse (e.KeyCode >= Keys.D0 AndAlso e.KeyCode <= Keys.Z)
+                AddHandler _list.KeyPress, Sub(s, e) Type(e.KeyChar)
+                AddHandler _list.KeyDown, Sub(s, e) escaped = e.KeyCode = Keys.Escape
+                AddHandler FormClosed, Sub() If Not escaped AndAlso _list.SelectedIndex >= 0 AndAlso _list.SelectedIndex <> first Then commit(DirectCast(_list.SelectedItem, ListEntry).Item)
             End If
             AddHandler _list.KeyDown, Sub(s, e) If e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Escape Then Close()
             AddHandler Deactivate, Sub() Close()
             Height = Math.Max(1, Math.Min(_list.Items.Count, 20)) * _list.ItemHeight + 6
         End Sub
+        ''' A typed character: the first item whose text begins with all typed so far is selected (Backspace takes one back).
+        Friend Sub Type(ch As Char)
+            _typed = If(ch = ControlChars.Back, _typed.Substring(0, Math.Max(0, _typed.Length - 1)), If(Char.IsControl(ch), _typed, _typed & ch))
+            If _typed = "" OrElse TypeOf _list Is CheckedListBox Then Return
+            Dim i = _list.Items.Cast(Of ListEntry)().ToList().FindIndex(Function(en) en.ToString().StartsWith(_typed, StringComparison.CurrentCultureIgnoreCase))
+            If i >= 0 Then _list.SelectedIndex = i
+        End Sub
         ''' Opens the list under area (in owner's coordinates).
-        Friend Shared Sub Open(lk As LookupProperties, value As Object, commit As Action(Of Object), owner As Control, area As Rectangle)
+        Friend Shared Function Open(lk As LookupProperties, value As Object, commit As Action(Of Object), owner As Control, area As Rectangle) As ListPopup
             Dim p As New ListPopup(lk, value, commit)
             p.Location = owner.PointToScreen(New Point(area.Left, area.Bottom))
             p.Width = Math.Max(area.Width, 200)
             p.Show(owner.FindForm())
-        End Sub
+            Return p
+        End Function
     End Class
 
     ''' An editor: an EditValue shown by an inner WinForms control.

@@ -390,6 +390,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Private _focused As Integer = GridControl.InvalidRowHandle
         Private _focusedCol As Columns.GridColumn
         Private _loading As Boolean
+        Private _popup As DXStandIn.ListPopup
         Public Sub New()
             Columns = New ItemList(Of Columns.GridColumn)(Sub(c) c.View = Me)
             AddHandler Columns.Changed, Sub() RefreshData()
@@ -482,6 +483,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             AddHandler g.CellMouseDoubleClick, AddressOf CellMouseDoubleClick
             AddHandler g.CellBeginEdit, AddressOf CellBeginEdit
             AddHandler g.CellEndEdit, AddressOf CellEndEdit
+            AddHandler g.KeyPress, AddressOf GridKeyPress
             AddHandler g.ColumnHeaderMouseClick, AddressOf HeaderClick
         End Sub
         Private Sub Unhook(g As DataGridView)
@@ -492,6 +494,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
             RemoveHandler g.CellMouseDoubleClick, AddressOf CellMouseDoubleClick
             RemoveHandler g.CellBeginEdit, AddressOf CellBeginEdit
             RemoveHandler g.CellEndEdit, AddressOf CellEndEdit
+            RemoveHandler g.KeyPress, AddressOf GridKeyPress
             RemoveHandler g.ColumnHeaderMouseClick, AddressOf HeaderClick
         End Sub
 
@@ -552,7 +555,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 If _gc IsNot Nothing Then
                     Dim i = _handles.IndexOf(value)
                     If i >= 0 AndAlso _gc.Grid.Columns.Count > 0 Then
-                        Dim col = Math.Max(0, If(_gc.Grid.CurrentCell?.ColumnIndex, 0))
+                        ' After a refill (Mono refreshes every control when a dialog disables the form) the focused column stays.
+                        Dim col = Math.Max(0, If(_gc.Grid.Columns.Cast(Of DataGridViewColumn)().FirstOrDefault(Function(dc) dc.Tag Is _focusedCol)?.Index, If(_gc.Grid.CurrentCell?.ColumnIndex, 0)))
                         _gc.Grid.CurrentCell = _gc.Grid.Rows(i).Cells(Math.Min(col, _gc.Grid.Columns.Count - 1))
                     End If
                 End If
@@ -813,21 +817,29 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Dim pt = _gc.Grid.PointToClient(Cursor.Position)
             RaiseEvent DoubleClick(Me, New Utils.DXMouseEventArgs(e.Button, e.Clicks, pt.X, pt.Y, 0))
         End Sub
-        ''' A lookup column is edited in its list (ListPopup), not as text.
+        ''' A lookup column is edited in its list (ListPopup), not as text; one list at a time.
         Private Sub CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs)
             Dim h = HandleAt(e.RowIndex), c = ColumnAt(e.ColumnIndex)
             Dim lk = TryCast(c?.ColumnEdit, DXStandIn.LookupProperties)
             If h < 0 OrElse lk Is Nothing Then Return
             e.Cancel = True
-            DXStandIn.ListPopup.Open(lk, GetRowCellValue(h, c), Sub(v) SetRowCellValue(h, c, v), _gc.Grid, _gc.Grid.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, False))
+            If _popup IsNot Nothing AndAlso Not _popup.IsDisposed Then Return
+            _popup = DXStandIn.ListPopup.Open(lk, GetRowCellValue(h, c), Sub(v) SetRowCellValue(h, c, v), _gc.Grid, _gc.Grid.GetCellDisplayRectangle(e.ColumnIndex, e.RowIndex, False))
         End Sub
-        ''' A typed value the field cannot take is refused: the cell shows the row's value again.
+        ''' The key that opened a list reaches the grid after it: it is the list's first typed letter.
+        Private Sub GridKeyPress(sender As Object, e As KeyPressEventArgs)
+            If _popup Is Nothing OrElse _popup.IsDisposed Then Return
+            _popup.Type(e.KeyChar)
+            e.Handled = True
+        End Sub
+        ''' A typed value the field cannot take is refused: the cell shows the row's value again. The change is
+        ''' raised once the grid has finished with the key that ended the edit, so that a handler may show a dialog.
         Private Sub CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
             Dim h = HandleAt(e.RowIndex), c = ColumnAt(e.ColumnIndex)
             If h < 0 OrElse c Is Nothing Then Return
             Dim v = _gc.Grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
             If Not SetValue(_rows(h), c.FieldName, v) Then RefreshRowCell(h, c) : Return
-            RaiseEvent CellValueChanged(Me, New Base.CellValueChangedEventArgs(h, c, v))
+            _gc.Grid.BeginInvoke(Sub() RaiseEvent CellValueChanged(Me, New Base.CellValueChangedEventArgs(h, c, v)))
         End Sub
         Private Sub HeaderClick(sender As Object, e As DataGridViewCellMouseEventArgs)
             Dim c = ColumnAt(e.ColumnIndex)

@@ -9,8 +9,9 @@ Public Class LookupChoiceTests
     End Sub
 
     ''' <summary>
-    ''' Output Connections: Add, then the output column's list offers the types by their text; the one picked is the
-    ''' connection's type in its AMConnections row. Text typed into a number column is refused, the row keeps its value.
+    ''' Output Connections: Add, then a key on the output column opens its list of types by their text; what is typed
+    ''' picks the item whose text begins with it all, Escape leaves the type as it was, Return stores the picked one
+    ''' in the connection's AMConnections row. Text typed into a number column is refused, the row keeps its value.
     ''' </summary>
     <Fact>
     Public Sub OutputTypePickedInTheGridIsStoredAndTextInANumberIsRefused()
@@ -19,10 +20,17 @@ Public Class LookupChoiceTests
             frm.Show()
             Ui.Click(frm, "AddLinkEgm Connection")
             con = DirectCast(frm.GridView.GetFocusedRow(), DAL.OBJ.AMConnection)
-            Dim lb = OpenCell(frm.GridView, "OutputType")
-            lb.SelectedIndex = lb.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = "Web Output With No PDF")
-            lb.FindForm().Close()
-            Assert.Null(OpenCell(frm.GridView, "RegularWaitSecs")) ' a number column is typed into, it has no list
+            Dim first = con.OutputType
+            Dim lb = OpenCell(frm.GridView, "OutputType", "W"c)
+            Ui.Type(lb, "eb")
+            Ui.Press(lb, Keys.Escape)
+            Assert.Equal(first, con.OutputType)
+            lb = OpenCell(frm.GridView, "OutputType", "W"c)
+            Ui.Type(lb, "eb Output With No PDF")
+            Assert.Equal("Web Output With No PDF", lb.SelectedItem.ToString())
+            Assert.Equal(first, con.OutputType) ' stored when the list closes
+            Ui.Press(lb, Keys.Enter)
+            Assert.Null(OpenCell(frm.GridView, "RegularWaitSecs", Nothing)) ' a number column is typed into, it has no list
             Dim dgv = Grid(frm.GridView)
             dgv.EditingControl.Text = "soon"
             dgv.EndEdit()
@@ -99,13 +107,14 @@ Public Class LookupChoiceTests
         Return view.GridControl.Controls.OfType(Of DataGridView)().Single()
     End Function
 
-    ''' <summary>Starts editing the focused row's cell of field, as a key or F2 does; gives the list that opens, if any.</summary>
-    Private Shared Function OpenCell(view As DevExpress.XtraGrid.Views.Grid.GridView, field As String) As ListBox
+    ''' <summary>On the focused row's cell of field, a key starts editing (F2 where key is Nothing); gives the list that
+    ''' opens, if any.</summary>
+    Private Shared Function OpenCell(view As DevExpress.XtraGrid.Views.Grid.GridView, field As String, key As Char) As ListBox
         Dim dgv = Grid(view)
         Dim col = dgv.Columns.Cast(Of DataGridViewColumn)().Single(Function(c) DirectCast(c.Tag, DevExpress.XtraGrid.Columns.GridColumn).FieldName = field)
         dgv.CurrentCell = dgv.Rows(dgv.CurrentCell.RowIndex).Cells(col.Index)
-        dgv.BeginEdit(True)
-        Return Application.OpenForms.OfType(Of Form)().SelectMany(Function(f) f.Controls.OfType(Of ListBox)()).LastOrDefault()
+        If key = Nothing Then Ui.Press(dgv, Keys.F2) Else Ui.Type(dgv, key)
+        Return Application.OpenForms.OfType(Of Form)().Where(Function(f) f.Visible).SelectMany(Function(f) f.Controls.OfType(Of ListBox)()).LastOrDefault()
     End Function
 
     ''' <summary>Opens the Users editor of the report form: the list of users it shows.</summary>

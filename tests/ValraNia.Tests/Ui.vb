@@ -40,6 +40,23 @@ Friend Module Ui
         view.SetRowCellValue(view.FocusedRowHandle, col, If(lk.ValueMember = "", it, CallByName(it, lk.ValueMember, CallType.Get)))
     End Sub
 
+    ''' <summary>A key pressed on c as the message loop hands it on: down (a dialog key such as Tab first to the
+    ''' form's key handling), its character if it has one, up.</summary>
+    Sub Press(c As Control, key As Keys, Optional ch As Char = Nothing)
+        Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each m In {&H100, &H102, &H101} ' WM_KEYDOWN, WM_CHAR, WM_KEYUP
+            If c.IsDisposed Then Exit For ' a key that ends an edit closes its editor
+            If m = &H102 AndAlso ch = Nothing Then Continue For
+            Dim msg = Message.Create(c.Handle, m, New IntPtr(If(m = &H102, AscW(ch), CInt(key))), IntPtr.Zero)
+            If Not c.PreProcessMessage(msg) Then wndProc.Invoke(c, {msg})
+        Next
+    End Sub
+
+    ''' <summary>Types text on c, a key a character.</summary>
+    Sub Type(c As Control, text As String)
+        For Each ch In text : Press(c, CType(AscW(Char.ToUpperInvariant(ch)), Keys), ch) : Next
+    End Sub
+
     ''' <summary>Runs act on the modal T that the next step opens (ShowDialog blocks the test's thread); closes another.</summary>
     Sub OnDialog(Of T As Form)(act As Action(Of T))
         Dim tm As New Timer With {.Interval = 200}

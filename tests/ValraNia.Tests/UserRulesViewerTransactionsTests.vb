@@ -16,8 +16,9 @@ Public Class UserRulesViewerTransactionsTests
     End Function
 
     ''' <summary>
-    ''' Users ▸ Add shows a new row and stores nothing; a user id typed alone shows AnUser's rule ("Please enter a
-    ''' password") and is still not stored; the password stores the user, once.
+    ''' Users ▸ Add shows a new row and stores nothing; a user id typed alone and left by Tab shows AnUser's rule
+    ''' ("Please enter a password"), is still not stored and the grid goes on to the next cell; the password stores the
+    ''' user, once.
     ''' </summary>
     <Fact>
     Public Sub UserAddedOnUsersIsStoredOnlyOnceItHasItsPassword()
@@ -35,8 +36,19 @@ Public Class UserRulesViewerTransactionsTests
                                      shown = CStr(dlg.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dlg))
                                      dlg.Close()
                                  End Sub)
-            view.SetRowCellValue(view.FocusedRowHandle, view.Columns.Single(Function(c) c.FieldName = "UserID"), id)
+            Dim dgv = view.GridControl.Controls.OfType(Of DataGridView)().Single()
+            dgv.CurrentCell = dgv.CurrentRow.Cells.Cast(Of DataGridViewCell)().Single(Function(c) DirectCast(dgv.Columns(c.ColumnIndex).Tag, DevExpress.XtraGrid.Columns.GridColumn).FieldName = "UserID")
+            Dim idCol = dgv.CurrentCell.ColumnIndex
+            dgv.BeginEdit(True)
+            dgv.EditingControl.Text = id
+            Ui.Press(dgv.EditingControl, Keys.Tab)
+            For waited = 0 To 50
+                If shown <> "" Then Exit For
+                Threading.Thread.Sleep(100) : Application.DoEvents()
+            Next
             Assert.Equal("Please enter a password", shown)
+            Assert.Equal(id, added.UserID)
+            Assert.Equal(idCol + 1, dgv.CurrentCell.ColumnIndex)
             Assert.Equal(0, UserRows(id))
             view.SetRowCellValue(view.FocusedRowHandle, view.Columns.Single(Function(c) c.FieldName = "DecryptedPassword"), "pw7")
             Assert.Equal(1, UserRows(id))
