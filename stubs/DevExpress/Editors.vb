@@ -53,10 +53,11 @@ Namespace DXStandIn
 
     ''' The drop-down of a lookup under an editor or a grid cell: its items in a list. A single pick selects the first
     ''' item whose text begins with all that is typed, and hands back the chosen item's value when the list closes
-    ''' (Return, a click), Escape leaves the value as it was; a checked lookup shows the stored values checked and hands
-    ''' back the checked ones as "1,4,7".
+    ''' (Return, a click on an item or elsewhere), Escape leaves the value as it was; a checked lookup shows the stored
+    ''' values checked and hands back the checked ones as "1,4,7".
     Public Class ListPopup
         Inherits Form
+        Implements IMessageFilter
         Private ReadOnly _list As ListBox
         Private _typed As String = ""
         Private Sub New(lk As LookupProperties, value As Object, commit As Action(Of Object))
@@ -88,8 +89,16 @@ Namespace DXStandIn
             End If
             AddHandler _list.KeyDown, Sub(s, e) If e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Escape Then Close()
             AddHandler Deactivate, Sub() Close()
+            Application.AddMessageFilter(Me)
+            AddHandler FormClosed, Sub() Application.RemoveMessageFilter(Me)
             Height = Math.Max(1, Math.Min(_list.Items.Count, 20)) * _list.ItemHeight + 6
         End Sub
+        ''' A click in another window closes the list, as its deactivation does (Xvfb has no window manager to deactivate it).
+        Private Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+            Dim c = Control.FromHandle(m.HWnd)
+            If (m.Msg = &H201 OrElse m.Msg = &H204) AndAlso Not IsDisposed AndAlso (c Is Nothing OrElse c.FindForm() IsNot Me) Then Close()
+            Return False
+        End Function
         ''' A typed character: the first item whose text begins with all typed so far is selected (Backspace takes one back).
         Friend Sub Type(ch As Char)
             _typed = If(ch = ControlChars.Back, _typed.Substring(0, Math.Max(0, _typed.Length - 1)), If(Char.IsControl(ch), _typed, _typed & ch))
@@ -103,6 +112,7 @@ Namespace DXStandIn
             p.Location = owner.PointToScreen(New Point(area.Left, area.Bottom))
             p.Width = Math.Max(area.Width, 200)
             p.Show(owner.FindForm())
+            AddHandler p.FormClosed, Sub() owner.Focus()
             Return p
         End Function
     End Class

@@ -62,7 +62,7 @@ Public Class FileImportTests
     ''' </summary>
     <Fact>
     Public Sub EgmListFileBecomesEgms()
-        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim tag = New Random().Next(10000000, 99999999).ToString() ' digits: machine numbers are made of it, and a hex one such as "77e165" reads as a number too large
         Dim reg As New NMPApp.AmRegistry
         reg.VenuePrefix = "vp-"
         Dim venue = "E" & tag

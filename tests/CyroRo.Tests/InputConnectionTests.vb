@@ -13,7 +13,7 @@ Public Class InputConnectionTests
     ''' </summary>
     <Fact>
     Public Sub CardInAndOutLinesBecomeMemberData()
-        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim tag = New Random().Next(10000000, 99999999).ToString() ' digits: machine numbers are made of it, and a hex one such as "77e165" reads as a number too large
         Dim venue = "V" & tag
         Dim machine = CStr(New Random().Next(100000, 999999))
         Dim member = "C" & tag

@@ -12,7 +12,7 @@ Public Class PlaySafeAlertTests
     ''' </summary>
     <Fact>
     Public Sub MemberSessionOverAFundsInRuleRaisesAPlaySafeAlert()
-        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim tag = New Random().Next(10000000, 99999999).ToString() ' digits: machine numbers are made of it, and a hex one such as "77e165" reads as a number too large
         Dim siteId = CInt(Db.Scalar("INSERT INTO Sites (SiteName, VenueId, IpAddress, CherryCheckVenueId, NonElectronicFundsInAreCash, JackpotWarnPercent, GamingImportType, TicketingImport) " &
                                     "VALUES (@n, @v, '', '', 0, 0.95, 0, 7); SELECT SCOPE_IDENTITY()", New SqlParameter("@n", "Site " & tag), New SqlParameter("@v", "V" & tag)))
         Dim mgId = CInt(Db.Scalar("INSERT INTO MachineGroups (MachineType, IsDefault, Site_ID, GroupName) VALUES (9, 1, @s, 'Slots'); SELECT SCOPE_IDENTITY()", New SqlParameter("@s", siteId)))
@@ -47,7 +47,7 @@ Public Class PlaySafeAlertTests
     ''' </summary>
     <Fact>
     Public Sub ReadingsWithoutACardOverAnUncardedRuleRaiseAPlaySafeAlert()
-        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim tag = New Random().Next(10000000, 99999999).ToString() ' digits: machine numbers are made of it, and a hex one such as "77e165" reads as a number too large
         Dim siteId = CInt(Db.Scalar("INSERT INTO Sites (SiteName, VenueId, IpAddress, CherryCheckVenueId, NonElectronicFundsInAreCash, JackpotWarnPercent, GamingImportType, TicketingImport) " &
                                     "VALUES (@n, @v, '', '', 0, 0.95, 0, 7); SELECT SCOPE_IDENTITY()", New SqlParameter("@n", "Site " & tag), New SqlParameter("@v", "V" & tag)))
         Dim mgId = CInt(Db.Scalar("INSERT INTO MachineGroups (MachineType, IsDefault, Site_ID, GroupName) VALUES (9, 1, @s, 'Slots'); SELECT SCOPE_IDENTITY()", New SqlParameter("@s", siteId)))

@@ -13,7 +13,7 @@ Public Class TicketTests
     ''' </summary>
     <Fact>
     Public Sub TicketPrintedAtOneMachineAndInsertedAtAnotherIsMatched()
-        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim tag = New Random().Next(10000000, 99999999).ToString() ' digits: machine numbers are made of it, and a hex one such as "77e165" reads as a number too large
         Dim venue = "T" & tag
         Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "CyroRo.Tickets." & tag)
         IO.Directory.CreateDirectory(dir)
