@@ -372,10 +372,9 @@ Partial Public Class ServiceFuncs
             Public Sub SetRuntimeDiffs(rd As Rundates)
 
                 TryAction(Function()
-                              If _dictsegm.ContainsKey(rd.EGM_ID) Then
-                                  Dim adl = _dictsegm(rd.EGM_ID).ADL
-                                  adl.Initrundiffs(rd)
-                              End If
+                              For Each eh In _dictsegm.Values
+                                  eh.ADL.Initrundiffs(rd)
+                              Next
                               Return Nothing
                           End Function)
 

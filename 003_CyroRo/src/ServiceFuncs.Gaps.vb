@@ -35,11 +35,6 @@ Partial Public Class ServiceFuncs
         End Function
     End Class
 
-    Partial Class Rundates
-        ''' <summary>The machine whose run gap this is (EgmDictionary.SetRuntimeDiffs looks it up).</summary>
-        Public Property EGM_ID As Integer
-    End Class
-
     ''' <summary>Does nothing: a place to stop in a debugger.</summary>
     Friend Shared Sub Nop()
     End Sub
@@ -143,7 +138,7 @@ Partial Public Class ServiceFuncs
     Partial Public Class PMMachineInfoHandler
         Partial Public Class EGMHolder
             Partial Public Class ADLHolder
-                ''' <summary>Hands a run interruption to the last meter values (their times move by the gap).</summary>
+                ''' <summary>Hands a run interruption to the last meter values (their next differences are checked with the interrupted limits).</summary>
                 Friend Sub Initrundiffs(rd As Rundates)
                     If _LastValuesHolder IsNot Nothing Then _LastValuesHolder.SetRuntimeDiffs(rd)
                 End Sub

@@ -319,7 +319,7 @@ Partial Public Class ServiceFuncs
                     Public Sub SetValsSave(adl As MeterdataLogic, diffs As MeterdataLogic.Differences, bfirsttime As Boolean, amc As AMC)
                         ' adl is the newest adl
                         If _LastMeterData Is Nothing Or diffs Is Nothing Then
-                            _LastMeterData = New LastMeterdataLogic
+                            _LastMeterData = New LastMeterdataLogic(adl)
                         End If
                         _LastMeterData.SetValsSave(adl, bfirsttime, amc)
                     End Sub
