@@ -28,11 +28,17 @@ Friend Module Db
         End If
     End Sub
 
-    Function Scalar(sql As String, ParamArray ps() As Data.SqlClient.SqlParameter) As Object
+    ' An open connection to the stand-in's ValraNia database.
+    Function Connect() As Data.SqlClient.SqlConnection
         UseStandIn()
         Dim reg = NMPApp.AmRegistry.DataBaseSettings.Inst
-        Using con As New Data.SqlClient.SqlConnection("Server=" & reg.ServerName & ";Database=ValraNia;User Id=" & reg.User_Id & ";Password=" & reg.Password)
-            con.Open()
+        Dim con As New Data.SqlClient.SqlConnection("Server=" & reg.ServerName & ";Database=ValraNia;User Id=" & reg.User_Id & ";Password=" & reg.Password)
+        con.Open()
+        Return con
+    End Function
+
+    Function Scalar(sql As String, ParamArray ps() As Data.SqlClient.SqlParameter) As Object
+        Using con = Connect()
             Using cmd As New Data.SqlClient.SqlCommand(sql, con)
                 cmd.Parameters.AddRange(ps)
                 Return cmd.ExecuteScalar()

@@ -52,9 +52,7 @@ Public Class ServiceRestartTests
     Private Function Games(machine As String) As String
         Dim egm = CInt(Db.Scalar("SELECT EGM_ID FROM EGMs WHERE Site_ID = @s AND egmElectronicId = @m", New SqlParameter("@s", _site), New SqlParameter("@m", machine)))
         Dim list As New List(Of String)
-        Dim reg = NMPApp.AmRegistry.DataBaseSettings.Inst
-        Using con As New SqlConnection("Server=" & reg.ServerName & ";Database=ValraNia;User Id=" & reg.User_Id & ";Password=" & reg.Password)
-            con.Open()
+        Using con = Db.Connect()
             Using cmd As New SqlCommand("SELECT Games_Played FROM WatchGroupDatas WHERE EGM_ID = @e ORDER BY WatchGroupData_ID", con)
                 cmd.Parameters.AddWithValue("@e", egm)
                 Using rd = cmd.ExecuteReader()
