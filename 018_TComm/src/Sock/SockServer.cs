@@ -119,10 +119,13 @@ namespace TComm.Sock
                 // An empty string comes back when the remote endpoint cannot be read, so such
                 // sockets all share the empty key.
                 string ipAddress = IPFunctions.GetIPAddress(soc);
-                if (_dict.ContainsKey(ipAddress))
-                    _dict[ipAddress].Updatesoc(soc);
-                else
-                    _dict.Add(ipAddress, _parent.GetNewSocHolder(soc));
+                lock (_dict)
+                {
+                    if (_dict.ContainsKey(ipAddress))
+                        _dict[ipAddress].Updatesoc(soc);
+                    else
+                        _dict.Add(ipAddress, _parent.GetNewSocHolder(soc));
+                }
             }
 
             /// <summary>
@@ -131,29 +134,38 @@ namespace TComm.Sock
             /// </summary>
             public void Disconnectall()
             {
-                foreach (SocHolder holder in _dict.Values)
+                lock (_dict)
                 {
-                    if (holder.Connected)
-                        holder.Shutdown(SocketShutdown.Both);
+                    foreach (SocHolder holder in _dict.Values)
+                    {
+                        if (holder.Connected)
+                            holder.Shutdown(SocketShutdown.Both);
+                    }
                 }
             }
 
             public SocHolder getSocket(string ipaddress)
             {
-                if (_dict.ContainsKey(ipaddress))
-                    return _dict[ipaddress];
-                else
-                    return null;
+                lock (_dict)
+                {
+                    if (_dict.ContainsKey(ipaddress))
+                        return _dict[ipaddress];
+                    else
+                        return null;
+                }
 
             }
 
             public SocHolder getSocket(Socket soc)
             {
                 string ipAddress = IPFunctions.GetIPAddress(soc);
-                if (_dict.ContainsKey(ipAddress))
-                    return _dict[ipAddress];
-                else
-                    return null;
+                lock (_dict)
+                {
+                    if (_dict.ContainsKey(ipAddress))
+                        return _dict[ipAddress];
+                    else
+                        return null;
+                }
             }
 
             /// <summary>
@@ -162,8 +174,11 @@ namespace TComm.Sock
             public IList<SocHolder> GetAll()
             {
                 List<SocHolder> lret = new List<SocHolder>();
-                foreach (SocHolder holder in _dict.Values)
-                    lret.Add(holder);
+                lock (_dict)
+                {
+                    foreach (SocHolder holder in _dict.Values)
+                        lret.Add(holder);
+                }
                 return lret;
             }
         }
