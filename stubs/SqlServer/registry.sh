@@ -22,7 +22,7 @@ XML
 login=$(mktemp)
 trap 'rm -f "$login"' EXIT
 printf '%s\n%s\n' "${BACKEND_SQL_USER:-sa}" "$(printf %s "${BACKEND_SQL_PASSWORD:-StandIn#1}" | base64 -w0)" > "$login"
-MONO_IOMAP=all mono "$here/../../012_CTLauncher/src/bin/Debug/SelteToLauncher.exe" --save-sql-login "$login" --data-folder "$data"
+MONO_IOMAP=all mono "$here/../../src/CTLauncher/bin/Debug/SelteToLauncher.exe" --save-sql-login "$login" --data-folder "$data"
 # The archive service's key HKLM\SOFTWARE\ValraNia\Archive: the same server and login, database ValraNiaArchive.
 arch="$key/../archive"
 mkdir -p "$arch"

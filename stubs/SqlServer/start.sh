@@ -2,12 +2,12 @@
 # Starts the SQL Server stand-in (stubs/SqlServer: a stand-in for SQL Server, for running here) on
 # 127.0.0.1,PORT with one SQLite file per database in DATA. A database not there yet is made from the
 # project's schema: ValraNia and NMTest_ClientLog (the client-log tests' scratch database) from
-# 019_DAL/Schema, ValraNiaArchive from 019_DAL/Schema/Archive. Login: BACKEND_SQL_USER / BACKEND_SQL_PASSWORD,
+# src/DAL/Schema, ValraNiaArchive from src/DAL/Schema/Archive. Login: BACKEND_SQL_USER / BACKEND_SQL_PASSWORD,
 # by default sa / StandIn#1. Build first (dotnet build Backend.slnx).
 # Usage: bash stubs/SqlServer/start.sh PORT DATA
 set -eu
 here=$(cd "$(dirname "$0")" && pwd)
-schema=$(cd "$here/../.." && pwd)/019_DAL/Schema
+schema=$(cd "$here/../.." && pwd)/src/DAL/Schema
 port=${1:?usage: start.sh PORT DATA}
 data=${2:?usage: start.sh PORT DATA}
 mkdir -p "$data"

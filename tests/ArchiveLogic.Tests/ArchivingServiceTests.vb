@@ -1,4 +1,4 @@
-' ArchivingService against the SQL Server stand-in (stubs/SqlServer with 019_DAL/Schema: ValraNia and ValraNiaArchive).
+' ArchivingService against the SQL Server stand-in (stubs/SqlServer with src/DAL/Schema: ValraNia and ValraNiaArchive).
 ' The live and archive database settings come from the registry (Mono keeps it in MONO_REGISTRY_PATH).
 Imports System.Data.SqlClient
 

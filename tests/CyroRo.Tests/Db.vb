@@ -1,7 +1,7 @@
 ' The service runs once in a process at a time: its settings (registry) and singletons are shared.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' The SQL Server stand-in (stubs/SqlServer with 019_DAL/Schema), reached through the registry settings the service
+' The SQL Server stand-in (stubs/SqlServer with src/DAL/Schema), reached through the registry settings the service
 ' reads (DataBaseSettings; Mono keeps them in MONO_REGISTRY_PATH).
 Friend Module Db
     Private ReadOnly Port As String = Environment.GetEnvironmentVariable("BACKEND_SQL_PORT")

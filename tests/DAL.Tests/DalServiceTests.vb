@@ -1,4 +1,4 @@
-' A DAL service against the SQL Server stand-in (stubs/SqlServer, started by build.sh with the schema in 019_DAL/Schema).
+' A DAL service against the SQL Server stand-in (stubs/SqlServer, started by build.sh with the schema in src/DAL/Schema).
 ' The services read the database settings from the registry (HKLM SOFTWARE\ValraNia\DataBase), which Mono keeps in
 ' MONO_REGISTRY_PATH; the test points them at the stand-in's port from BACKEND_SQL_PORT.
 Public Class DalServiceTests

@@ -1,4 +1,4 @@
-' The SQL Server stand-in (stubs/SqlServer with 019_DAL/Schema: ValraNia and ValraNiaArchive), reached through the
+' The SQL Server stand-in (stubs/SqlServer with src/DAL/Schema: ValraNia and ValraNiaArchive), reached through the
 ' registry settings the parts read (DataBaseSettings, ArchiveSettings; Mono keeps them in MONO_REGISTRY_PATH).
 Imports System.Data.SqlClient
 

@@ -1,5 +1,5 @@
 ' The launcher's own SQL (SqlReleaseSource, ClientRecorder) against the SQL Server stand-in and the
-' project's schema (019_DAL/Schema). stubs/SqlServer/start.sh, which build.sh runs, gives its port in
+' project's schema (src/DAL/Schema). stubs/SqlServer/start.sh, which build.sh runs, gives its port in
 ' BACKEND_SQL_PORT (login BACKEND_SQL_USER / BACKEND_SQL_PASSWORD, by default sa / StandIn#1, database ValraNia).
 Public Class LauncherSqlTests
     Private Shared ReadOnly Port As String = Environment.GetEnvironmentVariable("BACKEND_SQL_PORT")

@@ -1,4 +1,4 @@
-' The SQL Server stand-in (stubs/SqlServer with 019_DAL/Schema), reached through the registry settings the back
+' The SQL Server stand-in (stubs/SqlServer with src/DAL/Schema), reached through the registry settings the back
 ' office reads (DataBaseSettings; Mono keeps them in MONO_REGISTRY_PATH).
 Friend Module Db
     Private ReadOnly Port As String = Environment.GetEnvironmentVariable("BACKEND_SQL_PORT")
