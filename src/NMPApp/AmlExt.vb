@@ -24,19 +24,19 @@ Public Enum AlertdataSeverity
     ILGA = 4
     Funds_Out = 5   ' severity is alerttype for amlmiscalerts
     Misc = 6
-    ' The misc alert's severity in AlertData.vb (AlertDescription, Threshold), which AlertData.2.vb names Misc.
+    ' The misc alert's severity in AlertData.vb (AlertDescription, Threshold), which AlertData.PercentageOfFundsIn.vb names Misc.
     AmlTotalSession = Misc
-    ' AlertData.vb's ILGA branches (AlertName, Threshold, Notification_ID) where AlertData.2.vb names ILGA.
+    ' AlertData.vb's ILGA branches (AlertName, Threshold, Notification_ID) where AlertData.PercentageOfFundsIn.vb names ILGA.
     Approaching_Threshold = ILGA
     LargeWin = 9
-    ' A rating under every threshold (ServiceFuncs.45 raises an alert only for a severity <> 0).
+    ' A rating under every threshold (ServiceFuncs.AllAlertBuilder raises an alert only for a severity <> 0).
     NoAlert = Normal
     greenalert = Green
     orangeAlert = Orange
     RedAlert = Red
     Critical = 11
     Medium = 12
-    ' The service's ILGA alerts (ServiceFuncs.45 BuildILGAAlert), which the ILGA queries find at Severity = 4 (DBFGen FindBadIlgas).
+    ' The service's ILGA alerts (ServiceFuncs.AllAlertBuilder BuildILGAAlert), which the ILGA queries find at Severity = 4 (DBFGen FindBadIlgas).
     OTHERILGA = ILGA
     AMLMiscAlert = 14
     FundsOutAlert = 15
@@ -64,7 +64,7 @@ Public Enum AlertdataSeverity
     JustDiscoveredMachineOutOfService = 34
     AutoUnLockCardNotAtAllGamesMutigame = 35
     MachinesetupReviewrequired = 36
-    ' The funds-out misc alerts (ServiceFuncs.27): a misc alert's severity is its type, Funds_Out for funds out (see Funds_Out).
+    ' The funds-out misc alerts (ServiceFuncs.FundsOut): a misc alert's severity is its type, Funds_Out for funds out (see Funds_Out).
     EGM_FundsOut_Alerts = Funds_Out
     PriceAnomaly = 38
     ' The service's AMLAlertKeeper files these under the AlertdataReportSeverity of the same name.
@@ -76,21 +76,21 @@ Public Enum AlertdataType
     AML = 1
     ILGA = 2
     FundsOut = 3
-    ' AlertData.vb's AML alert (default type, Notification_ID, user filter) where AlertData.2.vb names AML.
+    ' AlertData.vb's AML alert (default type, Notification_ID, user filter) where AlertData.PercentageOfFundsIn.vb names AML.
     Approaching_Threshold = AML
     NMSessionRead = 5
     NMSessionClosed = 6
     NMSessionStarted = 7
     WashdaySales = 8
-    ' The rated AML alert whose AML setting the alert list opens (frmViewAMLAlertwithCols), AML in AlertData.2.vb.
+    ' The rated AML alert whose AML setting the alert list opens (frmViewAMLAlertwithCols), AML in AlertData.PercentageOfFundsIn.vb.
     AMLAlert = AML
     Immediate_RaisedPlayer = 10
     CardingPlayerInactivity_RaisedPlayer = 11
     ExtendedPlay_RaisedPlayer = 12
     EGM_FundsOut = 13
-    ' The service's ILGA report is for the ILGA alerts it raises as ILGA (ServiceFuncs.43 GetReport, ServiceFuncs.45 BuildILGAAlert).
+    ' The service's ILGA report is for the ILGA alerts it raises as ILGA (ServiceFuncs.ReportScheduler GetReport, ServiceFuncs.AllAlertBuilder BuildILGAAlert).
     IlgaWatchData = ILGA
-    ' The service's rated alert (ServiceFuncs.45 BuildAmlAlert): AlertData.2.vb sends and numbers rated alerts as AML.
+    ' The service's rated alert (ServiceFuncs.AllAlertBuilder BuildAmlAlert): AlertData.PercentageOfFundsIn.vb sends and numbers rated alerts as AML.
     RatingExceed = AML
     ' frmAlertmachineHistoryTest picks a report for the three types AML, ILGA (the ILGA report) and funds out (FundOut).
     AmlHit = AML
@@ -131,7 +131,7 @@ Public Enum SplitterTypes
     End_And_StartChar = 3
     End_String = 4
     Start_and_End_String = 6
-    ' The service's splitters for these types (ServiceFuncs.5 GetNewSplitter) are the types above.
+    ' The service's splitters for these types (ServiceFuncs.OutputConnectionHandler2 GetNewSplitter) are the types above.
     EndCharacter = End_Character
     EndString = End_String
     StartEndString = Start_and_End_String

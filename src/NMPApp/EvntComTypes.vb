@@ -22,7 +22,7 @@ Public Enum ConnectionTypes
     ' the output types' numbers (Output.OutputTypes 1-3, 6-49).
     Persentec = 50
     ' The back office adds its input connections as AmCtrlInput to the list that AMConnectionSv.GetConnections
-    ' reads as Persentec (frmInputConnections); AMConnectionSv.2.vb's GetConnections and GetOutputConnections name it InputConnection.
+    ' reads as Persentec (frmInputConnections); AMConnectionSv.WithoutFileInputConnections.vb's GetConnections and GetOutputConnections name it InputConnection.
     AmCtrlInput = Persentec
     InputConnection = Persentec
     File = FileInput     ' the file-input connections (AMConnectionSv.GetFileInputConnections), read as ConInputTypes.FileInput
@@ -32,7 +32,7 @@ Public Enum ConnectionTypes
     ImportFileInput = FileInput
     InputDevice = 14
     OutputDevice = 15
-    ' The back office's SMS connection (frmOutputConnections) that the service builds as OutputTypes.Neogate (ServiceFuncs.5 Getconnection).
+    ' The back office's SMS connection (frmOutputConnections) that the service builds as OutputTypes.Neogate (ServiceFuncs.OutputConnectionHandler2 Getconnection).
     Neogate = Output.OutputTypes.Neogate
     Tito = 17
     Server = 18
@@ -49,8 +49,8 @@ Public Enum ConnectionAlertType
     ''' SMS_and_Email (3) equals SMS Or Email (1 Or 2).
     ''' </summary>
     SMS_and_Email = 3
-    ' A user who takes connection alerts by SMS and e-mail: the e-mail sender (ServiceFuncs.5) takes SMSAndEmail or Email,
-    ' the SMS sender (ServiceFuncs.8) SMS or Both.
+    ' A user who takes connection alerts by SMS and e-mail: the e-mail sender (ServiceFuncs.OutputConnectionHandler2) takes SMSAndEmail or Email,
+    ' the SMS sender (ServiceFuncs.SmsCon) SMS or Both.
     SMSAndEmail = SMS_and_Email
     Both = SMS_and_Email
 End Enum

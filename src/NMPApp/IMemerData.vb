@@ -34,11 +34,11 @@ Public Enum NotifyTypes
     carded_out = 19
     LockCard = 20
     DEACIVATE = CardOut
-    ' TempMemDataDirectSv.2.vb reads the card-outs that TempMemDataDirectSv.vb reads as cardout.
+    ' TempMemDataDirectSv.QUpdate.vb reads the card-outs that TempMemDataDirectSv.vb reads as cardout.
     ntCardOut = CardOut
-    ' TempSesDirectSv.2.vb's card-out window (GetPrevSssionIdByTime, GetDataAfter), CardOut in TempSesDirectSv.vb.
+    ' TempSesDirectSv.WithoutHasSessionGreater.vb's card-out window (GetPrevSssionIdByTime, GetDataAfter), CardOut in TempSesDirectSv.vb.
     EvenRefused = CardOut
-    ResetDown = SiteUnKnown     ' WGD.2.vb CheckUpdateSessionId, SiteUnKnown in WGD.vb
+    ResetDown = SiteUnKnown     ' WGD.WithTicketcolourBuilder.vb CheckUpdateSessionId, SiteUnKnown in WGD.vb
     SiteUnKnown = 25
     TicketIn = 26
     Ticketout = 27
@@ -51,7 +51,7 @@ Public Enum NotifyTypes
     all = 34
     closed = 35
     ncautobarcode = 36
-    sessionstart = cardin     ' TempMemDatasSv.2.vb UpdateSessionId, cardin in TempMemDatasSv.vb
+    sessionstart = cardin     ' TempMemDatasSv.Repeat.vb UpdateSessionId, cardin in TempMemDatasSv.vb
     Persist = 38
     CreditsFunds = 39
 End Enum

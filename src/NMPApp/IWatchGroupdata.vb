@@ -4,7 +4,7 @@
 Public Enum MultiSessionStat
     IsMultisession = -1
     IsSinglession = 0
-    Multisession = IsMultisession     ' WGSessionEx.vb's multi-session lists, CType(-1, MultiSessionStat) in WGSessionex.2.vb
+    Multisession = IsMultisession     ' WGSessionEx.vb's multi-session lists, CType(-1, MultiSessionStat) in WGSessionex.exTotalsWithoutNetFundsOut.vb
     NotMultisession = 2
     SessionsTogether = 3
     AllSessions = 4

@@ -6,7 +6,7 @@ Public Enum MachineTypes
     MTGM = 2
     Jackpot_Link_Controller = 3
     ' The jackpot link controllers: EGMSv.ZGetUnlinked leaves out "MachineType <> 3" where Configs.vb's and
-    ' EGMJackpotLevelSv's ZGetUnlinked leave out LinkedController and LinkController; the link import (ServiceFuncs.49)
+    ' EGMJackpotLevelSv's ZGetUnlinked leave out LinkedController and LinkController; the link import (ServiceFuncs.PMSLogic)
     ' makes its controllers Link machines, as ImportSpecLogic makes them Jackpot_Link_Controller.
     LinkedController = Jackpot_Link_Controller
     LinkController = Jackpot_Link_Controller
@@ -15,7 +15,7 @@ Public Enum MachineTypes
     Link = Jackpot_Link_Controller
     Slot = 9
     _NonJackpot = 11
-    JPPort = _NonJackpot     ' EGMSv.2.vb ZGetnullupdatTime, ZGetBefore; _NonJackpot in EGMSv.vb
+    JPPort = _NonJackpot     ' EGMSv.FewerLookups.vb ZGetnullupdatTime, ZGetBefore; _NonJackpot in EGMSv.vb
     Linked = 12
     SAPS = 13
     Poker = 14
@@ -33,8 +33,8 @@ Public Enum MachineTypes
     VFM = 26
     eCONN_Control = 27
     EGMs = 29
-    jcp = EGMs     ' EGMSv.2.vb ZGetFirstEGMType, EGMs in EGMSv.vb
-    JPlink = JackpotLink     ' FundsInTurnoverSv.2.vb, JackpotLink in FundsInTurnoverSv.vb
+    jcp = EGMs     ' EGMSv.FewerLookups.vb ZGetFirstEGMType, EGMs in EGMSv.vb
+    JPlink = JackpotLink     ' FundsInTurnoverSv.TableSpecific.vb, JackpotLink in FundsInTurnoverSv.vb
     Other = 31
     Fixed = 32
     jackpotlink = 33

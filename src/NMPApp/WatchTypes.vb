@@ -49,8 +49,8 @@ Public Enum WatchGoups
     HistoryOnly = 9
     Cashable = 10
     ' A machine's meter increments are grouped by the service (ServiceFuncs.PMMachineInfoHandler GetWatchgroup and
-    ' OnIncrement) and read back under other names by the watch data builder (ServiceFuncs.2.2 BuildWgd, UpdatePMS) and
-    ' the machine totals updater (Servicefuncs.47 PmUpdater); the stored watch rows are grouped by ServiceFuncs.39
+    ' OnIncrement) and read back under other names by the watch data builder (ServiceFuncs.Listbase BuildWgd, UpdatePMS) and
+    ' the machine totals updater (ServiceFuncs.MachineData PmUpdater); the stored watch rows are grouped by ServiceFuncs.TotalFundKeeper5
     ' GetWatchgroup and read by WatchReportData, which adds Cash_In to its funds in. Each name below is one of these groups.
     Cash_In = Funds_In
     Cashin = Cash_In

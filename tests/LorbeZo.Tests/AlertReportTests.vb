@@ -59,7 +59,7 @@ Public Class AlertReportTests
             Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime, Session_ID, LongSession_ID) VALUES (@e, @c, @t, @s, @s)",
                  P("@e", egm.PrimaryKey), P("@c", row(0)), P("@t", row(1)), P("@s", sess))
         Next
-        ' As the service records a funds-out player alert and makes its report (ServiceFuncs.27).
+        ' As the service records a funds-out player alert and makes its report (ServiceFuncs.FundsOut).
         Dim psad = New PSDAL.OBJ.PSAlertData With {.EGM_ID = egm.EGM_ID, .Site_ID = egm.Site_ID}
         psad.UpdateTime = at
         psad.MemberName = "Bo " & tag

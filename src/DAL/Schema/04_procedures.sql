@@ -1,6 +1,6 @@
 -- ValraNia database: the stored procedures the service calls (written from their callers in src/CyroRo and src/ArchiveLogic).
 
--- TSess.SaveMe (ServiceFuncs.15): a new session row, and its working copy in TempSess.
+-- TSess.SaveMe (ServiceFuncs.TWGDLogic): a new session row, and its working copy in TempSess.
 CREATE PROCEDURE [dbo].[sp_Insert_Session]
     @FirstUpdate DATETIME = NULL,
     @LastUpdate DATETIME = NULL,
@@ -24,7 +24,7 @@ BEGIN
 END
 GO
 
--- TWGD.SaveMe (ServiceFuncs.15): a new meter reading in WatchGroupDatas, and its working copy in TempWGDatas.
+-- TWGD.SaveMe (ServiceFuncs.TWGDLogic): a new meter reading in WatchGroupDatas, and its working copy in TempWGDatas.
 CREATE PROCEDURE [dbo].[sp_Insert_WatchGroupData]
     @EGM_ID INT = NULL,
     @Cash_In BIGINT = NULL,
@@ -64,7 +64,7 @@ BEGIN
 END
 GO
 
--- TMemberInfo.SaveMe (ServiceFuncs.14): a card event in MemberDatas, the member in TempMembers (found by MemberId or added),
+-- TMemberInfo.SaveMe (ServiceFuncs.TMemberInfo): a card event in MemberDatas, the member in TempMembers (found by MemberId or added),
 -- and the working copy in TempMemDatas.
 CREATE PROCEDURE [dbo].[sp_Insert_MemberData2]
     @MemberId NVARCHAR(255) = NULL,
@@ -102,7 +102,7 @@ BEGIN
 END
 GO
 
--- DeletOldandUnmatchedSaver (ServiceFuncs.41), called on every pass with the current time: ticket records older than
+-- DeletOldandUnmatchedSaver (ServiceFuncs.GGCheckerBase), called on every pass with the current time: ticket records older than
 -- @KeepHours leave TempGlobalGamings; those never matched to both meter rows are kept in UnMatchedTickets first.
 CREATE PROCEDURE [dbo].[sp_SaveOldUnmatchedTickets]
     @DeleteTime DATETIME,
@@ -122,7 +122,7 @@ BEGIN
 END
 GO
 
--- TempDataUpdate.RuntempdeleteandClear (ServiceFuncs.52/.53), once a day at the site's reset time: clears the day's
+-- TempDataUpdate.RuntempdeleteandClear (ServiceFuncs.MemberDataInitialiser/ServiceFuncs.AllTempMemberSessionhandler), once a day at the site's reset time: clears the day's
 -- working tables up to @DeleteTime and gives back where the permanent tables stand.
 CREATE PROCEDURE [dbo].[sp_DeleteTempData]
     @TempTableDatasPK INT,

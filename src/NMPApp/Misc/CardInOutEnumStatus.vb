@@ -16,9 +16,9 @@ Namespace Misc
         ' The open and closed member session as PresMemberSession shows it (TempMemSessDirect).
         Card_In = Card_In_Only
         Session_Complete = Complete_OK
-        ' A member session closed by its card-out (ServiceFuncs.31 reads what TMSLogic.SetCardOutSave writes as OutNowOn).
+        ' A member session closed by its card-out (ServiceFuncs.LastMeterdataLogic reads what TMSLogic.SetCardOutSave writes as OutNowOn).
         MemberCardOut = Complete_OK
-        ' A card movement (ServiceFuncs.51 CardMvtLogic): a card-in matched to an earlier card-out, a card-out with no
+        ' A card movement (ServiceFuncs.CardInoutHandler CardMvtLogic): a card-in matched to an earlier card-out, a card-out with no
         ' card-in, a card-in with no card-out yet.
         cardinmachoutmemb = Card_Out_Before_Card_In
         cardoutnomove = Card_Out_Only
@@ -34,7 +34,7 @@ Namespace Misc
         Incomplete = Card_In_Only
         ands_OK = Incomplete
         CardOut = Complete_OK
-        ' TempMemSessDirectSv.2.vb and .3.vb name the open (6) and closed (7) sessions of TempMemSessDirectSv.vb so.
+        ' TempMemSessDirectSv.NoCardOutStatus.vb and TempMemSessDirectSv.WithoutFindOldSessions.vb name the open (6) and closed (7) sessions of TempMemSessDirectSv.vb so.
         carded = Card_In_Only
         cardoutforsure = Complete_OK
         closed = Complete_OK

@@ -24,7 +24,7 @@ Namespace PlaySafe
         TimeAsMachine_WithMinBreak = Multi_Session_TimeAt_Machine
         Funds_In = One_Session_Funds_In
         FundsOut = One_Off_Funds_Out
-        ' 003 ServiceFuncs.32 checks NormalNonMember* through PSAlertBuilder.CheckAlert, each then the multi-session type of its pair (AlertdataType NMSessionRead 5, NMSessionClosed 6); NormalMember* are those multi-session types.
+        ' ServiceFuncs.FundsOutSessionHolder checks NormalNonMember* through PSAlertBuilder.CheckAlert, each then the multi-session type of its pair (AlertdataType NMSessionRead 5, NMSessionClosed 6); NormalMember* are those multi-session types.
         NormalMemberSessCompleted = Multi_Session_Funds_In
         NormalNonMemberSessRead = One_Session_Time_At_Machine
         NormalNonMemberSessionStarted = One_Session_Loss_Percent
@@ -60,21 +60,21 @@ Namespace PlaySafe
         BigJackPot = Multi_Session_Loss_Percent
         SmallJackpot = Multi_Session_TimeAt_Machine
         ProgessiveJackpot = Multi_Session_Funds_In
-        ' 003 ServiceFuncs.19 checks these through PSAlertBuilder.CheckAlert, as ServiceFuncs.32 its three: ticket in = funds in, extended play = time.
+        ' ServiceFuncs.ADLHolder checks these through PSAlertBuilder.CheckAlert, as ServiceFuncs.FundsOutSessionHolder its three: ticket in = funds in, extended play = time.
         ImmediateTicketIn = One_Session_Funds_In
         PlayerInactivity = One_Session_Loss_Percent
         ExtendedPlay = One_Session_Time_At_Machine
         ' The service (003) checks and raises these.
         CardoutZeroCredits = 45
         NoActivtyHandpay = 46
-        ' The member alert raiser (003 ServiceFuncs.45 Raiseall, one-session then multi-session type) over the rules its CheckRaiseAlert (ServiceFuncs.46) tests.
+        ' The member alert raiser (ServiceFuncs.AllAlertBuilder Raiseall, one-session then multi-session type) over the rules its CheckRaiseAlert (ServiceFuncs.MemberAlertBuilder) tests.
         MultiSessionOver3Hours = One_Session_Time_At_Machine
         MultiSessionBreak = Multi_Session_TimeAt_Machine
         ExceedLoss = One_Session_Loss_Percent
         ExceedTimeatMachine = Multi_Session_Loss_Percent
         MultiSessionExceedNetLoss = One_Session_Funds_In
         ExceedFunds = Multi_Session_Funds_In
-        ' ServiceFuncs.46 CheckRaiseAlert: time at machine; funds in; loss ratio and time (as PSAlertBuilder's CheckLossRatio).
+        ' ServiceFuncs.MemberAlertBuilder CheckRaiseAlert: time at machine; funds in; loss ratio and time (as PSAlertBuilder's CheckLossRatio).
         Excessive_play_without_resting = One_Session_Time_At_Machine
         Multi_Excessive_play_without_resting = Multi_Session_TimeAt_Machine
         High_loss_per_deposit_ratio = One_Session_Funds_In

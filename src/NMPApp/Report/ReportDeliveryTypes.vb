@@ -11,7 +11,7 @@ Namespace Report
         MSessWGD = 5
         AML = 6
         ' The member summary set up in the back office (frmEReports opens memSummary in frmGridReportAddEdit, which saves and
-        ' tests it as MemberSummaryReport) is the one the service makes and sends as MemberSummary (ServiceFuncs.43).
+        ' tests it as MemberSummaryReport) is the one the service makes and sends as MemberSummary (ServiceFuncs.ReportScheduler).
         memSummary = MemberSummary
         MemberSummaryReport = MemberSummary
         NonMemberSessions = 9
@@ -21,11 +21,11 @@ Namespace Report
         AllAlertMessages = 13
         PlaySafeAlerts = 14
         amlReport = 15
-        ' The player alert report frmEReports opens in frmPlayerAlertReportEdit, whose test send and the service's scheduler make as PlaySafeAlerts (ServiceFuncs.43 Getreportmaker).
+        ' The player alert report frmEReports opens in frmPlayerAlertReportEdit, whose test send and the service's scheduler make as PlaySafeAlerts (ServiceFuncs.ReportScheduler Getreportmaker).
         PlayerAlertReport = PlaySafeAlerts
         DailyAlert = 17
         AlertsFilter = Alerts     ' ReportItem.FilterString, Alerts in EReport.FilterString
-        ' GetoneScheduledamlreport and getamlreports in EReportSv.2.vb (ScheduledReport, amlReport) and EGMService.vb
+        ' GetoneScheduledamlreport and getamlreports in EReportSv.WithoutGetoneByReportTypes.vb (ScheduledReport, amlReport) and EGMService.vb
         ' (AMLD_Scheduled, AMLD).
         AMLD_Scheduled = AML
         ScheduledReport = AML
@@ -58,7 +58,7 @@ Namespace Output
         FundsOut = 19
         psodata = 20
         FITSummary = 21
-        ' The fund summary FundSmmaryOutputData sends (ServiceFuncs.6) is the one Wirely's ManipulateObjForSending fills (OutputConnectionHandler2).
+        ' The fund summary FundSmmaryOutputData sends (ServiceFuncs.Outputdata) is the one Wirely's ManipulateObjForSending fills (OutputConnectionHandler2).
         TrueSummaryFund = FITSummary
         turnoversummary = 22
         Debug = 23
@@ -101,7 +101,7 @@ Namespace Output
         Neogate = 25
         HttpConnectEachTime = 26
         NeogateSMSModem = Neogate     ' frmOutputConnections edits it in the SMS connection's form, frmNeogateSettings
-        ' frmOutputConnections opens its HTTP editor (frmHttpOutput) for these; the service builds them (ServiceFuncs.5 Getconnection).
+        ' frmOutputConnections opens its HTTP editor (frmHttpOutput) for these; the service builds them (ServiceFuncs.OutputConnectionHandler2 Getconnection).
         CustomHTTP = HTTP_NMPa_BLStyle
         WebService = HTTP_NoPDF
         CustomTCPIP = 30
@@ -110,7 +110,7 @@ Namespace Output
         LiveMonitor = 33
         NMPRaw = 34
         GameSales = 35
-        WirelyTCPIP = WirelessLCD_Txeltek     ' frmOutputConnections opens frmWirelyOutputTCPIP for it, whose test send builds WirelyTcpipConnection as the service does (ServiceFuncs.5 Getconnection)
+        WirelyTCPIP = WirelessLCD_Txeltek     ' frmOutputConnections opens frmWirelyOutputTCPIP for it, whose test send builds WirelyTcpipConnection as the service does (ServiceFuncs.OutputConnectionHandler2 Getconnection)
         SkyCasino = 37
         SkyCasinoV2 = 38
         SetXmlAll = 39

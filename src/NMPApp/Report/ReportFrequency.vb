@@ -8,7 +8,7 @@ Namespace Report
         IsNonMember = 6
         ' frmAlertmachineHistoryTest saves its AML report layout as Personal; getamlreports (EReportSv.vb, for AMLReportMaker.Init and that screen) reads it as onChange, and GetScheduledreports leaves these out as 1 ("not AMLChangeReports").
         Personal = OnAlert
-        ' GetoneScheduledamlreport reads Scheduled in EReportSv.2.vb, scheduledReports in EReportSv.vb, schedule in EGMService.vb;
+        ' GetoneScheduledamlreport reads Scheduled in EReportSv.WithoutGetoneByReportTypes.vb, scheduledReports in EReportSv.vb, schedule in EGMService.vb;
         schedule = Scheduled
         scheduledReports = Scheduled
         onChange = Personal

@@ -25,7 +25,7 @@ Namespace Tickets
 
         ' A ticket row's command: TempGlobalGaming.SetCommand parses the text "Ticket In" as Ticket_In, and the ticket
         ' searches (FindFromTickeInTimeTo, FindFromTickeOutTimeTo) read these rows as TICKETIN/TICKETOUT in
-        ' TempGlobalGaming.3.vb, cashableticketin/out in its .2.vb and receiptprinted/receiptscanned in TempGlobalGaming.vb.
+        ' TempGlobalGaming.TicketInOutCommands.vb, cashableticketin/out in TempGlobalGaming.CashableTicketCommands.vb and receiptprinted/receiptscanned in TempGlobalGaming.vb.
         TicketIn = Ticket_In
         Ticketout = Ticket_Out
         TicketOutVoid = 15

@@ -1,3 +1,0 @@
-Namespace PlaySafe
-
-End Namespace
