@@ -1,4 +1,4 @@
-' Missing from the first commit: the member-data subreport the watch, ILGA, cash-track and AML
+' The member-data subreport the watch, ILGA, cash-track and AML
 ' layouts place in XrSubreport1 (bound through the parameter SchIdParam to the row's Session_ID).
 Imports DevExpress.XtraReports.UI
 

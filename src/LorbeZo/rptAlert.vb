@@ -1,4 +1,4 @@
-' Missing from the first commit: the alert list layout that src/AMReportLogic's
+' The alert list layout that AMReportLogic's
 ' ScheduledALMListReportmaker and AlertReportmaker fill (columns come from their TableColumnBuilder).
 Imports DevExpress.XtraReports.UI
 

@@ -1,4 +1,4 @@
-' Missing from the first commit: the layout that its report maker in Reportmakers fills
+' The layout that its report maker in Reportmakers fills
 ' (columns come from the maker's TableColumnBuilder).
 Imports DevExpress.XtraReports.UI
 

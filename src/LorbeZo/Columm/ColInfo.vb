@@ -74,7 +74,7 @@ Public Class ColInfo : Implements IColumn
         SFormat = FormatString
     End Sub
 
-    ''' <summary>The field name, under the name the grid layouts (009 PresColinfo) use.</summary>
+    ''' <summary>The field name, under the name the grid layouts (ValraNia's PresColinfo) use.</summary>
     Public Property Name As String
         Get
             Return FieldName

@@ -1,5 +1,5 @@
-' Missing from the first commit: a meter-data row that carries the ticket colour groups
-' Ticketcoloursamc hands out (written from Ticketcoloursamc and 009's AMCPresentation).
+' A meter-data row that carries the ticket colour groups
+' Ticketcoloursamc hands out (written from Ticketcoloursamc and ValraNia's AMCPresentation).
 Namespace ReportObjects
 ''' <summary>
 ''' A current meter-data row with the ticket-in (_tcin) and ticket-out (_tcout) colour groups that

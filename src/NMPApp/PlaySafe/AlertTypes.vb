@@ -56,7 +56,7 @@ Namespace PlaySafe
         MemMCTime = Multi_Session_TimeAt_Machine
         MemMCLoss = Multi_Session_Loss_Percent
         Both = 38
-        ' PSAlertSv.ZGetmulti: its caller (003 AlertRaiser.New) takes the multi-session rules' break times from them.
+        ' PSAlertSv.ZGetmulti: its caller (CyroRo's AlertRaiser.New) takes the multi-session rules' break times from them.
         BigJackPot = Multi_Session_Loss_Percent
         SmallJackpot = Multi_Session_TimeAt_Machine
         ProgessiveJackpot = Multi_Session_Funds_In
