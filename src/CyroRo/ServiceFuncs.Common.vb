@@ -1,4 +1,4 @@
-' Members and nested types that the ServiceFuncs pieces use or implement and that no piece declares.
+' Members and nested types that the other ServiceFuncs pieces call or implement.
 Partial Public Class ServiceFuncs
 
     ''' <summary>Registration through the new registration client, when it is in use.</summary>
