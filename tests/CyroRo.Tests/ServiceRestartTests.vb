@@ -32,7 +32,7 @@ Public Class ServiceRestartTests
                 For Each r In readings
                     Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & _venue & """,""egmElectronicId"":""" & r.Item1 & """," &
                                """from.venueId"":""" & _venue & """,""from.egmElectronicId"":""" & r.Item1 & """," &
-                               """from.updatedTime"":""" & Now.ToString("dd/MM/yyyy HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & """," &
+                               """from.updatedTime"":""" & SiteCollectorTests.UpdatedTime() & """," &
                                """protocol.GamePlay.Credit.Turnover"":" & (100 * r.Item2) & ",""protocol.GamePlay.Debit.GameAndSAPWon"":" & (50 * r.Item2) & "," &
                                """protocol.GamePlay.NonMonetary.GamesPlayedCount"":" & r.Item2 & ",""protocol.Credit.Credit.Cashable"":100000}"
                     Assert.Equal(CByte(6), SiteCollectorTests.SendFrame(c, json))

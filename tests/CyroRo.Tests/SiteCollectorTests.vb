@@ -38,7 +38,7 @@ Public Class SiteCollectorTests
         Return reply(0)
     End Function
 
-    Private Shared Function UpdatedTime() As String
+    Friend Shared Function UpdatedTime() As String
         Return Now.ToString("dd/MM/yyyy HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture)
     End Function
 
