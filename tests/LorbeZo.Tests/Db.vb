@@ -2,6 +2,9 @@
 ' registry settings the parts read (DataBaseSettings, ArchiveSettings; Mono keeps them in MONO_REGISTRY_PATH).
 Imports System.Data.SqlClient
 
+' The report makers share one machine dictionary (Egmdict.Inst) and watch-group cache: one test at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Friend Module Db
     Private ReadOnly Port As String = Environment.GetEnvironmentVariable("BACKEND_SQL_PORT")
     Private ReadOnly User As String = If(Environment.GetEnvironmentVariable("BACKEND_SQL_USER"), "sa")
