@@ -24,7 +24,7 @@ Module DateExtensions
 
     <Runtime.CompilerServices.Extension()>
     Public Function DevExpressLongDate(dt As DateTime) As String
-        Return dt.ToString("{0:dd/MM/yyyy HH:mm:ss}")
+        Return dt.ToString("dd/MM/yyyy HH:mm:ss")
     End Function
     <Runtime.CompilerServices.Extension()>
     Public Function AusLongDate(dt As DateTime) As String
@@ -41,7 +41,7 @@ Module DateExtensions
 
     End Function
     <Runtime.CompilerServices.Extension()>
-    Function ConvertAusLongDate(dt As Date, str As String) As Boolean
+    Function ConvertAusLongDate(ByRef dt As Date, str As String) As Boolean
         Return Date.TryParseExact(str, "dd/MM/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt)
     End Function
 
@@ -53,7 +53,7 @@ Module DateExtensions
     End Function
 
     Public Function FiledateTimeFull(sdate As Date) As String
-        Return Format(sdate, "yyyy_MM_dd_HH_ss")
+        Return Format(sdate, "yyyy_MM_dd_HH_mm_ss")
 
     End Function
     Public Function FiledateTimeWithSeconds(sdate As Date) As String
@@ -62,7 +62,7 @@ Module DateExtensions
     End Function
 
     <Runtime.CompilerServices.Extension()>
-    Function ConvertAusExtraLongDate(dt As Date, str As String) As Boolean
+    Function ConvertAusExtraLongDate(ByRef dt As Date, str As String) As Boolean
         Return Date.TryParseExact(str, "dd/MM/yyyy HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt)
     End Function
 
