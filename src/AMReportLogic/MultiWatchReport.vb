@@ -39,11 +39,11 @@ Public Class MultiWatchREport
         End Get
     End Property
     ''' <summary>
-    ''' True once any EGM is added, one fewer than Header needs.
+    ''' True once more than one EGM is added, as Header needs.
     ''' </summary>
     Public ReadOnly Property IsMultiMachine As Boolean
         Get
-            Return _egmList.Count > 0
+            Return _egmList.Count > 1
         End Get
     End Property
 
