@@ -76,7 +76,7 @@ Public Class ScheduledALMListReportmaker
             _lstinfos = DefaultColumnBuilder.GetColinfos(Of Eric)(GetType(ADLogic))
         End If
         MyBase.SetColumns(_lstinfos)
-        If _tcb IsNot Nothing Then
+        If _tcb IsNot Nothing AndAlso _er IsNot Nothing Then
             _tcb.SetFilter(_er.ActiveFilter)
         End If
 
@@ -155,7 +155,7 @@ Public Class ScheduledALMListReportmaker
     End Function
 
     Function GetSites() As List(Of DAL.OBJ.Site)
-        Return If(_er IsNot Nothing, DAL.Serv.Sitesv.Inst.GetsiteList(_er.Filter1PKs.CSVListInt), New List(Of DAL.OBJ.Site)) 'empty list
+        Return If(_er IsNot Nothing, DAL.Serv.Sitesv.Inst.GetsiteList(_er.SitePKs.CSVListInt), New List(Of DAL.OBJ.Site)) 'empty list
     End Function
 
     Public ReadOnly Property HeaderNoSpace() As String
@@ -341,7 +341,7 @@ Public Class ScheduledALMListReportmaker
             i += 1
             lsteric.Add(New t With {.RelativeWidth = 47, .FieldName = prop.TicketedFundsInAtAlert, .Caption = "Ticketed Funds In", .SumType = SummaryItemType.None, .VisibleIndex = i, .FormatType = FormatType.Numeric, .SFormat = "N02"})
             i += 1
-            lsteric.Add(New t With {.RelativeWidth = 82, .FieldName = prop.GamesandSAPWonAtAlert, .Caption = "Game And SAP Won", .SumType = SummaryItemType.Sum, .VisibleIndex = 7, .FormatType = FormatType.Numeric, .SFormat = "N02"})
+            lsteric.Add(New t With {.RelativeWidth = 82, .FieldName = prop.GamesandSAPWonAtAlert, .Caption = "Game And SAP Won", .SumType = SummaryItemType.Sum, .VisibleIndex = i, .FormatType = FormatType.Numeric, .SFormat = "N02"})
             i += 1
 
 
