@@ -37,12 +37,14 @@ Module FileInfoExtensions
         Dim p As String = IO.Path.Combine(dir.FullName, fi.Name)
         ' The existing target is deleted first because FileInfo.MoveTo on .NET Framework throws
         ' when the target exists. After the move, fi points to the new path.
+        If String.Equals(p, fi.FullName, StringComparison.OrdinalIgnoreCase) Then Return
         If File.Exists(p) Then File.Delete(p)
         fi.MoveTo(p)
     End Sub
     <Extension()>
     Public Sub CopyToDirOverwrite(fi As FileInfo, dir As DirectoryInfo)
         Dim p As String = IO.Path.Combine(dir.FullName, fi.Name)
+        If String.Equals(p, fi.FullName, StringComparison.OrdinalIgnoreCase) Then Return
         If File.Exists(p) Then File.Delete(p)
         fi.CopyTo(p, True)
     End Sub
@@ -78,7 +80,7 @@ Module CommandExtensions
     <Extension()>
     Public Function GetsqlRaw(cmd As SqlClient.SqlCommand) As String
         Dim sqlraw As String = cmd.CommandText
-        For Each param As SqlClient.SqlParameter In cmd.Parameters
+        For Each param As SqlClient.SqlParameter In cmd.Parameters.Cast(Of SqlClient.SqlParameter)().OrderByDescending(Function(x) x.ParameterName.Length)
             sqlraw = sqlraw.Replace(param.ParameterName, GetValuestring(param))
         Next
         Return sqlraw
@@ -126,13 +128,13 @@ Module StrExtensions
 
     <Extension()> Function GetLastandInitial(ByVal mystr As String) As String
         ' Puts the last word first, followed by the initials of the earlier words. For example,
-        ' "aa bb cc" gives "cc a b". A double space makes an empty word, and reading its first
-        ' character throws.
+        ' "aa bb cc" gives "cc a b". A double space makes an empty word, which gives no
+        ' initial.
         Dim wordarry = mystr.Split(" ")
         If wordarry.Count > 1 Then
             Dim sname As String = wordarry.Last
             For i = 0 To wordarry.Length - 2
-                sname = sname & " " & wordarry(i)(0)
+                If wordarry(i).Length > 0 Then sname = sname & " " & wordarry(i)(0)
             Next
 
             Return sname
@@ -162,8 +164,8 @@ Module StrExtensions
     <Extension()> Function Removetofirst(ByVal mystr As String, ByVal search As String) As String
         Dim i As Integer = mystr.IndexOf(search)
         If i > -1 Then
-            ' Cuts one character past the start of the match. For example, ("k=v", "=") gives "v".
-            Return mystr.Substring(i + 1)
+            ' Cuts the match and everything before it. For example, ("k=v", "=") gives "v".
+            Return mystr.Substring(i + search.Length)
         End If
         Return mystr
 
@@ -173,12 +175,13 @@ Module StrExtensions
 
     ''' <summary>
     ''' Returns the word after the one containing search. For example, ("x ID 12 y", "ID") gives
-    ''' "12". A match at position 0, or no match, gives "".
+    ''' "12". No match gives "".
     ''' </summary>
     <Extension()> Function GetNextWord(ByVal mystr As String, ByVal search As String) As String
         Dim i As Integer = mystr.IndexOf(search)
-        If i > 0 Then
+        If i > -1 Then
             i = mystr.IndexOf(" ", i) 'first space
+            If i = -1 Then Return ""
             i = i + 1 'next caracter after space
             Dim i1 As Integer = mystr.IndexOf(" ", i - 1)
 
@@ -201,8 +204,9 @@ Module StrExtensions
     ''' </summary>
     <Extension()> Function ReplacenextWord(ByVal mystr As String, ByVal search As String, substitute As String) As String
         Dim i As Integer = mystr.IndexOf(search)
-        If i > 0 Then
+        If i > -1 Then
             i = mystr.IndexOf(" ", i) 'first space
+            If i = -1 Then Return mystr
             i = i + 1 'next caracter after space
             Dim i1 As Integer = mystr.IndexOf(" ", i - 1)
 
