@@ -82,7 +82,7 @@ Public Class ColInfo
     Public Property SortOrder As ColSortOrder = ColSortOrder.None Implements IColumn.SortOrder
     Public Overrides Function ToString() As String
         ' Fields are joined with commas in this fixed order and are not quoted.
-        Return $"{FieldName},{Caption},{SortOrder.ToString},{VisibleIndex.ToString},{GroupIndex.ToString},{SFormat.ToString},{FormatType.ToString},{SumType.ToString},{RelativeWidth.ToString}"
+        Return $"{FieldName},{Caption},{SortOrder.ToString},{VisibleIndex.ToString},{GroupIndex.ToString},{SFormat},{FormatType.ToString},{SumType.ToString},{RelativeWidth.ToString}"
     End Function
     Sub Saveme(obj As Object) Implements IColumn.Saveme
 
