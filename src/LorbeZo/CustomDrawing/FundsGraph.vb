@@ -425,7 +425,7 @@ Namespace CustomDrawing
             ' _series is assigned here, inside the base constructor, through the overridable
             ' getSeries. The override runs before the derived constructor body, so it may use only
             ' its FG argument and no fields of the derived class.
-            MyBase.New(brickOwner, panel) : _parent = parent : _series = getSeries(FG)
+            MyBase.New(brickOwner, panel) : _parent = parent : _prev = prev : _series = getSeries(FG)
         End Sub
 
         Protected Overrides ReadOnly Property GetBriktype As Bricktype
@@ -467,7 +467,7 @@ Namespace CustomDrawing
 
         Protected Overrides ReadOnly Property GetWGDvalue As Double
             Get
-                Return _parent._wgd.Funds_In
+                Return _parent._wgd.Cash_In
             End Get
         End Property
 
