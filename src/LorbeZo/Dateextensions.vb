@@ -32,7 +32,7 @@ Module DateExtensions
     End Function
     <Runtime.CompilerServices.Extension()>
  Function DevExpressLongDate (dt As DateTime) As String
-        Return dt.ToString("{0:dd/MM/yyyy HH:mm:ss}")
+        Return dt.ToString("dd/MM/yyyy HH:mm:ss")
     End Function
         <Runtime.CompilerServices.Extension()>
  Function AusLongDate (dt As DateTime) As String
@@ -49,7 +49,7 @@ Module DateExtensions
         Return Format(sdate, "dd/MM/yyyy HH:mm:ss.fff")
     End Function
      <Runtime.CompilerServices.Extension()>
- Function ConvertAusLongDate (dt As DateTime, str As String) As Boolean
+ Function ConvertAusLongDate (ByRef dt As DateTime, str As String) As Boolean
         ' The invariant culture makes "/" and ":" literal, and the text must match the pattern
         ' exactly.
         Return DateTime.TryParseExact(str, "dd/MM/yyyy HH:mm:ss",
@@ -62,7 +62,7 @@ Module DateExtensions
     End Function
     <Runtime.CompilerServices.Extension()>
     Function FiledateTimeFull(sdate As Date) As String
-        Return Format(sdate, "yyyy_MM_dd_HH_ss")
+        Return Format(sdate, "yyyy_MM_dd_HH_mm_ss")
     End Function
     <Runtime.CompilerServices.Extension()>
     Function FiledateTimeWithSeconds(sdate As Date) As String
@@ -70,7 +70,7 @@ Module DateExtensions
     End Function
 
     <Runtime.CompilerServices.Extension()>
-    Public Function ConvertAusExtraLongDate(dt As DateTime, str As String) As Boolean
+    Public Function ConvertAusExtraLongDate(ByRef dt As DateTime, str As String) As Boolean
         Return DateTime.TryParseExact(str, "dd/MM/yyyy HH:mm:ss.fff",
                                            CultureInfo.InvariantCulture, DateTimeStyles.None, dt)
     End Function
