@@ -43,6 +43,7 @@ Module FileInfoExtensions
         Dim fname As String = Path.Combine(dir.FullName, fi.Name)
         ' FileInfo.MoveTo on .NET Framework throws if the target exists, so the existing file is
         ' deleted first.
+        If String.Equals(fname, fi.FullName, StringComparison.OrdinalIgnoreCase) Then Return
         If  File.Exists(fname) 
             File.Delete(fname)
         End If
@@ -58,6 +59,7 @@ Module FileInfoExtensions
     <System.Runtime.CompilerServices.Extension()>
     Public Sub CopyToDirOverwrite(fi As FileInfo, dir As DirectoryInfo)
         Dim fname As String = Path.Combine(dir.FullName, fi.Name)
+        If String.Equals(fname, fi.FullName, StringComparison.OrdinalIgnoreCase) Then Return
         If File.Exists(fname)
             File.Delete(fname)
            
