@@ -13,7 +13,7 @@ Module StrExtensions
             lastname = arr.Last
             For i = 0 To arr.Length - 2
 
-                lastname += " " + arr(i)(0)  'adds the name
+                If arr(i).Length > 0 Then lastname += " " + arr(i)(0)  'adds the name
 
             Next
             Return lastname
@@ -44,7 +44,7 @@ Module StrExtensions
 
         pos1 = mystr.IndexOf(search)
         If pos1 > -1 Then
-            Return mystr.Substring(pos1 + 1)
+            Return mystr.Substring(pos1 + search.Length)
         End If
         Return mystr
     End Function
@@ -53,11 +53,11 @@ Module StrExtensions
         Dim pos1 As Integer
         Dim pos2 As Integer
         pos1 = mystr.IndexOf(search)
-        If pos1 > 0 Then
+        If pos1 > -1 Then
             ' find next space or end of string
             pos1 = mystr.IndexOf(" ", pos1) '' first space
             pos1 += 1
-            pos2 = mystr.IndexOf(" ", pos1 - 1) ''' start searching for next space at previous space
+            pos2 = pos1 - 1 ''' previous space, -1 when there is none
             If pos2 > -1 AndAlso pos2 > -1 Then
                 pos2 = mystr.IndexOf(" ", pos2 + 1)
                 If pos2 = -1 Then pos2 = mystr.Length
@@ -72,11 +72,11 @@ Module StrExtensions
         Dim pos2 As Integer
         Dim myrem As String
         pos1 = mystr.IndexOf(search)
-        If pos1 > 0 Then
+        If pos1 > -1 Then
             ' find next space or end of string
             pos1 = mystr.IndexOf(" ", pos1) '' first space
             pos1 += 1
-            pos2 = mystr.IndexOf(" ", pos1 - 1) ''' start searching for next space at previous space
+            pos2 = pos1 - 1 ''' previous space, -1 when there is none
             If pos2 > -1 AndAlso pos2 > -1 Then
                 pos2 = mystr.IndexOf(" ", pos2 + 1)
                 If pos2 = -1 Then pos2 = mystr.Length
