@@ -51,7 +51,7 @@ Public Class SessionDataGetter
                     tmemsessid = templookupms.TempMember_ID
                 Else
                     Dim memid = MemberSessionsDirSv.Inst.GetOneByPk(CInt(explicitids(0)))
-                    tmemsessid = memid.TempMember_ID
+                    If memid IsNot Nothing Then tmemsessid = memid.TempMember_ID
                 End If
                 If (tmemsessid <> -1) Then
 
