@@ -55,10 +55,9 @@ Public MustInherit Class ReportMakerBase
                 m.Seek(0, IO.SeekOrigin.Begin)
                 Return m
             Catch ex As Exception
-
+                Throw
             End Try
-            ' Reached only when the export throws; the caller then gets Nothing instead of a
-            ' stream.
+            ' Not reached; a failed export is rethrown to the caller with its original error.
             Return Nothing
         End Function
 
