@@ -404,7 +404,7 @@ Public Class WGDMS
     End Property
     ReadOnly Property LastUpdateTimeString As String
         Get
-            If MSObject Is Nothing Then Return #1/1/1900#
+            If MSObject Is Nothing Then Return ""
             If MSObject.LastWGDUpdateTime = #1/1/1900# Then Return ""
             Return DateFMT.GetLongDate(MSObject.LastWGDUpdateTime)
         End Get
