@@ -134,7 +134,7 @@ Public Class WGDDirect
                 Return If(MSObject.LastWGDUpdateTime = #1/1/1900#, "", CR.DateFMT.GetLongDate(MSObject.LastWGDUpdateTime))
 
             End If
-            Return #1/1/1900#
+            Return ""
         End Get
 
     End Property
