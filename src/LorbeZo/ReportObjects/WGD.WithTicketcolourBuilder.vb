@@ -559,8 +559,7 @@ Public Class WGD
     End Property
 
     Public Overrides Function ToString() As String
-        ' Session must be set before this is called.
-        Return MachineID & " " & Session.ToString()
+        Return MachineID & " " & Session?.ToString()
     End Function
 
     Public Overridable Function CompareTo(other As WGD) As Integer Implements IComparable(Of WGD).CompareTo
@@ -642,7 +641,7 @@ Public Class WGD
                     Next
                 End If
                 If _sd._firstwgdSession IsNot Nothing AndAlso _sd._firstwgdSession.CheckUpdateSessionId(md) Then ' set resnumber to esssion that contains the member data.
-                    Exit For
+                    Continue For
                 End If
             Next
         End Sub
@@ -709,7 +708,7 @@ Public Class WGD
                         _lstSessions = SessionSv.Inst.GetBetween(res.firstsessionid, res.lastsessionid)
                     End If
                 Else
-                    res.resetList = lst
+                    res.resetList = New List(Of WGD)(lst)
                 End If
 
                 ' Pad start with prev 
