@@ -521,7 +521,7 @@ Public Class WGD
         End Get
     End Property
     Public Overrides Function ToString() As String
-        Return MachineID & " " & Session.ToString
+        Return MachineID & " " & Session?.ToString
     End Function
     ''' <summary>
     ''' Orders rows by UpdateTime only. This is the order the no-argument List.Sort uses.
@@ -625,7 +625,7 @@ Public Class WGD
                 End If
 
                 'Find the wgd for this time period.-if after startof member data and before latest update
-                If _sd._firstwgdSession IsNot Nothing AndAlso _sd._firstwgdSession.CheckUpdateSessionId(md) Then Exit For
+                If _sd._firstwgdSession IsNot Nothing AndAlso _sd._firstwgdSession.CheckUpdateSessionId(md) Then Continue For
 
             Next ' each member data
         End Sub
@@ -696,7 +696,7 @@ Public Class WGD
                         _lstSessions = SessionSv.Inst.GetBetween(cres.firstsessionid, cres.lastsessionid)
                     End If
                 Else
-                    cres.resetList = lst
+                    cres.resetList = New List(Of WGD)(lst)
                 End If
                 If dis.firstReset = 0 Then
                     If _lstSessions.Count > 0 Then
