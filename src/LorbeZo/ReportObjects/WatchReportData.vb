@@ -424,7 +424,7 @@ Namespace ReportObjects
                 ' GamesPlayedInc is assigned after every record, so each row keeps the running
                 ' games total as of its last record.
                 If pmw.WatchGroup = NMPApp.WatchGoups.Games_Played Then
-                    _gameplay += prd.Games_Played
+                    _gameplay += pmw.Increment
                 End If
                 prd.GamesPlayedInc = _gameplay
                 ' A change of ResetNo starts a new session headed by this row. ResetNo starts at
@@ -437,8 +437,8 @@ Namespace ReportObjects
                     If First IsNot Nothing Then
                         ' Session time is measured from the session's first row to the current
                         ' record, e.g. 10:00:00 to 10:20:30 gives 00:20:30. In descending order
-                        ' the span is negative.
-                        First._Sessiontime = pmw.updatedTime - First._pwd.updatedTime
+                        ' the span is taken as a positive duration.
+                        First._Sessiontime = (pmw.updatedTime - First._pwd.updatedTime).Duration()
                     End If
                 End If
                 prd._firstingroup = First
