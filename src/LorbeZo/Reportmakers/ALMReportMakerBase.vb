@@ -204,9 +204,9 @@ Namespace Reportmakers
                     sessionpks = _ad.SessionPkList
                     ' Each requested session key gets one tracking entry. Later passes mark an
                     ' entry found when a fetched row carries that Session_ID.
-                    For Each sessionid In sessionpks
-                        If Not foundsessions.ContainsKey(sessionid) Then
-                            foundsessions.Add(sessionid, New Sessfound(sessionid))
+                    For Each pk As Long In sessionpks
+                        If Not foundsessions.ContainsKey(pk) Then
+                            foundsessions.Add(pk, New Sessfound(pk))
                         End If
                     Next
                 End If
