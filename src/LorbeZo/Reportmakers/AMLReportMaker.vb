@@ -176,18 +176,21 @@ Public Class AMLReportMaker
     End Sub
 
     Public Overrides Sub BuildReport() Implements IReportMakerBase.BuildReport
+        If _rptInfo IsNot Nothing Then
+            _rptInfo.Rpt.Dispose()
+        End If
         _rptInfo = GetNewRptInfo()
         _rptInfo.InitRpt()
-        If _tcb IsNot Nothing Then
-            BuildColumns(_tcb, _rptInfo.Rpt)
-        End If
-        _rptInfo.Rpt.Initcolours(_ad)
 
         ' Init runs once per maker, not on every rebuild.
         If Not _wasIitialised Then
             Init()
             _wasIitialised = True
         End If
+        If _tcb IsNot Nothing Then
+            BuildColumns(_tcb, _rptInfo.Rpt)
+        End If
+        _rptInfo.Rpt.Initcolours(_ad)
         If Filter <> "" Then
             _rptInfo.Rpt.FilterString = Filter
         End If
