@@ -176,7 +176,7 @@ Namespace Reportmakers
 
                 End With
             Catch ex As Exception
-
+                Throw
             End Try
         End Sub
 
@@ -286,7 +286,7 @@ Namespace Reportmakers
                     End If
                 Next
 
-                For Each m In MemberSessionsDirSv.Inst.ZGetfromPKs(tempmemberPks)
+                For Each m In mLst
                     If Not _dictmso.ContainsKey(m.MemberSession_ID) Then
                         _dictmso.Add(m.MemberSession_ID, New ReportObjects.MemberSessions.MSObject(m))
                     End If
