@@ -124,8 +124,7 @@ Public Class NMSessReportMaker
     End Function
 
     Public Overrides Sub SetDateTimeandOtherDetails(rpt As rptNonMemberSessions)
-        ' Any exception ends the label filling silently. Labels after the failing line keep their
-        ' designer text.
+        ' Any exception ends the label filling and is passed on to the caller.
         Try
             Dim sAlertTime As String = "Alert Time : " & CR.DateFMT.GetLongDate(_ad.UpdateTime)
             rpt.xrlDate.Text = sAlertTime
@@ -155,6 +154,7 @@ Public Class NMSessReportMaker
             ' Session rows are grouped by Session_ID. The report's first group field must exist.
             rpt.GroupHeader1.GroupFields(0).FieldName = "Session_ID"
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
