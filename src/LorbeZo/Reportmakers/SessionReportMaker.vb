@@ -493,6 +493,14 @@ Namespace Reportmakers
 
             End Sub
 
+            Private Shared Function CsvField(ByVal s As String) As String
+                If s Is Nothing Then Return ""
+                If s.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+                    Return """" & s.Replace("""", """""") & """"
+                End If
+                Return s
+            End Function
+
             Protected Overrides Function GetFilename() As String
 
                 ' The file name is the alert name plus the alert's update time, so alerts with the
@@ -556,11 +564,11 @@ Namespace Reportmakers
                     '
                     With _ad
                         If .MemberId <> "" Then
-                            rv &= .MemberId & ","
+                            rv &= CsvField(.MemberId) & ","
                         End If
 
                         If .MemberName <> "" Then
-                            rv &= .MemberName & ","
+                            rv &= CsvField(.MemberName) & ","
                         End If
 
                         rv &= CR.DateFMT.GetLongDate(.UpdateTime) & ","
@@ -575,9 +583,9 @@ Namespace Reportmakers
                     ' These members for the PSAlette, are extracted from each row
                     '
                     With wgd
-                        rv &= .GMID & ","
-                        rv &= .MachineID & ","
-                        rv &= .MachineType & ","
+                        rv &= CsvField(.GMID) & ","
+                        rv &= CsvField(.MachineID) & ","
+                        rv &= CsvField(.MachineType) & ","
                         rv &= CR.DateFMT.GetLongDate(.UpdateTime) & ","
                         rv &= Format(.Cash_InDec, "0.00") & ","
                         rv &= Format(.ElectronicFundsInDec, "0.00") & ","
