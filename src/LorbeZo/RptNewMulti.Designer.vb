@@ -930,7 +930,7 @@ Partial Class RptNewMulti
         Me.XrTableCell40.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
         Me.XrTableCell40.StylePriority.UsePadding = False
         XrSummary9.FormatString = "{0:#,0.00}"
-        XrSummary9.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary9.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell40.Summary = XrSummary9
         Me.XrTableCell40.Weight = 0.8152668123123331R
         '
@@ -941,7 +941,7 @@ Partial Class RptNewMulti
         Me.XrTableCell41.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
         Me.XrTableCell41.StylePriority.UsePadding = False
         XrSummary10.FormatString = "{0:#,0.00}"
-        XrSummary10.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary10.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell41.Summary = XrSummary10
         Me.XrTableCell41.Weight = 0.8152673203491339R
         '
@@ -952,7 +952,7 @@ Partial Class RptNewMulti
         Me.XrTableCell42.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
         Me.XrTableCell42.StylePriority.UsePadding = False
         XrSummary11.FormatString = "{0:#,0.00}"
-        XrSummary11.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary11.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell42.Summary = XrSummary11
         Me.XrTableCell42.Weight = 0.8152671821129132R
         '
@@ -963,7 +963,7 @@ Partial Class RptNewMulti
         Me.XrTableCell43.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
         Me.XrTableCell43.StylePriority.UsePadding = False
         XrSummary12.FormatString = "{0:#,0.00}"
-        XrSummary12.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary12.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell43.Summary = XrSummary12
         Me.XrTableCell43.Weight = 0.8152701391363392R
         '
@@ -974,7 +974,7 @@ Partial Class RptNewMulti
         Me.XrTableCell44.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
         Me.XrTableCell44.StylePriority.UsePadding = False
         XrSummary13.FormatString = "{0:#,0.00}"
-        XrSummary13.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary13.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell44.Summary = XrSummary13
         Me.XrTableCell44.Weight = 0.8152659992015557R
         '
@@ -985,7 +985,7 @@ Partial Class RptNewMulti
         Me.XrTableCell45.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
         Me.XrTableCell45.StylePriority.UsePadding = False
         XrSummary14.FormatString = "{0:#,0.00}"
-        XrSummary14.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary14.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell45.Summary = XrSummary14
         Me.XrTableCell45.Weight = 0.8152663650529773R
         '
@@ -996,7 +996,7 @@ Partial Class RptNewMulti
         Me.XrTableCell46.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
         Me.XrTableCell46.StylePriority.UsePadding = False
         XrSummary15.FormatString = "{0:#,0.00}"
-        XrSummary15.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary15.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell46.Summary = XrSummary15
         Me.XrTableCell46.Weight = 0.8152670483446672R
         '
@@ -1013,7 +1013,7 @@ Partial Class RptNewMulti
         Me.XrTableCell48.Name = "XrTableCell48"
         Me.XrTableCell48.Padding = New DevExpress.XtraPrinting.PaddingInfo(2, 2, 0, 0, 100.0!)
         Me.XrTableCell48.StylePriority.UsePadding = False
-        XrSummary16.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary16.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell48.Summary = XrSummary16
         Me.XrTableCell48.Weight = 0.8152655509213439R
         '
