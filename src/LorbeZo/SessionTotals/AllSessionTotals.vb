@@ -141,7 +141,7 @@ Public MustInherit Class AllSessionTotals : Inherits SessionTotals
     End Function
 
     Public Function GetAllWGDLIst() As List(Of ReportObjects.WGD)
-        Return GetFirst.GetWGDLst(Nothing)
+        Return FirstAd.GetWGDLst(Nothing)
     End Function
 
 
