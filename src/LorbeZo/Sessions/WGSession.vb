@@ -81,7 +81,7 @@ Public Class WGSession
             If tot Is Nothing Then
                 tot = New Totals
             End If
-            tot.Addwgd(Me)
+            tot.AddTotal(Me)
             Return tot
         End Function
         ''' <summary>
