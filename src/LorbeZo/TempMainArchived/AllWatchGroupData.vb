@@ -573,7 +573,7 @@ Partial Public Class AllWatchGroupData
 
                 With data
 
-                    .Where(prop.Session_ID, _psad.SessionPKs)
+                    .WhereIn(prop.Session_ID, CR.CSV.Converter.Getlonglist(_psad.SessionPKs))
                     ' A nonzero LastWatchGroupData_ID converts to True and bounds the rows by
                     ' primary key. Zero falls back to bounding by the alert's update time.
                     If _psad.LastWatchGroupData_ID Then
@@ -707,6 +707,7 @@ Partial Public Class AllWatchGroupData
 
             Sub New(egm As EGM, ResetStart As Long, ResetEnd As Long)
                 EGMID = egm.PrimaryKey
+                showall = True
                 Me.ResetStart = ResetStart
                 Me.ResetEnd = ResetEnd
 
@@ -754,6 +755,7 @@ Partial Public Class AllWatchGroupData
 
             Sub New(EGMID As Long, resetStart As Long, resetEnd As Long)
                 Me.EGMID = EGMID
+                showall = True
                 Me.ResetStart = resetStart
                 Me.ResetEnd = resetEnd
             End Sub
