@@ -415,6 +415,7 @@ Partial Class rptCashTrack
         Me.XrChart1.LocationFloat = New DevExpress.Utils.PointFloat(0.0!, 60.94437!)
         Me.XrChart1.Name = "XrChart1"
         Me.XrChart1.PaletteName = "Marquee"
+        Series1.ArgumentDataMember = "UpdateTime"
         Series1.ArgumentScaleType = DevExpress.XtraCharts.ScaleType.DateTime
         Series1.LabelsVisibility = DevExpress.Utils.DefaultBoolean.[False]
         Series1.Name = "Turnover"
