@@ -158,7 +158,6 @@ End Sub
         Dim xrt = DirectCast(sender, DevExpress.XtraReports.UI.XRLabel)
 
         xrt.ForeColor = Color.FromArgb(ColValue)
-        xrt.BackColor = Color.FromArgb(ColValue)
 
     End Sub
 
