@@ -1300,7 +1300,7 @@ Partial Class rptILGA3
         Me.XrLabel29.SizeF = New System.Drawing.SizeF(89.58344!, 16.35056!)
         Me.XrLabel29.StylePriority.UseFont = False
         Me.XrLabel29.StylePriority.UseTextAlignment = False
-        XrSummary15.FormatString = "{0:,0.00}"
+        XrSummary15.FormatString = "{0:#,0.00}"
         XrSummary15.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrLabel29.Summary = XrSummary15
         Me.XrLabel29.TextAlignment = DevExpress.XtraPrinting.TextAlignment.TopRight
