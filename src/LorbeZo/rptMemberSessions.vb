@@ -160,7 +160,7 @@ Public Class rptMemberSessions
         Dim clr As Integer = CInt(ColourValue.Value)
         With CType(sender, XRLabel)
             .ForeColor = System.Drawing.Color.FromArgb(clr)
-            .BackColor = System.Drawing.Color.FromArgb(clr)
+            .BackColor = System.Drawing.Color.Transparent
         End With
     End Sub
 
