@@ -184,10 +184,10 @@ Partial Class rptMemberSummary
         '
         'XrTableCell1
         '
-        Me.XrTableCell1.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "[GMID]")})
+        Me.XrTableCell1.ExpressionBindings.AddRange(New DevExpress.XtraReports.UI.ExpressionBinding() {New DevExpress.XtraReports.UI.ExpressionBinding("BeforePrint", "Text", "sumCount([GMID])")})
         Me.XrTableCell1.Name = "XrTableCell1"
         Me.XrTableCell1.StyleName = "DetailData1"
-        XrSummary2.Running = DevExpress.XtraReports.UI.SummaryRunning.Page
+        XrSummary2.Running = DevExpress.XtraReports.UI.SummaryRunning.Report
         Me.XrTableCell1.Summary = XrSummary2
         Me.XrTableCell1.Weight = 0.027240084134615386R
         '
