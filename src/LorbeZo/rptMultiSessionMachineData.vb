@@ -24,9 +24,6 @@ Public Class rptMultiSessionMachineData
 
         Public ReadOnly Property Rpt As rptMultiSessionMachineData Implements IReportInfoWithColumns(Of rptMultiSessionMachineData).Rpt
             Get
-                ' Only Rpt creates the report on demand. Header, DateTimeHeader and Datasource2
-                ' read _rpt directly, so they need Rpt, InitRpt or the report constructor to have
-                ' run first.
                 If _rpt Is Nothing Then
                     InitRpt()
                 End If
@@ -36,13 +33,13 @@ Public Class rptMultiSessionMachineData
 
         Public ReadOnly Property Header As XRLabel Implements IReportInfoBase.Header
             Get
-                Return _rpt.xrlHeader
+                Return Rpt.xrlHeader
             End Get
         End Property
 
         Public ReadOnly Property DateTimeHeader As XRLabel Implements IReportInfoBase.DateTimeHeader
             Get
-                Return _rpt.xrlHeader
+                Return Rpt.xrlHeader
             End Get
         End Property
 
@@ -58,10 +55,10 @@ Public Class rptMultiSessionMachineData
         Property Ad As ReportObjects.ADLogic
         Property Datasource2 As Object Implements IReportInfoBase.Datasource2
             Get
-                Return _rpt.ADBindingSource.DataSource
+                Return Rpt.ADBindingSource.DataSource
             End Get
             Set(value As Object)
-                _rpt.ADBindingSource.DataSource = value
+                Rpt.ADBindingSource.DataSource = value
             End Set
         End Property
 
@@ -159,8 +156,8 @@ Public Class rptMultiSessionMachineData
                             c.BackColor = Color.White    'Else nothing
 
                         End If
-                    Case WGD.EProp.TicketsOutDec
-                        If Convert.ToDouble(c.Report.GetCurrentColumnValue(WGD.EProp.TicketsOutDec)) > 0.0001 Then
+                    Case WGD.EProp.TicketsOutDec.ToString
+                        If Convert.ToDouble(c.Report.GetCurrentColumnValue(WGD.EProp.TicketsOutDec.ToString())) > 0.0001 Then
                             c.BackColor = Color.FromArgb(255, 200, 200) ' Some shade of Red
                         Else
                             c.BackColor = Color.White 'Else nothing
