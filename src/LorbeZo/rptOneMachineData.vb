@@ -29,13 +29,9 @@ Public Class rptOneMachineData
             End Get
         End Property
 
-        ''' <summary>
-        ''' Reads _rpt directly, so the report must already exist, either passed to the constructor
-        ''' or made by Rpt or InitRpt.
-        ''' </summary>
         Public ReadOnly Property DateTimeHeader() As DevExpress.XtraReports.UI.XRLabel Implements DevReports.IReportInfoBase.DateTimeHeader
             Get
-                Return _rpt.xrldates
+                Return Rpt.xrldates
             End Get
         End Property
 
@@ -52,10 +48,10 @@ Public Class rptOneMachineData
 
         Public Property Datasource2() As Object Implements DevReports.IReportInfoWithColumns(Of rptOneMachineData).Datasource2
             Get
-                Return _rpt.ADBindingSource.DataSource
+                Return Rpt.ADBindingSource.DataSource
             End Get
             Set(ByVal value As Object)
-                _rpt.ADBindingSource.DataSource = value
+                Rpt.ADBindingSource.DataSource = value
             End Set
         End Property
         Public ReadOnly Property PageHeaderTable As DevExpress.XtraReports.UI.XRTable Implements DevReports.IReportInfoWithColumns(Of rptOneMachineData).PageHeaderTable
