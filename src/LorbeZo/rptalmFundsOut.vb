@@ -42,9 +42,8 @@ Partial Public Class rptalmFundsOut
         Public ReadOnly Property Header As DevExpress.XtraReports.UI.XRLabel _
             Implements IReportInfoWithColumns(Of rptalmFundsOut).Header
             Get
-                ' Reads _rpt directly rather than Rpt. It needs the rpt constructor or a prior Rpt
-                ' access, or it throws on Nothing.
-                Return _rpt.lbHeader
+                ' Going through Rpt means that reading the header can create the report.
+                Return Rpt.lbHeader
             End Get
         End Property
 
