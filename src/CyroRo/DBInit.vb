@@ -468,10 +468,10 @@ Public Class DBInit
     End Sub
     Public Shared Sub SwapFundsOutAlerts()
         For Each psa As PSDAL.OBJ.PSAlert In PSDAL.Serv.PSAlertSv.Inst.GetAllbyOneType(Of PSDAL.OBJ.PSAlert)(NMPApp.PlaySafe.AlertTypes.FundsOut)
-            ' Matched by threshold, so two funds-out alerts with the same threshold end up in one
-            ' AML alert, with the later one's values kept.
+            ' Matched by threshold; an AML alert found for another machine type is not reused, so
+            ' only funds-out alerts with the same threshold and machine type share one AML alert.
             Dim aml As DAL.OBJ.AMLMiscAlert = DAL.OBJ.AMLMiscAlert.DB.GetOneBythreshold(Of DAL.OBJ.AMLMiscAlert)(psa.FundsOutThreshhold)
-            If aml Is Nothing Then
+            If aml Is Nothing OrElse aml.MachineType <> psa.MachineType Then
                 aml = New DAL.OBJ.AMLMiscAlert
             End If
             aml.ColourValue = psa.ColourValue
@@ -666,18 +666,17 @@ Public Class DBInit
             sql &= " use ValraNia " & vbCrLf
             sql &= " UPDATE MS  " & vbCrLf
             sql &= " SET  " & vbCrLf
-            sql &= " MS.Turnover = w.Turnover, " & vbCrLf
-            sql &= " MS.GameAndSAPWon = w.GameAndSAPWon, " & vbCrLf
-            sql &= " MS.Games_Played = w.Games_Played, " & vbCrLf
-            sql &= " MS.TicketedFundsIn = w.TicketedFundsIn, " & vbCrLf
-            sql &= " MS.Cash_In = w.Cash_In, " & vbCrLf
-            sql &= " MS.ElectronicFundsIn = w.ElectronicFundsIn " & vbCrLf
+            sql &= " MS.Turnover = MS.Turnover + w.Turnover, " & vbCrLf
+            sql &= " MS.GameAndSAPWon = MS.GameAndSAPWon + w.GameAndSAPWon, " & vbCrLf
+            sql &= " MS.Games_Played = MS.Games_Played + w.Games_Played, " & vbCrLf
+            sql &= " MS.TicketedFundsIn = MS.TicketedFundsIn + w.TicketedFundsIn, " & vbCrLf
+            sql &= " MS.Cash_In = MS.Cash_In + w.Cash_In, " & vbCrLf
+            sql &= " MS.ElectronicFundsIn = MS.ElectronicFundsIn + w.ElectronicFundsIn " & vbCrLf
             sql &= " From dbo.MemberSessions as ms  " & vbCrLf
             sql &= " INNER Join( " & vbCrLf
             sql &= GetInnerquery(datbaseName, tableName)
-            ' Each table's sums overwrite the session totals rather than add to them, so a session
-            ' with readings in both the current table and an archive table ends up with only the
-            ' totals from whichever table was processed last.
+            ' Each table's sums are added to the session totals, which the current-database pass
+            ' first sets to zero, so a session with readings in several tables gets the full total.
             sql &= " ) w ON w.MemberSession_ID = ms.MemberSession_ID; " & vbCrLf
             Return sql
         End Function
@@ -701,7 +700,9 @@ Public Class DBInit
             ' UpdateCurrentDbFinished, so a resumed run does not repeat it.
             If fs Is Nothing Or fs.UpdateStage < UdateStage.UpdateCurrentDbFinished Then
                 Dim bps As DAL.Serv.BPService = DAL.Serv.BPService.Inst
-                Dim sql As String = Getwgdstring(bps.DatabaseName, "WatchGroupDatas")
+                Dim sql As String = " use ValraNia " & vbCrLf &
+                    " UPDATE dbo.MemberSessions SET Turnover = 0, GameAndSAPWon = 0, Games_Played = 0, TicketedFundsIn = 0, Cash_In = 0, ElectronicFundsIn = 0; " & vbCrLf &
+                    Getwgdstring(bps.DatabaseName, "WatchGroupDatas")
                 bps.Executesql(sql, Nothing)
                 fs.UpdateStage = UdateStage.UpdateCurrentDbFinished
                 LogMessage("Updated  totals " & bps.DatabaseName & " from  WatchGroupDatas", False)
