@@ -51,9 +51,9 @@ Public Class EbetServiceFunctions
             Dim ps = New SqlClient.SqlCommand
             ps.CommandType = CommandType.StoredProcedure
             ps.CommandText = "usp_Sel_AuditReportWithDescription"
-            ' Window runs from midnight of the current day to one hour past now, e.g. at 14:20 it
-            ' covers 00:00 to 15:20 of the same day.
-            Dim dtfrom = dtnow.Date
+            ' Window runs from midnight of the previous day to one hour past now, e.g. at 14:20 it
+            ' covers 00:00 of the previous day to 15:20 of the current day.
+            Dim dtfrom = dtnow.Date.AddDays(-1)
             Dim dtto = dtnow.AddHours(1)
 
             Dim b As SqlClient.SqlParameter
@@ -350,8 +350,8 @@ Public Class EbetServiceFunctions
             Else
                 eglist = New List(Of EGM)
                 _dict.AddItem(x.VenueId, x.MachineID, eglist)
+                eglist.Add(x)
             End If
-            eglist.Add(x)
         Next
         For Each lst In _dict.Values
             lst.Sort(New egmsorter())
