@@ -68,7 +68,7 @@ Module FileInfoExtensions
     <Runtime.CompilerServices.Extension()>
     Function Insertatend(sourcefi As FileInfo, sourcetext As String) As FileInfo
         ' e.g. "a.txt" with "_1" gives "a_1.txt".
-        Dim sname As String = sourcefi.Name.Replace(sourcefi.Extension, "")
+        Dim sname As String = sourcefi.Name.Substring(0, sourcefi.Name.Length - sourcefi.Extension.Length)
         sname += sourcetext
         sname += sourcefi.Extension
 
