@@ -175,14 +175,15 @@ Partial Public Class ServiceFuncs
                         End If
 
 
-                        ' A failed save is logged and swallowed. The record is still linked,
-                        ' queued for update, and the machine is still saved.
+                        ' A failed save is logged and the record is dropped, so the machine's
+                        ' member link is not updated then.
                         Try
                             SI.LogInDebug("Creating " & mi.ToString)
                             holder.ADL.UpdateMemberdatasessionid(mi)
                             mi.SaveMe()
                         Catch ex As Exception
                             SI.LogException("SplitandDecode  save ", ex)
+                            Return
                         End Try
 
 
@@ -245,6 +246,7 @@ Partial Public Class ServiceFuncs
                             mi.SaveMe()
                         Catch ex As Exception
                             SI.LogException("SplitandDecode  save ", ex)
+                            Return
                         End Try
 
                         holder.AddToMemberDataUpdater(mi)
@@ -265,28 +267,34 @@ Partial Public Class ServiceFuncs
             Public Sub SplitandDecode(ba As CR.Bytes.ByteAppender) Implements ISplitDecodeFunc.SplitandDecode
 
                 ' Messages returned by RemoveMessages are no longer held by the splitter.
-                _splitter.AddBa(ba)
-                Dim lst = _splitter.RemoveMessages()
+                ' Without a splitter, the chunk is handled as a single message.
+                Dim lst As New List(Of CR.Bytes.ByteAppender)
+                If _splitter Is Nothing Then
+                    lst.Add(ba)
+                Else
+                    _splitter.AddBa(ba)
+                    lst = _splitter.RemoveMessages()
+                End If
                 For Each bb In lst
                     Dim mi = _decoder.Decode(bb)
-                    ' This and the checks below use Return, not Continue For. The rest of lst is
-                    ' dropped for this call, though those messages were already removed from the
-                    ' splitter.
-                    If mi Is Nothing Then Return
+                    ' This and the checks below use Continue For, so only the failing message is
+                    ' skipped and the rest of lst, already removed from the splitter, is still
+                    ' handled.
+                    If mi Is Nothing Then Continue For
 
                     ' Overwrites any ReadTime the decoder set with the local clock time.
                     mi.ReadTime = DateAndTime.Now
 
-                    If mi.NotifyType = NMPApp.NotifyTypes.None Then Return
+                    If mi.NotifyType = NMPApp.NotifyTypes.None Then Continue For
 
                     If mi.MemberId = "" Then
                         SI.LogInDebug("No Member id " & mi.MemberName)
-                        Return
+                        Continue For
                     End If
 
                     If mi.MachineId = "" Then
                         SI.LogInDebug("No Machine id " & mi.MemberName)
-                        Return
+                        Continue For
                     End If
                     ' CheckMachineId runs before the lookup, so the lookup uses MachineId as
                     ' CheckMachineId leaves it.
@@ -296,7 +304,7 @@ Partial Public Class ServiceFuncs
                     Dim pk As Integer = _parent._parent._EgmPkGetter.GetEGMPKFromMachine(mi.MachineId)
                     If pk = -1 Then
                         SI.LogInDebug("Cannot find machine " & mi.MachineId)
-                        Return
+                        Continue For
                     End If
 
                     Dim holder = _parent._parent._PMMachineInfoHandler.GetHolder(pk)
@@ -321,6 +329,7 @@ Partial Public Class ServiceFuncs
                                 mi.SaveMe()
                             Catch ex As Exception
                                 SI.LogException("SplitandDecode  save ", ex)
+                                Continue For
                             End Try
 
                             holder.AddToMemberDataUpdater(mi)
