@@ -16,7 +16,7 @@ Public Class stringhelper
         Dim result As String = ""
         For n As Int32 = 0 To _str.Length - 1
             ch = _str(n)
-            If Asc(ch) >= 33 AndAlso Asc(ch) < 127 Then
+            If AscW(ch) >= 33 AndAlso AscW(ch) < 127 Then
                 result += ch
             End If
         Next
