@@ -21,6 +21,8 @@ Partial Public Class ImportSpecLogic
             LineHandledCount = 0
             LineFailCount = 0
             EGMFoundCount = 0
+            NewEGmCount = 0
+            NewControllerCount = 0
         End Sub
 
         Friend Sub AddEgm(egm As DAL.OBJ.EGM)
@@ -406,7 +408,7 @@ Partial Public Class ImportSpecLogic
             End Get
             Set(value As t)
 
-                If (value.Equals(CType(0, NMPapp.EGMImportColumns))) Then  ' So that if the coltype is blank then we delete the icol
+                If (value.Equals(New t())) Then  ' So that if the coltype is blank then we delete the icol
                     _icol = Nothing
                     Exit Property
                 End If
@@ -426,7 +428,7 @@ Partial Public Class ImportSpecLogic
 
         Public ReadOnly Property isSet As Boolean Implements ILineCols.isSet
             Get
-                Return Not Me.ColType.Equals(CType(0, NMPapp.EGMImportColumns))
+                Return Not Me.ColType.Equals(New t())
             End Get
         End Property
 
@@ -962,7 +964,7 @@ Partial Public Class ImportSpecLogic
             End If
             ' Blank or non-numeric tag text leaves the stored tag number unchanged.
             If IsNumeric(Tag_Number) AndAlso
-                    egm.Tag_Number <> CDbl(Tag_Number) Then
+                    egm.Tag_Number <> CInt(Tag_Number) Then
                 egm.Tag_Number = CInt(Tag_Number)
                 logger.LogInDebug(egm.ToString() & " changed Tag_Number " & Tag_Number)
                 lstprops.Add(EGM.Prop.Tag_Number)
@@ -1075,6 +1077,7 @@ Partial Public Class ImportSpecLogic
 
         Public Sub UpdateProperties(level As Integer, lnk As DAL.OBJ.Link, lstprop As List(Of String))
             If lnk.LinkName <> Link_Name Then
+                lnk.LinkName = Link_Name
                 lstprop.Add(DAL.OBJ.Link.Prop.LinkName)
             End If
             If lnk.LinkType <> Link_Type Then
