@@ -419,10 +419,12 @@ Partial Public Class ServiceFuncs
                     End Function
                     Private Function GetDateFromString(sdate As String, amcon As DAL.OBJ.AMConnection) As DateTime
                         Dim ret_val As DateTime = New DateTime(1900, 1, 1)
-                        DateTime.TryParseExact(sdate, amcon.DateFormat,
+                        If Not DateTime.TryParseExact(sdate, amcon.DateFormat,
                                                System.Globalization.CultureInfo.InvariantCulture,
                                                Globalization.DateTimeStyles.None,
-                                               ret_val)
+                                               ret_val) Then
+                            ret_val = New DateTime(1900, 1, 1)
+                        End If
                         Return ret_val
 
                     End Function
@@ -620,6 +622,9 @@ Partial Public Class ServiceFuncs
                     ''' Orders larger amounts first, so when sorted 5000 comes before 2000.
                     ''' </summary>
                     Public Function CompareTo(other As GGLogic) As Integer Implements IComparable(Of GGLogic).CompareTo
+                        If TicketOutAmount Is Nothing OrElse other.TicketOutAmount Is Nothing Then
+                            Return If(TicketOutAmount Is Nothing, 1, 0) - If(other.TicketOutAmount Is Nothing, 1, 0)
+                        End If
                         If other.TicketOutAmount > TicketOutAmount Then
                             Return 1
                         ElseIf other.TicketOutAmount = TicketOutAmount Then
