@@ -375,10 +375,10 @@ Partial Public Class ServiceFuncs
         Public Class ResetPmHolder
             Private _lst As New List(Of Resetinfo)
             Public Sub Reset(ByVal resetno As Long)
-                _lst.Add(New Resetinfo(resetno))
                 If _lst.Count > 0 Then
                     _lst.Last.resetend = Now
                 End If
+                _lst.Add(New Resetinfo(resetno))
                 If _lst.Count > 10 Then _lst.RemoveAt(0)
 
             End Sub
