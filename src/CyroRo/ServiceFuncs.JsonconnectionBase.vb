@@ -98,6 +98,7 @@ Partial Public Class ServiceFuncs
                 For Each fi As FileInfo In fis
                     ' The year is expected at characters 0-3, the month at 5-6 and the day at 8-9
                     ' of this date part.
+                    If fi.Name.Length < "Messagelog_".Length + Now.FileDate.Length Then Continue For
                     sdate = fi.Name.Substring("Messagelog_".Length, Now.FileDate.Length)
 
                     sf = sdate.Substring(0, 4)
