@@ -122,14 +122,14 @@ Partial Public Class ServiceFuncs
 				<JsonPropertyAttribute(Order:=5)>
 				Public ReadOnly Property LossPercentageAtAlert() As Double
 					Get
-						Return _msr.PSAlertData?.Loss_Percentage
+						Return If(_msr.PSAlertData?.Loss_Percentage, 0)
 					End Get
 				End Property
 
 				<JsonPropertyAttribute(Order:=6)>
 				Public ReadOnly Property FundsInAtAlert() As Double
 					Get
-						Return _msr.PSAlertData?.Funds_InDec
+						Return If(_msr.PSAlertData?.Funds_InDec, 0)
 					End Get
 				End Property
 
@@ -143,7 +143,7 @@ Partial Public Class ServiceFuncs
 				<JsonPropertyAttribute(Order:=8)>
 				Public ReadOnly Property GamesPlayedAtAlert() As Integer
 					Get
-						Return _msr.PSAlertData?.GamesPlayed
+						Return If(_msr.PSAlertData?.GamesPlayed, 0)
 					End Get
 				End Property
 
