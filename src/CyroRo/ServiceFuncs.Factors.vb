@@ -246,7 +246,7 @@ Partial Public Class ServiceFuncs
                     Public Overrides Function GetDescription() As String
                         Dim Description As String = Me.GetType().Name
                         If Cash_In > 0 Then
-                            If IsNotInAlertBounds = False Then
+                            If IsNotInAlertBounds Then
                                 Description &= " Math.Abs(FundsOut -FundsIn)/FundsIn > Threshold"
                             Else
                                 Description &= "(Threshold - "
@@ -680,7 +680,7 @@ Partial Public Class ServiceFuncs
                 Public Overrides Function GetDescription() As String
                     Dim Description As String = Me.GetType().Name
                     If Cash_In > 0 Then
-                        If IsNotInAlertBounds = False Then
+                        If IsNotInAlertBounds Then
                             Description &= " Math.Abs(FundsOut -FundsIn)/FundsIn > Threshold"
                         Else
                             Description &= "(Threshold - "
