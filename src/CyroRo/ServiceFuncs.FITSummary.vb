@@ -769,7 +769,9 @@ Partial Public Class ServiceFuncs
                 For Each i In dict.Values
                     ' TryAdd keeps the first summary for each site key. Calling this again
                     ' adds only new sites and leaves existing totals untouched.
-                    Me._dict.TryAdd(i.PrimaryKey, New FITSummary(i, endDate))
+                    Dim fs As New FITSummary(i, endDate)
+                    If _threshold.HasValue Then fs.SetThreshold(_threshold.Value)
+                    Me._dict.TryAdd(i.PrimaryKey, fs)
                 Next
 
             End Sub
@@ -787,8 +789,9 @@ Partial Public Class ServiceFuncs
             ''' <param name="threshhold"></param>
             ''' <remarks></remarks>
             Public Sub SetThreshold(threshhold As Double)
-                ' Only summaries already in the dictionary get the value. Summaries added
-                ' later by Setsites start with the default threshold.
+                ' Summaries already in the dictionary get the value now. Summaries added
+                ' later by Setsites get the stored value when they are created.
+                _threshold = threshhold
                 For Each i In _dict.Values
                     i.SetThreshold(threshhold)
                 Next
@@ -800,6 +803,7 @@ Partial Public Class ServiceFuncs
                 End If
             End Sub
             Private _dict As New ConcurrentDictionary(Of Integer, FITSummary)
+            Private _threshold As Double? = Nothing
 
 
         End Class
