@@ -72,8 +72,7 @@ Partial Public Class ServiceFuncs
                 End Sub
                 ''' <summary>
                 ''' The procedure returns Session_ID, PrimaryKey and LongSession_ID through output
-                ''' parameters. A failure is logged and not rethrown, so callers cannot tell a
-                ''' failed save from a good one.
+                ''' parameters. A failure is logged and then rethrown to the caller.
                 ''' </summary>
                 Public Overrides Sub SaveMe() Implements ITSess.SaveMe
                     Try
@@ -84,6 +83,7 @@ Partial Public Class ServiceFuncs
                             {Prop.Session_ID, Prop.PrimaryKey, Prop.LongSession_ID})
                     Catch ex As Exception
                         SI.LogException("ITSess Save me", ex)
+                        Throw
                     End Try
                 End Sub
                 Public Function SessionEndTimeisBeforeCardTime(md As IMemberData) As Boolean Implements ITSess.SessionEndTimeisBeforeCardTime
