@@ -215,6 +215,7 @@ Partial Public Class ServiceFuncs
                                            DAL.Serv.PMMachineInfoSv.Inst.InitallPMs()
                                            Dim llist = DAL.Serv.PMMachineInfoSv.Inst.GetEgmParents(Of EGMHolder.ADLHolder.ADLPMSLogic)
                                            For Each pms In llist
+                                               lst.Add(pms)
                                                Dim egm = pms.EGM_Parent
                                                If _dictsegm.ContainsKey(egm.PrimaryKey) Then
                                                    With _dictsegm(egm.PrimaryKey)
