@@ -424,7 +424,7 @@ Partial Public Class ServiceFuncs
                 End Function
 
                 Public Function Init(lastSession As ADLTempSessionLogic) As Boolean
-                    If _lastSession IsNot Nothing Then
+                    If _lastSession Is Nothing AndAlso lastSession IsNot Nothing Then
                         _lastSession = lastSession
                         Return True
                     Else
