@@ -62,7 +62,6 @@ Partial Public Class ServiceFuncs
 
                                     End If
                                 End If
-                                lst.Add(DAL.OBJ.PMMachineInfo.Prop.TicketedFundsIn)
                             Else
                                 _pd.SetValue(pms, vc.TotalIncrement)
                                 lst.Add(_pd.Name)
@@ -178,7 +177,7 @@ Partial Public Class ServiceFuncs
                         End If
                         ' A mismatch between the summed movements and the cashable net change is
                         ' logged together with every funds-out part. The record is still returned.
-                        If totalbalchange <> cv.NetChange Then
+                        If cv IsNot Nothing AndAlso totalbalchange <> cv.NetChange Then
                             si.LogAlways("Fundsout : " & GetAllFundsoutString())
 
                             si.LogAlways("Unbalanced " & egm.ToString() & " totalbalchange " & totalbalchange & " " & cv.ToString())
