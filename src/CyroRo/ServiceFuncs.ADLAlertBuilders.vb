@@ -147,7 +147,7 @@ Partial Public Class ServiceFuncs
 
 
                     Public Overrides Sub SaveLastPK()
-                        _regMisc.LastHighCashableAMCPK = Me.LastAMCPk
+                        _regMisc.LastRundownHighCashableAMCPK = Me.LastAMCPk
                     End Sub
                     Friend Overrides ReadOnly Property CreateName As String
                         Get
@@ -332,7 +332,7 @@ Partial Public Class ServiceFuncs
                         End If
                         Dim ecl = dict.Values(0)
                         For idx = 1 To dict.Values.Count - 1
-                            If idx < dict.Values.Count - 2 Then
+                            If idx < dict.Values.Count Then
                                 ecl = ecl.IsClosest(dt, dict.Values(idx))
                             End If
                         Next
@@ -527,19 +527,19 @@ Partial Public Class ServiceFuncs
                                     Case MachineAlertTypes.SGM
                                         If EGM.MachineType = NMPApp.MachineTypes.SGM AndAlso
                                        FundsThreshold * 100 <= amc.TicketedFundsIn AndAlso
-                                       String.Join(",", amc.GGPKsIn).Count >= CountThreshold Then
+                                       String.Join(",", amc.GGPKsIn).Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries).Length >= CountThreshold Then
                                             Return True
                                         End If
                                     Case MachineAlertTypes.Both
                                         If (EGM.MachineType = NMPApp.MachineTypes.SGM Or EGM.MachineType = NMPApp.MachineTypes.SSM) AndAlso
                                        FundsThreshold * 100 <= amc.TicketedFundsIn AndAlso
-                                       String.Join(",", amc.GGPKsIn).Count >= CountThreshold Then
+                                       String.Join(",", amc.GGPKsIn).Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries).Length >= CountThreshold Then
                                             Return True
                                         End If
                                     Case MachineAlertTypes.SSM
                                         If EGM.MachineType = NMPApp.MachineTypes.SSM AndAlso
                                        FundsThreshold * 100 <= amc.TicketedFundsIn AndAlso
-                                       String.Join(",", amc.GGPKsIn).Count >= CountThreshold Then
+                                       String.Join(",", amc.GGPKsIn).Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries).Length >= CountThreshold Then
                                             Return True
                                         End If
                                 End Select
