@@ -392,6 +392,7 @@ Partial Public Class ServiceFuncs
                                 End If
                             End If
                             If SearchforfirstFundsin(amc, site, AMCList) Then
+                                Return True
                             Else
                                 If LastActivesessionSameMember Then
                                     UpdateFromAMC(amc, site)
