@@ -228,13 +228,13 @@ Partial Public Class ServiceFuncs
                 Implements IComparer(Of OBJ.EGM)
 
                 ''' <summary>
-                ''' The field used to compare is chosen from x alone. If x.updatedTime is set (not
-                ''' #1/1/1900#), only updatedTime is compared. Otherwise LastImportFileTime is used
-                ''' if set, and CreationTime as the last resort. The list is sorted ascending by
+                ''' The field used to compare is chosen from both x and y. If either updatedTime is
+                ''' set (not #1/1/1900#), only updatedTime is compared. Otherwise LastImportFileTime
+                ''' is used if either is set, and CreationTime as the last resort. The list is sorted ascending by
                 ''' this order, so Last() is the newest entry.
                 ''' </summary>
                 Public Function Compare(x As DAL.OBJ.EGM, y As DAL.OBJ.EGM) As Integer Implements IComparer(Of OBJ.EGM).Compare
-                    If x.updatedTime <> #1/1/1900# Then
+                    If x.updatedTime <> #1/1/1900# OrElse y.updatedTime <> #1/1/1900# Then
                         If x.updatedTime > y.updatedTime Then
                             Return 1
                         ElseIf x.updatedTime = y.updatedTime Then
@@ -242,7 +242,7 @@ Partial Public Class ServiceFuncs
                         Else
                             Return -1
                         End If
-                    ElseIf x.LastImportFileTime <> #1/1/1900# Then
+                    ElseIf x.LastImportFileTime <> #1/1/1900# OrElse y.LastImportFileTime <> #1/1/1900# Then
                         If x.LastImportFileTime > y.LastImportFileTime Then
                             Return 1
                         ElseIf x.LastImportFileTime = y.LastImportFileTime Then
@@ -384,6 +384,7 @@ Partial Public Class ServiceFuncs
             Public Sub clear()
                 _dictMGDefault.Clear()
                 _dictByGMD.Clear()
+                _dictByMachineid.Clear()
             End Sub
 
             Public Sub SortEgmlists()
