@@ -148,6 +148,7 @@ Partial Public Class ServiceFuncs
 							SI.LogAlways("amc already allocated wtf " & ToString() & " amc " & amc.ToString)
 							Return
 						End If
+						If Amcalreadydone(amc) Then Return
 
 						' Set before any save so the reading carries this session.
 						amc.MemberSession_ID = MemberSession_ID
