@@ -524,12 +524,12 @@ Partial Public Class ServiceFuncs
           End Sub
 
           ''' <summary>
-          ''' For read and started, atype may be either the member or the non-member type. Every
+          ''' For completed, read and started, atype may be either the member or the non-member type. Every
           ''' branch sends the non-member alert type. Any other atype sends nothing.
           ''' </summary>
           Public Sub CheckOneTestalertypesend(atype As NMPApp.PlaySafe.AlertTypes, idOne As PSLogic.PSAlertBuilder._InputDataBase, Optional idmultiorsingle As PSLogic.PSAlertBuilder._InputDataBase = Nothing, Optional lstss As System.Collections.IList = Nothing)
 
-            If atype = AlertTypes.NormalMemberSessCompleted Or atype = AlertTypes.NormalMemberSessCompleted Then
+            If atype = AlertTypes.NormalNonMemberSessCompleted Or atype = AlertTypes.NormalMemberSessCompleted Then
               If CheckOneAlertsend(AlertTypes.NormalNonMemberSessCompleted, idOne) = False Then
                 CheckMultisessionAlertType(AlertdataType.NMSessionClosed, idmultiorsingle, lstss)
               End If
