@@ -29,14 +29,14 @@ Partial Public Class ServiceFuncs
 
                     If testpso IsNot Nothing Then
 
-                        For Each ljh In _dict.Values
+                        For Each dljh In _dict.Values
                             ' This advances the LastEjl snapshot of every level, not just the one
                             ' tested, so HasIncrement is False afterwards for all of them. In test
                             ' mode the snapshot still moves in memory; only the database save is
                             ' skipped.
-                            ljh.CopyValues(True, updatetime)
+                            dljh.CopyValues(True, updatetime)
                             If bistest = False Then
-                                ljh.Save()
+                                dljh.Save()
                             End If
 
                         Next
@@ -284,6 +284,7 @@ Partial Public Class ServiceFuncs
                     End Property
                     Public Sub reversetestIncrement()
                         _ejl.currentValueGauge = _beforereverse
+                        _ejl.hitsCounter -= 1
                     End Sub
                     Public Sub CreateTestincrement()
                         ' The gauge is kept in _beforereverse so reversetestIncrement can put it
