@@ -370,13 +370,14 @@ Partial Public Class ServiceFuncs
                     SI.LastAction = "UpdatePMAdUpdateall"
                     UpdatePMAdUpdateall(ui, pm)
 
-                    ' A failure in SaveLastData is caught here, so watch data, card allocation and
-                    ' the machine info save still run.
+                    ' A failure in SaveLastData is logged and rethrown, so watch data, card allocation
+                    ' and the machine info save do not run.
                     Try
                         SI.LastAction = "ui.SaveLastData"
                         ui.SaveLastData(_parent.egm, msg, _parent.GetLValue)
                     Catch ex As Exception
-
+                        SI.LogException("SaveLastData stage " & SI.LastAction, ex)
+                        Throw
                     End Try
 
 
