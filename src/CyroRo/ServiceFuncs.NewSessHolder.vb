@@ -648,7 +648,7 @@ Partial Public Class ServiceFuncs
                         _tsessAllocated = tsess
                     End Sub
                     Public Sub DeallocateSssion(tsess As Overriders.Temp.TSessDirLogic)
-                        If tsess.MD Is Me Then
+                        If tsess.MD Is _card_In Then
                             tsess.MD = Nothing
                             tsess.MemberData_ID = 0
                             TempSesDirectSv.Inst.SaveObjectOneProperty(tsess, OBJ.TempSesDirect.Prop.MemberData_ID)
@@ -674,7 +674,7 @@ Partial Public Class ServiceFuncs
                             _card_out.Session_ID = 0
                         End If
                         If prevSessID <> _card_out.Session_ID Then
-                            _card_In.SaveSessionIdSetComplete(False)
+                            _card_out.SaveSessionIdSetComplete(False)
                             If _card_out.Session_ID > 0 AndAlso _card_In.Session_ID > 0 Then
                                 Return True
 
