@@ -238,7 +238,7 @@ Partial Public Class ServiceFuncs
                                 ' 50, the start becomes -800 and the current becomes 50, giving a
                                 ' TotalDiff of 850.
                                 Me._StartValue = -(Me._Current - Me._StartValue)
-                                UpdateIncrement(newval, idiff, ui, parent, Me._Current - Me._StartValue + newval)
+                                UpdateIncrement(newval, idiff, ui, parent, newval - Me._StartValue)
                                 DirectCast(SI, CR.Logging.LoggingClass).LogAlways(parent._parent.PDName & " reset values " & " current = " & Me._Current & " startval = " & Me._StartValue)
                             End If
 
