@@ -70,6 +70,7 @@ Partial Public Class ServiceFuncs
                         End If
                         PD.SetValue(ui.pminfo, ui.NewValue)
                     Catch ex As Exception
+                        SI.LogException("Error in PMMachineInfoHandler.EGMHolder.UpdateObject.SetValues " & PDName, ex)
                     End Try
                 End Sub
                 Overridable Function PDGetValue(obj As Object) As Object Implements PMSLogic.IFundUpdater.PDGetValue
