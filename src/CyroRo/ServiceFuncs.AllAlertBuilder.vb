@@ -453,8 +453,8 @@ Partial Public Class ServiceFuncs
                     Cash_In += tms.Cash_In
                     FundsOut += tms.Funds_Out
 
-                    If _lst.count > 0 AndAlso _lst.Last.Funds_Out = tms.TicketedFundsIn Then
-                        _MatchedTicketsOut += _lst.Last.Funds_Out
+                    If _lst.Count > 1 AndAlso _lst(_lst.Count - 2).Funds_Out = tms.TicketedFundsIn Then
+                        _MatchedTicketsOut += _lst(_lst.Count - 2).Funds_Out
                     End If
 
                     TicketedFundsIn += tms.TicketedFundsIn
@@ -479,7 +479,7 @@ Partial Public Class ServiceFuncs
                         TotalNetFundsIn += tms.NetFundsTakeOffNetFundsout
                     End If
 
-                    FirstWatchGroupData_ID = Math.Min(tms.FirstWatchGroupData_ID, FirstWatchGroupData_ID)
+                    FirstWatchGroupData_ID = If(FirstWatchGroupData_ID = 0, tms.FirstWatchGroupData_ID, Math.Min(tms.FirstWatchGroupData_ID, FirstWatchGroupData_ID))
                     LastWatchGroupData_ID = Math.Max(LastWatchGroupData_ID, tms.LastWatchGroupData_ID)
 
                 End Sub
