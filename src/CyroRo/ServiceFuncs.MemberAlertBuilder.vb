@@ -301,8 +301,8 @@ Partial Public Class ServiceFuncs
 
                 ''' <summary>
                 ''' Splits member ids into batches of at most 20 for the per-member query. For
-                ''' example, 45 distinct ids give batches of 20, 20 and 5. Repeats are only skipped
-                ''' within the current batch. With no open sessions, one empty batch is returned,
+                ''' example, 45 distinct ids give batches of 20, 20 and 5. Repeats are skipped
+                ''' across all batches. With no open sessions, one empty batch is returned,
                 ''' and Getdict skips it.
                 ''' </summary>
                 Private Function GetListOflist() As List(Of List(Of Long))
@@ -314,7 +314,7 @@ Partial Public Class ServiceFuncs
                             lst = New List(Of Long)
                             lstoflist.Add(lst)
                         End If
-                        If Not lst.Contains(tms.TempMember_ID) Then
+                        If Not lstoflist.Exists(Function(l) l.Contains(tms.TempMember_ID)) Then
                             lst.Add(tms.TempMember_ID)
                         End If
 
@@ -429,6 +429,7 @@ Partial Public Class ServiceFuncs
                 For Each lst In Me._dict.Values
                     lst.Clear()
                 Next
+                Me._listIlga.Clear()
             End Sub
 
             ''' <summary>
@@ -515,7 +516,7 @@ Partial Public Class ServiceFuncs
 
             msg = New CSVMessage(jobj, _parent._FieldDataHolder, _parent._EgmPkGetter)
             msg.Json = strblock
-            If msg.egmElectronicId.Length > 5 Then
+            If msg.egmElectronicId IsNot Nothing AndAlso msg.egmElectronicId.Length > 5 Then
                 If SI.ISTEST Then
                     ' The comparison uses local time and is strict: a message stamped 30 days ago
                     ' or earlier is dropped.
