@@ -223,6 +223,7 @@ Partial Public Class ServiceFuncs
                 LogException("Readfile2", ex)
                 Return
             End Try
+            Using sr
             sr.BaseStream.Position = 0
             spec.II.clear()
 
@@ -233,7 +234,6 @@ Partial Public Class ServiceFuncs
                 DAL.Serv.JCLinkMachineSv.Inst.MI_SetAllNotfound()
             End If
 
-            Using sr
                 While Not sr.EndOfStream
                     s = sr.ReadLine()
                     If Linecount >= spec.FileStartLine Then
