@@ -206,7 +206,7 @@ Partial Public Class ServiceFuncs
             ''' </summary>
             Public ReadOnly Property RecordedDateTime As Date
                 Get
-                    If _tgg IsNot Nothing Then
+                    If _tgg IsNot Nothing AndAlso _tgg.RecordedDateTime.HasValue Then
                         Return _tgg.RecordedDateTime.Value
                     Else
                         Return #1/1/1900#
@@ -354,11 +354,11 @@ Partial Public Class ServiceFuncs
                     If md.NotifyType = NMPApp.NotifyTypes.CardIn Then
                         Dim cmv As CardMvtLogic = Nothing
                         ' When matching is enabled, a recent card-out for the same member and
-                        ' machine is turned into the card-in. The bound passed is now plus
+                        ' machine is turned into the card-in. The bound passed is now minus
                         ' MaxMatchSeconds. If no card-out matches, a new card-in row is created
                         ' with the unknown status.
                         If _parent._si.MatchRecentCardouts Then
-                            cmv = DAL.Serv.CardMovementSv.Inst.GetLastOutMovement(md.MemberId, md.MachineId, dtnow.AddSeconds(_parent._si.MaxMatchSeconds))
+                            cmv = DAL.Serv.CardMovementSv.Inst.GetLastOutMovement(md.MemberId, md.MachineId, dtnow.AddSeconds(-_parent._si.MaxMatchSeconds))
                             If cmv IsNot Nothing Then
                                 cmv.SetCardInSave(md, dtnow, _site.PrimaryKey)
                             End If
@@ -491,7 +491,7 @@ Partial Public Class ServiceFuncs
                 Else
                     Me.DTSent = Now
                 End If
-                If Ev = NMPApp.DataEvent.StDebug Then
+                If Ev = NMPApp.DataEvent.StDebug AndAlso bas.Length >= CR.DateFMT.LongDate.Length + 2 Then
                     ' For debug events, the text runs from just after the date up to, but not
                     ' including, the final byte.
                     DataString = bas.GetStringAt(CR.DateFMT.LongDate.Length + 1, bas.Length - CR.DateFMT.LongDate.Length - 2)
