@@ -38,6 +38,7 @@ Partial Public Class ServiceFuncs
 			' Without any member data there is nothing to link.
 			If tst Is Nothing Then Return
 			Dim th = New System.Threading.Thread(New System.Threading.ThreadStart(AddressOf Initandrun))
+			_isrunning = True
 			th.Start()
 		End Sub
 
@@ -62,9 +63,9 @@ Partial Public Class ServiceFuncs
 				Dim ht2 As Hashtable = CType(ht, Hashtable)
 				Dim lst1 As List(Of WGD) = WGDSv.Inst.ZGetByEGMNullSession(Of WGD)(egm.PrimaryKey)
 				For Each wgd In lst1
-					If ht2.ContainsKey(wgd.Session_ID) Then
+					If ht2 IsNot Nothing AndAlso ht2.ContainsKey(wgd.Session_ID) Then
 						Dim sess As itSession = CType(ht2.Item(wgd.Session_ID), itSession)
-						sess.EGM_ID = CInt(wgd.Session_ID)
+						sess.EGM_ID = CInt(egm.PrimaryKey)
 						SessionSv.Inst.SaveObjectOneProperty(sess, itSession.Prop.EGM_ID)
 					End If
 				Next
@@ -448,8 +449,8 @@ Partial Public Class ServiceFuncs
 
 			' With a reset time of 06:00, a call at 05:30 returns yesterday 06:00 and a call at
 			' 07:00 returns today 06:00.
-			If dtnow.TimeOfDay >= _SiteTimeForValueReset.TimeOfDay Then
-				Return dtnow.Date + _SiteTimeForValueReset.TimeOfDay
+			If dtnow.TimeOfDay >= SiteTimeForValueReset.TimeOfDay Then
+				Return dtnow.Date + SiteTimeForValueReset.TimeOfDay
 			Else
 				Return dtnow.Date.AddDays(-1) + SiteTimeForValueReset.TimeOfDay
 			End If
