@@ -378,6 +378,7 @@ Partial Public Class ServiceFuncs
                         LastCashOut = amc.TotalFundsOut - amc.TicketsOut
                         lstprop.Add(OBJ.TempMemSessDirect.Prop.LastCashOut)
                         TicketsOut += amc.TicketsOut
+                        lstprop.Add(OBJ.TempMemSessDirect.Prop.TicketsOut)
                         lstprop.Add(OBJ.TempMemSessDirect.Prop.Session_ID)
                         Session_ID = amc.Session_ID
 
@@ -590,6 +591,7 @@ Partial Public Class ServiceFuncs
 
 
                             SI.LogAlways(" found card in on open tms Creating new one leave old one open " + md.ToString)
+                            Return newtms
 
                         Else
                             SI.LogAlways(" found card in probably repeat  " + md.ToString)
