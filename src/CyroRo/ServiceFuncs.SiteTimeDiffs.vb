@@ -61,6 +61,7 @@ Partial Public Class ServiceFuncs
                     MyBase.LastCashOut = amc.TotalFundsOut - amc.TicketsOut
                     li.Add(Prop.LastCashOut)
                     MyBase.TicketsOut += amc.TicketsOut
+                    li.Add(Prop.TicketsOut)
                     li.Add(DAL.OBJ.TempMemberSession.Prop.Session_ID)
 
                     Session_ID = amc.Session_ID
