@@ -157,11 +157,11 @@ Partial Public Class ServiceFuncs
                     Return False
                 End If
                 Dim jp = Jackpot
-                If Not amcon.SendMachineTypeAndLinkType(jp.EGMMachinetype, jp.EJLinkType) Then
-                    Return False
-                End If
                 If jp Is Nothing Then
                     Return True
+                End If
+                If Not amcon.SendMachineTypeAndLinkType(jp.EGMMachinetype, jp.EJLinkType) Then
+                    Return False
                 End If
                 ' Equal values pass. With MinJackpot 500, a RawJackpot of 500 is sent and 499.99
                 ' is not.
