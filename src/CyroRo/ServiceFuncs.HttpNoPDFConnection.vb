@@ -109,10 +109,9 @@ Partial Public Class ServiceFuncs
                         End Set
                     End Property
                     Friend Sub Add(ejl As EGMJackpotLevel)
-                        ' Each addition reads the rounded getter, so the total is a sum of amounts
-                        ' rounded to 2 places. For example, adding 0.004 to a stored 0.004 keeps
-                        ' 0.004, because the getter gives 0.00 + 0.004.
-                        CurrentValueGauge = CurrentValueGauge + ejl.currentValueGaugeDec
+                        ' Each addition sums the stored values at full precision. Rounding to 2
+                        ' places happens only when the getter is read.
+                        _CurrentValueGauge = _CurrentValueGauge + ejl.currentValueGaugeDec
 
 
                     End Sub
@@ -133,22 +132,22 @@ Partial Public Class ServiceFuncs
 
             ''' <summary>
             ''' Rows are grouped twice, by EGM_ID into Machines and by JackpotLevel into
-            ''' LevelTotals. An empty list gives two empty lists and leaves the grand total
-            ''' unchanged.
+            ''' LevelTotals. An empty list gives two empty lists and a grand total of zero.
             ''' </summary>
             Public Overrides Sub SetlinkedValues(lst As List(Of EGMJackpotLevel))
 
                 Dim Levels As Dictionary(Of Integer, Machinewithlevels.mLevels) = New Dictionary(Of Integer, Machinewithlevels.mLevels)
                 Dim MachinesToLevels As Dictionary(Of Integer, Machinewithlevels) = New Dictionary(Of Integer, Machinewithlevels)
+                _GrandTotalatGameType = 0
                 For Each ejl In lst
                     If Not MachinesToLevels.ContainsKey(ejl.EGM_ID) Then
                         MachinesToLevels.Add(ejl.EGM_ID, New Machinewithlevels(ejl))
                     Else
                         MachinesToLevels(ejl.EGM_ID).Add(ejl)
                     End If
-                    ' The grand total is not reset here, so it builds on any value the object
-                    ' already holds. Like the level totals, it adds onto the rounded getter value.
-                    Me.GrandTotalatGameType += ejl.currentValueGaugeDec
+                    ' The grand total starts from zero on each call. Like the level totals, it
+                    ' sums the stored values at full precision.
+                    _GrandTotalatGameType += ejl.currentValueGaugeDec
                     If Not Levels.ContainsKey(ejl.JackpotLevel) Then
                         ' This is a new mLevels, separate from the one inside the machine. Summing
                         ' into LevelTotals therefore never changes the per-machine level values.
@@ -205,6 +204,7 @@ Partial Public Class ServiceFuncs
                         ' The heartbeat is the single ETX byte.
                         ba.Append(ETX)
                         _con.SendBuff(ba, False)
+                        _lastmessage = Now
                     End If
                 End Sub
             End Class
