@@ -297,7 +297,7 @@ Partial Public Class ServiceFuncs
                     str = str & " Games Played: " & CStr(ad.TotalGamesPlayed) & vbCrLf
                     str = str & " Turnover: " & Format(ad.TotalTurnover, "0,0.00") & vbCrLf
                     str = str & " GamesandSAPWon: " & Format(ad.GamesandSAPWonAtAlert, "0,0.00") & vbCrLf
-                    str = str & " Average Bet: " & Format(ad.AveragBetAtAlert, "0,0.000")
+                    str = str & " Average Bet: " & Format(ad.AveragBetAtAlert, "0,0.000") & vbCrLf
                     str = str & " Ticketed Funds Out: " & Format(ad.TicketedFundsOut, "0,0.00") & vbCrLf
                     Return New CR.Bytes.ByteAppender(str)
                 End Function
