@@ -91,8 +91,8 @@ Partial Public Class ServiceFuncs
             Public ReadOnly Property TicktAmountToLong As Long
                 Get
                     Dim d As Double = 0
-                    Double.TryParse(Me.Ticket_InOut_Amount, d)
-                    ' The parse uses the current culture, and a failed parse leaves d at 0, so the
+                    Double.TryParse(Me.Ticket_InOut_Amount, Globalization.NumberStyles.Float Or Globalization.NumberStyles.AllowThousands, Globalization.CultureInfo.InvariantCulture, d)
+                    ' The parse uses the invariant culture, and a failed parse leaves d at 0, so the
                     ' amount becomes 0 cents. The Double is rounded to the nearest Long, not
                     ' truncated. So "12.50" gives 1250, and "19.99" gives 1999 even though 19.99 *
                     ' 100 is 1998.9999… as a Double.
@@ -245,8 +245,8 @@ Partial Public Class ServiceFuncs
                     End If
 
                 Next
-                ' Nothing means no candidate was complete. SplitandDecode treats this as the end
-                ' of the batch.
+                ' Nothing means no candidate was complete. SplitandDecode skips this message
+                ' and goes on with the rest of the batch.
                 Return Nothing
 
             End Function
@@ -277,9 +277,8 @@ Partial Public Class ServiceFuncs
 
                             gg.Readtime = Now
                             gg.SetShouldInsert(True)
-                            ' A non-numeric amount string throws here, and nothing is saved for
-                            ' this message.
-                            gg.TicketOutAmount = CType(mo.Ticket_InOut_Amount, Long)
+                            ' A non-numeric amount string gives an amount of 0 cents.
+                            gg.TicketOutAmount = mo.TicktAmountToLong
                             gg.TicketOutMachineNo = mo.MachineOut
                             gg.TicketOutGMID = egmOut.egmElectronicId
                             ' Ticket-out time is set to the 1900 "no time" value, and ticket-in
@@ -387,7 +386,7 @@ Partial Public Class ServiceFuncs
 
                                 gg.TicketOutDateTime = s.TicketOutDateTime
                                 gg.VenueId = egm.VenueId
-                                gg.TicketOutMachineNo = mo.MachineId
+                                gg.TicketOutMachineNo = s.TicketOutMachineNo
                                 gg.EGMIN = egm
                                 gg.TicketInGMID = egm.egmElectronicId
                                 gg.Cmd = Tickets.Commands.Insert_Ticket_In_Barcode_to_Machine
@@ -471,8 +470,8 @@ Partial Public Class ServiceFuncs
                             tp.ResetNo = Pm.ResetNo
                         End If
 
-                        ' A failed save is only logged. The steps after this block still run, so
-                        ' the machine's member link is updated even then.
+                        ' A failed save is logged and the message is dropped, so the machine's
+                        ' member link is not updated then.
                         Try
                             SI.LogInDebug("Creating " & tp.ToString)
                             tp.TimeCreated = Date.Now
@@ -482,6 +481,7 @@ Partial Public Class ServiceFuncs
 
                         Catch ex As Exception
                             SI.LogException("SplitandDecode  save ", ex)
+                            Return
                         End Try
 
                         eh.AddToMemberDataUpdater(tp)
@@ -572,14 +572,14 @@ Partial Public Class ServiceFuncs
 
                 For Each nzb In lst
                     Dim m As MappingObject = _decoder.Decode(nzb)
-                    ' Return, not a skip: any messages after one that fails to decode are not
-                    ' handled in this call.
+                    ' A skip: messages after one that fails to decode are still handled in
+                    ' this call.
                     If m Is Nothing Then
-                        Return
+                        Continue For
                     End If
 
                     If m.NotifyType = NotifyTypes.NOT_SET_ Then
-                        Return
+                        Continue For
                     End If
                     If _dict.ContainsKey(m.NotifyType) Then
                         _dict(m.NotifyType).Handleobject(m, ip)
