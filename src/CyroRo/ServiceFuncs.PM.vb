@@ -51,7 +51,7 @@ Partial Public Class ServiceFuncs
                                     ' Add a Cash_In on a later session than wgdc caps the transfer
                                     ' at the smaller amount; with 500 carried and 300 cash in, 300
                                     ' is added.
-                                    wgdc.UnallocatedCashOutFornextSession -= CashTransferedBeteweenSessions
+                                    wgdc.UnallocatedCashOutFornextSession -= Math.Min(wgdc.UnallocatedCashOutFornextSession, CType(wgd, DAL.OBJ.WatchGroupDataDirect).Cash_In)
                                 End If
 
                                 If CType(wgd, DAL.OBJ.WatchGroupDataDirect).TicketsOut > 0 Then
@@ -250,7 +250,7 @@ Partial Public Class ServiceFuncs
                         Dim he As Long = Me.HandpayAndVoucher
 
                         Dim nbm As Long = lastamc.Debit_Non_Electronic - he
-                        Dim nbm2 As Long = Me.Debit_Non_Electronic - currentamc.Credit_Electronic
+                        Dim nbm2 As Long = currentamc.Debit_Non_Electronic - he
 
                         If nbm2 < nbm Then Return currentamc
                         Return lastamc
