@@ -460,11 +460,11 @@ Partial Public Class ServiceFuncs
         End Try
         PSLogic.PSAlertBuilder.inst.Refresh()
         _MachineIdImporter2.InitRefresh()
-        ' Import failures are swallowed so a bad file cannot stop the rest of the cycle.
+        ' Import failures are logged and not rethrown so a bad file cannot stop the rest of the cycle.
         Try
             _MachineIdImporter2.ImportAllWholeFiles()
         Catch ex As Exception
-
+            LogException("ImportAllWholeFiles", ex)
         End Try
 
         ' Captured once so every step in this cycle uses the same time. A Dategetter, when
