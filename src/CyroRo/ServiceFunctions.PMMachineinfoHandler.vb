@@ -80,7 +80,7 @@ Partial Public Class ServiceFuncs
                         If RecordedDateTime IsNot Nothing Then
                             s &= "RDateTime: " & RecordedDateTime.Value.AusLongDate & " "
                         Else
-                            s = "No Recorded Date Time "
+                            s &= "No Recorded Date Time "
                         End If
                         s &= "TOAmnt: " & TicketOutAmount & " "
                         s &= "TinMch: " & TicketinMachineNo & " "
