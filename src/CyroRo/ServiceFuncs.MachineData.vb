@@ -217,7 +217,7 @@ Partial Public Class ServiceFuncs
                 Get
                     If Jval Is Nothing Then
                         Return 0
-                    ElseIf Not Jval.Value Is Nothing AndAlso Not Jval.Value.GetType Is GetType(String) AndAlso Not CStr(Jval.Value).Contains(".") Then
+                    ElseIf Not Jval.Value Is Nothing AndAlso Not Jval.Value.GetType Is GetType(String) AndAlso Not Convert.ToString(Jval.Value, System.Globalization.CultureInfo.InvariantCulture).Contains(".") Then
                         Return Jval.Value
                     End If
                     Return DBNull.Value
@@ -227,7 +227,7 @@ Partial Public Class ServiceFuncs
                 Get
                     ' Uses the LongValue test with the dot check inverted, so any non-null,
                     ' non-string value is returned by exactly one of the two.
-                    If Not Jval.Value Is Nothing AndAlso Not Jval.Value.GetType Is GetType(String) AndAlso CStr(Jval.Value).Contains(".") Then
+                    If Not Jval.Value Is Nothing AndAlso Not Jval.Value.GetType Is GetType(String) AndAlso Convert.ToString(Jval.Value, System.Globalization.CultureInfo.InvariantCulture).Contains(".") Then
                         Return Jval.Value
                     End If
                     Return DBNull.Value
@@ -272,7 +272,9 @@ Partial Public Class ServiceFuncs
                 ' Only the exact ExtraLongDate layout is accepted, parsed with the invariant
                 ' culture. A mismatch or Nothing does not throw; the function returns a date
                 ' anyway.
-                Date.TryParseExact(datestr, CR.DateFMT.ExtraLongDate, System.Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, tmpdate)
+                If Not Date.TryParseExact(datestr, CR.DateFMT.ExtraLongDate, System.Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, tmpdate) Then
+                    tmpdate = CDate(CR.DateFMT.DATENOTSET)
+                End If
 
                 Return tmpdate
 
@@ -467,12 +469,12 @@ Partial Public Class ServiceFuncs
                 End Property
                 Public Property Valuechanged As Boolean
                     Get
-                        ' While _dictIncrement exists, the value is whether any increment was
-                        ' recorded, and the stored flag is not read.
+                        ' While _dictIncrement exists, the value is whether the stored flag is set
+                        ' or any increment was recorded.
                         If _dictIncrement Is Nothing Then
                             Return _bvaluechanged
                         Else
-                            Return _dictIncrement.Count > 0
+                            Return _bvaluechanged OrElse _dictIncrement.Count > 0
                         End If
 
                     End Get
