@@ -256,9 +256,9 @@ Partial Public Class ServiceFuncs
                 Do
                     Dim bix As Integer = MyBase._ba.IndexOf(endchar)
                     If bix > -1 Then
-                        ' The cut length counts the end markers. For example, an end byte at index
-                        ' 9 with one end character removes 10 bytes.
-                        Dim ba As ByteAppender = MyBase._ba.RemoveStart1(bix + _spl.EndChars.Length)
+                        ' The cut ends at the end byte, the last end character. For example, an end
+                        ' byte at index 9 removes 10 bytes.
+                        Dim ba As ByteAppender = MyBase._ba.RemoveStart1(bix + 1)
                         ' A chunk that does not begin with the start byte is still removed from
                         ' the buffer, but it is discarded.
                         If ba.IndexOf(_spl.StartingCharacterByte) = 0 Then
@@ -344,23 +344,24 @@ Partial Public Class ServiceFuncs
 
                 Dim ss As String = ""
                 Dim bix As Integer
+                Dim eix As Integer
 
                 Do
                     ss = MyBase._ba.GetString
 
-                    bix = ss.IndexOf(_spl.EndChars)
+                    eix = ss.IndexOf(_spl.EndChars)
                     ' Nothing is removed until an end string is present in the buffer.
-                    If bix > -1 Then
+                    If eix > -1 Then
 
                         bix = ss.IndexOf(_spl.StartChars)
                         If bix > -1 Then
-                            Dim ba As ByteAppender = MyBase._ba.RemoveStart1(bix + +1)
+                            Dim ba As ByteAppender = MyBase._ba.RemoveStart1(eix + _spl.EndChars.Length)
                             If ba.Length >= _spl.MinLength Then
                                 lst.Add(ba)
 
                             End If
                         Else
-                            MyBase._ba.RemoveStart1(bix + +1)
+                            MyBase._ba.RemoveStart1(eix + _spl.EndChars.Length)
                         End If
 
                     Else
