@@ -89,7 +89,8 @@ Module StringExtensions
         If aString = comareobj Then Return True
         If comareobj.Length < len Then
             len = comareobj.Length
-        ElseIf aString.Length < len Then
+        End If
+        If aString.Length < len Then
             Return False
         End If
         Return (aString.Substring(aString.Length - CInt(len))) = (comareobj.ToString.Substring(comareobj.Length - CInt(len)))
