@@ -45,7 +45,7 @@ Module DateExtensions
     End Function
     <Runtime.CompilerServices.Extension()>
     Function DevExpressLongDate(dt As Date) As String
-        DevExpressLongDate = dt.ToString("{0:dd/MM/yyyy HH:mm:ss}")
+        DevExpressLongDate = dt.ToString("dd/MM/yyyy HH:mm:ss")
     End Function
     ''' <summary>
     ''' The slash and colon follow the current culture's separators, so output can differ between
@@ -66,7 +66,7 @@ Module DateExtensions
     End Function
 
     <Runtime.CompilerServices.Extension()>
-    Function ConvertAusLongDate(dt As Date, str As String) As Boolean
+    Function ConvertAusLongDate(ByRef dt As Date, str As String) As Boolean
         Return Date.TryParseExact(str, "dd/MM/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt)
     End Function
     ''' <summary>
@@ -102,7 +102,7 @@ Module DateExtensions
     End Function
 
     <Runtime.CompilerServices.Extension()>
-    Function ConvertAusExtraLongDate(dt As Date, str As String) As Boolean
+    Function ConvertAusExtraLongDate(ByRef dt As Date, str As String) As Boolean
         Return Date.TryParseExact(str, "dd/MM/yyyy HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt)
     End Function
     <Runtime.CompilerServices.Extension()>
