@@ -101,7 +101,8 @@ Namespace Versions
                         Exit Sub
                     End If
                     ' After StopMe, the old thread gets up to 10 seconds to finish before a new
-                    ' one starts.
+                    ' one starts; one still busy then ends its loop at its next check, as it is
+                    ' no longer the worker.
                     If _thread IsNot Nothing Then _thread.Join(TimeSpan.FromSeconds(10))
                     _stopping = False
                     _thread = New Thread(Sub() WorkerLoop(comps, openConnection)) _
@@ -121,14 +122,16 @@ Namespace Versions
             Try
                 _stopping = True
                 _wake.Set()
-                For Each watcher In _watchers
-                    Try
-                        watcher.EnableRaisingEvents = False
-                        watcher.Dispose()
-                    Catch
-                    End Try
-                Next
-                _watchers.Clear()
+                SyncLock _watchers
+                    For Each watcher In _watchers
+                        Try
+                            watcher.EnableRaisingEvents = False
+                            watcher.Dispose()
+                        Catch
+                        End Try
+                    Next
+                    _watchers.Clear()
+                End SyncLock
             Catch
             End Try
         End Sub
@@ -175,7 +178,7 @@ Namespace Versions
                 ' Watchers are created once per worker start. A folder that does not exist then is
                 ' not watched.
                 Watch(comps)
-                While Not _stopping
+                While Not _stopping AndAlso Thread.CurrentThread Is _thread
                     ' Only the first pass after a start logs Current and NothingToStore; later
                     ' passes log changes and failures only.
                     Dim results = RunOnce(comps, openConnection, logCurrent:=firstPass)
@@ -198,7 +201,7 @@ Namespace Versions
                     _wake.WaitOne(wait)
                     ' the next pass starts only when the watched folders
                     ' have stopped changing for SettleTime
-                    While Not _stopping
+                    While Not _stopping AndAlso Thread.CurrentThread Is _thread
                         ' _lastChangeTicks starts at 0, so without any change the wait ends at
                         ' once. Interlocked.Read keeps the 64-bit read whole while the event
                         ' handler writes it.
@@ -230,7 +233,13 @@ Namespace Versions
                     AddHandler w.Deleted, AddressOf OnFolderChanged
                     AddHandler w.Renamed, AddressOf OnFolderChanged
                     w.EnableRaisingEvents = True
-                    _watchers.Add(w)
+                    SyncLock _watchers
+                        If _stopping Then
+                            w.Dispose()
+                        Else
+                            _watchers.Add(w)
+                        End If
+                    End SyncLock
                 Catch
                 End Try
             Next
@@ -368,8 +377,12 @@ Namespace Versions
                 Next
             Finally
                 Try
-                    ' Closing the connection also releases the session-owned application lock.
-                    If con IsNot Nothing Then con.Dispose()
+                    ' The pool is cleared first, so closing the connection ends the session and
+                    ' releases the session-owned application lock.
+                    If con IsNot Nothing Then
+                        SqlConnection.ClearPool(con)
+                        con.Dispose()
+                    End If
                 Catch
                 End Try
             End Try
