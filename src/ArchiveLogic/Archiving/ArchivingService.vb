@@ -437,6 +437,8 @@ Public Class WGDArchiver
         Catch ex As Exception
             If ex.Message.ToUpper.Contains("NOT FOUND") Then Return False
             Return True
+        Finally
+            serviceController.Dispose()
         End Try
         Return False
     End Function
