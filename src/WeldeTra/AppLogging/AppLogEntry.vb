@@ -37,7 +37,7 @@ Namespace AppLogging
 		Public ReadOnly Property DetailPreview() As String
 			Get
 				If String.IsNullOrEmpty(Detail) Then Return ""
-				Dim s = Detail.Replace("\n", " ").Replace(ChrW(9), " ").Trim()
+				Dim s = Detail.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ").Replace(ChrW(9), " ").Trim()
 				' Caps the preview at 200 characters plus "...", so a 250-character detail shows
 				' as 203 characters.
 				Return If(s.Length <= 200, s, s.Substring(0, 200) & "...")
