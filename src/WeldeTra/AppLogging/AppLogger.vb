@@ -868,7 +868,8 @@ Public Class AppLogger
             n = Reg.AIShitRegSettings.Inst.AppLogRetentionDays
         Catch
         End Try
-        Return If(n < 1 OrElse n = 14, ServerPcCacheMinutes, n)
+        Const DefaultRetentionDays As Integer = 60
+        Return If(n < 1, DefaultRetentionDays, n)
     End Function
 
     Public Sub Purge()
