@@ -475,6 +475,7 @@ Public NotInheritable Class ClientLogUploader
                                          False, FullLogging.Active,
                                          Notes(If(_isServerPc, ServerPcNote(), ""), why), _lastSentAt,
                                          mine.SentToday + MyAppLogBytesToday(), Date.Today)
+                Recovered()
                 _lastError = why
             End Using
 
@@ -489,8 +490,6 @@ Public NotInheritable Class ClientLogUploader
                 _sentOnce = True
                 Log(lv, "CLIENT_LOG_SENT: " & sentFiles & " file(s), " & (rawBytes \ 1024) & " KB of log sent to the server as " & (gzBytes \ 1024) & " KB (" & sentChunks & " insert(s)).", AppLogFields.Build("files", sentFiles, "chunks", sentChunks, "raw_bytes", rawBytes, "gz_bytes", gzBytes, "full", If(FullLogging.Active, "on", "off")))
             End If
-
-            Recovered()
 
             ' when capped, the next upload is just after midnight
             If capped Then nextWait = Date.Today.AddDays(1).AddMinutes(1) - Date.Now
@@ -928,8 +927,8 @@ Public NotInheritable Class ClientLogUploader
         If _failures > 0 Then
             Log(AppLogLevel.Info, "CLIENT_LOG_SETTINGS: the server answered again after " & _failures & " failed attempt(s).", AppLogFields.Build("failures", _failures))
         End If
+        If _failures > 0 Then _lastError = ""
         _failures = 0
-        _lastError = ""
     End Sub
 
     Private Shared Sub Log(level As AppLogLevel, message As String, fields As String, Optional detail As String = Nothing)
