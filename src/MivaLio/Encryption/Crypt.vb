@@ -277,6 +277,7 @@ Public Class DorbezoCrypt
 
 
         Dim bte() As Byte = CType(_rgb.GetRandBytes(BUFSIZE).Clone(), Byte())
+        If buff.Length > bte.Length Then ReDim Preserve bte(buff.Length - 1)
         If _encbytes Is Nothing Then
             _encbytes = get256Bytes()
         End If
@@ -292,6 +293,7 @@ Public Class DorbezoCrypt
 
     Public Shared Function DecyptBytes(ByVal buff() As Byte) As Byte()
         Dim bte(BUFSIZE - 1) As Byte
+        If buff.Length > bte.Length Then ReDim Preserve bte(buff.Length - 1)
 
         If _encbytes Is Nothing Then
             _encbytes = get256Bytes()
