@@ -36,7 +36,7 @@ Namespace Splitters
                 If intFoundAt > -1 Then
                     ' Everything up to the marker is removed from the buffer, whether or not it is
                     ' then kept.
-                    itm = _ba.RemoveStart1(intFoundAt + _EndChars.Length)
+                    itm = _ba.RemoveStart1(intFoundAt + 1)
                     ' Chunks not starting with the start byte, or shorter than _minlength, are
                     ' discarded rather than left in the buffer.
                     If itm.IndexOf(StartingCharacterByte) = 0 Then
@@ -162,19 +162,22 @@ Namespace Splitters
 
 
 
-                    ' Once an end marker is present, the cut is made at the first char of the
-                    ' start marker, inclusive. For example, found at 3 removes 4 bytes.
+                    Dim intEndAt As Integer = intFoundAt
+                    ' Once an end marker is present, bytes before the start marker are dropped,
+                    ' and a message runs from the start marker through the end marker.
                     intFoundAt = sMessages.IndexOf(_startChars)
-                    If intFoundAt > -1 Then
+                    If intFoundAt > 0 Then
+                        _ba.RemoveStart1(intFoundAt)
+                    ElseIf intFoundAt = 0 Then
 
-                        Dim itm As ByteAppender = _ba.RemoveStart1(intFoundAt + 1)
+                        Dim itm As ByteAppender = _ba.RemoveStart1(intEndAt + _EndChars.Length)
                         If itm.Length >= _minlength Then
                             lstev.Add(itm)
                         End If
 
                     Else
 
-                        _ba.RemoveStart1(intFoundAt + 1)
+                        _ba.RemoveStart1(intEndAt + _EndChars.Length)
                     End If
 
                 Else
