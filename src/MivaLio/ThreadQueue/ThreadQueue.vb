@@ -13,6 +13,7 @@ Namespace ThreadQueue
         Private _lastCount As Long
         Protected _del As Action(Of t)
         Private _th As Threading.Thread
+        Private ReadOnly _startLock As New Object
         Protected _InternalStoppedorNotStarted As Boolean = True
         Sub New()
 
@@ -25,11 +26,13 @@ Namespace ThreadQueue
             LogInDebug("add to que count  = " & Que.Count)
             ' A worker is started only while the flag says none is running. The flag is cleared
             ' before Start, so adds that follow do not start a second thread.
-            If _InternalStoppedorNotStarted Then
-                _InternalStoppedorNotStarted = False
-                _th = New Threading.Thread(AddressOf workerFunc)
-                _th.Start()
-            End If
+            SyncLock _startLock
+                If _InternalStoppedorNotStarted Then
+                    _InternalStoppedorNotStarted = False
+                    _th = New Threading.Thread(AddressOf workerFunc)
+                    _th.Start()
+                End If
+            End SyncLock
             ' Logs only when the count has moved more than 100 since the last logged count. For
             ' example, last logged 0 and now 101 logs, then stores 101.
             If Math.Abs(_lastCount - Que.Count) > 100 Then
@@ -43,10 +46,16 @@ Namespace ThreadQueue
                 Do
                     Wait()
                     If _InternalStoppedorNotStarted Then Exit Do
-                    ThreadFunctions()
+                    Try
+                        ThreadFunctions()
+                    Catch ex As Exception When Not TypeOf ex Is Threading.ThreadAbortException
+                        LogAlways("que item handler failed: " & ex.ToString())
+                    End Try
                 Loop Until _InternalStoppedorNotStarted
             Catch ex As Threading.ThreadAbortException
-
+                SyncLock _startLock
+                    _InternalStoppedorNotStarted = True
+                End SyncLock
             End Try
         End Sub
         ''' <summary>
@@ -66,8 +75,12 @@ Namespace ThreadQueue
                 End If
             Else
 
-                LogInDebug("que count 0 stopped")
-                _InternalStoppedorNotStarted = True
+                SyncLock _startLock
+                    If Que.Count = 0 Then
+                        LogInDebug("que count 0 stopped")
+                        _InternalStoppedorNotStarted = True
+                    End If
+                End SyncLock
             End If
         End Sub
         Protected Overridable Sub Wait()
