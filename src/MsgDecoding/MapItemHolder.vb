@@ -172,6 +172,7 @@ Public Class MapItemHolder
     Private Sub ClearSubItems()
         ' Only direct children are reset, so results from an earlier message do not linger when a
         ' part is absent this time.
+        If MapItem_List Is Nothing Then Return
         For Each mi As MapItemHolder In MapItem_List
             mi._serror = ""
             mi._MessageString = ""
@@ -396,8 +397,9 @@ Public Class MapItemHolder
             GetFromendOrientedFixedLenString = msg
         End If
 
-        ' The value returned comes from this block, which checks the length again and rejects a
-        ' positive start on a read-to-end trailer.
+        ' When the first check passes, the value returned comes from this block, which checks the
+        ' length again and rejects a positive start on a read-to-end trailer.
+        If berror Then Return msg
         If ReadToEnd = False Then
             If msg.Length < msg.Length + MessageStart + MessageLen Then
                 SetError("message length too short ")
@@ -700,7 +702,7 @@ Public Class MapItemHolder
     End Interface
 
     Public Function GetNewClone() As IMapItem Implements IMapItem.GetNewClone
-        Builder.GetNewMapHolder(m)
+        Return Builder.GetNewMapHolder(m)
     End Function
 
     Public Overrides Function ToString() As String
