@@ -484,7 +484,7 @@ Public Class ReportcolumnBuilder
                 col = dict(gcol.FieldName)
                 UpdateEricolumn(gcol, col, totwidth)
             Else
-                col = New ERIColumn
+                col = New t
                 ' Only new columns get ri as parent. Existing entries keep whatever parent they
                 ' already have.
                 col.EReport_Parent = ri
