@@ -117,10 +117,11 @@ Public Class frmCashTrack2
         Dim rep As New AMReportLogic.HistoryIncTemp.CashTrackReport(Me.WatchGroupDataBindingSource.DataSource)
         rep.Init()
         rep.BuildReportGet()
-        Dim frm As New frmReportPreview(rep)
+        Using frm As New frmReportPreview(rep)
 
-        frm.WindowState = FormWindowState.Maximized
-        frm.ShowDialog()
+            frm.WindowState = FormWindowState.Maximized
+            frm.ShowDialog()
+        End Using
         ' ShowDialog blocks, so attachments are cleared only after the preview has closed.
         rep.ClearAttachments()
     End Sub
