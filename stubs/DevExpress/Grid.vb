@@ -514,6 +514,10 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If rowHandle < 0 AndAlso rowHandle <> GridControl.InvalidRowHandle AndAlso -rowHandle - 1 < _groupRows.Count Then Return _groupRows(-rowHandle - 1).FirstOrDefault()
             Return Nothing
         End Function
+        Public Function GetDataRowHandleByGroupRowHandle(groupRowHandle As Integer) As Integer
+            If groupRowHandle >= 0 OrElse groupRowHandle = GridControl.InvalidRowHandle OrElse -groupRowHandle - 1 >= _groupRows.Count Then Return groupRowHandle
+            Return _rows.IndexOf(_groupRows(-groupRowHandle - 1).FirstOrDefault())
+        End Function
         Public Function GetFocusedRow() As Object
             Return GetRow(FocusedRowHandle)
         End Function

@@ -115,7 +115,7 @@ Public Class FrmHistoryBuilderBase
     Protected Overridable Sub GridView1_CustomDrawGroupRow(sender As Object, e As RowObjectCustomDrawEventArgs) Handles gvGroupData.CustomDrawGroupRow
         Dim view As GridView = TryCast(sender, GridView)
         Dim info As DevExpress.XtraGrid.Views.Grid.ViewInfo.GridGroupRowInfo = TryCast(e.Info, DevExpress.XtraGrid.Views.Grid.ViewInfo.GridGroupRowInfo)
-        Dim r As WGD = view.GetRow(e.RowHandle)
+        Dim r As WGD = view.GetRow(view.GetDataRowHandleByGroupRowHandle(e.RowHandle))
         ' Only rows grouped by the builder's group field get their header text from the row's
         ' data.
         If info.Column.FieldName = _Colbuilder.GroupField Then
