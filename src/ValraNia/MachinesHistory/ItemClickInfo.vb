@@ -93,9 +93,9 @@ Public Class ItemClickInfo
     Function GetWGDSearchAmounts(egmddict As frmhistoryBuilder.Egmdict, scf As DAL.OBJ.SiteConfigSetting) As List(Of WGD)
         Select Case FieldName
             Case prop.ElectronicFundsInDec, prop.TicketedFundsInDec, prop.Cash_InDec
-                TempMainArchived.AllWatchGroupData.Inst.SearchWatchAmountFundsOut(Wd, FundmultAmt)
+                Return TempMainArchived.AllWatchGroupData.Inst.SearchWatchAmountFundsOut(Wd, FundmultAmt)
             Case prop.Funds_OutDec
-                TempMainArchived.AllWatchGroupData.Inst.SearchWatchAmountFundsin(Wd, FundmultAmt)
+                Return TempMainArchived.AllWatchGroupData.Inst.SearchWatchAmountFundsin(Wd, FundmultAmt)
         End Select
         Return New List(Of WGD)
     End Function
