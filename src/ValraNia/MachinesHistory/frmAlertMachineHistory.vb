@@ -191,6 +191,7 @@ Public Class frmAlertMachineHistory
 
         rpti.WindowState = FormWindowState.Maximized
         rpti.ShowDialog()
+        rpti.Dispose()
         _RptMaker.ClearAttachments()
 
         Return
@@ -220,7 +221,7 @@ Public Class frmAlertMachineHistory
     ''' </summary>
     Private Sub gvGroupData_CustomDrawGroupRow(sender As Object, e As DevExpress.XtraGrid.Views.Base.RowObjectCustomDrawEventArgs) Handles gvGroupData.CustomDrawGroupRow
         Dim gv = DirectCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
-        Dim wg = CType(gv.GetRow(e.RowHandle), WGD)
+        Dim wg = CType(gv.GetRow(gv.GetDataRowHandleByGroupRowHandle(e.RowHandle)), WGD)
         If wg IsNot Nothing Then
             If wg.UpdateTime <= _ad.updatedTime Then
                 e.Appearance.ForeColor = _ad.GetColor
@@ -230,7 +231,7 @@ Public Class frmAlertMachineHistory
 
     Private Sub GridViewPress_CustomDrawRowFooterCell(sender As Object, e As DevExpress.XtraGrid.Views.Grid.FooterCellCustomDrawEventArgs) Handles gvGroupData.CustomDrawRowFooterCell
         Dim gv = DirectCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
-        Dim wg = CType(gv.GetRow(e.RowHandle), WGD)
+        Dim wg = CType(gv.GetRow(gv.GetDataRowHandleByGroupRowHandle(e.RowHandle)), WGD)
         If wg Is Nothing Then Return
         If wg.UpdateTime <= _ad.updatedTime Then
             e.Appearance.ForeColor = _ad.GetColor
