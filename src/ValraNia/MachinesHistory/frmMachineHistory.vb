@@ -44,10 +44,10 @@ Public Class frmMachineHistory
         elist = DAL.Serv.EGMSv.Inst.GetByMachineId
         Dim newlist As New List(Of DAL.OBJ.EGM) ' this is the pruned list of actual ones With machine data
         'sort out ones without a machine id from phony.
-        For Each egm In elist
+        For Each mEgm As DAL.OBJ.EGM In elist
             ' Drops entries whose MachineID is empty or Nothing.
-            If egm.MachineID <> "" Then
-                newlist.Add(egm)
+            If mEgm.MachineID <> "" Then
+                newlist.Add(mEgm)
             End If
         Next
         'Sort the new list.
