@@ -44,6 +44,7 @@ Public MustInherit Class SerialiserObject(Of t)
             End If
             XMLSerialise(sPath, serr)
         Catch ex As Exception
+            serr = ex.Message
         End Try
     End Sub
     Public Sub XMLSerialise(_path As String, ByRef serr As String)
