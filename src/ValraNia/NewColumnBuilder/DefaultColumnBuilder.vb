@@ -150,6 +150,7 @@ Namespace NewColumnBuilder
                 Implements CRD.GridUtilities.CustomSummaryDict.ISummaryCalcer
                 Dim _wgd As WGD
                 Public Sub Start() Implements CRD.GridUtilities.CustomSummaryDict.ISummaryCalcer.Start
+                    _wgd = Nothing
                 End Sub
 
                 Public Sub Incvalues(ByVal view As DevExpress.XtraGrid.Views.Grid.GridView, ByVal e As DevExpress.Data.CustomSummaryEventArgs) Implements CRD.GridUtilities.CustomSummaryDict.ISummaryCalcer.Incvalues
@@ -169,6 +170,7 @@ Namespace NewColumnBuilder
                 Implements CRD.GridUtilities.CustomSummaryDict.ISummaryCalcer
                 Dim _wgd As WGD
                 Public Sub Start() Implements CRD.GridUtilities.CustomSummaryDict.ISummaryCalcer.Start
+                    _wgd = Nothing
                 End Sub
 
                 Public Sub Incvalues(ByVal view As DevExpress.XtraGrid.Views.Grid.GridView, ByVal e As DevExpress.Data.CustomSummaryEventArgs) Implements CRD.GridUtilities.CustomSummaryDict.ISummaryCalcer.Incvalues
@@ -297,7 +299,8 @@ Namespace NewColumnBuilder
         ''' builder. The method is Overridable, so subclasses can supply their own header.
         ''' </summary>
         Protected Overridable Sub gvGroupData_CustomDrawGroupRow(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowObjectCustomDrawEventArgs) Handles gvGroupData.CustomDrawGroupRow
-            Dim obj As WGD = CType(CType(sender, DevExpress.XtraGrid.Views.Grid.GridView).GetRow(e.RowHandle), WGD)
+            Dim gv = CType(sender, DevExpress.XtraGrid.Views.Grid.GridView)
+            Dim obj As WGD = CType(gv.GetRow(gv.GetDataRowHandleByGroupRowHandle(e.RowHandle)), WGD)
             If obj IsNot Nothing Then
                 Dim info As DevExpress.XtraGrid.Views.Grid.ViewInfo.GridGroupRowInfo = TryCast(e.Info, DevExpress.XtraGrid.Views.Grid.ViewInfo.GridGroupRowInfo)
                 If (info IsNot Nothing) Then
