@@ -35,17 +35,18 @@ Public Class Replacemachines
                             If replaceids.ContainsKey(egm) Then
                                 line = line.ReplacenextWord("EGM", replaceids(egm).MachineID)
                             Else
+                                If counter >= ids.Count Then
+                                    ' Once every real machine has been used, this new placeholder
+                                    ' starts again from the first machine, so two placeholders can
+                                    ' share one machine.
+                                    counter = 0
+                                    frm.LogMessage("reset index")
+                                End If
                                 If counter < ids.Count Then
                                     Dim t As frmTestInputConnectionFileUpdate.egml = ids(counter)
                                     counter += 1
                                     replaceids.Add(egm, t)
                                     line = line.ReplacenextWord("EGM", t.MachineID)
-                                Else
-                                    ' Once every real machine has been used, this line keeps its
-                                    ' placeholder. The next new placeholder starts again from the
-                                    ' first machine, so two placeholders can share one machine.
-                                    counter = 0
-                                    frm.LogMessage("reset index")
                                 End If
 
                             End If
@@ -76,6 +77,7 @@ Public Class Replacemachines
                 End Using
             End If
         End If
+        PFile.Dispose()
         MsgBox("complete")
     End Sub
 
