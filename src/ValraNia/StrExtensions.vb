@@ -49,8 +49,9 @@ Module StrExtensions
     Public Function GetNextWord(ByVal mystr As String, search As String) As String
 
         Dim ifound As Integer = mystr.IndexOf(search)
-        If ifound > 0 Then
+        If ifound > -1 Then
             ifound = mystr.IndexOf(" ", ifound)
+            If ifound = -1 Then Return ""
             ifound += 1
             Dim iLast As Integer = mystr.IndexOf(" ", ifound - 1)
             If iLast > -1 Then
@@ -71,8 +72,9 @@ Module StrExtensions
     Public Function ReplacenextWord(ByVal mystr As String, search As String, substitute As String) As String
 
         Dim ifound As Integer = mystr.IndexOf(search)
-        If ifound > 0 Then
+        If ifound > -1 Then
             ifound = mystr.IndexOf(" ", ifound)
+            If ifound = -1 Then Return mystr
             ifound += 1
             Dim iLast As Integer = mystr.IndexOf(" ", ifound - 1)
             If iLast > -1 Then
