@@ -21,7 +21,7 @@ Public Class frmAMCDebug
     End Sub
 
     Private Sub frmMetervGGData_Load(sender As Object, e As EventArgs) Handles Me.Load
-        If File.Exists("testgmetergvvdatlayout1.xml") Then
+        If File.Exists("testgmetergvvdatlayout.xml") Then
             Me.GridView1.RestoreLayoutFromXml("testgmetergvvdatlayout.xml")
         End If
         SetDatasource()
