@@ -40,12 +40,13 @@ Public Class frmAMLMiscAlerts:Inherits Form
     End Sub
 
     Private Sub BarAdd_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BarAdd.ItemClick
-        Dim AddAlert = New frmAMLMiscEdit
+        Using AddAlert = New frmAMLMiscEdit
         If AddAlert.ShowDialog = DialogResult.OK Then
             ' The whole list is reloaded so new rows arrive as AMLMisc.
             AMLMiscAlertBindingSource.DataSource = AMLMiscAlert.DB.GetAllByNameOf(Of AMLMisc)()
             GridView1.RefreshData
         End If
+        End Using
     End Sub
 
     Private Sub BarDelete_ItemClick(sender As Object, e As ItemClickEventArgs) Handles BarDelete.ItemClick
@@ -72,11 +73,12 @@ Public Class frmAMLMiscAlerts:Inherits Form
     Private Sub barEdit_ItemClick(sender As Object, e As ItemClickEventArgs) Handles barEdit.ItemClick
         Dim focus = TryCast(GridView1.FocusedRowObject, AMLMiscAlert)
         If focus IsNot Nothing Then
-            Dim frm = New frmAMLMiscEdit(focus)
+            Using frm = New frmAMLMiscEdit(focus)
             If frm.ShowDialog = DialogResult.OK Then
                 AMLMiscAlertBindingSource.DataSource = AMLMiscAlert.DB.GetAllByNameOf(Of AMLMisc)()
                 GridView1.RefreshData
             End If
+            End Using
         End If
     End Sub
 
