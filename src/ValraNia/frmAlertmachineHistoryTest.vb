@@ -86,7 +86,7 @@ Public Class frmAlertmachineHistoryTest
         End Sub
 
         Protected Overrides Sub gvGroupData_CustomDrawGroupRow(sender As Object, e As RowObjectCustomDrawEventArgs)
-            Dim rowData = TryCast(gvGroupData.GetRow(e.RowHandle), WGD)
+            Dim rowData = TryCast(gvGroupData.GetRow(gvGroupData.GetDataRowHandleByGroupRowHandle(e.RowHandle)), WGD)
             If rowData IsNot Nothing Then
                 Dim hinfo = TryCast(e.Info, GridGroupRowInfo)
                 If hinfo IsNot Nothing Then
@@ -218,6 +218,7 @@ Public Class frmAlertmachineHistoryTest
         Dim frmprev = New frmReportPreview(_RptMaker)
         frmprev.WindowState = FormWindowState.Maximized
         frmprev.ShowDialog()
+        frmprev.Dispose()
 
         ' ShowDialog blocks, so attachments are cleared only after the preview is closed.
         _RptMaker.ClearAttachments()
