@@ -306,7 +306,7 @@ Partial Class frmAllEgms
         '
         'colLastImportFileTime
         '
-        Me.colLastImportFileTime.DisplayFormat.FormatString = "dd/MM/yyyy hh:mm:ss"
+        Me.colLastImportFileTime.DisplayFormat.FormatString = "dd/MM/yyyy HH:mm:ss"
         Me.colLastImportFileTime.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.colLastImportFileTime.FieldName = "LastImportFileTime"
         Me.colLastImportFileTime.Name = "colLastImportFileTime"
@@ -317,7 +317,7 @@ Partial Class frmAllEgms
         '
         'colupdatedTime
         '
-        Me.colupdatedTime.DisplayFormat.FormatString = "dd/MM/yyyy hh:mm:ss"
+        Me.colupdatedTime.DisplayFormat.FormatString = "dd/MM/yyyy HH:mm:ss"
         Me.colupdatedTime.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.colupdatedTime.FieldName = "updatedTime"
         Me.colupdatedTime.Name = "colupdatedTime"
@@ -328,7 +328,7 @@ Partial Class frmAllEgms
         '
         'colCreationTime
         '
-        Me.colCreationTime.DisplayFormat.FormatString = "dd/MM/yyyy hh:mm:ss"
+        Me.colCreationTime.DisplayFormat.FormatString = "dd/MM/yyyy HH:mm:ss"
         Me.colCreationTime.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.colCreationTime.FieldName = "CreationTime"
         Me.colCreationTime.Name = "colCreationTime"
