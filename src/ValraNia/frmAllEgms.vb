@@ -144,9 +144,10 @@ Public Class frmAllEgms
             Exit Sub
         End If
 
-        Dim frmdelete As New frmEGMDelete(workList)
-        ' The grid reloads only when the delete dialog returns OK.
-        If frmdelete.ShowDialog() = DialogResult.OK Then _FormgridH.SetDataSourceRefresh()
+        Using frmdelete As New frmEGMDelete(workList)
+            ' The grid reloads only when the delete dialog returns OK.
+            If frmdelete.ShowDialog() = DialogResult.OK Then _FormgridH.SetDataSourceRefresh()
+        End Using
 
     End Sub
 
@@ -154,7 +155,7 @@ Public Class frmAllEgms
         ' Disabling the button stops a second RunWorkerAsync while the worker is busy, which would
         ' throw. It is re-enabled on completion.
         BarCheckDataFound.Enabled = False
-        BackgroundWorker1.RunWorkerAsync()
+        BackgroundWorker1.RunWorkerAsync(getfilteredlist())
     End Sub
 
     Private Function getfilteredlist() As Object
@@ -173,14 +174,14 @@ Public Class frmAllEgms
     End Function
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        Dim filteredlist As List(Of DAL.OBJ.EGM) = getfilteredlist()
+        Dim filteredlist As List(Of DAL.OBJ.EGM) = CType(e.Argument, List(Of DAL.OBJ.EGM))
         Dim removefromlist As New List(Of DAL.OBJ.EGM)
 
         Dim ioverall As Integer
         For Each egm As DAL.OBJ.EGM In filteredlist
-            ' The lookup window is the two years before now; a machine with a record there gets
+            ' The lookup window is the two years before now; a machine with no record there gets
             ' DataFound False, and all others get True.
-            If AllWatchGroupData.Inst.FindEGM(egm.PrimaryKey, Now.AddYears(-2)) IsNot Nothing Then
+            If AllWatchGroupData.Inst.FindEGM(egm.PrimaryKey, Now.AddYears(-2)) Is Nothing Then
                 removefromlist.Add(egm)
                 egm.DataFound = False
             Else
@@ -201,6 +202,13 @@ Public Class frmAllEgms
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            BarProgress.Caption = "Check failed"
+            BarRunDelete.Enabled = False
+            BarCheckDataFound.Enabled = True
+            MsgBox(e.Error.Message)
+            Exit Sub
+        End If
         BarProgress.Caption = "100% Complete "
         GridView1.RefreshData()
         ' Run Delete starts disabled and is enabled only here, so it relies on DataFound values
