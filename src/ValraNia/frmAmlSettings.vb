@@ -53,6 +53,7 @@ Public Class frmAmlSettings : Implements IGridForm
             If aAddOne.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Me.SetDataSourceRefresh()
             End If
+            aAddOne.Dispose()
         End Sub
         Overrides Function AllowDelete(ByVal obj As DAL.OBJ.AMLSetting) As CR.NMAllowDelete
             Return MyBase.AllowDelete(obj)
@@ -92,6 +93,7 @@ Public Class frmAmlSettings : Implements IGridForm
             If aEdit.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 _FormgridH.SetDataSourceRefresh()
             End If
+            aEdit.Dispose()
         End If
     End Sub
 
@@ -104,13 +106,14 @@ Public Class frmAmlSettings : Implements IGridForm
             Dim clmachine As CyroRo.ServiceFuncs.AMLS = ams.DBCloneMe()
             clmachine.PrimaryKey = 0
             clmachine.MachineGroup_Parent = Nothing
-            ' Cloning checks Add_Connections access, not Edit_AMLSettings. The check runs after
+            ' Cloning checks Edit_AMLSettings access. The check runs after
             ' the copy is made, so a refusal just drops the copy.
-            If frmLogin.ShowmeGetAccess(UserAcess.Add_Connections) = False Then Return
+            If frmLogin.ShowmeGetAccess(UserAcess.Edit_AMLSettings) = False Then Return
             Dim aAddOne As New frmAmlSettingsAddOne(clmachine)
             If aAddOne.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 _FormgridH.SetDataSourceRefresh()
             End If
+            aAddOne.Dispose()
         End If
     End Sub
 
