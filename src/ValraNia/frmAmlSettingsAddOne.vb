@@ -13,6 +13,14 @@ Public Class frmAmlSettingsAddOne
         Dim machineGroups = DAL.Serv.MachineGroupSv.Inst.GetAllByName()
         Me.MachineGroup_ParentLookUpEdit.Properties.DropDownRows = machineGroups.Count
 
+        Dim entity As DAL.OBJ.AMLSetting = AMLSettingBindingSource.DataSource
+        If entity IsNot Nothing AndAlso entity.Site_Parent IsNot Nothing Then
+            Dim siteGroups = DAL.Serv.MachineGroupSv.Inst.ZGetFromSite(entity.Site_Parent)
+            Me.MachineGroup_ParentLookUpEdit.Properties.DropDownRows = siteGroups.Count
+            Me.MachineGroupBindingSource.DataSource = siteGroups
+            Me.ItemForMachineGroup_Parent.Enabled = True
+        End If
+
         Dim sites = DAL.Serv.Sitesv.Inst.GetAllByName()
         Me.SiteBindingSource.DataSource = sites
         Me.Site_ParentLookupEdit.Properties.DropDownRows = sites.Count
@@ -20,6 +28,7 @@ Public Class frmAmlSettingsAddOne
     End Sub
 
     Private Sub barSave_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barSave.ItemClick
+        AMLSettingBindingSource.EndEdit()
         Dim entity As DAL.OBJ.AMLSetting = AMLSettingBindingSource.DataSource
         ' When invalid, the dialog stays open and shows the entity's own error text.
         If (entity.IsValid) Then
