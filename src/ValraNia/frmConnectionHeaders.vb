@@ -39,6 +39,7 @@ Public Class frmConnectionHeaders
         If hdr Is Nothing Then Exit Sub
         DAL.OBJ.AMConHeader.Srv.Delete(hdr)
         AMConHeaderList.Remove(hdr)
+        GridView1.RefreshData()
     End Sub
 
     Private Sub GridView1_CellValueChanged(sender As Object, e As CellValueChangedEventArgs) Handles GridView1.CellValueChanged
