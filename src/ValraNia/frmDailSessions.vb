@@ -41,8 +41,9 @@ Public Class frmDailSessions
         Dim rw As PresLongSession = TryCast(GridView1.GetRow(GridView1.FocusedRowHandle), PresLongSession)
         If rw Is Nothing Then Exit Sub
 
-        Dim fp As New frmSessionData(rw.LongSession_ID)
-        fp.ShowDialog(Me)
+        Using fp As New frmSessionData(rw.LongSession_ID)
+            fp.ShowDialog(Me)
+        End Using
     End Sub
 
     Private Sub PresLongSessionGridControl_DoubleClick(sender As Object, e As EventArgs) Handles PresLongSessionGridControl.DoubleClick
