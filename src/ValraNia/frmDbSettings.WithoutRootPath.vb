@@ -27,8 +27,8 @@ Public Class frmDbSettings
         ' Settings are written before the test, so they stay stored even if it fails.
         dbs.WriteAll()
 
-        ' A passing Test Connection earlier skips a second test here.
-        If Not _bwastestedOK Then _bwastestedOK = testcon()
+        ' The settings as saved are always tested here, even after an earlier Test Connection.
+        _bwastestedOK = testcon()
 
         ' Only a passing test repoints the alert services and returns OK.
         If _bwastestedOK Then
