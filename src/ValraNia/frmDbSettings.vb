@@ -65,10 +65,8 @@ Public Class frmDbSettings
         ' Settings are written before the test, so they are kept even when it fails. Only a passed
         ' test sets DialogResult OK and refreshes the services.
         dbs.WriteAll()
-        ' A pass from Test Connection skips a second test and its message box.
-        If Not _bwastestedOK Then
-            _bwastestedOK = testcon()
-        End If
+        ' The values are tested again on save, as they may have changed since Test Connection.
+        _bwastestedOK = testcon()
         If _bwastestedOK Then
             LorbeZo.Egmdict.Inst.ReInitRequired = True
             PSDAL.Serv.PSAlertDataSv.Inst.setReg(PSApp.PsSettings.Inst)
@@ -100,11 +98,12 @@ Public Class frmDbSettings
     End Function
 
     Private Sub BarSetRootPath_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarSetRootPath.ItemClick
-        Dim fbd As System.Windows.Forms.FolderBrowserDialog = New System.Windows.Forms.FolderBrowserDialog()
+        Using fbd As System.Windows.Forms.FolderBrowserDialog = New System.Windows.Forms.FolderBrowserDialog()
         Dim dbs As dbs = TryCast(DataBaseSettingsBindingSource.DataSource, dbs)
         If dbs IsNot Nothing Then fbd.SelectedPath = dbs.CashTaxRootPath
         If fbd.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso dbs IsNot Nothing Then
             dbs.CashTaxRootPath = fbd.SelectedPath
         End If
+        End Using
     End Sub
 End Class
