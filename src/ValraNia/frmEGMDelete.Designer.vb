@@ -269,7 +269,7 @@ Partial Class frmEGMDelete
         '
         'colLastImportFileTime
         '
-        Me.colLastImportFileTime.DisplayFormat.FormatString = "dd/MM/yyyy hh:mm:ss"
+        Me.colLastImportFileTime.DisplayFormat.FormatString = "dd/MM/yyyy HH:mm:ss"
         Me.colLastImportFileTime.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.colLastImportFileTime.FieldName = "LastImportFileTime"
         Me.colLastImportFileTime.Name = "colLastImportFileTime"
@@ -278,7 +278,7 @@ Partial Class frmEGMDelete
         '
         'colupdatedTime
         '
-        Me.colupdatedTime.DisplayFormat.FormatString = "dd/MM/yyyy hh:mm:ss"
+        Me.colupdatedTime.DisplayFormat.FormatString = "dd/MM/yyyy HH:mm:ss"
         Me.colupdatedTime.DisplayFormat.FormatType = DevExpress.Utils.FormatType.DateTime
         Me.colupdatedTime.FieldName = "updatedTime"
         Me.colupdatedTime.Name = "colupdatedTime"
