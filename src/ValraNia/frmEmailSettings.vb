@@ -38,6 +38,7 @@ Public Class frmEmailSettings
 	End Sub
 
 	Private Sub barSave_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barSave.ItemClick
+		EmailSettingBindingSource.EndEdit()
 		Dim EvD As EmailSetting = CType(EmailSettingBindingSource.DataSource, EmailSetting)
 		If EvD.IsValid Then
 			EmailSettingSv.Inst.SaveObject(EvD)
