@@ -33,6 +33,7 @@ Public Class frmFileImportConnectionEdit
     End Sub
 
     Private Sub barSave_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barSave.ItemClick
+        AMConnectionBindingSource.EndEdit()
         Dim amcon As DAL.OBJ.AMConnection = TryCast(AMConnectionBindingSource.DataSource, DAL.OBJ.AMConnection)
         ' When validation fails nothing is copied and the form stays open.
         If amcon IsNot Nothing AndAlso amcon.IsValid Then
@@ -46,7 +47,7 @@ Public Class frmFileImportConnectionEdit
     End Sub
 
     Private Sub barsetDirectory_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barsetDirectory.ItemClick
-        Dim fbd As New FolderBrowserDialog()
+        Using fbd As New FolderBrowserDialog()
 
         Dim amcon As DAL.OBJ.AMConnection = TryCast(AMConnectionBindingSource.DataSource, DAL.OBJ.AMConnection)
 
@@ -60,6 +61,7 @@ Public Class frmFileImportConnectionEdit
             ' The editor text is set as well, so the new path shows at once.
             ImportDirectoryTextEdit.Text = fbd.SelectedPath
         End If
+        End Using
 
     End Sub
 
@@ -68,8 +70,8 @@ Public Class frmFileImportConnectionEdit
 
         If amcon IsNot Nothing Then
             amcon.FileImportSiteParent = Nothing
-            ' Refresh redraws the lookup so it shows empty after the site is cleared.
-            FileImportSiteParentLookUpEdit.Refresh()
+            ' The lookup is cleared as well, as a repaint would still show the old site.
+            FileImportSiteParentLookUpEdit.EditValue = Nothing
         End If
     End Sub
 End Class
