@@ -83,6 +83,7 @@ Public Class frmImportFiles
             setdatasource()
 
         End If
+        filedialog.Dispose()
     End Sub
 
     Private Sub Barsave_ItemClick(sender As Object, e As ItemClickEventArgs) Handles Barsave.ItemClick
@@ -166,8 +167,18 @@ Public Class frmImportFiles
         End Try
     End Sub
     Private Sub barnext_ItemClick(sender As Object, e As ItemClickEventArgs) Handles barnext.ItemClick
+        Dim previousSource = ImportSpecLogic_LineColumnsBindingSource.DataSource
         _currentPos += 1
         setdatasource()
+        ' Past the last line the grid gets no rows: the shown line is put back.
+        If ImportSpecLogic_LineColumnsBindingSource.DataSource Is Nothing AndAlso previousSource IsNot Nothing Then
+            ImportSpecLogic_LineColumnsBindingSource.DataSource = previousSource
+            Me.GridView1.RefreshData()
+        End If
+        ' When the line could not be read the grid keeps its rows, so stay on the shown line.
+        If ImportSpecLogic_LineColumnsBindingSource.DataSource Is previousSource Then
+            _currentPos -= 1
+        End If
     End Sub
 
     Private Sub barAutoCreate_ItemClick(sender As Object, e As ItemClickEventArgs) Handles barAutoCreate.ItemClick
