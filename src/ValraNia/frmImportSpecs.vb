@@ -109,6 +109,7 @@ Public Class frmImportSpecs
                 _FormgridH.SaveFocusObject()
                 Me.GridView1.RefreshData()
             End If
+            fdialog.Dispose()
         End If
     End Sub
 
@@ -117,6 +118,7 @@ Public Class frmImportSpecs
         If fobj IsNot Nothing Then
             Dim frmImpcols As New frmImportColumns(fobj)
             frmImpcols.ShowDialog()
+            frmImpcols.Dispose()
         End If
     End Sub
 
@@ -125,6 +127,7 @@ Public Class frmImportSpecs
         If fobj IsNot Nothing Then
             Dim frmImpfiles As New frmImportFiles(fobj)
             frmImpfiles.ShowDialog()
+            frmImpfiles.Dispose()
         End If
     End Sub
 
@@ -140,6 +143,7 @@ Public Class frmImportSpecs
         If Speccurr IsNot Nothing Then
             Dim frmtimp = New frmTestImport(Speccurr)
             frmtimp.ShowDialog()
+            frmtimp.Dispose()
             ' The data source is reloaded after the modal import dialog closes, so the grid shows
             ' any changes made to the spec while it was open.
             _FormgridH.SetDataSourceRefresh()
@@ -161,6 +165,7 @@ Public Class frmImportSpecs
                 _FormgridH.SaveFocusObject()
                 Me.GridView1.RefreshData()
             End If
+            fdialog.Dispose()
         End If
     End Sub
 
