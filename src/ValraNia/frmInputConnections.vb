@@ -94,8 +94,9 @@ Public Class frmInputConnections
 
     Private Sub barMapInput_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barMapInput.ItemClick
         Dim amc As DAL.OBJ.AMConnection = _FormgridH.GetfocusObject(-1)
-        Dim selectInput = New frmMapConnection(amc)
-        selectInput.ShowDialog()
+        Using selectInput = New frmMapConnection(amc)
+            selectInput.ShowDialog()
+        End Using
     End Sub
 
     Private Sub barEdit_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barEdit.ItemClick
@@ -108,19 +109,21 @@ Public Class frmInputConnections
 
                 Case Is = ConnectionTypes.AmCtrlInput
 
-                    Dim amcdSession As New frmInputConnectionEdit(amc)
-                    ' The grid reloads only when the editor returns OK, so a cancelled edit leaves
-                    ' the rows as they were.
-                    If amcdSession.ShowDialog() = DialogResult.OK Then
-                        _FormgridH.SetDataSourceRefresh()
-                    End If
+                    Using amcdSession As New frmInputConnectionEdit(amc)
+                        ' The grid reloads only when the editor returns OK, so a cancelled edit leaves
+                        ' the rows as they were.
+                        If amcdSession.ShowDialog() = DialogResult.OK Then
+                            _FormgridH.SetDataSourceRefresh()
+                        End If
+                    End Using
 
                 Case Is = ConnectionTypes.ImportFileInput
 
-                    Dim amcFileImportConnection As New frmFileImportConnectionEdit(amc)
-                    If amcFileImportConnection.ShowDialog() = DialogResult.OK Then
-                        _FormgridH.SetDataSourceRefresh()
-                    End If
+                    Using amcFileImportConnection As New frmFileImportConnectionEdit(amc)
+                        If amcFileImportConnection.ShowDialog() = DialogResult.OK Then
+                            _FormgridH.SetDataSourceRefresh()
+                        End If
+                    End Using
 
             End Select
 
