@@ -116,6 +116,7 @@ Public Class frmMachineHistoryClean
             Dim frm As New frmMultiSessionMachineHistory(wgd.LongSession_ID, wgd.UpdateTime)
 
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 
@@ -278,6 +279,7 @@ Public Class frmMachineHistoryClean
             _rptMaker.BuildReport()
             Dim r As New frmReportPreview(_rptMaker)
             r.ShowDialog()
+            r.Dispose()
         End If
     End Sub
 
@@ -288,6 +290,7 @@ Public Class frmMachineHistoryClean
             Dim frm As New frmMultiSessionMachineHistory(wgd.LongSession_ID, wgd.UpdateTime)
 
             frm.ShowDialog()
+            frm.Dispose()
         End If
 
     End Sub
