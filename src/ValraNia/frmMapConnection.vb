@@ -45,12 +45,12 @@ Public Class frmMapConnection
                 ' two lines.
                 smpl = IO.File.ReadLines(fil1.FullName).Skip(1).FirstOrDefault()
 
-                Return Smpl
+                Exit For
             Next
         End If
 
-        ' This fallback is used when the connection is not file input or no file matches the
-        ' pattern.
+        ' This fallback is used when the connection is not file input, no file matches the
+        ' pattern, or the first matching file has fewer than two lines.
         If smpl = "" Then
             smpl = "Timestamp 23 / 6 / 2025 02: 02 PM; Msg #413; TOTI Ticket barcode 4797321750687340, Number 1516 for amount .2 from EGM 0208 - PRINTED (S7000)"
         End If
