@@ -74,7 +74,7 @@ Public Class frmMemberAllTransactions
 
         Dim gv = TryCast(sender, GridView)
         Dim info As GridGroupRowInfo = TryCast(e.Info, GridGroupRowInfo)
-        Dim wgd As WGDMS = gv.GetRow(e.RowHandle)
+        Dim wgd As WGDMS = gv.GetRow(gv.GetDataRowHandleByGroupRowHandle(e.RowHandle))
         ' A session group shows its card time header rather than the raw session id.
         If (info.Column.FieldName = WatchGroupDataDirect.Prop.MemberSession_ID) Then
 
@@ -172,9 +172,10 @@ Public Class frmMemberAllTransactions
 
 
         _rmaker.SetColumns(rd1.Values.ToList)
-        Dim frm As New frmPSAReportPreview(_rmaker, AnUserSv.Inst.Getall, CyroRo.Emails.AnEmailCreator2.Inst) _
+        Using frm As New frmPSAReportPreview(_rmaker, AnUserSv.Inst.Getall, CyroRo.Emails.AnEmailCreator2.Inst) _
             With {.WindowState = FormWindowState.Maximized}
-        frm.ShowDialog()
+            frm.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
