@@ -54,7 +54,7 @@ Public Class frmMemberSessDates
     Protected Sub GridView1_CustomDrawGroupRow(ByVal sender As Object, ByVal e As DevExpress.XtraGrid.Views.Base.RowObjectCustomDrawEventArgs) Handles GridView1.CustomDrawGroupRow
         Dim view As DevExpress.XtraGrid.Views.Grid.GridView = TryCast(sender, DevExpress.XtraGrid.Views.Grid.GridView)
         Dim info As DevExpress.XtraGrid.Views.Grid.ViewInfo.GridGroupRowInfo = TryCast(e.Info, DevExpress.XtraGrid.Views.Grid.ViewInfo.GridGroupRowInfo)
-        Dim Pres = TryCast(view.GetRow(e.RowHandle), LorbeZo.DebugViews.PresMemberSession)
+        Dim Pres = TryCast(view.GetRow(view.GetDataRowHandleByGroupRowHandle(e.RowHandle)), LorbeZo.DebugViews.PresMemberSession)
 
         If Pres Is Nothing = False Then
             ' GroupCount 1 groups by the first sort column, CardStartDate. Its header shows the
@@ -156,8 +156,9 @@ Public Class frmMemberSessDates
         ' on-screen layout.
         Dim x = _ReportcolumnBuilder.BuildReportColumns2()
         reportmaker.SetColumns(x.Values.ToList)
-        Dim fr As New frmPSAReportPreview(reportmaker, Serv.AnUserSv.Inst.Getall(), Emails.AnEmailCreator2.Inst) With {.WindowState = FormWindowState.Maximized}
-        fr.ShowDialog()
+        Using fr As New frmPSAReportPreview(reportmaker, Serv.AnUserSv.Inst.Getall(), Emails.AnEmailCreator2.Inst) With {.WindowState = FormWindowState.Maximized}
+            fr.ShowDialog()
+        End Using
 
     End Sub
 
