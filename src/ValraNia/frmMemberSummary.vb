@@ -171,8 +171,6 @@ Public Class frmMemberSummary
         SetEnables()
     End Sub
     Private Sub GridView1_CustomSummaryCalculate(sender As Object, e As DevExpress.Data.CustomSummaryEventArgs)
-        _avbBetCalcerReport.Handle(e)
-
         If e.IsTotalSummary AndAlso TryCast(e.Item, DevExpress.XtraGrid.GridColumnSummaryItem).FieldName = "AverageBet" Then
             _avbBetCalcerReport.Handle(e)
         End If
