@@ -168,6 +168,7 @@ Public Class frmMembers
                     dt = (Now.Date.FirstDayofWeek) + +scf.OpeningTimeofDay
                 Case MRVals.Today
                     dt = (Now.Date + scf.OpeningTimeofDay)
+                    If Now.TimeOfDay < scf.OpeningTimeofDay Then dt = dt.AddDays(-1)
                 Case MRVals.Yesterday
                     dt = Now.Date.AddDays(-1) + scf.OpeningTimeofDay
                 Case MRVals.This_Month
@@ -216,8 +217,9 @@ Public Class frmMembers
     Private Sub TempMemberBPGridControl_DoubleClick(sender As Object, e As EventArgs) Handles TempMemberBPGridControl.DoubleClick
         Dim tm = TryCast(GridView1.GetRow(GridView1.FocusedRowHandle), TempMemberBP)
         If tm IsNot Nothing Then
-            Dim frmMms = New frmMemberSessDates(tm)
-            frmMms.ShowDialog()
+            Using frmMms = New frmMemberSessDates(tm)
+                frmMms.ShowDialog()
+            End Using
         End If
     End Sub
 
