@@ -56,10 +56,10 @@ Public Class frmMembersessionsAllday
         Dim view As GridView = TryCast(sender, GridView)
         Dim info As GridGroupRowInfo = TryCast(e.Info, GridGroupRowInfo)
 
-        Dim wg As WGDMS = view.GetRow(e.RowHandle)
+        Dim wg As WGDMS = view.GetRow(view.GetDataRowHandleByGroupRowHandle(e.RowHandle))
 
-        ' Only group rows on the session column get custom text, taken from the WGDMS at that row
-        ' handle.
+        ' Only group rows on the session column get custom text, taken from the first WGDMS in that
+        ' group.
         If (info.Column.FieldName = DAL.OBJ.WatchGroupDataDirect.Prop.MemberSession_ID) Then
             info.GroupText = wg.GroupHeaderString
 
@@ -297,6 +297,7 @@ Public Class frmMembersessionsAllday
                 End Sub
 
                 Sub Start() Implements ISummaryCalcer.Start
+                    _wgd = Nothing
                 End Sub
             End Class
 
@@ -323,7 +324,7 @@ Public Class frmMembersessionsAllday
                 End Sub
 
                 Sub Start() Implements ISummaryCalcer.Start
-
+                    _wgd = Nothing
                 End Sub
             End Class
         End Class
