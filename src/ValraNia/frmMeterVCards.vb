@@ -199,10 +199,10 @@ Public Class frmMeterVCards
     End Function
 
     Private Sub Setdate(dt As DateTime)
-        ' barstartTime is written first, so the minimum check in its change handler still sees the
-        ' old date.
-        barstartTime.EditValue = dt
+        ' BarStartDate is written first, so the minimum check in barstartTime's change handler sees
+        ' the new date.
         BarStartDate.EditValue = dt
+        barstartTime.EditValue = dt
     End Sub
 
     Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
@@ -252,8 +252,8 @@ Public Class frmMeterVCards
     Private Sub barstartTime_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barstartTime.ItemClick
 
     End Sub
-    Private Sub barstartTime_EditValueChanged(sender As Object, e As EventArgs) Handles barstartTime.EditValueChanged
-        ' Only a change to barstartTime triggers this clamp; a date change alone does not.
+    Private Sub barstartTime_EditValueChanged(sender As Object, e As EventArgs) Handles barstartTime.EditValueChanged, BarStartDate.EditValueChanged
+        ' A change to the time or to the date alone triggers this clamp.
         If Getdate() < _mindate Then Setdate(_mindate)
     End Sub
 
@@ -319,7 +319,7 @@ Public Class frmMeterVCards
         Next
         PresMemberSessionBindingSource.DataSource = vec
 
-        GridView1.ExpandAllGroups()
+        gvMemberSessions.ExpandAllGroups()
 
     End Sub
 
