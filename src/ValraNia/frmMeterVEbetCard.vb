@@ -143,6 +143,7 @@ Public Class frmMeterVEbetCard
             Dim frm As New frmSessionData(onMeterdata)
 
             frm.ShowDialog()
+            frm.Dispose()
             ' Refreshes the caption after the modal dialog, because Timer2 depends on it.
             setpausedstate()
 
@@ -174,8 +175,8 @@ Public Class frmMeterVEbetCard
 
     Private Sub Setdate(dt As Date)
         ' Both editors get the same value, so Getdate returns dt unchanged.
-        barstartTime.EditValue = dt
         BarStartDate.EditValue = dt
+        barstartTime.EditValue = dt
 
 
     End Sub
@@ -242,7 +243,7 @@ Public Class frmMeterVEbetCard
 
     End Sub
 
-    Private Sub barstartTime_EditValueChanged(sender As Object, e As EventArgs) Handles barstartTime.EditValueChanged
+    Private Sub barstartTime_EditValueChanged(sender As Object, e As EventArgs) Handles barstartTime.EditValueChanged, BarStartDate.EditValueChanged
         ' rieStart.MinDate only limits the calendar to whole days, so a start time earlier than
         ' _mindate on the same day is pulled up here.
         If Getdate() < _mindate Then
@@ -313,7 +314,7 @@ Public Class frmMeterVEbetCard
             End If
         Next
         PresMemberSessionBindingSource.DataSource = cc
-        GridView1.ExpandAllGroups()
+        gvMemberSessions.ExpandAllGroups()
 
     End Sub
 
@@ -331,6 +332,7 @@ Public Class frmMeterVEbetCard
             If ggg IsNot Nothing Then
                 frm = New frmSessionforMembersData(ggg)
                 frm.ShowDialog()
+                frm.Dispose()
 
             End If
         End With
