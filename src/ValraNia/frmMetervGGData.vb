@@ -42,6 +42,9 @@ Public Class frmMetervGGData
         Me.barMinutes.EditValue = 60
         Dim st As DAL.OBJ.SiteConfigSetting = DAL.Serv.SiteConfigSettingSv.Inst.ZGetSiteConfig()
         _mindate = st.LastTimeForValueReset(Now)
+        If Getdate() < _mindate Then
+            Setdate(_mindate)
+        End If
         ' MinDate only limits the calendar to whole days. The time of day is clamped in
         ' barstartTime_EditValueChanged.
         Me.rieStart.MinDate = _mindate.Date
@@ -134,8 +137,8 @@ Public Class frmMetervGGData
     End Function
 
     Private Sub Setdate(dt As Date)
-        Me.barstartTime.EditValue = dt
         Me.BarStartDate.EditValue = dt
+        Me.barstartTime.EditValue = dt
     End Sub
 
     Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
@@ -195,7 +198,7 @@ Public Class frmMetervGGData
 
     End Sub
 
-    Private Sub barstartTime_EditValueChanged(sender As Object, e As EventArgs) Handles barstartTime.EditValueChanged
+    Private Sub barstartTime_EditValueChanged(sender As Object, e As EventArgs) Handles barstartTime.EditValueChanged, BarStartDate.EditValueChanged
         ' Times before the last value reset from site config are pulled back to it. Setdate raises
         ' this event again, but the second pass finds the values equal and stops.
         If Getdate() < _mindate Then
@@ -273,19 +276,23 @@ Public Class frmMetervGGData
             End If
             s &= ")"
 
-            s &= " AND "
-
-            ' This covers 20 minutes before ticket-in to 20 minutes after ticket-out. Both ticket
-            ' times must have values, because .Value throws on an empty one.
-            s &= " ([UpdateTime] >= #" & currentGG.TicketInDateTime.Value.AddMinutes(-20).ToString("yyyy-MM-dd HH:mm:ss") & "#" &
-              " AND [UpdateTime] <= #" & currentGG.TicketOutDateTime.Value.AddMinutes(20).ToString("yyyy-MM-dd HH:mm:ss") & "#)"
+            ' This covers 20 minutes before ticket-in to 20 minutes after ticket-out. A ticket
+            ' time without a value adds no bound on that side.
+            If currentGG.TicketInDateTime.HasValue Then
+                s &= " AND [UpdateTime] >= #" & currentGG.TicketInDateTime.Value.AddMinutes(-20).ToString("yyyy-MM-dd HH:mm:ss") & "#"
+            End If
+            If currentGG.TicketOutDateTime.HasValue Then
+                s &= " AND [UpdateTime] <= #" & currentGG.TicketOutDateTime.Value.AddMinutes(20).ToString("yyyy-MM-dd HH:mm:ss") & "#"
+            End If
             Me.gvMeterData.ActiveFilterString = s
 
-            Dim d As Date = Me.Getdate
-            Dim indate As Date = currentGG.TicketInDateTime.Value.AddMinutes(-20)
-            ' Example: start 10:00, ticket-in 09:30 gives indate 09:10, so 50 + 10 = 60 minutes.
-            Dim itm As Integer = CInt((d - indate).TotalMinutes + 10)
-            Me.barMinutes.EditValue = itm
+            If currentGG.TicketInDateTime.HasValue Then
+                Dim d As Date = Me.Getdate
+                Dim indate As Date = currentGG.TicketInDateTime.Value.AddMinutes(-20)
+                ' Example: start 10:00, ticket-in 09:30 gives indate 09:10, so 50 + 10 = 60 minutes.
+                Dim itm As Integer = CInt((d - indate).TotalMinutes + 10)
+                Me.barMinutes.EditValue = itm
+            End If
             SetDatasource()
 
         End If
