@@ -96,8 +96,9 @@ Public Class frmMultiSessionMachineHistory
             Dim columns As Dictionary(Of String, ERIColumn) = New GridTools.ReportcolumnBuilder(gvGroupData).BuildReportColumns2
             _rptMaker.SetColumns(columns.Values.ToList)
             _rptMaker.BuildReport()
-            Dim rptPreviewer As New frmReportPreview(_rptMaker)
-            rptPreviewer.ShowDialog()
+            Using rptPreviewer As New frmReportPreview(_rptMaker)
+                rptPreviewer.ShowDialog()
+            End Using
         End If
 
     End Sub
@@ -117,8 +118,9 @@ Public Class frmMultiSessionMachineHistory
                 Exit Sub
             End If
             Dim egmItem As EGM = EGMSv.Inst.GetwithParent(Of EGM)(CInt(egmid))
-            Dim amlForm As New frmAmlSettingEdit2(sessionTotWGD, egmItem)
-            amlForm.ShowDialog()
+            Using amlForm As New frmAmlSettingEdit2(sessionTotWGD, egmItem)
+                amlForm.ShowDialog()
+            End Using
 
         End If
 
