@@ -108,6 +108,7 @@ Public Class frmNeogateSettings
             If _OldNeogateSetting IsNot Nothing Then
 
                 ns.DBCopymeToTarget(_OldNeogateSetting)
+                ns = _OldNeogateSetting
 
             End If
 
