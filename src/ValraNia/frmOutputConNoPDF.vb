@@ -24,6 +24,7 @@ Public Class frmOutputConNoPDF
 
         ' This call is required by the designer.
         InitializeComponent()
+        If amcon IsNot Nothing Then
         If amcon.HostName = "" Then
             amcon.HostName = "api.my.cherrycheck.com.au"
 
@@ -44,6 +45,7 @@ Public Class frmOutputConNoPDF
         If amcon.Password Is Nothing Then
             Dim su As SiteConfigSetting = SiteConfigSettingSv.Inst.ZGetSiteConfig()
             amcon.Password = su.CherrycheckAuthorisationCode
+        End If
         End If
 
         Dim fList = KV.EKeyValue.GetEnumList(Of NMPApp.AlertdataReportSeverity)()
@@ -91,6 +93,7 @@ Public Class frmOutputConNoPDF
     End Sub
 
     Private Sub barEdit_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barEdit.ItemClick
+        AMConnectionBindingSource.EndEdit()
         Dim amcon As AMConnection = DirectCast(Me.AMConnectionBindingSource.DataSource, AMConnection)
         ' An invalid connection shows its error and leaves the form open for correction.
         If amcon.IsValid Then
