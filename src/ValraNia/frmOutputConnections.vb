@@ -166,9 +166,13 @@ Public Class frmOutputConnections
         End Select
         ' The grid reloads only when the editor returns OK; a cancelled edit leaves the list as it
         ' was.
-        If aform.ShowDialog() = DialogResult.OK Then
-            _FormgridH.SetDataSourceRefresh()
-        End If
+        Try
+            If aform.ShowDialog() = DialogResult.OK Then
+                _FormgridH.SetDataSourceRefresh()
+            End If
+        Finally
+            aform.Dispose()
+        End Try
     End Sub
 
     Private Sub BarConnectionHeaders_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarConnectionHeaders.ItemClick
