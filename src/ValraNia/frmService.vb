@@ -11,9 +11,10 @@ Public Class frmService
 #Region "ILogFormOpener Members"
 
     Public Sub OpenLoggingForm(ByVal spath As String, ByVal loggingclass As CR.Logging.ALogBase) Implements CRD.ServiceControl.ILogFormOpener.OpenLoggingForm
-        Dim lf As New frmLogFile(spath, loggingclass)
-        ' Modal over this form; the Windows Forms timer keeps ticking while the dialog is open.
-        lf.ShowDialog(Me)
+        Using lf As New frmLogFile(spath, loggingclass)
+            ' Modal over this form; the Windows Forms timer keeps ticking while the dialog is open.
+            lf.ShowDialog(Me)
+        End Using
     End Sub
 
 #End Region
