@@ -102,22 +102,26 @@ Public Class frmSessionsDailyForMembers
         Dim mps As LorbeZo.DebugViews.PresMemberSession = TryCast(GridView1.GetRow(GridView1.FocusedRowHandle), LorbeZo.DebugViews.PresMemberSession)
         ' _bwastoday comes from the last loaded date and picks which detail form opens.
         If _bwastoday Then
-            Dim z As New frmSessionforMembersData(mps)
-            z.ShowDialog(Me)
+            Using z As New frmSessionforMembersData(mps)
+                z.ShowDialog(Me)
+            End Using
         Else
-            Dim z As New frmWGDSessFromemberData(mps)
-            z.ShowDialog(Me)
+            Using z As New frmWGDSessFromemberData(mps)
+                z.ShowDialog(Me)
+            End Using
         End If
     End Sub
 
     Private Sub GridControl1_Click(sender As Object, e As EventArgs) Handles GridControl1.DoubleClick
         Dim mps As LorbeZo.DebugViews.PresMemberSession = TryCast(GridView1.GetRow(GridView1.FocusedRowHandle), LorbeZo.DebugViews.PresMemberSession)
         If _bwastoday Then
-            Dim z As New frmSessionforMembersData(mps)
-            z.ShowDialog(Me)
+            Using z As New frmSessionforMembersData(mps)
+                z.ShowDialog(Me)
+            End Using
         Else
-            Dim z As New frmWGDSessFromemberData(mps)
-            z.ShowDialog(Me)
+            Using z As New frmWGDSessFromemberData(mps)
+                z.ShowDialog(Me)
+            End Using
         End If
     End Sub
 
