@@ -26,9 +26,11 @@ Public Class frmShowFixes
     ''' Cleared by Stop and Exit, and set back to True when a job starts.
     ''' </summary>
     Private _keeprunning As Boolean = True
+    Private _keeprunningAlerts As Boolean = True
     Private Sub barExit_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barExit.ItemClick
 
         _keeprunning = False
+        _keeprunningAlerts = False
         Me.Close()
 
     End Sub
@@ -40,20 +42,21 @@ Public Class frmShowFixes
         barstopFix.Enabled = True
         BarFixcashin.Enabled = False
         CyroRo.Logging.AMLLogger.Inst.InitFormLogger(Me)
+        ' Reset so a job started after Stop runs again.
+        _keeprunning = True
         Dim _T2 As New Threading.Thread(Sub() RunwgdaCashfIx())
         _T2.Start()
         BarFixIlgaAlerts.Enabled = True
     End Sub
 
     Private Sub RunwgdaCashfIx()
-        ' Reset so a job started after Stop runs again.
-        _keeprunning = True
         CyroRo.Logging.AMLLogger.Inst.InitFormLogger(Me)
         DBInit.FixWgdataCashwherduplicateCashTicketing(_keeprunning)
     End Sub
 
     Private Sub barstopFix_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barstopFix.ItemClick
         _keeprunning = False
+        _keeprunningAlerts = False
         barstopFix.Enabled = False
         BarFixcashin.Enabled = True
 
@@ -74,17 +77,17 @@ Public Class frmShowFixes
     End Sub
 
     Private Sub BarFixIlgaAlerts_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarFixIlgaAlerts.ItemClick
+        _keeprunningAlerts = True
+        barstopFix.Enabled = True
+        BarFixIlgaAlerts.Enabled = False
         Dim _T2 As New Threading.Thread(Sub() RunIlgaAlertsFix())
         _T2.Start()
 
     End Sub
 
     Private Sub RunIlgaAlertsFix()
-        _keeprunning = True
-        barstopFix.Enabled = True
-        BarFixIlgaAlerts.Enabled = False
         CyroRo.Logging.AMLLogger.Inst.InitFormLogger(Me)
-        DBInit.FixIlgaAlerts(_keeprunning)
+        DBInit.FixIlgaAlerts(_keeprunningAlerts)
 
     End Sub
 End Class
