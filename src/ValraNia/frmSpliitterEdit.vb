@@ -42,6 +42,7 @@ Public Class frmSpliitterEdit
     Private Sub barEdit_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barEdit.ItemClick
         Dim s As DAL.OBJ.Splitter
 
+        SplitterBindingSource.EndEdit()
         s = DirectCast(SplitterBindingSource.DataSource, DAL.OBJ.Splitter)
         If (s.IsValid) Then
             If Not _OldSplitter Is Nothing Then
@@ -81,8 +82,8 @@ Public Class frmSpliitterEdit
         ' split uses the old values.
         SplitterBindingSource.EndEdit()
         Dim sp = InputConHandler.Splitterbase.GetNewSplitter(GetSplitter)
-        sp.AddBa(New CR.Bytes.ByteAppender(txtSplitSource.Text))
         If Not sp Is Nothing Then
+            sp.AddBa(New CR.Bytes.ByteAppender(txtSplitSource.Text))
             Dim l = sp.RemoveMessages
             If Not l Is Nothing Then
                 For Each ba As CR.Bytes.ByteAppender In l
