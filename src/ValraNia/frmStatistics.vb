@@ -255,13 +255,14 @@ Public Class frmStatistics
         Me.GridView1.GridControl = Me.GridControl1
         ' GroupCount groups by the leading SortInfo entries, which AfterCreation adds for SiteName
         ' and MachineGroup. It is therefore set after AfterCreation.
-        Me.GridView1.GroupCount = 3
+        Me.GridView1.GroupCount = Me.GridView1.SortInfo.Count
         Me.GridView1.Name = "GridView1"
         ' Grouping is fixed by code, so the user cannot regroup or see a group panel.
         Me.GridView1.OptionsCustomization.AllowGroup = False
         Me.GridView1.OptionsView.ShowFooter = True
         Me.GridView1.OptionsView.ShowGroupPanel = False
 
+        CType(Me.GridView1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
@@ -385,7 +386,7 @@ Public Class frmStatistics
 
         ' Group rows show only the site or machine-group name, taken from the row at the group's
         ' handle, instead of the grid's default group text.
-        Dim row As DAL.OBJ.FundsInTurnover = gv.GetRow(e.RowHandle)
+        Dim row As DAL.OBJ.FundsInTurnover = gv.GetRow(gv.GetDataRowHandleByGroupRowHandle(e.RowHandle))
         Select Case info.Column.FieldName
             Case "SiteName"
                 info.GroupText = row.SiteName
