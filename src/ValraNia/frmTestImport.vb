@@ -71,13 +71,20 @@ Public Class frmTestImport
                                           oneonly)
         ' Clearing the caption and disabling both uploads forces a fresh file choice before the
         ' next upload.
-        Me.barFilenname.Caption = ""
-        Me.BarImportOne.Enabled = False
-        Me.barImportall.Enabled = False
+        ' A form closed during a whole-file upload has no window left to reset.
+        Try
+            Me.Invoke(New MethodInvoker(Sub()
+                                            Me.barFilenname.Caption = ""
+                                            Me.BarImportOne.Enabled = False
+                                            Me.barImportall.Enabled = False
+                                        End Sub))
+        Catch ex As ObjectDisposedException
+        Catch ex As InvalidOperationException
+        End Try
     End Sub
     Private Sub barImportall_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles barImportall.ItemClick
         ' The whole-file upload runs on its own thread, so import reads the path from the caption
-        ' and resets the buttons off the UI thread.
+        ' off the UI thread and passes the button reset back to the UI thread.
         Dim t As New Threading.Thread(New Threading.ThreadStart(Sub()
                                                                     import(False)
                                                                 End Sub))
