@@ -86,7 +86,7 @@ Public Class frmTestInputConnectionFileUpdate
         Return ""
     End Function
     Private Sub bartestImport_ItemClick(sender As Object, e As ItemClickEventArgs) Handles bartestImport.ItemClick
-        Dim dlg As New OpenFileDialog()
+        Using dlg As New OpenFileDialog()
         Dim inidir = getdesDir()
         If inidir <> "" Then
             dlg.InitialDirectory = inidir
@@ -115,6 +115,7 @@ Public Class frmTestInputConnectionFileUpdate
                 MsgBox("test complete")
             End If
         End If
+        End Using
 
     End Sub
     Public ReadOnly Property Form As System.Windows.Forms.Form Implements CR.Logging.IFormLogger.Form
