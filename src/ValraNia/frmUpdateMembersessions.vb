@@ -65,6 +65,10 @@ Public Class frmUpdateMembersessions
         _sobj = New sobj(fs)
         Dim e As String = ""
         _sobj.SaveSerialData(Me, e)
+        If Not String.IsNullOrEmpty(e) Then
+            CyroRo.DBInit.STF.StopUpdate()
+            Me.BeginInvoke(Sub() LogMessage(e))
+        End If
 
     End Sub
 
