@@ -72,6 +72,8 @@ Public Class frmUsers
             Case NMPApp.UserAcess.GaldaTiaAdmin
                 colAccessLevel1.Visible = True
                 colAccessLevel1.FieldName = AnUser.Prop.AccessLevel
+            Case Else
+                colAccessLevel1.FieldName = "AccessLevel"
         End Select
     End Sub
 
