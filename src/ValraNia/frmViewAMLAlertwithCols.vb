@@ -43,6 +43,7 @@ Public Class frmViewAMLAlertwithCols
     Private Sub ExtraInit()
         CType(GridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         SuspendLayout()
+        CType(GridView1, System.ComponentModel.ISupportInitialize).EndInit()
         ResumeLayout(False)
         PerformLayout()
         GridTools.GridLayoutSaver.RestoreLayout(GridView1, Me)
@@ -127,8 +128,9 @@ Public Class frmViewAMLAlertwithCols
     End Sub
 
     Private Sub ShowAlertmachineHistory(ad As ADLogic)
-        Dim fr As New frmAlertmachineHistoryTest(ad)
-        fr.ShowDialog()
+        Using fr As New frmAlertmachineHistoryTest(ad)
+            fr.ShowDialog()
+        End Using
     End Sub
 
     Private Sub GridControl1_DoubleClick(sender As Object, e As EventArgs) Handles GridControl1.DoubleClick
