@@ -51,6 +51,7 @@ Public Sub Loadme(serv As IServ, conserv As IConnectionServ, enumntype As Type, 
     _isFilesource = False
     CheckForSave = False
 
+    If _CmHandler IsNot Nothing Then _CmHandler.Detach()
     tvMapp.Nodes.Clear()
     _TvBuilder = New MappingFromDB.MappingTVBuilder(tvMapp, Me, serv)
     ' CmHandler keeps this builder reference, so the builder must be created first.
@@ -192,6 +193,11 @@ End Sub
             _parent = parent
         End Sub
 
+        Public Sub Detach()
+            _cm = Nothing
+            tvMapp = Nothing
+        End Sub
+
 
         ''' <summary>
         ''' The hit test is taken on mouse down and kept, so the Opening and ItemClicked handlers
@@ -313,15 +319,17 @@ End Sub
         Dim sr As New StreamReader(spath)
         Dim temptext As String
         Dim lstt As New List(Of t)
-        While Not sr.EndOfStream
+        Try
+            While Not sr.EndOfStream
 
-            temptext = sr.ReadLine
-            Dim test As t = _decoder.Decode(Of t)(temptext)
-            If test IsNot Nothing Then lstt.Add(test)
+                temptext = sr.ReadLine
+                Dim test As t = _decoder.Decode(Of t)(temptext)
+                If test IsNot Nothing Then lstt.Add(test)
 
-        End While
-
-        sr.Close()
+            End While
+        Finally
+            sr.Close()
+        End Try
         Return lstt
 
     End Function
@@ -380,7 +388,7 @@ End Sub
 
                 ItemForMessageStart.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
                 ItemForMessageLen.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
-                ItemForMessageLen.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
+                ItemForReadToEnd.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
 
                 If mi.FailOnWrongLength Then
                     ItemForExpectedlength.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Always
