@@ -93,6 +93,7 @@ Public Class MappingTVBuilder
         For Each n As MapNode In _deletelist
             n.Delete()
         Next
+        _deletelist.Clear()
     End Sub
 
     Public Sub Serialise()
