@@ -111,7 +111,7 @@ Public MustInherit Class SQlDirectObject
     Private Function GetDefaultvalue(sprop As String) As Object
         Try
             Dim prop As System.Reflection.PropertyInfo
-            prop = Me.GetType().GetProperties()(CInt(sprop))
+            prop = Me.GetType().GetProperty(sprop)
             If prop IsNot Nothing Then
 
                 If prop.PropertyType Is GetType(String) Then
