@@ -13,6 +13,7 @@ Public Class NewErrhandler
     Property IsRuninngasService As Boolean = False
     Property ConTester As IConnectionTester
     Dim _CheckServiceThreadRunning As Boolean = False
+    Private ReadOnly _checkLock As New Object
 
     Shared _inst As NewErrhandler
 
@@ -56,23 +57,27 @@ Public Class NewErrhandler
     Public Function WaitFORSQlOnConnectonfailOrStartUp() As Boolean
         Dim icount As Integer
         If ConTester IsNot Nothing Then
-            If Not _CheckServiceThreadRunning Then
-                Dim t As New Task(AddressOf CheckServiceTask)
-                ' The event is cleared first, so the poll loop only sees the event created by this
-                ' new task.
-                _rewaitConnect = Nothing
-                _CheckServiceThreadRunning = True
-                t.Start()
-                Do While _rewaitConnect Is Nothing And icount < 50
-                    Threading.Thread.Sleep(200)
-                    icount += 1
-                Loop
-                ' If the task has not created its event within 10 s, the call returns True without
-                ' waiting.
-                If icount < 50 AndAlso _rewaitConnect IsNot Nothing Then
-                    _rewaitConnect.WaitOne()
+            Dim startTask As Boolean = False
+            SyncLock _checkLock
+                If Not _CheckServiceThreadRunning Then
+                    ' The event is cleared first, so the poll loop only sees the event created by this
+                    ' new task.
+                    _rewaitConnect = Nothing
+                    _CheckServiceThreadRunning = True
+                    startTask = True
                 End If
-            ElseIf _rewaitConnect IsNot Nothing Then
+            End SyncLock
+            If startTask Then
+                Dim t As New Task(AddressOf CheckServiceTask)
+                t.Start()
+            End If
+            Do While _rewaitConnect Is Nothing And icount < 50
+                Threading.Thread.Sleep(200)
+                icount += 1
+            Loop
+            ' If the task has not created its event within 10 s, the call returns True without
+            ' waiting.
+            If icount < 50 AndAlso _rewaitConnect IsNot Nothing Then
                 _rewaitConnect.WaitOne()
             End If
         Else
@@ -151,7 +156,9 @@ Public Class NewErrhandler
             End If
             Threading.Thread.Sleep(10000)
         Loop
-        _CheckServiceThreadRunning = False
+        SyncLock _checkLock
+            _CheckServiceThreadRunning = False
+        End SyncLock
     End Sub
 
     ''' <summary>
@@ -163,26 +170,28 @@ Public Class NewErrhandler
         If sname = "" Then
             Return False
         Else
-            Dim sc As New ServiceController(sname)
-            Try
-                sc.Refresh()
-                Dim status As ServiceControllerStatus = sc.Status
-                Return True
-            Catch ex As Exception
-                Return False
-            End Try
+            Using sc As New ServiceController(sname)
+                Try
+                    sc.Refresh()
+                    Dim status As ServiceControllerStatus = sc.Status
+                    Return True
+                Catch ex As Exception
+                    Return False
+                End Try
+            End Using
         End If
     End Function
 
     Private Function checkStatusRunning() As Boolean
-        Dim sc As New ServiceController(ConTester.SQLServiceName)
-        Try
-            sc.Refresh()
-            If sc.Status = ServiceControllerStatus.Running Then
-                Return True
-            End If
-        Catch ex As Exception
-        End Try
+        Using sc As New ServiceController(ConTester.SQLServiceName)
+            Try
+                sc.Refresh()
+                If sc.Status = ServiceControllerStatus.Running Then
+                    Return True
+                End If
+            Catch ex As Exception
+            End Try
+        End Using
         Return False
     End Function
 
