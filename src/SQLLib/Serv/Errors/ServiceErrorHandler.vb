@@ -25,11 +25,14 @@ Public Class ServiceErrorHolder
 
         Dim sv As ServiceErrorHandler
 
-        ' A missing index appends at position Count, not at index. For example, on an empty list,
-        ' index 3 stores the handler at 0, and a later call with index 0 returns it.
-        If _lst.Count <= index Then
+        ' A missing index pads the list with empty slots and stores the handler at index. For
+        ' example, on an empty list, index 3 stores the handler at 3, and a later call with index 3 returns it.
+        If _lst.Count <= index OrElse _lst(index) Is Nothing Then
             sv = New ServiceErrorHandler()
-            _lst.Add(sv)
+            Do While _lst.Count <= index
+                _lst.Add(Nothing)
+            Loop
+            _lst(index) = sv
 
         Else
             sv = _lst(index)
