@@ -36,6 +36,7 @@ Public Class HttpReleaseSource
             Request("/release?component=" & Uri.EscapeDataString("SelteTo Server"), "GET").Close()
             Return True
         Catch ex As WebException When TypeOf ex.Response Is HttpWebResponse
+            ex.Response.Close()
             Return True
         Catch ex As Exception
             problem = ex.GetType().Name & ": " & SqlReleaseSource.FirstLine(ex.Message)
@@ -115,6 +116,8 @@ Public Class HttpReleaseSource
                 ' A missing chunk will not appear on a retry, so this fails at once.
                 Throw New InvalidDataException("chunk " & n & " of " & sha256 & " is not on the server", ex)
             Catch ex As Exception
+                Dim webError = TryCast(ex, WebException)
+                If webError IsNot Nothing AndAlso webError.Response IsNot Nothing Then webError.Response.Close()
                 lastError = ex
                 Threading.Thread.Sleep(2000 * attempt)
             End Try
