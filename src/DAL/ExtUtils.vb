@@ -14,7 +14,7 @@ Module DateExtensions
     End Function
 
     Public Function DevExpressLongDate(ByVal dt As Date) As String
-        Return dt.ToString("{0:dd/MM/yyyy HH:mm:ss}")
+        Return dt.ToString("dd/MM/yyyy HH:mm:ss")
     End Function
 
     Public Function AusLongDate(ByVal dt As Date) As String
@@ -32,7 +32,7 @@ Module DateExtensions
 
     End Function
 
-    Public Function ConvertAusLongDate(dt As Date, str As String) As Boolean
+    Public Function ConvertAusLongDate(ByRef dt As Date, str As String) As Boolean
         Return DateTime.TryParseExact(str, "dd/MM/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, dt)
     End Function
 
@@ -41,13 +41,13 @@ Module DateExtensions
         Return Format(sdate, "yyyy_MM_dd_HH")
     End Function
     Public Function FiledateTimeFull(ByVal sdate As Date) As String
-        Return Format(sdate, "yyyy_MM_dd_HH_ss")
+        Return Format(sdate, "yyyy_MM_dd_HH_mm_ss")
     End Function
     Public Function FiledateTimeWithSeconds(ByVal sdate As Date) As String
         Return Format(sdate, "yyyy-MM-dd_HH_mm_ss")
     End Function
 
-    Public Function ConvertAusExtraLongDate(dt As Date, str As String) As Boolean
+    Public Function ConvertAusExtraLongDate(ByRef dt As Date, str As String) As Boolean
         Return DateTime.TryParseExact(str, "dd/MM/yyyy HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture, System.Globalization.DateTimeStyles.None, dt)
     End Function
 
@@ -70,7 +70,7 @@ Module CommandExtensions
     Public Function GetsqlRaw(cmd As SqlClient.SqlCommand) As String
         Dim sql As String
         sql = cmd.CommandText
-        For Each param As SqlClient.SqlParameter In cmd.Parameters
+        For Each param As SqlClient.SqlParameter In cmd.Parameters.Cast(Of SqlClient.SqlParameter)().OrderByDescending(Function(x) x.ParameterName.Length)
             sql = sql.Replace(param.ParameterName, GetValuestring(param))
         Next
         Return sql

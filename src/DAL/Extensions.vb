@@ -17,7 +17,7 @@ Module DateExtensions
 
 	<Extension()>
 	Public Function DevExpressLongDate(dt As Date) As String
-		Return dt.ToString("{0:dd/MM/yyyy HH:mm:ss}")
+		Return dt.ToString("dd/MM/yyyy HH:mm:ss")
 	End Function
 
 	<Extension()>
@@ -41,7 +41,7 @@ Module DateExtensions
 	End Function
 
 	<Extension()>
-	Public Function ConvertAusLongDate(dt As Date, str As String) As Boolean
+	Public Function ConvertAusLongDate(ByRef dt As Date, str As String) As Boolean
 		' Returns True only when str matches dd/MM/yyyy HH:mm:ss exactly under the invariant
 		' culture.
 		Return Date.TryParseExact(str, "dd/MM/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt)
@@ -54,8 +54,8 @@ Module DateExtensions
 
 	<Extension()>
 	Public Function FiledateTimeFull(sdate As Date) As String
-		' Underscore-separated stamp of year, month, day, hour and seconds.
-		Return Format(sdate, "yyyy_MM_dd_HH_ss")
+		' Underscore-separated stamp of year, month, day, hour, minutes and seconds.
+		Return Format(sdate, "yyyy_MM_dd_HH_mm_ss")
 	End Function
 
 	<Extension()>
@@ -67,7 +67,7 @@ Module DateExtensions
 
 
 	<Extension()>
-	Public Function ConvertAusExtraLongDate(dt As Date, str As String) As Boolean
+	Public Function ConvertAusExtraLongDate(ByRef dt As Date, str As String) As Boolean
 		' Like ConvertAusLongDate, but requires exactly three millisecond digits.
 		Return Date.TryParseExact(str, "dd/MM/yyyy HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt)
 
@@ -91,7 +91,7 @@ Module CommandExtensions
 		' Inlines parameter values by replacing each parameter name in the text, giving readable
 		' SQL for printing rather than for execution.
 		Dim toreturn = cmd.CommandText
-		For Each para As SqlParameter In cmd.Parameters
+		For Each para As SqlParameter In cmd.Parameters.Cast(Of SqlParameter)().OrderByDescending(Function(x) x.ParameterName.Length)
 			toreturn = toreturn.Replace(para.ParameterName, GetValuestring(para))
 		Next
 		Return toreturn

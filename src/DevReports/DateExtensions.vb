@@ -8,7 +8,7 @@ Module DateExtensions
     ''dev express long date
     <System.Runtime.CompilerServices.Extension>
     Public Function DevExpressLongDate(dt As Date) As String
-        Return dt.ToString("{0:dd/MM/yyyy HH:mm:ss}")
+        Return dt.ToString("dd/MM/yyyy HH:mm:ss")
 
     End Function
 
@@ -40,7 +40,7 @@ Module DateExtensions
     End Function
 
     <System.Runtime.CompilerServices.Extension>
-    Public Function ConvertAusLongDate(ByVal dt As Date, ByVal str As String) As Boolean
+    Public Function ConvertAusLongDate(ByRef dt As Date, ByVal str As String) As Boolean
         ' The invariant culture makes "/" literal. The text must match the pattern exactly,
         ' including two-digit day and month.
         Return Date.TryParseExact(str, "dd/MM/yyyy HH:mm:ss",
@@ -57,7 +57,7 @@ Module DateExtensions
 
     <System.Runtime.CompilerServices.Extension>
     Public Function FiledateTimeFull(sdate As DateTime) As String
-        Return Format(sdate, "yyyy_MM_dd_HH_ss")
+        Return Format(sdate, "yyyy_MM_dd_HH_mm_ss")
         ''same for start and end
     End Function
 
@@ -68,7 +68,7 @@ Module DateExtensions
         ''same for start and end
     End Function
     <System.Runtime.CompilerServices.Extension>
-    Public Function ConvertAusExtraLongDate(ByVal dt As Date, ByVal str As String) As Boolean
+    Public Function ConvertAusExtraLongDate(ByRef dt As Date, ByVal str As String) As Boolean
         Return Date.TryParseExact(str, "dd/MM/yyyy HH:mm:ss.fff",
                                   System.Globalization.CultureInfo.InvariantCulture,
                                   System.Globalization.DateTimeStyles.None, dt)
