@@ -10,7 +10,7 @@ Module CommandExtensions
     Public Function GetsqlRaw(ByVal cmd As SqlCommand) As String
 
         Dim str = cmd.CommandText
-        For Each p As SqlParameter In cmd.Parameters
+        For Each p As SqlParameter In cmd.Parameters.Cast(Of SqlParameter)().OrderByDescending(Function(x) x.ParameterName.Length)
 
             str = str.Replace(p.ParameterName, GetValuestring(p))
         Next

@@ -30,8 +30,7 @@ Public Class FundsoutReportmaker
     Private _egm As DAL.OBJ.EGM
 
     ''' <summary>
-    ''' Fills the header labels from the alert data. Any exception is caught and not rethrown, so
-    ''' labels after the failing step keep their designer text.
+    ''' Fills the header labels from the alert data. Any exception is passed on to the caller.
     ''' </summary>
     Public Overrides Sub SetDateTimeandOtherDetails(rpt As rptFundsOut)
 
@@ -68,7 +67,7 @@ Public Class FundsoutReportmaker
             ' Groups detail rows by Session_ID, so each session gets its own group header.
             rpt.GroupHeader1.GroupFields(0).FieldName = "Session_ID"
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
     Public Overrides Function Getdatasource1() As Object

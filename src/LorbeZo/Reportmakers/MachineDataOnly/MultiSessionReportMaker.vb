@@ -223,6 +223,9 @@ Public Class MultiSessionReportMaker
 
     End Sub
     Public Overrides Sub BuildReport()
+        If _rptInfo IsNot Nothing Then
+            _rptInfo.Rpt.Dispose()
+        End If
         _rptInfo = GetNewRptInfo()
 
         _rptInfo.InitRpt()

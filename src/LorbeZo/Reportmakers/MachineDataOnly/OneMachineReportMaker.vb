@@ -191,6 +191,9 @@ Public Class OneMachineReportMaker
     Public Overrides Sub BuildReport()
         ' Each build starts from a new report object, so nothing carries over from an earlier
         ' build.
+        If _rptInfo IsNot Nothing Then
+            _rptInfo.Rpt.Dispose()
+        End If
         _rptInfo = GetNewRptInfo()
 
         _rptInfo.InitRpt()
