@@ -31,6 +31,7 @@ Public Class AlertReportTests
     Public Sub TheScheduledAlertListListsThePeriodsAlertsOfTheChosenSeverities()
         Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim egm = NewEgm(tag)
+        NewEgm("o" & tag)
         Dim now1 = Now
         NewAlert(egm, 3, 123456, now1.AddHours(-2))
         NewAlert(egm, 1, 999900, now1.AddHours(-1))
@@ -50,6 +51,8 @@ Public Class AlertReportTests
         Assert.Contains("1,234.56", pdf)
         Assert.DoesNotContain("9,999.00", pdf)
         Assert.Contains("1234.56", csv)
+        ' The report's one site (its Filter2PKs) heads it.
+        Assert.StartsWith(tag & " Site " & tag, mk.Header)
     End Sub
 
     <Fact>

@@ -78,4 +78,56 @@ Public Class AlertReportTests
         Assert.Contains("42.00", pdf)
         Assert.DoesNotContain("999.00", pdf)
     End Sub
+
+    <Fact>
+    Public Sub TheAmlAlertReportLaysOutTheColumnsOfTheAmlReport()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim egm = NewEgm(tag)
+        Dim sess = New Random().Next(100000, 900000)
+        Dim at = Now.AddMinutes(-10)
+        Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime, Session_ID, LongSession_ID) VALUES (@e, 12345, @t, @s, @s)",
+             P("@e", egm.PrimaryKey), P("@t", at.AddMinutes(-5)), P("@s", sess))
+        Dim id = CLng(Exec("ValraNia", "INSERT INTO AlertDatas (Severity, AlertType, updatedTime, ReadTime, TotalFundsIn, EGM_ID, Session_ID, LongSession_ID, SessionPKS) " &
+                           "VALUES (3, 0, @t, @t, 12345, @e, @s, @s, @sp); SELECT SCOPE_IDENTITY()", P("@t", at), P("@e", egm.PrimaryKey), P("@s", sess), P("@sp", CStr(sess))))
+        ' The AML report's columns, as the back office saves them.
+        Dim er = CInt(Exec("ValraNia", "INSERT INTO EReports (ERepType, ERName, Enabled, ReportActivationType) VALUES (@t, @n, 1, @a); SELECT SCOPE_IDENTITY()",
+                           P("@t", CInt(NMPApp.Report.ReportTypes.AMLChange)), P("@n", "AML " & tag), P("@a", CInt(NMPApp.Report.ActivationTypes.onChange))))
+        Exec("ValraNia", "INSERT INTO ERIColumns (EReport_ID, FieldName, Caption, RelativeWidth, FormatType, SFormat, GroupIndex, VisibleIndex, SortOrder, SumType) " &
+             "VALUES (@r, 'Cash_In', @c, 50, 1, '{0:N2}', -1, 0, 0, 0)", P("@r", er), P("@c", "Cash " & tag))
+        Try
+            Dim mk As New LorbeZo.Reportmakers.AMLReportMaker(DAL.Serv.AlertDataSv.Inst.GetOneByPk(id))
+            mk.BuildReport()
+            Dim serr = ""
+            Dim pdf = Text(mk.GetReportattachmentCreator().CreateAttachment(serr))
+
+            Assert.Equal("", serr)
+            Assert.Contains("Cash " & tag, pdf)
+        Finally
+            Exec("ValraNia", "DELETE FROM ERIColumns WHERE EReport_ID = @r; DELETE FROM EReports WHERE EReport_ID = @r", P("@r", er))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ThePlayerAlertSessionCsvKeepsANameWithACommaInOneField()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim egm = NewEgm(tag)
+        Dim sess = New Random().Next(100000, 900000)
+        Dim at = Now.AddMinutes(-10)
+        Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime, Session_ID, LongSession_ID) VALUES (@e, 25000, @t, @s, @s)",
+             P("@e", egm.PrimaryKey), P("@t", at.AddMinutes(-5)), P("@s", sess))
+        ' As the service records a player alert on a guest and makes its report (ServiceFuncs.FundsOutSessionHolder).
+        Dim psad = New PSDAL.OBJ.PSAlertData With {.EGM_ID = egm.EGM_ID, .Site_ID = egm.Site_ID}
+        psad.UpdateTime = at
+        psad.MemberName = "Lee, Bo " & tag
+        psad.SessionPKs = CStr(sess)
+        psad.SaveMe()
+        Dim mk As New LorbeZo.Reportmakers.NMSessReportMaker(psad)
+        mk.Init()
+        mk.BuildReport()
+        Dim serr = ""
+        Dim csv = Text(mk.GetCSVAttachmentCreator().CreateAttachment(serr))
+
+        Assert.Equal("", serr)
+        Assert.Contains("""Lee, Bo " & tag & """,", csv)
+    End Sub
 End Class

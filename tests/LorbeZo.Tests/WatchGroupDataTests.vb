@@ -23,4 +23,22 @@ Public Class WatchGroupDataTests
 
         Assert.Equal({300L, 700L}, lst.Select(Function(w) w.Cash_In).OrderBy(Function(c) c).ToArray())
     End Sub
+
+    <Fact>
+    Public Sub TheMemberDataFinderLeavesTheMachineHistorysRowsAsTheyAre()
+        Dim egmId = New Random().Next(100000, 900000)
+        Dim at = Now.AddHours(-1)
+        ' Rows without a session id, in resets 4, 5 (the history shown) and 6.
+        For Each row In {({4L, -30}), ({5L, -20}), ({5L, -15}), ({6L, -5})}
+            Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime, ResetNo) VALUES (@e, 100, @t, @r)",
+                 P("@e", egmId), P("@t", at.AddMinutes(CInt(row(1)))), P("@r", row(0)))
+        Next
+        Dim lst = DAL.Serv.WGDSv.Inst.WatchdataBetweenResets(Of LorbeZo.ReportObjects.WGD)(5, 5, egmId)
+
+        ' As the machine history screen finds the member cards for its rows (FrmHistoryBuilder).
+        Dim finder As New LorbeZo.ReportObjects.WGD.MemberDataFinderOneEGM(lst)
+        finder.Init()
+
+        Assert.Equal({5L, 5L}, lst.Select(Function(w) w.ResetNo).ToArray())
+    End Sub
 End Class
