@@ -28,9 +28,7 @@ Public Class RptAMLAlert
 
         Public ReadOnly Property Header As DevExpress.XtraReports.UI.XRLabel Implements DevReports.IReportInfoWithColumns(Of RptAMLAlert).Header
             Get
-                ' Reads _rpt directly rather than through Rpt, so Rpt or InitRpt must have run
-                ' first or this throws.
-                Return _rpt.xrlHeader
+                Return Rpt.xrlHeader
             End Get
         End Property
 
@@ -53,12 +51,10 @@ Public Class RptAMLAlert
 
         Public Property Datasource2 As Object Implements DevReports.IReportInfoWithColumns(Of RptAMLAlert).Datasource2
             Get
-                ' Like Header, this needs the report to exist already because it does not create
-                ' one lazily.
-                Return _rpt.ADBindingSource.DataSource
+                Return Rpt.ADBindingSource.DataSource
             End Get
             Set(value As Object)
-                _rpt.ADBindingSource.DataSource = value
+                Rpt.ADBindingSource.DataSource = value
             End Set
         End Property
 

@@ -80,7 +80,7 @@ Public Class rptMemberSummary
 
         Public ReadOnly Property ReportSummaryTable As DevExpress.XtraReports.UI.XRTable Implements DevReports.IReportInfoWithColumns(Of rptMemberSummary).ReportSummaryTable
             Get
-                ' Its one cell binds GMID with a page-running summary, like the detail cell.
+                ' Its one cell counts GMID with a report-running summary.
                 Return Rpt.XrTableReportFooter
             End Get
         End Property
