@@ -50,6 +50,34 @@ Public Class AlertReportTests
     End Sub
 
     <Fact>
+    Public Sub TheFundsOutReportShowsEverySessionTheAlertLists()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim egm = NewEgm(tag)
+        Dim sess = New Random().Next(100000, 900000)
+        Dim at = Now.AddMinutes(-10)
+        For Each row In {({25000L, at.AddMinutes(-30), sess}), ({4200L, at.AddMinutes(-15), sess + 1})}
+            Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime, Session_ID, LongSession_ID) VALUES (@e, @c, @t, @s, @s)",
+                 P("@e", egm.PrimaryKey), P("@c", row(0)), P("@t", row(1)), P("@s", row(2)))
+        Next
+        ' A funds out that ends a chain of two linked sessions lists both in SessionPKs.
+        Dim psad = New PSDAL.OBJ.PSAlertData With {.EGM_ID = egm.EGM_ID, .Site_ID = egm.Site_ID}
+        psad.UpdateTime = at
+        psad.MemberName = "Cy " & tag
+        psad.Funds_Out = 29200
+        psad.SessionPKs = sess & "," & (sess + 1)
+        psad.SaveMe()
+        Dim mk As New LorbeZo.Reportmakers.FundsoutReportmaker(psad, egm)
+        mk.Init()
+        mk.BuildReport()
+        Dim serr = ""
+        Dim pdf = Text(mk.GetReportattachmentCreator().CreateAttachment(serr))
+
+        Assert.Equal("", serr)
+        Assert.Contains("250.00", pdf)
+        Assert.Contains("42.00", pdf)
+    End Sub
+
+    <Fact>
     Public Sub TheFundsOutReportShowsTheSessionUpToTheAlertAndTheAlertsFigures()
         Dim tag = Guid.NewGuid().ToString("N").Substring(0, 8)
         Dim egm = NewEgm(tag)
