@@ -84,4 +84,31 @@ Public Class InputConnectionTests
             Db.Scalar("DELETE FROM AMConnections WHERE AMConnection_ID IN (@s, @c)", New SqlParameter("@s", srv), New SqlParameter("@c", scan))
         End Try
     End Sub
+
+    ''' <summary>
+    ''' An input connection whose splitter is a start/end string pair takes each framed message the socket gives, from
+    ''' its start string to its end string, whole; the next message's first bytes wait for the rest.
+    ''' </summary>
+    <Fact>
+    Public Sub StartEndStringSplitterGivesWholeMessages()
+        Dim spl As New DAL.OBJ.Splitter With {.SplitterType = NMPApp.SplitterTypes.StartEndString, .StartChars = "<", .EndChars = ">", .MinLength = 2}
+        Dim splitter = CyroRo.ServiceFuncs.InputConHandler.Splitterbase.GetNewSplitter(spl)
+        splitter.AddBa(New CR.Bytes.ByteAppender("<IN,C1,301><OUT,C1,301><IN"))
+        Assert.Equal({"<IN,C1,301>", "<OUT,C1,301>"}, splitter.RemoveMessages().Select(Function(b) b.GetString).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' A ticket line's amount "12.50" is 1250 cents whatever the culture the service runs under.
+    ''' </summary>
+    <Fact>
+    Public Sub TicketAmountIsReadWithADecimalPoint()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Dim mo As New CyroRo.ServiceFuncs.InputConHandler.MappingObject With {.Ticket_InOut_Amount = "12.50"}
+            Assert.Equal(1250L, mo.TicktAmountToLong)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
 End Class
