@@ -20,7 +20,9 @@ Public Class DbMappControlTests
     Public Class Item
         Implements IMapItem
         Public Event PropertyChanged(sender As Object, e As ComponentModel.PropertyChangedEventArgs) Implements IMapItem.PropertyChanged
+        Public Deletes As Integer
         Public Sub Delete() Implements IMapItem.Delete
+            Deletes += 1
         End Sub
         Public Sub Save() Implements IMapItem.Save
         End Sub
@@ -142,6 +144,26 @@ Public Class DbMappControlTests
             Assert.Equal("0208", t.MachineId)
             Assert.Equal("12.50", t.Amount)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ADeletedPartIsDeletedOnceWhenTheMapIsSavedTwice()
+        MapItemHolder.Builder = New Builder
+        Dim s As New Store
+        Dim amount = Part(12, Parts.Amount, 2)
+        s.Rows.AddRange({
+            New Item With {.PrimaryKey = 10, .GeneralPartName = "Ticket line", .DelimitedFixed = MSGStructure.Delimited, .Delimiter = Delimiters.Comma},
+            amount})
+
+        Using ctl As New MappingControls.DbMappControl
+            ctl.Loadme(s, s, GetType(Parts), Nothing)
+            Dim tv = DirectCast(ctl.Controls.Find("tvMapp", True).Single, System.Windows.Forms.TreeView)
+            ctl.TVB.DeleteNode(DirectCast(tv.Nodes(0).Nodes(0), MappingControls.MapNode))
+            ctl.TVB.SaveAll()
+            ctl.TVB.SaveAll()
+        End Using
+
+        Assert.Equal(1, amount.Deletes)
     End Sub
 
 End Class

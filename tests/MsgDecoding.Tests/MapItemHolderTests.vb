@@ -148,6 +148,20 @@ Public Class MapItemHolderTests
     End Sub
 
     <Fact>
+    Public Sub FixedMessageShorterThanItsTrailerGivesALengthErrorNotAnException()
+        ' The machine number is the last 4 characters; "TK1" is shorter than that.
+        Dim maps = Load(
+            New Item With {.PrimaryKey = 1, .GeneralPartName = "Fixed", .DelimitedFixed = MSGStructure.Fixed},
+            New Item With {.PrimaryKey = 3, .MapParent_ID = 1, .PartName = Parts.MachineId, .MessageStart = -4, .MessageLen = 4, .ItemIndex = 9,
+                           .Orientation = Orientation.Endorientated})
+
+        Dim t = Decoder.Decodelist(Of Ticket)(maps, "TK1", GetType(Parts)).Single
+
+        Assert.Null(t.MachineId)
+        Assert.Contains("message length error", maps(0).GetError(""))
+    End Sub
+
+    <Fact>
     Public Sub WrongPartCountMarksTheTicketAndTheMapAndSetsNoParts()
         Dim maps = Load(
             New Item With {.PrimaryKey = 10, .GeneralPartName = "Ticket line", .DelimitedFixed = MSGStructure.Delimited, .Delimiter = Delimiters.Comma, .Expectedlength = 3},
