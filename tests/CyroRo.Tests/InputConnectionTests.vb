@@ -111,4 +111,64 @@ Public Class InputConnectionTests
             Threading.Thread.CurrentThread.CurrentCulture = culture
         End Try
     End Sub
+
+    ''' <summary>
+    ''' An input connection the service connects out to (client socket, no splitter) decodes each chunk its peer sends as
+    ''' one line, with the connection's own map (notify chars, member id, machine id): a card-in line becomes a member
+    ''' data row of the machine.
+    ''' </summary>
+    <Fact>
+    Public Sub ClientConnectionWithoutSplitterTakesEachChunkAsOneLine()
+        Dim tag = New Random().Next(10000000, 99999999).ToString()
+        Dim venue = "W" & tag
+        Dim machine = CStr(New Random().Next(100000, 999999))
+        Dim member = "K" & tag
+        Db.Scalar("INSERT INTO Sites (SiteName, VenueId, IpAddress, CherryCheckVenueId, NonElectronicFundsInAreCash, JackpotWarnPercent, GamingImportType, TicketingImport) " &
+                  "VALUES (@n, @v, '', '', 0, 0.95, 0, 7)", New SqlParameter("@n", "Site " & venue), New SqlParameter("@v", venue))
+        Dim peer As New TcpListener(Net.IPAddress.Loopback, 0)
+        peer.Start()
+        Dim con = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, IPAddress, RemotePort, Enabled) VALUES ('0 Card client', @c, @s, '127.0.0.1', @p, 1); SELECT SCOPE_IDENTITY()",
+                                 New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Persentec)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Client)),
+                                 New SqlParameter("@p", CType(peer.LocalEndpoint, Net.IPEndPoint).Port)))
+        Dim top = CInt(Db.Scalar("INSERT INTO MapItems (Delimiter, DelimitedFixed, Expectedlength, GeneralPartName, MapParent_ID, MessageLen, MessageStart, PartName, Orientation, ItemIndex, AMConnection_ID) " &
+                                 "VALUES (44, @d, 3, 'line', 0, -1, 0, -1, 0, 0, @a); SELECT SCOPE_IDENTITY()",
+                                 New SqlParameter("@d", CInt(DecodeSettings.MSGStructure.Delimited)), New SqlParameter("@a", con)))
+        Dim parts = {NMPApp.MessageParts.NotifyChars, NMPApp.MessageParts.MemberId, NMPApp.MessageParts.MachineId}
+        For i = 0 To 2
+            Db.Scalar("INSERT INTO MapItems (Delimiter, DelimitedFixed, Expectedlength, GeneralPartName, MapParent_ID, MessageLen, MessageStart, PartName, Orientation, ItemIndex, AMConnection_ID) " &
+                      "VALUES (-1, 0, -1, @g, @t, -1, @i, @n, 0, @i, @a)",
+                      New SqlParameter("@g", parts(i).ToString()), New SqlParameter("@t", top), New SqlParameter("@i", i), New SqlParameter("@n", CInt(parts(i))), New SqlParameter("@a", con))
+        Next
+        Db.Scalar("INSERT INTO Notifications (InputField, NotifyType, AMConnection_ID) VALUES ('IN', @t1, @a)",
+                  New SqlParameter("@t1", CInt(NMPApp.NotifyTypes.ACTIVATE)), New SqlParameter("@a", con))
+        Dim collectorPort As Integer
+        Dim ws = SiteCollectorTests.StartService(collectorPort)
+        Try
+            Dim accepted = peer.AcceptTcpClientAsync()
+            Assert.True(accepted.Wait(40000), "the service did not connect to the card peer")
+            Using c As New TcpClient("127.0.0.1", collectorPort)
+                c.ReceiveTimeout = 5000
+                Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""67" & tag.Substring(0, 4) & """," &
+                           """from.venueId"":""" & venue & """,""from.egmElectronicId"":""67" & tag.Substring(0, 4) & """," &
+                           """from.updatedTime"":""" & SiteCollectorTests.UpdatedTime() & """}"
+                Assert.Equal(CByte(6), SiteCollectorTests.SendFrame(c, json))
+            End Using
+            Dim egm = "(SELECT EGM_ID FROM EGMs WHERE egmElectronicId = '67" & tag.Substring(0, 4) & "')"
+            Assert.True(FileImportTests.WaitFor(Function() CInt(Db.Scalar("SELECT COUNT(*) FROM EGMs WHERE EGM_ID IN " & egm)) > 0))
+            Db.Scalar("UPDATE EGMs SET MachineID = @m WHERE EGM_ID IN " & egm, New SqlParameter("@m", machine))
+            Threading.Thread.Sleep(1500)
+            Using fwd = accepted.Result
+                Dim b = Text.Encoding.ASCII.GetBytes("IN," & member & "," & machine)
+                fwd.GetStream().Write(b, 0, b.Length)
+                Dim count = Function() CInt(Db.Scalar("SELECT COUNT(*) FROM MemberDatas WHERE MemberId = @m AND NotifyType = " & CInt(NMPApp.NotifyTypes.ACTIVATE) & " AND EGM_ID IN " & egm,
+                                                      New SqlParameter("@m", member)))
+                FileImportTests.WaitFor(Function() count() > 0)
+                Assert.Equal(1, count())
+            End Using
+        Finally
+            ws.StopMe()
+            peer.Stop()
+            Db.Scalar("DELETE FROM AMConnections WHERE AMConnection_ID = @c", New SqlParameter("@c", con))
+        End Try
+    End Sub
 End Class

@@ -88,4 +88,24 @@ Public Class ServiceRestartTests
         Assert.Equal("5", Games(_a))
         Assert.Equal("7", Games(_b))
     End Sub
+
+    ''' <summary>
+    ''' A machine with two stored sessions (TempSess, as a reset leaves them): after a start its readings go to the
+    ''' latest one, the row of the highest key.
+    ''' </summary>
+    <Fact>
+    Public Sub ReadingsAfterARestartGoToTheMachinesLatestSession()
+        NewSite()
+        Run(Function() Games(_a) = "10", Tuple.Create(_a, 10), Tuple.Create(_a, 20))
+        Dim egm = CInt(Db.Scalar("SELECT EGM_ID FROM EGMs WHERE Site_ID = @s AND egmElectronicId = @m", New SqlParameter("@s", _site), New SqlParameter("@m", _a)))
+        Dim latest = CLng(Db.Scalar("INSERT INTO Sessions (FirstUpdate, LastUpdate, LastPrevUpdate, EGM_ID, ResetNo) SELECT FirstUpdate, LastUpdate, LastPrevUpdate, EGM_ID, ResetNo FROM TempSess WHERE EGM_ID = @e; SELECT SCOPE_IDENTITY()",
+                                    New SqlParameter("@e", egm)))
+        ' A machine of the venue that has not reported yet (no session).
+        Db.Scalar("INSERT INTO EGMs (egmElectronicId, MachineType, MachineGroup_ID, Site_ID) SELECT @b, MachineType, MachineGroup_ID, Site_ID FROM EGMs WHERE EGM_ID = @e",
+                  New SqlParameter("@b", _b), New SqlParameter("@e", egm))
+        Db.Scalar("INSERT INTO TempSess (FirstUpdate, LastUpdate, LastPrevUpdate, EGM_ID, ResetNo, Session_ID, LongSession_ID) SELECT FirstUpdate, LastUpdate, LastPrevUpdate, EGM_ID, ResetNo, @l, @l FROM TempSess WHERE EGM_ID = @e",
+                  New SqlParameter("@l", latest), New SqlParameter("@e", egm))
+        Run(Function() Games(_a) = "10,10", Tuple.Create(_a, 30))
+        Assert.Equal(latest, CLng(Db.Scalar("SELECT Session_ID FROM WatchGroupDatas WHERE EGM_ID = @e ORDER BY WatchGroupData_ID DESC", New SqlParameter("@e", egm))))
+    End Sub
 End Class
