@@ -71,6 +71,30 @@ Public Class InputSetupTests
     End Sub
 
     ''' <summary>
+    ''' Set Columns from File: Next on the sample's last line stays on that line, so the column type picked there is saved.
+    ''' </summary>
+    <Fact>
+    Public Sub NextOnTheLastLineKeepsThePickedColumnType()
+        Dim dir = NewFolder(), sample = IO.Path.Combine(dir, "sample.csv")
+        IO.File.WriteAllLines(sample, {"GMID,Floor,Game_Name,Venue_ID", "7100,101,Lucky Dragon,V1"})
+        Dim spec As New DAL.OBJ.ImportSpec With {.SpecName = "n" & Guid.NewGuid().ToString("N").Substring(0, 8), .FileExtension = "csv", .ImportDirectory = dir, .ColumnNameIndex = 0, .FileStartLine = 1}
+        DAL.Serv.ImportSpecSv.Inst.SaveObject(spec)
+        Using dlg As New frmImportFiles(spec)
+            dlg.Show()
+            OnFileDialog(sample)
+            Ui.Click(dlg, "Import File")
+            Ui.Click(dlg, "Try Auto Create Column Types")
+            Dim gv As DevExpress.XtraGrid.Views.Grid.GridView = DirectCast(dlg.Controls.Find("GridControl1", True).Single(), Object).MainView
+            gv.FocusedRowHandle = 1
+            Ui.Pick(gv, "ColumnType", "Floor Number")
+            Ui.Click(dlg, "Next")
+            Ui.Click(dlg, "Save")
+        End Using
+        Dim m = DAL.Serv.ImportSpecSv.Inst.GetChildren(Of CyroRo.ImportSpecLogic)().Single(Function(s) s.ImportDirectory = dir).GetEgmMachine("7100,101,Lucky Dragon,V1", MivaLio.STypes.Discover.GetWrapper(Of CyroRo.ImportSpecLogic.EGMMachine), "vp-", Nothing)
+        Assert.Equal("101", m.Floor_Number)
+    End Sub
+
+    ''' <summary>
     ''' Input Connections: Add, make the row a file input (its InputType cell) and name it; reopened, Edit opens
     ''' frmFileImportConnectionEdit, where the folder, pattern, date format, first line and site are saved as the
     ''' connection and file map that the service's file input handler reads (AMConnectionSv.GetFileInputConnections).

@@ -69,6 +69,36 @@ Public Class MachineScreensTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' All Machines: Check Data Found marks a machine with a row this year as found and one with none as not found; Run
+    ''' Delete offers only the one with no data.
+    ''' </summary>
+    <Fact>
+    Public Sub RunDeleteOffersOnlyMachinesWithoutRecentData()
+        Dim id = Guid.NewGuid().ToString("N").Substring(0, 6), mgId = NewGroup("D" & id)
+        For Each m In {"U", "N"}
+            Dim egmId = CInt(Db.Scalar("INSERT INTO EGMs (egmElectronicId, MachineID, MachineType, MachineGroup_ID, Site_ID, IsActive, updatedTime, LastImportFileTime) SELECT @m, @m, 9, MachineGroup_ID, Site_ID, 1, '2000-01-01', '1900-01-01' FROM MachineGroups WHERE MachineGroup_ID = @mg; SELECT SCOPE_IDENTITY()",
+                                       New SqlParameter("@mg", mgId), New SqlParameter("@m", m & id)))
+            If m = "U" Then Db.Scalar("INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, Turnover, UpdateTime, Session_ID) VALUES (@e, 500, 1200, @t, 1)", New SqlParameter("@e", egmId), New SqlParameter("@t", Today.AddDays(-1)))
+        Next
+        Dim offered As String() = Nothing
+        Using frm As New frmAllEgms
+            frm.Show()
+            Ui.Click(frm, "Check Data Found ")
+            Dim until = Now.AddSeconds(60)
+            Do Until Ui.Item(frm, "Run Delete On Suggested Machines").Enabled OrElse Now > until
+                Application.DoEvents() : Threading.Thread.Sleep(20)
+            Loop
+            Ui.OnDialog(Of frmEGMDelete)(Sub(dlg)
+                                             Dim gv As Object = CObj(dlg.Controls.Find("GridControl1", True).Single()).MainView
+                                             offered = Enumerable.Range(0, gv.DataRowCount).Select(Function(i) CStr(gv.GetRow(i).MachineID)).Where(Function(m) m.EndsWith(id)).ToArray()
+                                             dlg.Close()
+                                         End Sub)
+            Ui.Click(frm, "Run Delete On Suggested Machines")
+        End Using
+        Assert.Equal({"N" & id}, offered)
+    End Sub
+
     ''' <summary>Chooses, as the user does in the list of a lookup editor, the entry shown as text.</summary>
     Private Shared Sub Choose(editor As Control, text As String)
         Dim cb = editor.Controls.OfType(Of ComboBox)().Single()
