@@ -162,4 +162,18 @@ Public Class InputSetupTests
         Assert.Equal({"abc##"}, sp.RemoveMessages().Select(Function(b) b.GetString()).ToArray())
         Db.Scalar("DELETE FROM AMConnections WHERE AMName = @n", New SqlParameter("@n", name)) ' later tests that start the service get no input of ours
     End Sub
+
+    ''' <summary>
+    ''' Map Input on a file input whose file holds only its header line: the decode string is the built-in sample
+    ''' message, as when no file matches.
+    ''' </summary>
+    <Fact>
+    Public Sub MapInputOfAHeaderOnlyFileOffersTheSampleMessage()
+        Dim dir = NewFolder()
+        IO.File.WriteAllLines(IO.Path.Combine(dir, "in.txt"), {"Timestamp;Message"})
+        Dim con As New DAL.OBJ.AMConnection With {.AMName = "map", .InputType = NMPApp.ConInputTypes.File, .AMCFileMapInfo_Parent = New DAL.OBJ.AMCFileMapInfo With {.ImportDirectory = dir, .ImportFilePattern = "*.txt"}}
+        Using frm As New frmMapConnection(con)
+            Assert.StartsWith("Timestamp 23 / 6 / 2025", frm.Finddntext(con))
+        End Using
+    End Sub
 End Class

@@ -99,6 +99,26 @@ Public Class MachineScreensTests
         Assert.Equal({"N" & id}, offered)
     End Sub
 
+    ''' <summary>
+    ''' Meter v Cards (and Meter v Ebet Cards, Meter v GG Data) left running past midnight: the 5-second tick moves the start
+    ''' from 23:59:58 to 00:00:03 of the next day, not on to the next day's value reset time.
+    ''' </summary>
+    <Theory>
+    <InlineData(GetType(frmMeterVCards))>
+    <InlineData(GetType(frmMeterVEbetCard))>
+    <InlineData(GetType(frmMetervGGData))>
+    Public Sub MeterScreenStartRunsOnPastMidnight(screen As Type)
+        Const Inst = BindingFlags.NonPublic Or BindingFlags.Instance
+        Using frm = CType(Activator.CreateInstance(screen), Form)
+            frm.Show()
+            Dim start = Today.AddHours(23).AddMinutes(59).AddSeconds(58)
+            screen.GetField("_mindate", Inst).SetValue(frm, Today.AddHours(6)) ' the last value reset
+            screen.GetMethod("Setdate", Inst).Invoke(frm, {start})
+            screen.GetMethod("Timer2_Tick", Inst).Invoke(frm, {Nothing, EventArgs.Empty})
+            Assert.Equal(start.AddSeconds(5), CDate(screen.GetMethod("Getdate", Inst).Invoke(frm, Nothing)))
+        End Using
+    End Sub
+
     ''' <summary>Chooses, as the user does in the list of a lookup editor, the entry shown as text.</summary>
     Private Shared Sub Choose(editor As Control, text As String)
         Dim cb = editor.Controls.OfType(Of ComboBox)().Single()
