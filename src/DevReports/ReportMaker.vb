@@ -154,9 +154,7 @@ Partial Public MustInherit Class ReportMaker(Of t As XtraReports.UI.XtraReport)
     Public Overridable Sub BuildReport() Implements IReportmaker.BuildReport
         ' A fresh report info is created on each build, and InitRpt runs before Init and before
         ' the filter and data sources are applied.
-        If _rptInfo IsNot Nothing Then
-            _rptInfo.Rpt.Dispose()
-        End If
+        ClearAttachments()
         _rptInfo = GetNewRptInfo()
         _rptInfo.InitRpt()
 

@@ -155,9 +155,7 @@ Public MustInherit Class ReportmakerGrid(Of t As XtraReports.UI.XtraReport, c As
     ''' after it is assigned.
     ''' </summary>
     Public Overrides Sub BuildReport()
-        If _rptInfo IsNot Nothing Then
-            _rptInfo.Rpt.Dispose()
-        End If
+        ClearAttachments()
         _rptInfo = GetNewRptInfo()
         _rptInfo.InitRpt()
         If (_tcb IsNot Nothing) Then

@@ -118,9 +118,7 @@ End Property
 ''' flag stays set. An empty filter keeps the report's own FilterString.
 ''' </summary>
 Public Overrides Sub BuildReport()
-    If _rptInfo IsNot Nothing Then
-        _rptInfo.Rpt.Dispose()
-    End If
+    ClearAttachments()
     _rptInfo = GetNewRptInfo()
     _rptInfo.Rpt = _rptInfo.GetNewRpt
     If Not _wasIitialised Then

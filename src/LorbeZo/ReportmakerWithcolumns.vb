@@ -11,9 +11,7 @@ Public MustInherit Class ReportmakerWithcolumns(Of c As Class)
     Protected _er As DAL.OBJ.EReport
 
     Public Overrides Sub BuildReport()
-        If _rptInfo IsNot Nothing Then
-            _rptInfo.Rpt.Dispose()
-        End If
+        ClearAttachments()
         _rptInfo = getNewRptInfo()
         _rptInfo.Rpt = _rptInfo.GetNewRpt()
         ' Init runs only on the first build, even though a new report info and report are made on

@@ -515,8 +515,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Return Nothing
         End Function
         Public Function GetDataRowHandleByGroupRowHandle(groupRowHandle As Integer) As Integer
-            If groupRowHandle >= 0 OrElse groupRowHandle = GridControl.InvalidRowHandle OrElse -groupRowHandle - 1 >= _groupRows.Count Then Return groupRowHandle
-            Return _rows.IndexOf(_groupRows(-groupRowHandle - 1).FirstOrDefault())
+            Dim row = If(groupRowHandle < 0, GetRow(groupRowHandle), Nothing)
+            Return If(row Is Nothing, groupRowHandle, _rows.IndexOf(row))
         End Function
         Public Function GetFocusedRow() As Object
             Return GetRow(FocusedRowHandle)

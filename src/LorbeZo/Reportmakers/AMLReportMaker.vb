@@ -176,9 +176,7 @@ Public Class AMLReportMaker
     End Sub
 
     Public Overrides Sub BuildReport() Implements IReportMakerBase.BuildReport
-        If _rptInfo IsNot Nothing Then
-            _rptInfo.Rpt.Dispose()
-        End If
+        ClearAttachments()
         _rptInfo = GetNewRptInfo()
         _rptInfo.InitRpt()
 

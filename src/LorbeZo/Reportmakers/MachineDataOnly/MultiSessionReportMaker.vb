@@ -223,9 +223,7 @@ Public Class MultiSessionReportMaker
 
     End Sub
     Public Overrides Sub BuildReport()
-        If _rptInfo IsNot Nothing Then
-            _rptInfo.Rpt.Dispose()
-        End If
+        ClearAttachments()
         _rptInfo = GetNewRptInfo()
 
         _rptInfo.InitRpt()

@@ -191,9 +191,7 @@ Public Class OneMachineReportMaker
     Public Overrides Sub BuildReport()
         ' Each build starts from a new report object, so nothing carries over from an earlier
         ' build.
-        If _rptInfo IsNot Nothing Then
-            _rptInfo.Rpt.Dispose()
-        End If
+        ClearAttachments()
         _rptInfo = GetNewRptInfo()
 
         _rptInfo.InitRpt()
