@@ -271,6 +271,15 @@ Public Class FolderRepairer
         Dim work = Path.Combine(_stagingRoot, SafeName(release.Component))
         Dim kept As Boolean
         Try
+            ' Old files an earlier run could not put back are moved out of the staging folder
+            ' first; if that fails they stay, and the Finally block leaves the folder alone.
+            Dim earlierOld = Path.Combine(work, "old")
+            If Directory.Exists(earlierOld) Then
+                kept = True
+                Directory.Move(earlierOld, Path.Combine(_stagingRoot, "kept-" & _
+                    DateTime.Now.ToString("yyyyMMdd-HHmmss")))
+                kept = False
+            End If
             ' Removes .part and .ready files left by an earlier run.
             EmptyFolder(work)
             Try
