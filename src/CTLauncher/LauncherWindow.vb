@@ -235,8 +235,10 @@ Public Class LauncherWindow
     End Function
 
     Public Function WaitBeforeRetry(message As String, seconds As Integer, offerStartAnyway As Boolean, offerLogin As Boolean) As WaitChoice Implements ILauncherUi.WaitBeforeRetry
-        ' Clears any earlier answer so an old click cannot end this wait.
-        SetWaitChoice(WaitChoice.Retry)
+        ' Clears any earlier answer so an old click cannot end this wait. A Close pressed during
+        ' the previous retry attempt is kept, so it ends this wait at once.
+        Dim prior As Integer = Volatile.Read(_waitChoice)
+        If prior <> CInt(WaitChoice.Close) Then Interlocked.CompareExchange(_waitChoice, CInt(WaitChoice.Retry), prior)
         ' One update per second. With 5 seconds the bar shows 0, 1, 2, 3, 4 of 5. With 0 or less,
         ' the retry follows at once.
         For remaining As Integer = seconds To 1 Step -1
