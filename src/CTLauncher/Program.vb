@@ -145,6 +145,7 @@ Public Module Program
                         i += 1
                     Else
                         usage = "--test-registry needs a name of letters, digits, '-' or '_'"
+                        If i + 1 < args.Length AndAlso Not args(i + 1).StartsWith("--") Then i += 1
                     End If
                 Case "--save-sql-login"
                     If i + 1 < args.Length Then
@@ -160,6 +161,7 @@ Public Module Program
                         i += 1
                     Else
                         usage = "--watch-seconds needs a number"
+                        If i + 1 < args.Length AndAlso Not args(i + 1).StartsWith("--") Then i += 1
                     End If
                 Case Else
                     ' Parsing goes on after an error, so a later error replaces an earlier one and

@@ -21,7 +21,8 @@ Public Class LaunchRulesTests
     <Theory>
     <InlineData("--check", "--app backoffice is required")>
     <InlineData("--app client", "--app must be backoffice")>
-    <InlineData("--app backoffice --test-registry a\b", "unknown argument 'a\b'")>
+    <InlineData("--app backoffice --test-registry a\b", "--test-registry needs a name")>
+    <InlineData("--app backoffice --watch-seconds five", "--watch-seconds needs a number")>
     <InlineData("--app backoffice -- --check", "the launcher switch '--check' comes after '--'")>
     <InlineData("--app backoffice --bogus --data-folder", "--data-folder needs a folder")>
     Public Sub ParseArgs_reports_bad_usage(line As String, expected As String)
