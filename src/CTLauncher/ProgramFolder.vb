@@ -116,7 +116,10 @@ Public NotInheritable Class ProgramFolder
             If String.IsNullOrWhiteSpace(p) Then Return ""
             ' Dropping the trailing backslash lets "C:\X\" and "C:\X" match when duplicates are
             ' removed.
-            Return Path.GetFullPath(p.Trim()).TrimEnd("\"c)
+            ' A drive root keeps its backslash, so names combined with it stay under the root.
+            Dim full As String = Path.GetFullPath(p.Trim())
+            If String.Equals(full, Path.GetPathRoot(full), StringComparison.OrdinalIgnoreCase) Then Return full
+            Return full.TrimEnd("\"c)
         Catch
             ' GetFullPath throws on invalid characters; such a path is treated as none.
             Return ""
