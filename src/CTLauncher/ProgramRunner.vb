@@ -51,6 +51,7 @@ Public Class ProgramRunner
                        LauncherLog.Fields("app", app.Key, "exe_missing", If(SafeExists(app.ExePath), "no", "yes")))
             Return RunOutcome.StartFailed
         End Try
+        Using proc
 
         Dim pid As String = SafePid(proc)
 
@@ -100,6 +101,7 @@ Public Class ProgramRunner
                    LauncherLog.Fields("app", app.Key, "pid", pid, "exit_code", exit_code,
                                       "seconds", CInt(sw.Elapsed.TotalSeconds), "outcome", outcome.ToString))
         Return outcome
+        End Using
     End Function
 
     ''' <summary>Starts a program directly. When Windows answers that the program must
