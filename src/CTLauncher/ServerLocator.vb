@@ -79,7 +79,7 @@ Public Class ServerLocator
                     detailsFromDatabase.PasswordProblem = If(raw Is Nothing, "Password is missing", "Password is empty or could not be decrypted (an older SelteTo may have saved it differently)") & ", so no password was used"
                 End If
 
-                detailsFromDatabase.ConnectionString = BuildConnectionString(detailsFromDatabase.ServerName, detailsFromDatabase.Database, user, password)
+                detailsFromDatabase.ConnectionString = BuildConnectionString(detailsFromDatabase.ServerName, detailsFromDatabase.Database, detailsFromDatabase.UserId, password)
             End Using
 
             ' where the SelteTo programs themselves live

@@ -74,6 +74,15 @@ Public Class LaunchJobsTests
     End Sub
 
     <Fact>
+    Public Sub Locate_logs_in_as_User_Id_when_UserId_is_missing()
+        Using key = TestKey("SRV1")
+            key.SetValue("User_Id", "old_user")
+        End Using
+        Dim server = New ServerLocator(Nothing, RegistryPlace.ForTest(_regName)).Locate("")
+        Assert.Contains(";User ID=old_user;", server.ConnectionString)
+    End Sub
+
+    <Fact>
     Public Sub Save_sql_login_with_no_settings_key_changes_nothing()
         Dim carrier = Path.Combine(_data, "login.tmp")
         File.WriteAllText(carrier, "u" & vbCrLf & Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(New CR.Encryption.BasicEncryter().Encrypt("x"))) & vbCrLf)
