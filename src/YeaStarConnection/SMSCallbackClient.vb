@@ -48,7 +48,7 @@ Public Class SMSCallbackClient
             End Property
 
             Public Sub New(str As String)
-                _sarr = str.Split(":"c)
+                _sarr = str.Split(New Char() {":"c}, 2)
             End Sub
 
         End Class
