@@ -485,7 +485,8 @@ Public Class AmRegistry
         End Function
         Public Shared ReadOnly Property Threshold As String
             Get
-                Return "Funds Out Percentage 0.85 Funds In $500.00"
+                Dim sett As New ILGASettings
+                Return "Funds Out Percentage " & sett.FundsOutPercentageThreshold.ToString & " Funds In $" & sett.FundsInThreshold.ToString("0.00")
             End Get
         End Property
 
@@ -1031,13 +1032,13 @@ Public Class AmRegistry
                 ''' </summary>
                 Protected Overridable Function Save(Of t As {New, AmRegistry.TicketDBConnections.TicketSetttingsbase})() As t
                     Dim ret As t = Activator.CreateInstance(Of t)()
+                    ret.SiteName = SiteName
                     ret.Password = Password
                     ret.User_Id = User_Id
                     ret.UseWindowsAuthentication = False
                     ret.ServerName = ServerName
                     ret.Database = Database
                     ret.DSN = ""
-                    ret.SiteName = SiteName
                     Return ret
                 End Function
             End Class

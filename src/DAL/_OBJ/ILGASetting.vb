@@ -260,11 +260,12 @@ Namespace OBJ
             End Get
         End Property
         ''' <summary>
-        ''' Fixed display text that does not follow the stored threshold values.
+        ''' Display text of the stored thresholds, the ones the alerts apply.
         ''' </summary>
         Public Shared ReadOnly Property Threshold As String
             Get
-                Return "Funds Out Percentage 0.85 Funds In $500.00"
+                Dim sett = DB.GetSettings
+                Return "Funds Out Percentage " & sett.FundsOutPercentageThreshold.ToString & " Funds In $" & sett.FundsInThreshold.ToString("0.00")
             End Get
         End Property
     End Class
