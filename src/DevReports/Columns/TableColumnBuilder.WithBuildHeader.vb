@@ -559,7 +559,7 @@ Namespace Columns
 						obj = Activator.CreateInstance(stype)
 						For Each hc In lstcols
 							If hc.IsReadOnly = False Then
-								hc.setvalue(obj, rowview(hc.TablePropName))
+								hc.setvalue(obj, If(rowview(hc.TablePropName) Is DBNull.Value, Nothing, rowview(hc.TablePropName)))
 							End If
 						Next
 						ReturnList.Add(obj)
