@@ -768,6 +768,7 @@ Namespace Columns
                 Dim XRCField2 As New XRTableCell
 
                 SetDetailFieldstyle(XRCField2, BorderSide.None, XrTableRow1)
+                XRCField2.Font = font
                 Dim ExpressionBinding2 As ExpressionBinding = New ExpressionBinding("BeforePrint", "Text", "[" & _col.FieldName & "]")
                 XRCField2.ExpressionBindings.AddRange(New ExpressionBinding() {ExpressionBinding2})
 
@@ -853,6 +854,7 @@ Namespace Columns
                     Dim dv As DataView = New DataView(dt)
                     ' The view applies both the column filters and the column sort, so the
                     ' returned list comes back in sorted order.
+                    parent.SetFilter(filterString)
                     dv.RowFilter = parent.GetfilterforDataView()
 
                     dv.Sort = parent.GetsortForDataview()
@@ -871,7 +873,8 @@ Namespace Columns
                         RVitem = rv
                         For Each col As ColHolder In lstcols
                             If Not col.IsReadOnly Then
-                                col.setvalue(sret, RVitem(col.TablePropName))
+                                Dim cellvalue As Object = RVitem(col.TablePropName)
+                                col.setvalue(sret, If(TypeOf cellvalue Is DBNull, Nothing, cellvalue))
                             End If
                         Next
                         listfilter.Add(sret)
