@@ -85,14 +85,14 @@ Partial Public MustInherit Class ReportMaker(Of t As XtraReports.UI.XtraReport)
     Public Overridable Property ReportPeriods As MivaLio.DateTimes.ReportDates Implements IReportmaker.ReportPeriods
 
     ''' <summary>
-    ''' WasBuilt is left unchanged here, so call BuildReport again before exporting or sending after
-    ''' a clear.
+    ''' WasBuilt is reset here, so the next export or send builds the report again after a clear.
     ''' </summary>
     Public Overridable Sub ClearAttachments() Implements IReportmaker.ClearAttachments
         If (_rptInfo IsNot Nothing) Then
             _rptInfo.Rpt.Dispose()
             _rptInfo = Nothing
         End If
+        WasBuilt = False
 
     End Sub
 
@@ -438,7 +438,7 @@ Partial Public MustInherit Class ReportMaker(Of t As XtraReports.UI.XtraReport)
         End Property
         ''' <summary>
         ''' The header line is the first page header row with every cell's text joined by commas,
-        ''' ending in CRLF. Hidden and unbound cells are included, unlike in the data rows.
+        ''' ending in CRLF. Cells whose detail cell is hidden or unbound are left out, as in the data rows.
         ''' </summary>
         Public Overrides Function GetCSVcolumns(ByVal lst As System.Collections.IList) As String
 
@@ -449,13 +449,23 @@ Partial Public MustInherit Class ReportMaker(Of t As XtraReports.UI.XtraReport)
 
                 If (trow IsNot Nothing) Then
                     Dim Row = trow.Rows(0) ' the Header Rown
+                    Dim drow = irepinfo.DetailsTable.Rows(0)
+                    Dim ptd = ComponentModel.TypeDescriptor.GetProperties(GetType(c))
                     Dim s = ""
+                    Dim written As Integer = 0
+                    Dim idx As Integer = 0
                     For Each tc As XtraReports.UI.XRTableCell In Row.Cells
-                        If (s <> "") Then
+                        Dim i = idx
+                        idx += 1
+                        If (i >= drow.Cells.Count) Then Continue For
+                        Dim dc = DirectCast(drow.Cells(i), XtraReports.UI.XRTableCell)
+                        If (dc.Visible = False OrElse dc.GetPD(ptd) Is Nothing) Then Continue For
+                        If (written > 0) Then
                             s &= ","
                         End If
 
                         s &= tc.Text
+                        written += 1
                     Next
                     Return s & vbCrLf
                 End If

@@ -155,12 +155,15 @@ Public MustInherit Class ReportmakerWithcolumns(Of c As Class)
                 Dim hdr As DevExpress.XtraReports.UI.XRTable = irwithcols.PageHeaderTable
                 If hdr IsNot Nothing Then
                     Dim xrr As DevExpress.XtraReports.UI.XRTableRow = hdr.Rows(0)
+                    Dim drow As DevExpress.XtraReports.UI.XRTableRow = irwithcols.DetailsTable.Rows(0)
+                    Dim pds As System.ComponentModel.PropertyDescriptorCollection = System.ComponentModel.TypeDescriptor.GetProperties(GetType(c))
                     Dim s = ""
-                    ' Every header cell is included, hidden or not. Text is joined with commas and
-                    ' not quoted.
-                    For Each xtc As DevExpress.XtraReports.UI.XRTableCell In xrr.Cells
+                    ' A header cell whose detail cell is hidden or unbound is left out, as in the
+                    ' data rows. Text is joined with commas and not quoted.
+                    For i = 0 To xrr.Cells.Count - 1
+                        If i >= drow.Cells.Count OrElse Not drow.Cells(i).Visible OrElse drow.Cells(i).GetPD(pds) Is Nothing Then Continue For
                         If s <> "" Then s &= ","
-                        s &= xtc.Text
+                        s &= xrr.Cells(i).Text
                     Next
                     Return s & vbCrLf
                 End If

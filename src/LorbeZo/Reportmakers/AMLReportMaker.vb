@@ -173,6 +173,7 @@ Public Class AMLReportMaker
             _rptInfo.Rpt.Dispose()
             _rptInfo = Nothing
         End If
+        WasBuilt = False
     End Sub
 
     Public Overrides Sub BuildReport() Implements IReportMakerBase.BuildReport

@@ -151,6 +151,7 @@ Public Class FundsoutReportMakerALM
             _rptInfo.Rpt.Dispose()
             _rptInfo = Nothing
         End If
+        WasBuilt = False
     End Sub
 
 
