@@ -1,5 +1,5 @@
 ''' <summary>
 ''' Declares no members, so it adds nothing beyond Object.
 ''' </summary>
-Public Class AAResetMeterData
+Partial Public Class AAResetMeterData
 End Class
