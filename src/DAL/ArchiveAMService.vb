@@ -1,5 +1,5 @@
 ''' <summary>
-''' Declares no members, so it adds nothing beyond Object.
+''' This part declares no members.
 ''' </summary>
-Public Class ArchiveAMService
+Partial Public Class ArchiveAMService
 End Class
