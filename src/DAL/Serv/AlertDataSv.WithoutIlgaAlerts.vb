@@ -57,7 +57,7 @@ Public Class AlertDataSv
         sqldata.Where(prop.PrimaryKey, ad.PrimaryKey)
         Dim oneo = MyBase.GetOne(sqldata.GetMe)
         ' The misc alert parent is not part of the join and is loaded by its own key afterwards.
-        oneo.AMLMiscAlert_Parent = OBJ.AMLMiscAlert.DB.GetOneByPk(Of OBJ.AMLMiscAlert)(oneo.AMLMiscAlert_ID)
+        If oneo IsNot Nothing Then oneo.AMLMiscAlert_Parent = OBJ.AMLMiscAlert.DB.GetOneByPk(Of OBJ.AMLMiscAlert)(oneo.AMLMiscAlert_ID)
         Return oneo
     End Function
     Public Function GetParents(ad As OBJ.AlertData) As OBJ.AlertData
