@@ -77,6 +77,7 @@ Public Class AlertDataSv : Inherits BaseService(Of AlertData)
         sqldata.InnerJoin(prop.EGM_Parent).InnerJoin(EGM.Prop.MachineGroup_Parent).InnerJoin(MachineGroup.Prop.Site_Parent)
         sqldata.Where(prop.PrimaryKey, ad.PrimaryKey)
         Dim ad1 As AlertData = GetOne(sqldata.GetMe)
+        If ad1 Is Nothing Then Return Nothing
         ' The misc alert is not part of the join, so it is loaded by its own key in a second
         ' query.
         ad1.AMLMiscAlert_Parent = AMLMiscAlert.DB.GetOneByPk(Of AMLMiscAlert)(ad1.AMLMiscAlert_ID)

@@ -415,6 +415,7 @@ Namespace Serv
             jn.InnerJoin(prop.EGM_Parent).InnerJoin(OBJ.EGM.Prop.MachineGroup_Parent).InnerJoin(OBJ.MachineGroup.Prop.Site_Parent)
             jn.Where(prop.PrimaryKey, ad.PrimaryKey)
             Dim toreturn As OBJ.AlertData = GetOne(jn.GetMe)
+            If toreturn Is Nothing Then Return Nothing
             ' AMLMiscAlert is fetched in a second query by its id rather than joined.
             toreturn.AMLMiscAlert_Parent = OBJ.AMLMiscAlert.DB.GetOneByPk(Of OBJ.AMLMiscAlert)(toreturn.AMLMiscAlert_ID)
             Return toreturn
