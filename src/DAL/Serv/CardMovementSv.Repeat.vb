@@ -49,7 +49,7 @@ Public Class CardMovementSv
             .Where(prop.CardInTime, New Date(1900, 1, 1))
             .Where(prop.MachineId, machineid)
             .WhereGreaterorEqual(prop.CardOutTime, afterTime)
-            .OrderDescending(prop.CardInTime)
+            .OrderDescending(prop.CardOutTime)
             Return GetOne(.getme)
         End With
 
