@@ -48,7 +48,7 @@ Public Class CardMovementSv
         qjb.Where(prop.CardInTime, New DateTime(1900, 1, 1))
         qjb.Where(prop.MachineId, machineid)
         qjb.WhereGreaterorEqual(prop.CardOutTime, afterTime)
-        qjb.OrderDescending(prop.CardInTime)
+        qjb.OrderDescending(prop.CardOutTime)
         Return GetOne(qjb.GetMe)
     End Function
 
