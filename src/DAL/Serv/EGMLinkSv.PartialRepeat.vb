@@ -109,7 +109,7 @@ Namespace Serv
 
             SqlExpression = GetNewJoin()
 
-            SqlExpression.Where(prop.PrimaryKey, egm.PrimaryKey)
+            SqlExpression.Where(prop.EGM_Parent, egm)
             SqlExpression.Where(prop.Level, level)
 
 
