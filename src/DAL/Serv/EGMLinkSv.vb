@@ -74,7 +74,7 @@ Public Class EGMLinkSv
 
     Public Function ZGetFromEGMLevel(egm As EGM, level As Integer) As EGMLink
         Dim jn As JoinInfo = Me.GetNewJoin
-        jn.Where(prop.PrimaryKey, egm.PrimaryKey)
+        jn.Where(prop.EGM_Parent, egm)
         jn.Where(prop.Level, level)
         Return Me.GetOne(jn.GetMe)
     End Function
