@@ -406,7 +406,7 @@ Namespace Serv
         End Function
         Public Function ZGetFromEGMLevel(ByVal egm As EGM, ByVal level As Integer) As EGMLink
             Dim jnf As JoinInfo = GetNewJoin()
-            jnf.Where(prop.PrimaryKey, egm.PrimaryKey)
+            jnf.Where(prop.EGM_Parent, egm)
             jnf.Where(prop.Level, level)
             Return GetOne(jnf.GetMe)
         End Function
