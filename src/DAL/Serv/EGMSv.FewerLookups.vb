@@ -191,9 +191,9 @@ Public Class EGMSv
         sqlData.InnerJoin(prop.MachineGroup_Parent)
         sqlData.InnerJoin(prop.Site_Parent)
         If Orderdesc Then
-            sqlData.OrderAscending(prop.updatedTime)
-        Else
             sqlData.OrderDescending(prop.updatedTime)
+        Else
+            sqlData.OrderAscending(prop.updatedTime)
         End If
 
         Return Me.GetListFromQuery(sqlData.GetMe)
