@@ -121,6 +121,7 @@ Public Class EGMSv
     Public Function GetEGMFromMIdIP(Of t As {OBJ.EGM, New})(machineid As String, ipaddress As String) As t
         Dim itm = GetNewJoin(Of t)()
         itm.InnerJoin(prop.MachineGroup_Parent).InnerJoin(prop.Site_Parent).Where(OBJ.Site.Prop.IpAddress, ipaddress)
+        itm.Where(prop.MachineID, machineid)
         Return GetOne(itm.GetMe)
     End Function
     Public Function GetegmFromMachineIdAndVenueid(Of t As {OBJ.EGM, New})(machineid As String, venueid As String) As t
@@ -196,9 +197,9 @@ Public Class EGMSv
         query.InnerJoin(prop.MachineGroup_Parent)
         query.InnerJoin(prop.Site_Parent)
         If Orderdesc Then
-            query.OrderAscending(prop.updatedTime)
-        Else
             query.OrderDescending(prop.updatedTime)
+        Else
+            query.OrderAscending(prop.updatedTime)
         End If
         Return GetListFromQuery(Of t)(query.GetMe)
     End Function
