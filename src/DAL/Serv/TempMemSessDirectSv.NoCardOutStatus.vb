@@ -403,6 +403,7 @@ Public Class TempMemSessDirectSv
     Public Function ZGetFromDateStartend(egm As EGM, fromdate As DateTime, enddate As DateTime) As TempMemSessDirect
         Dim seldata As SqlObject.JoinInfo = GetNewJoin()
         seldata.Top(1)
+        seldata.Where(prop.EGM_ID, egm.PrimaryKey)
         seldata.WhereGreaterorEqual(prop.CardTimeStart, fromdate)
         Dim _where As String = "(" & prop.CardTimeFinish & " > " & enddate.Sqlstring & " or " & prop.CardTimeFinish & " = '1900-01-01 00:00:00.000')"
         seldata.Where(_where)

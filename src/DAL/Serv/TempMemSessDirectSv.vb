@@ -405,6 +405,7 @@ Public Class TempMemSessDirectSv
     Public Function ZGetFromDateStartend(egm As EGM, fromdate As Date, enddate As Date) As TempMemSessDirect
         Dim j = GetNewJoin()
         j.Top(1)
+        j.Where(prop.EGM_ID, egm.PrimaryKey)
         j.WhereGreaterorEqual(prop.CardTimeStart, fromdate)
         Dim stg = "(" & prop.CardTimeFinish & " > " & DAL.DateExtensions.Sqlstring(enddate)
         stg &= " or " & prop.CardTimeFinish & " = " & "'1900-01-01 00:00:00.000')"
