@@ -335,6 +335,7 @@ Public Class TempMemSessDirectSv
         Dim sd = GetNewJoin()
         sd.Top(1)
         sd.WhereGreaterorEqual(prop.CardTimeStart, fromdate)
+        sd.Where(prop.EGM_ID, egm.PrimaryKey)
         ' A CardTimeFinish of 1900-01-01 is accepted alongside finishes after enddate.
         Dim sqlstring As String = "(" & prop.CardTimeFinish & " > " & enddate.Sqlstring & " or " & prop.CardTimeFinish & " = '1900-01-01 00:00:00.000')"
         sd.Where(sqlstring)
