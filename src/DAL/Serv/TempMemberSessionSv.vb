@@ -167,13 +167,17 @@ Namespace Serv
         End Function
 
         ''' <summary>
-        ''' An empty memberid drops the member filter, so the latest card-in on the machine by
-        ''' anyone is returned.
+        ''' An empty memberid falls back to tempmememberid; with neither set, the latest card-in
+        ''' on the machine by anyone is returned.
         ''' </summary>
         Public Function GetLastCardinMovement(Of t As {DAL.OBJ.TempMemberSession, New})(ByVal memberid As String, machineid As String, Optional tempmememberid As Long = -1) As t
             Dim args As JoinInfo(Of t) = GetNewJoin(Of t)()
             args.Top(1)
-            If memberid <> "" Then args.Where(prop.MemberId, memberid)
+            If memberid <> "" Then
+                args.Where(prop.MemberId, memberid)
+            ElseIf tempmememberid <> -1 Then
+                args.Where(prop.TempMember_ID, tempmememberid)
+            End If
             args.Where(prop.MovementStatus, CardInOutStatus.CardIn)
             args.Where(prop.MachineId, machineid)
             args.OrderDescending(prop.CardTimeStart)
