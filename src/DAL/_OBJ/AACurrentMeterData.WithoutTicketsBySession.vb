@@ -717,8 +717,8 @@ Public Class AACurrentMeterData
             Dim q As SelectQuery = ObjectBased.Bpobject.BPQuery.GetNewSelectquery(Of t)()
             q.Where(Prop.Site_ID, amc.Site_ID, False)
 
-            q.WhereGreaterOrEqual(Prop.UpdateTime, amc.UpdateTime.AddSeconds(90), False)
-            q.WhereLessorEqual(Prop.UpdateTime, amc.UpdateTime.AddMinutes(-30), False)
+            q.WhereGreaterOrEqual(Prop.UpdateTime, amc.UpdateTime.AddMinutes(-30), False)
+            q.WhereLessorEqual(Prop.UpdateTime, amc.UpdateTime.AddSeconds(90), False)
             q.Where(Prop.MatchedFundsOut_ID, 0, False)
 
             ' This matches Debit_Electronic rows that end with the given digits and are at least
@@ -916,6 +916,7 @@ Public Class AACurrentMeterData
             Dim bp = Prop
             Dim q As SelectQuery = ObjectBased.Bpobject.BPQuery.GetNewSelectquery(Of t)()
             q.WhereGreaterOrEqual(bp.UpdateTime, dtstart, False)
+            q.WhereLessorEqual(bp.UpdateTime, dtend, False)
             q.Where(bp.MemberSession_ID, 0, False)
             q.Wherein(bp.EGM_ID, lstegm, False, False)
             q.OrderAscending(bp.EGM_ID, -1)
