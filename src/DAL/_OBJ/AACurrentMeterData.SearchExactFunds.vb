@@ -628,8 +628,8 @@ Public Class AACurrentMeterData
             End If
             Dim sqlQ As Bpobject.SelectQuery = BPQuery.GetNewSelectquery(Of t)
             sqlQ.Where(AACurrentMeterData.Prop.Site_ID, amc.Site_ID)
-            sqlQ.WhereGreaterOrEqual(AACurrentMeterData.Prop.UpdateTime, amc.UpdateTime.AddSeconds(90))
-            sqlQ.WhereLessorEqual(AACurrentMeterData.Prop.UpdateTime, amc.UpdateTime.AddMinutes(-30))
+            sqlQ.WhereGreaterOrEqual(AACurrentMeterData.Prop.UpdateTime, amc.UpdateTime.AddMinutes(-30))
+            sqlQ.WhereLessorEqual(AACurrentMeterData.Prop.UpdateTime, amc.UpdateTime.AddSeconds(90))
             ' Rows already paired through MatchedFundsOut_ID are left out.
             sqlQ.Where(AACurrentMeterData.Prop.MatchedFundsOut_ID, 0)
             ' Debit_Electronic must end in the given digits and be at least this reading's
@@ -778,6 +778,7 @@ Public Class AACurrentMeterData
             Dictionary(Of Object, t)
             Dim sqlQ As Bpobject.SelectQuery = BPQuery.GetNewSelectquery(Of t)
             sqlQ.WhereGreaterOrEqual(AACurrentMeterData.Prop.UpdateTime, dtstart)
+            sqlQ.WhereLessorEqual(AACurrentMeterData.Prop.UpdateTime, dtend)
 
             sqlQ.Where(AACurrentMeterData.Prop.MemberSession_ID, 0)
             sqlQ.Wherein(AACurrentMeterData.Prop.EGM_ID, lstegm)
