@@ -595,7 +595,7 @@ Namespace OBJ
         <Newtonsoft.Json.JsonProperty(PropertyName:="ReadTime")>
         Public Property ReadTimeString() As String
             Get
-                Dim s As String = Format(Me.ReadTime, "dd/MM/yyyy HH:mm:ss.fff")
+                Dim s As String = Me.ReadTime.ToString("dd/MM/yyyy HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture)
                 Return s
 
             End Get
@@ -624,7 +624,7 @@ Namespace OBJ
         <Newtonsoft.Json.JsonProperty(PropertyName:="from.updatedTime")>
         Public Property UpdateTimeString() As String
             Get
-                Dim s As String = Format(Me.UpdateTime, "dd/MM/yyyy HH:mm:ss.fff")
+                Dim s As String = Me.UpdateTime.ToString("dd/MM/yyyy HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture)
                 Return s
             End Get
             Set(ByVal Value As String)
@@ -726,6 +726,10 @@ Namespace OBJ
                 gg.TicketInGMID = egm.egmElectronicId
                 Me.EGM_Parent = egm
 
+            End If
+            If Me.EGM_Parent Is Nothing Then
+                serr = "cannot find EGM"
+                Return
             End If
             gg.EGMIN = Me.EGM_Parent
             ' The test ticket-in is stamped one minute before this meter's update time.
@@ -1087,8 +1091,8 @@ Namespace OBJ
 
                 Dim q As SQLLib.ObjectBased.BPObject.SelectQuery = SQLLib.ObjectBased.BPObject.BPQuery.GetNewSelectquery(Of t)
                 q.Where(Prop.Site_ID, amc.Site_ID)
-                q.WhereGreaterOrEqual(Prop.UpdateTime, amc.UpdateTime.AddSeconds(90))
-                q.WhereLessorEqual(Prop.UpdateTime, amc.UpdateTime.AddMinutes(-30))
+                q.WhereGreaterOrEqual(Prop.UpdateTime, amc.UpdateTime.AddMinutes(-30))
+                q.WhereLessorEqual(Prop.UpdateTime, amc.UpdateTime.AddSeconds(90))
                 q.Where(Prop.MatchedFundsOut_ID, 0)
                 ' The suffix length comes from the digit string, so "50" compares the last two
                 ' characters. For example, "250" matches a Debit_Electronic of 12250. Single
@@ -1340,7 +1344,7 @@ Namespace OBJ
 
             End Function
             ''' <summary>
-            ''' Rows on the listed machines updated from dtstart onward that still have no member
+            ''' Rows on the listed machines updated from dtstart to dtend that still have no member
             ''' session, grouped by machine, then by key.
             ''' </summary>
             Public Function GetByDatesWithNoMemberdata(Of t As {New, AACurrentMeterData})(ByVal dtstart As DateTime,
@@ -1348,6 +1352,7 @@ Namespace OBJ
                                                                         ByVal lstegm As List(Of Integer)) As Dictionary(Of Object, t)
                 Dim q As SQLLib.ObjectBased.BPObject.SelectQuery = SQLLib.ObjectBased.BPObject.BPQuery.GetNewSelectquery(Of t)
                 q.WhereGreaterOrEqual(Prop.UpdateTime, dtstart)
+                q.WhereLessorEqual(Prop.UpdateTime, dtend)
                 q.Where(Prop.MemberSession_ID, 0)
                 q.Wherein(Prop.EGM_ID, lstegm)
                 q.OrderAscending(Prop.EGM_ID)
