@@ -384,7 +384,7 @@ Public Class AAMeterdata
     <JsonProperty(PropertyName:="ReadTime")>
     Public Property ReadTimeString As String
         Get
-            Dim read = Format(ReadTime, "dd/MM/yyyy HH:mm:ss.fff")
+            Dim read = ReadTime.ToString("dd/MM/yyyy HH:mm:ss.fff", CultureInfo.InvariantCulture)
             Return read
         End Get
         Set(value As String)
@@ -400,7 +400,7 @@ Public Class AAMeterdata
     <JsonProperty(PropertyName:="from.updatedTime")>
     Public Property UpdateTimeString As String
         Get
-            Dim read = Format(UpdateTime, "dd/MM/yyyy HH:mm:ss.fff")
+            Dim read = UpdateTime.ToString("dd/MM/yyyy HH:mm:ss.fff", CultureInfo.InvariantCulture)
             Return read
         End Get
         Set(value As String)
