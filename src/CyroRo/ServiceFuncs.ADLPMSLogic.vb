@@ -369,7 +369,7 @@ Partial Public Class ServiceFuncs
                             Return dump
                         End Get
                         Set(value As Date)
-                            Me.UpdateTimeString = Format(value, "dd/MM/yyyy HH:mm:ss.fff")
+                            Me.UpdateTimeString = value.ToString("dd/MM/yyyy HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture)
                         End Set
                     End Property
 
@@ -416,7 +416,7 @@ Partial Public Class ServiceFuncs
                             Return dump
                         End Get
                         Set(value As Date)
-                            Me.ReadTime = Format(value, "dd/MM/yyyy HH:mm:ss.fff")
+                            Me.ReadTime = value.ToString("dd/MM/yyyy HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture)
                         End Set
                     End Property
 

@@ -277,7 +277,7 @@ Partial Public Class ServiceFuncs
               End If
             End Set
             Get
-              Return Format(ReadTimeDate, "dd/MM/yyyy HH:mm:ss.fff")
+              Return ReadTimeDate.ToString("dd/MM/yyyy HH:mm:ss.fff", CultureInfo.InvariantCulture)
             End Get
           End Property
           <Newtonsoft.Json.JsonProperty(PropertyName:="from.updatedTime")>
@@ -291,7 +291,7 @@ Partial Public Class ServiceFuncs
               End If
             End Set
             Get
-              Return Format(UpdateTime, "dd/MM/yyyy HH:mm:ss.fff")
+              Return UpdateTime.ToString("dd/MM/yyyy HH:mm:ss.fff", CultureInfo.InvariantCulture)
             End Get
           End Property
 

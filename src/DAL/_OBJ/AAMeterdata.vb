@@ -309,10 +309,9 @@ Public Class AAMeterdata
     <JsonProperty(PropertyName:="ReadTime")>
     Public Property ReadTimeString As String
         Get
-            ' Format with a custom pattern puts the current culture's date separator in place of
-            ' "/", while the setters parse with the invariant culture. The string only round-trips
-            ' when the current culture's separator is "/".
-            Dim s As String = Format(ReadTime, "dd/MM/yyyy HH:mm:ss.fff")
+            ' Formatted and parsed with the invariant culture, so "/" stays the separator whatever
+            ' the current culture is.
+            Dim s As String = ReadTime.ToString("dd/MM/yyyy HH:mm:ss.fff", CultureInfo.InvariantCulture)
             Return s
         End Get
         Set(value As String)
@@ -328,7 +327,7 @@ Public Class AAMeterdata
     <JsonProperty(PropertyName:="from.updatedTime")>
     Public Property UpdateTimeString As String
         Get
-            Dim s As String = Format(UpdateTime, "dd/MM/yyyy HH:mm:ss.fff")
+            Dim s As String = UpdateTime.ToString("dd/MM/yyyy HH:mm:ss.fff", CultureInfo.InvariantCulture)
             Return s
         End Get
         Set(value As String)
