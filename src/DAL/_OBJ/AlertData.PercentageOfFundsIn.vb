@@ -398,9 +398,9 @@ Namespace OBJ
                 If user.ContainAlertType(AlertType) Then
                     ' Loads the machine's site before Site_ID is read for the filter.
                     GetSite()
-                    ' The .Value on the null-propagated Site_ID needs EGM_Parent to be set
-                    ' whenever a user accepts this alert type.
-                    If user.PassSiteFilter((EGM_Parent?.Site_ID).Value) Then
+                    ' Site_ID comes from the machine, or from the alert's own value when
+                    ' there is no machine.
+                    If user.PassSiteFilter(Site_ID) Then
                         If AlertType = AlertdataType.AML Then
                             ' Compares the enum's underlying values, so the member order of
                             ' AlertdataSeverity sets the ranking.
