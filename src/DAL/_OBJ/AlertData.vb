@@ -633,7 +633,6 @@ Public Class AlertData
         str &= TurnoverFundsInFactor & ","
         str &= GamesPlayedFactor & ","
         str &= TotalRating
-        str &= ResetNo
         Return str
     End Function
 
