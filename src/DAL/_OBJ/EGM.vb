@@ -480,8 +480,8 @@ Public Class EGM
     ''' <param name="egm">The egm that randomly selcets ad since the egm select by name and machine id can be a drive through path /  multiple egms or temp virtuals  to the same slot o loaction numbr any ones can be  newsy so we only copy the newest data .  </param>
     ''' <returns>ret;urn true if this egm was created or updatd later than eqn machine .. bascly  copy oer thsi ne ext time round</returns>
     Function IsNewest(egm As EGM) As Boolean
-        ' Update times are compared only when this machine has a creation time set.
-        If CreationTime = #1/1/1900# Then Return CreationTime > egm.CreationTime Else Return updatedTime > egm.updatedTime
+        ' Update times are compared only when this machine has no creation time set.
+        If CreationTime <> #1/1/1900# Then Return CreationTime > egm.CreationTime Else Return updatedTime > egm.updatedTime
     End Function
 
     <ClassProperty(PKeyProp:=True)>
