@@ -237,7 +237,7 @@ Public Class EGMJackpotLevel
     End Property
     Public ReadOnly Property Site_Id As Integer
         Get
-            Return _EGM_Parent?.Site_ID
+            Return If(_EGM_Parent?.Site_ID, 0)
         End Get
     End Property
     <Display(Name:="Max Jackpot")>
