@@ -175,7 +175,7 @@ Public Class FundsInTurnover
         End Set
     End Property
 
-    Protected _TotalFundsIn As Single = 0
+    Protected _TotalFundsIn As Double = 0
     Overridable Property TotalFundsIn() As Long
         Get
             Return _TotalFundsIn
@@ -185,7 +185,7 @@ Public Class FundsInTurnover
         End Set
     End Property
 
-    Protected _TotalTurnover As Single
+    Protected _TotalTurnover As Double
     Overridable Property TotalTurnover() As Long
         Get
             Return _TotalTurnover
