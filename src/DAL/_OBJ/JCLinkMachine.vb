@@ -120,7 +120,7 @@ Public Class JCLinkMachine
 
     Public ReadOnly Property JackpotLevel As Integer
         Get
-            Return _EGMJackpotLevel_Parent?.JackpotLevel
+            Return If(_EGMJackpotLevel_Parent?.JackpotLevel, 0)
         End Get
     End Property
 
