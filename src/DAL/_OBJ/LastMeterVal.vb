@@ -553,11 +553,11 @@ Namespace OBJ
 		End Property
 
 		''' <summary>
-		''' Returns True only when both funds-in and funds-out totals differ. For example, in 800 vs
-		''' 900 with out 175 vs 175 returns False. lmv must not be Nothing.
+		''' Returns True when either the funds-in or the funds-out total differs. For example, in 800 vs
+		''' 900 with out 175 vs 175 returns True. lmv must not be Nothing.
 		''' </summary>
 		Public Function IsDifferent(lmv As LastMeterVal) As Boolean
-			If TotalFundsInbalance <> lmv.TotalFundsInbalance AndAlso TotalFundsOutBal <> lmv.TotalFundsOutBal Then Return True Else Return False
+			If TotalFundsInbalance <> lmv.TotalFundsInbalance OrElse TotalFundsOutBal <> lmv.TotalFundsOutBal Then Return True Else Return False
 		End Function
 
 
