@@ -166,7 +166,7 @@ Public Class MemberDataDirect
     ''' type text.
     ''' </summary>
     Public Overrides Function ToString() As String
-        Return CardTime.AusShortTime & " " & MemberName & " Member id " & MemberId & " machinid " & MachineId & " machinid " & NotTypeString
+        Return CardTime.AusShortTime & " " & MemberName & " Member id " & MemberId & " machinid " & MachineId & " type " & NotTypeString
 
     End Function
 
