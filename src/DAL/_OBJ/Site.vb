@@ -107,8 +107,9 @@ Namespace OBJ
         Sub getmachineGroups()
             Dim s As Integer
             ' One join serves both views. If the service yields no groups, the loop never runs and
-            ' MachineGroups keeps whatever it held before. Otherwise the first group overwrites
+            ' MachineGroups stays empty. Otherwise the first group overwrites
             ' it, so repeated calls never double up. Two groups A and B give "A,B".
+            MachineGroups = ""
             For Each mg In DAL.Serv.MachineGroupSv.Inst.ZGetSiteMGS(Me)
                 If s = 0 Then
                     MachineGroups = mg.Name
