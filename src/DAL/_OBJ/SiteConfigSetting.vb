@@ -389,7 +389,7 @@ Namespace OBJ
       Me.SearchMinutesForSimilarFunds = scf.SearchMinutesForSimilarFunds
       Me.SearchVariancePcntForSimilarFunds = scf.SearchVariancePcntForSimilarFunds
       Me.MinimumBalanceBeforeDormant = scf.MinimumBalanceBeforeDormant
-      Me.SiteName = scf.VenueGroup
+      Me.VenueGroup = scf.VenueGroup
       ' The opening-time setter may also fill an unset reset time, so this is assigned before any
       ' reset time is read.
       Me.SiteOpeningDT = scf.SiteOpeningDT
