@@ -663,7 +663,7 @@ Namespace OBJ
                 ' A zero or negative span means FirstUpdateTime is at or after the end time. The
                 ' card-in to card-out span is used instead, and zero is returned while there is no
                 ' card-out yet.
-                If tim.Ticks <= 0 Then
+                If tim.Ticks <= 0 OrElse FirstUpdateTime = #1/1/1900# Then
                     If CardTimeFinish = #1/1/1900# Then
                         Return Nothing
                     End If
