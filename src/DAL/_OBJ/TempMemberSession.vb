@@ -136,17 +136,16 @@ Public Class TempMemberSession : Inherits SqlObject : Implements IMemberSession,
     Public Property WasAdded As Boolean Implements IMemberSession.WasAdded
     Public Function TimeatMachineatAlert() As String
         Dim dtdiff = AlertCheckTime - CardTimeStart
-        ' Adding the span to midnight and formatting as HH:mm:ss drops whole days, so a span of
-        ' 25h30m prints as 01:30:00. AlertCheckTime is set only by TimeatMachine, so call that
-        ' first.
-        Dim s = Format(dateandtime.Now.Date + dtdiff, "HH:mm:ss")
+        ' Hours are counted in total, so a span of 25h30m prints as 25:30:00. AlertCheckTime is
+        ' set only by TimeatMachine, so call that first.
+        Dim s = String.Format("{0:00}:{1:mm\:ss}", Math.Floor(dtdiff.TotalHours), dtdiff)
         Return s
     End Function
     Public Function ActualTimeatMachine() As String
         ' CardTimeFinish uses #1/1/1900# as not set, while CardOutTime uses CR.DateFMT.DATENOTSET.
         If CardTimeFinish <> #1/1/1900# Then
             Dim dtdiff = CardTimeFinish - CardTimeStart
-            Dim s = Format(dateandtime.Now.Date + dtdiff, "HH:mm:ss")
+            Dim s = String.Format("{0:00}:{1:mm\:ss}", Math.Floor(dtdiff.TotalHours), dtdiff)
             Return s
         End If
         Return "00:00:00"
