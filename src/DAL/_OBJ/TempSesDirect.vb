@@ -273,7 +273,7 @@ Namespace OBJ
       Dim FirstNextupdate0 = FirstNextUpdate
       ' When no next session is recorded (still 1/1/1900), the caller's dtnow takes its place.
       If FirstNextupdate0 = #1/1/1900# Then FirstNextupdate0 = dtnow
-      Dim dtdiff1 = LastUpdate - FirstNextupdate0
+      Dim dtdiff1 = FirstNextupdate0 - LastUpdate
       dtdiff1 = New TimeSpan(dtdiff1.Ticks / 2)
       Return FirstNextupdate0 - dtdiff1
     End Function
