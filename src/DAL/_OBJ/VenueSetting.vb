@@ -183,7 +183,7 @@ Partial Public Class VenueSetting
 
     End Class
 
-    Public Class lProp
+    Partial Public Class lProp
         Inherits BPHolder
 
         Public LastRecordedTime As BuilderProp
