@@ -35,6 +35,7 @@ Namespace Serv
 			Dim nn As JoinInfo = GetNewJoin()
 			nn.Where(prop.LastMeterData_ID, meterdataid)
 			nn.AddUpdate(prop.LastWatchGroupData_ID, wgdpk)
+			PerformActionQuery(nn.GetMe, JoinInfo.queryTypes.QueryUpdate)
 		End Sub
 		Public Sub UpdateLastWdataId(Optional pk As Long = -1)
 			Dim sql$ = "UPDATE PSAlertDatas "
