@@ -53,4 +53,86 @@ Public Class DalServiceTests
         Assert.True(DAL.Serv.PMMachineInfoSv.Inst.SaveObjectwithprops(pm, DAL.OBJ.PMMachineInfo.Prop.FundsIn))
         Assert.Equal(50L, DAL.Serv.PMMachineInfoSv.Inst.GetOneByPk(pm.PrimaryKey).Cash_In)
     End Sub
+
+    Private Shared Function NewEgms(tag As String, ParamArray ids() As String) As DAL.OBJ.EGM()
+        Dim site As New DAL.OBJ.Site With {.SiteName = tag, .VenueId = tag, .IpAddress = tag}
+        DAL.Serv.Sitesv.Inst.SaveObject(site)
+        Dim grp As New DAL.OBJ.MachineGroup With {.Name = tag, .Site_Parent = site}
+        DAL.Serv.MachineGroupSv.Inst.SaveObject(grp)
+        Dim egms = ids.Select(Function(id, i) New DAL.OBJ.EGM With {.MachineId = id, .MachineGroup_Parent = grp, .Site_Parent = site, .updatedTime = #1/1/2020#.AddDays(i)}).ToArray
+        For Each e In egms
+            DAL.Serv.EGMSv.Inst.SaveObject(e)
+        Next
+        Return egms
+    End Function
+
+    <Fact>
+    Public Sub MachineAtASiteIpIsFoundByItsOwnMachineId()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 10)
+        Dim egms = NewEgms(tag, "A" & tag, "B" & tag)
+        Assert.Equal(CLng(egms(1).PrimaryKey), CLng(DAL.Serv.EGMSv.Inst.GetEGMFromMIdIP(Of DAL.OBJ.EGM)("B" & tag, tag).PrimaryKey))
+    End Sub
+
+    <Fact>
+    Public Sub MachinesOrderedDescendingPutTheLatestUpdatedFirst()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 10)
+        NewEgms(tag, "A" & tag, "B" & tag)
+        Dim ids = DAL.Serv.EGMSv.Inst.ZGetByMachineIds(Of DAL.OBJ.EGM)(True).Select(Function(e) e.MachineId).ToList
+        Assert.True(ids.IndexOf("B" & tag) < ids.IndexOf("A" & tag))
+    End Sub
+
+    <Fact>
+    Public Sub LastCardOutIsTheLatestCardOut()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 10)
+        For Each t In {#1/1/2020 10:00#, #1/1/2020 11:00#}
+            DAL.Serv.CardMovementSv.Inst.SaveObject(New DAL.OBJ.CardMovement With {.MemberId = tag, .MachineId = tag, .CardOutTime = t})
+        Next
+        Assert.Equal(#1/1/2020 11:00#, DAL.Serv.CardMovementSv.Inst.GetLastOutMovement(tag, tag, #1/1/2020#).CardOutTime)
+    End Sub
+
+    ''' <summary>A card-out without a member id closes the card-in of its own temp member (AllTempMemberSessionhandler).</summary>
+    <Fact>
+    Public Sub CardInWithoutMemberIdIsFoundByTempMember()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 10)
+        For Each tm In {1L, 2L}
+            DAL.Serv.TempMemberSessionSv.Inst.SaveObject(New DAL.OBJ.TempMemberSession With {.MemberId = "", .MachineId = tag, .TempMember_ID = tm,
+                .MovementStatus = NMPApp.Misc.CardInOutStatus.CardIn, .CardTimeStart = #1/1/2020#.AddHours(tm)})
+        Next
+        Assert.Equal(1L, DAL.Serv.TempMemberSessionSv.Inst.GetLastCardinMovement(Of DAL.OBJ.TempMemberSession)("", tag, 1).TempMember_ID)
+    End Sub
+
+    <Fact>
+    Public Sub FundsInByAmountFindsTheReadingTenMinutesBefore()
+        Dim site = New Random().Next(10000, 99999), t0 = New Date(2024, 3, 1, 10, 0, 0)
+        Dim fin As New DAL.OBJ.AACurrentMeterData With {.Site_ID = site, .UpdateTime = t0.AddMinutes(-10), .ElectronicFundsIn = 12250, .MatchedFundsOut_ID = 0}
+        fin.SaveMe()
+        Dim amc As New DAL.OBJ.AACurrentMeterData With {.Site_ID = site, .UpdateTime = t0, .Debit_Non_Electronic = 1000}
+        Assert.Single(DAL.OBJ.AACurrentMeterData.DB.GetAmcFundsinByAmount(Of DAL.OBJ.AACurrentMeterData)(amc, "250"))
+    End Sub
+
+    <Fact>
+    Public Sub TurnoverAboveSingleRangeIsStoredToTheCent()
+        Dim fit As New DAL.OBJ.FundsInTurnover With {.TotalTurnover = 123456789}
+        Assert.True(DAL.Serv.FundsInTurnoverSv.Inst.SaveObject(fit))
+        Assert.Equal(123456789L, DAL.Serv.FundsInTurnoverSv.Inst.GetOneByPk(fit.PrimaryKey).TotalTurnover)
+    End Sub
+
+    <Fact>
+    Public Sub AlertWithoutMachineIsMailedToUsersOfItsSite()
+        Dim ad As New DAL.OBJ.AlertData With {.AlertType = NMPApp.AlertdataType.FundsOut, .Site_ID = 4}
+        Dim users As New List(Of DAL.OBJ.AnUser) From {New DAL.OBJ.AnUser With {.SitePKs = "4"}}
+        Assert.Single(ad.GetEmailusers(users, New CR.Logging.LoggingClass))
+    End Sub
+
+    ''' <summary>
+    ''' A member session stored with no first update time (as funds-out alerts load it): its time at machine is the
+    ''' card-in to card-out span, not the time since 1900.
+    ''' </summary>
+    <Fact>
+    Public Sub SessionWithoutFirstUpdateTimeTakesItsCardTimes()
+        Dim t0 = #3/1/2024 10:00:00 AM#
+        Dim ms As New DAL.OBJ.TempMemSessDirect With {.CardTimeStart = t0, .CardTimeFinish = t0.AddMinutes(40), .LastWGDUpdateTime = t0.AddMinutes(35)}
+        Assert.True(DAL.Serv.TempMemSessDirectSv.Inst.SaveObject(ms))
+        Assert.Equal(TimeSpan.FromMinutes(40), DAL.Serv.TempMemSessDirectSv.Inst.GetOneByPk(ms.PrimaryKey).TimeAtMachine)
+    End Sub
 End Class
