@@ -76,4 +76,24 @@ Public Class ReportMakerTests
         Assert.Equal(XRColumnSortOrder.Descending, sort.SortOrder)
     End Sub
 
+    <Fact>
+    Public Sub TheFilteredCsvLeavesAMissingValueEmpty()
+        Dim m = NewMaker()
+        m.Rows(0).Machine = Nothing
+        m.Filter = "[Site] = 'North'"
+        m.BuildReport()
+        Dim csv = New TableColbuilderCSAtachCreator(m, m.ColumnBuilder).GetCSVString()
+        Assert.Equal("Site,Machine,Amount" & vbCrLf & "North,M2,20.00" & vbCrLf & "North,,1200.50" & vbCrLf, csv)
+    End Sub
+
+    <Fact>
+    Public Sub AClearedReportIsBuiltAgainForTheNextPdf()
+        Dim m = NewMaker()
+        m.BuildReport()
+        m.ClearAttachments()
+        Dim serr As String = Nothing
+        Assert.NotNull(m.GetReportattachmentCreator().CreateAttachment(serr))
+        Assert.Null(serr)
+    End Sub
+
 End Class
