@@ -45,10 +45,9 @@ Namespace Reg
         ''' </summary>
         Public Function HasSettings() As Boolean
             Try
-                Using key = Registry.LocalMachine.OpenSubKey(RegPath, False)
-                    If key Is Nothing Then Return False
-                    If key.ValueCount > 0 Then Return True Else Return False
-                End Using
+                Dim key = Registry.LocalMachine.OpenSubKey(RegPath, False)
+                If key Is Nothing Then Return False
+                If key.ValueCount > 0 Then Return True Else Return False
             Catch e As Exception
                 Return False
             End Try
@@ -105,13 +104,7 @@ Namespace Reg
             End If
             ' defaultvalue is returned both when no key could be opened and when the value is
             ' missing.
-            If key IsNot Nothing Then
-                Using key
-                    Return key.GetValue(KeyName, defaultvalue)
-                End Using
-            Else
-                Return defaultvalue
-            End If
+            If key IsNot Nothing Then Return key.GetValue(KeyName, defaultvalue) Else Return defaultvalue
 
         End Function
 
@@ -119,7 +112,7 @@ Namespace Reg
 
             ' Unlike ReadFromReg, this does not catch exceptions, so a failed CreateSubKey reaches
             ' the caller.
-            Using key As RegistryKey = Registry.LocalMachine.CreateSubKey(RegPath)
+            Dim key As RegistryKey = Registry.LocalMachine.CreateSubKey(RegPath)
             Dim before = key.GetValue(KeyName)
             If Value IsNot Nothing Then
                 If Value.GetType Is GetType(Byte()) Then
@@ -140,7 +133,6 @@ Namespace Reg
                 key.SetValue(KeyName, "")
             End If
             If WriteObserver IsNot Nothing Then WriteObserver(Me, KeyName, before, key.GetValue(KeyName), TypeOf Value Is Byte())
-            End Using
 
         End Sub
         Public Overridable Sub ReadAll()
@@ -441,13 +433,7 @@ Namespace Reg
                     End If
                 End Try
             End If
-            If key IsNot Nothing Then
-                Using key
-                    Return key.GetValue(KeyName)
-                End Using
-            Else
-                Return Nothing
-            End If
+            If key IsNot Nothing Then Return key.GetValue(KeyName) Else Return Nothing
 
         End Function
 
@@ -662,7 +648,6 @@ Namespace Reg
 
         Protected Sub Writetoreg(ByVal KeyName As String, ByVal Value As Object)
 
-            If CurrentKey IsNot Nothing Then CurrentKey.Dispose()
             CurrentKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(RegPath)
             ' Unlike RegLm.Writetoreg, Nothing leaves the registry untouched, so a cached Nothing
             ' from Read is not written back.
@@ -703,7 +688,6 @@ Namespace Reg
         Protected Sub Write(ByVal Value As STR, <CallerMemberName>
                            Optional ByVal Keyname As STR = Nothing)
             If ShouldWrite Then
-                If CurrentKey IsNot Nothing Then CurrentKey.Dispose()
                 CurrentKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(RegPath)
                 CurrentKey.SetValue(Keyname, Value)
             Else
@@ -722,7 +706,6 @@ Namespace Reg
                             Optional ByVal Keyname As STR = Nothing)
 
             If ShouldWrite Then
-                If CurrentKey IsNot Nothing Then CurrentKey.Dispose()
                 CurrentKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(RegPath)
                 ' A byte array is stored as a binary value.
                 CurrentKey.SetValue(Keyname, Value)
