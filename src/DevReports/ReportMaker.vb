@@ -453,10 +453,7 @@ Partial Public MustInherit Class ReportMaker(Of t As XtraReports.UI.XtraReport)
                     Dim ptd = ComponentModel.TypeDescriptor.GetProperties(GetType(c))
                     Dim s = ""
                     Dim written As Integer = 0
-                    Dim idx As Integer = 0
-                    For Each tc As XtraReports.UI.XRTableCell In Row.Cells
-                        Dim i = idx
-                        idx += 1
+                    For i = 0 To Row.Cells.Count - 1
                         If (i >= drow.Cells.Count) Then Continue For
                         Dim dc = DirectCast(drow.Cells(i), XtraReports.UI.XRTableCell)
                         If (dc.Visible = False OrElse dc.GetPD(ptd) Is Nothing) Then Continue For
@@ -464,7 +461,7 @@ Partial Public MustInherit Class ReportMaker(Of t As XtraReports.UI.XtraReport)
                             s &= ","
                         End If
 
-                        s &= tc.Text
+                        s &= Row.Cells(i).Text
                         written += 1
                     Next
                     Return s & vbCrLf
