@@ -116,13 +116,11 @@ namespace TComm.SycroSocket
             try
             {
                 socendpoit ipendpoint = socendpoit.GetNewSocEP(this);// deals with more than 1 address
-                socendpoit otheripep = ipendpoint;
-                LogInDebug("Trying bind on " + otheripep.ipadd.ToString() + " " + otheripep.AddressFamily.ToString());
+                LogInDebug("Trying bind on " + ipendpoint.ipadd.ToString() + " " + ipendpoint.AddressFamily.ToString());
                 // Binds only; callers must call Listen before Accept.
                 _sb = GetNewSetSocket(ipendpoint.Soc);
                 ipendpoint.Soc.Bind(ipendpoint.EndPoint);
                 LogInDebug("Bind  OK " + ipendpoint.ipadd.ToString() + " " + ipendpoint.AddressFamily.ToString());
-                otheripep = null;
                 return true;
             }
             catch (Exception ex)
