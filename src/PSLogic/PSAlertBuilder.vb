@@ -820,10 +820,9 @@ Public Class PSAlertBuilder
         End Function
 
         Public Shared Function GetNonMemberInputData(egm As IEGM, wgd As PlaySafe.IWatchGroupListData, asd As MultiSessionStat, logger As LoggingClass) As _InputDataBase
-            Dim w As _InputDataBase = New Input_NonMember(egm, asd) With {
+            Return New Input_NonMember(egm, asd) With {
                 .wgd = wgd,
                 .logger = logger}
-            Return w
         End Function
         Public Shared Function GetMemberInputData(egm As IEGM, tms As IMemberSession, asd As MultiSessionStat, md As ITMemberInfo, logger As LoggingClass) As _InputDataBase
             Dim w As _InputDataBase
