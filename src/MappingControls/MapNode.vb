@@ -99,8 +99,7 @@ Public Class MapNode
     ''' The copy is a new node tree built from the cloned holder.
     ''' </summary>
     Public Function CloneMe() As MapNode
-        Dim newm = _mi.cloneme
-        Return New MapNode(newm)
+        Return New MapNode(_mi.cloneme)
     End Function
     ''' <summary>
     ''' Pairs child nodes with MapItem_List entries by position. Nodes past the end of the list keep

@@ -34,8 +34,7 @@ Public Class MappingTVBuilder
     End Property
 
     Public Sub AddToplevelNode(Optional con As Object = Nothing)
-        Dim o = New MapNode("New Node", con)
-        _tv.Nodes.Add(o)
+        _tv.Nodes.Add(New MapNode("New Node", con))
     End Sub
     ''' <summary>
     ''' A null node falls back to the selection. Con is used only when no node is found and a
