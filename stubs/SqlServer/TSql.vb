@@ -275,8 +275,7 @@ Public Module TSql
                 Return s
             ElseIf t.IsW("DROP") AndAlso Peek(1).IsW("PROC", "PROCEDURE") Then
                 P += 2
-                Dim s = NewStmt("dropproc", ReadUntilStmt())
-                Return s
+                Return NewStmt("dropproc", ReadUntilStmt())
             End If
             Return NewStmt("sql", ReadSql())
         End Function
