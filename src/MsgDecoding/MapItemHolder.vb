@@ -187,10 +187,10 @@ Public Class MapItemHolder
 
         With m
             ' Delimited maps split the whole message and hand each part to the child whose
-            ' MessageStart equals the part's index; a Delimiter of -1 means none was set.
+            ' MessageStart equals the part's index; a Delimiter of NOTSET means none was set.
             If .DelimitedFixed = DecodeSettings.MSGStructure.Delimited Then
                 Dim s As Char
-                If .Delimiter = -1 Then
+                If .Delimiter = Delimiters.NOTSET Then
                     SetError(" Delimited but no delimeter set")
                     Return obj
                 End If
