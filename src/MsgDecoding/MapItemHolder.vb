@@ -262,7 +262,7 @@ Public Class MapItemHolder
 
                         End If
                     Next
-                    Dim ttt As Integer = 0
+                    Dim childIndex As Integer = 0
                     For Each mi2 As MapItemHolder In MapItem_List
                         ' Start-oriented children read from strmsg, so their MessageStart is
                         ' counted from the front of the message after the trailers are removed.
@@ -270,7 +270,7 @@ Public Class MapItemHolder
                             mi2.GetString(strmsg, ph, obj, erroredatstartSoStop)
                             mi = mi2
                         End If
-                        ttt = ttt + 1
+                        childIndex = childIndex + 1
                     Next
                 End If
             End If
