@@ -376,8 +376,8 @@ End Sub
     Private Sub SetVisbleByParentType(mi As MapItemHolder)
 
         ' Visibility follows the parent's DelimitedFixed, not the item's own. An item with no
-        ' parent uses the value 0.
-        Dim par As MSGStructure = 0
+        ' parent uses NoStructure.
+        Dim par As MSGStructure = MSGStructure.NoStructure
         If mi.HolderParent IsNot Nothing Then par = mi.HolderParent.m.DelimitedFixed
 
         ' Each branch sets only the items it names. Items it leaves out keep the visibility they
