@@ -317,14 +317,14 @@ End Sub
         ' Each line is decoded on its own, and lines that decode to Nothing are dropped. An empty
         ' file gives an empty list.
         Dim sr As New StreamReader(spath)
-        Dim temptext As String
+        Dim line As String
         Dim lstt As New List(Of t)
         Try
             While Not sr.EndOfStream
 
-                temptext = sr.ReadLine
-                Dim test As t = _decoder.Decode(Of t)(temptext)
-                If test IsNot Nothing Then lstt.Add(test)
+                line = sr.ReadLine
+                Dim decoded As t = _decoder.Decode(Of t)(line)
+                If decoded IsNot Nothing Then lstt.Add(decoded)
 
             End While
         Finally
@@ -357,13 +357,13 @@ End Sub
 
     Private Sub DelimitedFixedLookUpEdit_EditValueChanged(sender As Object, e As EventArgs) Handles DelimitedFixedLookUpEdit.EditValueChanged
         CheckForSave = True
-        Dim j As Object = DelimitedFixedLookUpEdit.EditValue
+        Dim editValue As Object = DelimitedFixedLookUpEdit.EditValue
         Dim mi As MapItemHolder
         mi = getMapItem()
 
         ' A cleared lookup gives DBNull, and CInt would throw on it, so the item is left unchanged
         ' in that case.
-        If j IsNot System.DBNull.Value Then
+        If editValue IsNot System.DBNull.Value Then
             If mi IsNot Nothing Then
                 mi.DelimitedFixed = CInt(DelimitedFixedLookUpEdit.EditValue)
                 SetVisbleByParentType(getMapItem)
