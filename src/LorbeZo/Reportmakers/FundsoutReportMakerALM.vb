@@ -200,14 +200,14 @@ Public Class FundsoutReportMakerALM
             mdata.MemberId = MemberId
             mdata.MemberName = MemberName
             mdata.ReadTime = CardTimeStart
-            mdata.NotifyType = 1
+            mdata.NotifyType = NotifyTypes.CardsIn
             lst.Add(mdata)
             If CardOutTime <> #1/1/1900# Then
                 mdata = New MemberDataDirect
                 mdata.MemberId = MemberId
                 mdata.MemberName = MemberName
                 mdata.ReadTime = CardTimeFinish
-                mdata.NotifyType = 2
+                mdata.NotifyType = NotifyTypes.CardsOut
                 lst.Add(mdata)
             End If
         End Sub
