@@ -53,8 +53,7 @@ Partial Public Class CashTrackReport
         ''' </summary>
         Protected Overrides ReadOnly Property DataTime() As DateTime
             Get
-                Dim rn As DateTime = Now
-                Return rn
+                Return Now
             End Get
         End Property
 

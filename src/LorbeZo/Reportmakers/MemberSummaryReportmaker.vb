@@ -183,10 +183,7 @@ Public Class MemberSummaryReportmaker
 		End Sub
 
 		Public Overrides Function GetfilterforDataView() As String
-			Dim str As String = MyBase.GetfilterforDataView()
-
-
-			Return str
+			Return MyBase.GetfilterforDataView()
 		End Function
 
 		Protected Overrides Function GetnewcolHolder(Of t As IColumn)(col As t) As TableColumnBuilder.ColHolder

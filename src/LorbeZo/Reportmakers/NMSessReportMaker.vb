@@ -163,8 +163,7 @@ Public Class NMSessReportMaker
         ' Nothing when Datasource1 is not a List(Of WGDMS), for example before BuildReport.
         Dim lst = TryCast(_rptInfo.Datasource1, List(Of WGDMS))
         If lst IsNot Nothing Then
-            Dim slst As List(Of SessionReportMaker.Sessiondata) = SessionReportMaker.Sessiondata.Buildfrom(lst, _ad)
-            Return slst
+            Return SessionReportMaker.Sessiondata.Buildfrom(lst, _ad)
         Else
             Return Nothing
         End If

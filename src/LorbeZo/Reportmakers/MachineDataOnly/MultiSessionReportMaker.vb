@@ -47,9 +47,7 @@ Public Class MultiSessionReportMaker
     End Property
     Public Overrides ReadOnly Property EmailFooter As String
         Get
-            Dim str = "" & GetLowerHeader()
-
-            Return str
+            Return "" & GetLowerHeader()
         End Get
     End Property
     Public Overrides ReadOnly Property EmailSubject As String
