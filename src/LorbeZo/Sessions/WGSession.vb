@@ -138,19 +138,19 @@ Public Class WGSession
             End If
 
 
-            Dim futof As Long
+            Dim addedFundsOut As Long
             ' A ticket in that goes straight back out adds nothing. For example, tktin 3000 with
             ' FundsOut 3000 adds zero to both totals.
             If tktin = iwgd.FundsOut Then
                 tktin = 0
-                futof = 0
+                addedFundsOut = 0
             ElseIf iwgd.NextMatchedWgd Is Nothing Then
-                futof = iwgd.FundsOut
+                addedFundsOut = iwgd.FundsOut
             Else
-                futof = 0
+                addedFundsOut = 0
             End If
 
-            FundsOut += futof
+            FundsOut += addedFundsOut
             TicketedFundsIn += tktin
             ElectronicFundsIn += eftin
         End Sub
