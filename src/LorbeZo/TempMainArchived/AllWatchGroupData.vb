@@ -819,12 +819,12 @@ Partial Public Class AllWatchGroupData
             ''' test each column for 95 to 105.
             ''' </summary>
             Public Overrides Sub updatesqldata(prop As WatchGroupDataDirect.lProp, data As JoinInfo, Optional pkname As String = "", Optional stableName As String = "")
-                Dim amt1 As Double = (amount + amtPlusminus)
-                Dim amt2 As Double = (amount - amtPlusminus)
+                Dim maxamt As Double = (amount + amtPlusminus)
+                Dim minamt As Double = (amount - amtPlusminus)
 
-                Dim valstr As String = "( (Cash_In >= " & amt2 & " AND Cash_In <= " & amt1 & ")"
-                valstr = valstr & " OR  (ElectronicFundsIn >= " & amt2 & " AND ElectronicFundsIn <= " & amt1 & ")"
-                valstr = valstr & "  OR  (TicketedFundsIn >= " & amt2 & " AND TicketedFundsIn <= " & amt1 & ") )"
+                Dim valstr As String = "( (Cash_In >= " & minamt & " AND Cash_In <= " & maxamt & ")"
+                valstr = valstr & " OR  (ElectronicFundsIn >= " & minamt & " AND ElectronicFundsIn <= " & maxamt & ")"
+                valstr = valstr & "  OR  (TicketedFundsIn >= " & minamt & " AND TicketedFundsIn <= " & maxamt & ") )"
 
 
                 data.WhereLessorEqual(prop.UpdateTime, dt.AddMinutes(timeinminutes))
