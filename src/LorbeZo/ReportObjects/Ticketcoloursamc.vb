@@ -104,7 +104,7 @@ Public Class Ticketcoloursamc
 
             End If
         Next
-        Dim TicketsoutnoPrevness As New List(Of AMCWithColours)
+        Dim TicketsoutParentNotFound As New List(Of AMCWithColours)
         Dim found As Boolean = False
         ' Pass 3: the remaining sessions with a MatchedMeterData_ID join the group whose ticket-in
         ' key they name. This scans every group for each session.
@@ -118,7 +118,7 @@ Public Class Ticketcoloursamc
                 End If
             Next
             If (Not found) Then
-                TicketsoutnoPrevness.Add(wgdout)
+                TicketsoutParentNotFound.Add(wgdout)
 
             End If
         Next
@@ -126,7 +126,7 @@ Public Class Ticketcoloursamc
         Dim moretickets As New List(Of Ticketcoloursamc)
         ' Pass 4: the named parent is not a ticket-in yet, so a new group is made for it from the
         ' full list. Several ticket-outs naming the same parent share that one group.
-        For Each wgdout In TicketsoutnoPrevness 'Find the parent of a ticketout
+        For Each wgdout In TicketsoutParentNotFound 'Find the parent of a ticketout
 
             For Each wgd In wgdlist
                 If wgd.PrimaryKey = wgdout.MatchedMeterData_ID Then
@@ -229,7 +229,7 @@ Public Class Ticketcoloursamc
 
             End If
         Next
-        Dim TicketsoutnoPrevness As New List(Of t)
+        Dim TicketsoutParentNotFound As New List(Of t)
         Dim found As Boolean = False
         For Each wgdout In TicketsoutinWithPrev 'Find the parent of a ticketout
             found = False
@@ -241,13 +241,13 @@ Public Class Ticketcoloursamc
                 End If
             Next
             If (Not found) Then
-                TicketsoutnoPrevness.Add(wgdout)
+                TicketsoutParentNotFound.Add(wgdout)
 
             End If
         Next
 
         Dim moretickets As New List(Of Ticketcoloursamc)
-        For Each wgdout In TicketsoutnoPrevness 'Find the parent of a ticketout
+        For Each wgdout In TicketsoutParentNotFound 'Find the parent of a ticketout
 
             For Each wgd In wgdlist
                 If wgd.PrimaryKey = wgdout.MatchedMeterData_ID Then
