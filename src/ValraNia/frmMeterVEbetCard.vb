@@ -79,9 +79,9 @@ Public Class frmMeterVEbetCard
         ' Meter rows and card rows both cover barMinutes minutes from the chosen start. Rows with
         ' an unknown EGM_ID keep no parent.
         cc = AACurrentMeterData.DB.GetAllgreaterthan(Of MeterIxlero.AMCPresentationEX)(Getdate(), CInt(barMinutes.EditValue))
-        For Each xx As MeterIxlero.AMCPresentationEX In cc.Values
-            If _htegm.ContainsKey(xx.EGM_ID) Then
-                xx.EGM_Parent = _htegm(xx.EGM_ID)
+        For Each amc As MeterIxlero.AMCPresentationEX In cc.Values
+            If _htegm.ContainsKey(amc.EGM_ID) Then
+                amc.EGM_Parent = _htegm(amc.EGM_ID)
             End If
         Next
 
@@ -205,12 +205,12 @@ Public Class frmMeterVEbetCard
     Const gridfileC As String = "ecardVmeterc.xml"
 
     Private Sub GridView1_FocusedRowChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles GridView1.FocusedRowChanged
-        Dim oom As AACurrentMeterData
+        Dim meterData As AACurrentMeterData
 
-        oom = TryCast(GridView1.GetRow(GridView1.FocusedRowHandle), AACurrentMeterData)
+        meterData = TryCast(GridView1.GetRow(GridView1.FocusedRowHandle), AACurrentMeterData)
         ' Only rows with a non-zero non-electronic debit may create test data.
-        If oom IsNot Nothing Then
-            If oom.Debit_Non_Electronic <> 0 Then
+        If meterData IsNot Nothing Then
+            If meterData.Debit_Non_Electronic <> 0 Then
                 BarCreateTestggdata.Enabled = True
             Else
                 BarCreateTestggdata.Enabled = False
@@ -224,16 +224,16 @@ Public Class frmMeterVEbetCard
     End Sub
 
     Private Sub BarCreateTestggdata_ItemClick_1(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarCreateTestggdata.ItemClick
-        Dim oom As AACurrentMeterData
-        Dim sw1 As String
+        Dim meterData As AACurrentMeterData
+        Dim msg As String
 
-        oom = TryCast(GridView1.GetRow(GridView1.FocusedRowHandle), AACurrentMeterData)
-        If oom IsNot Nothing Then
-            sw1 = ""
-            oom.CreateTestgg(_htegm, sw1)
-            ' A non-empty sw1 after the call is shown to the user.
-            If sw1 <> "" Then
-                MsgBox(sw1)
+        meterData = TryCast(GridView1.GetRow(GridView1.FocusedRowHandle), AACurrentMeterData)
+        If meterData IsNot Nothing Then
+            msg = ""
+            meterData.CreateTestgg(_htegm, msg)
+            ' A non-empty msg after the call is shown to the user.
+            If msg <> "" Then
+                MsgBox(msg)
             End If
 
         End If
@@ -324,13 +324,13 @@ Public Class frmMeterVEbetCard
 
     Private Sub GridControl1_DoubleClick(sender As Object, e As EventArgs) Handles GridControl1.DoubleClick
 
-        Dim ggg As PresMemberSession
+        Dim memberSession As PresMemberSession
         Dim frm As frmSessionforMembersData
         With gvMemberSessions
 
-            ggg = TryCast(.GetRow(.FocusedRowHandle), PresMemberSession)
-            If ggg IsNot Nothing Then
-                frm = New frmSessionforMembersData(ggg)
+            memberSession = TryCast(.GetRow(.FocusedRowHandle), PresMemberSession)
+            If memberSession IsNot Nothing Then
+                frm = New frmSessionforMembersData(memberSession)
                 frm.ShowDialog()
                 frm.Dispose()
 

@@ -164,11 +164,11 @@ Public Class frmMetervGGData
     End Sub
 
     Private Sub GridView1_FocusedRowChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles gvMeterData.FocusedRowChanged
-        Dim aaa As DAL.OBJ.AACurrentMeterData = TryCast(Me.gvMeterData.GetRow(Me.gvMeterData.FocusedRowHandle), DAL.OBJ.AACurrentMeterData)
+        Dim meterData As DAL.OBJ.AACurrentMeterData = TryCast(Me.gvMeterData.GetRow(Me.gvMeterData.FocusedRowHandle), DAL.OBJ.AACurrentMeterData)
 
-        If Not aaa Is Nothing Then
+        If Not meterData Is Nothing Then
             ' Test data is offered only for rows with a nonzero Debit_Non_Electronic.
-            If aaa.Debit_Non_Electronic <> 0 Then
+            If meterData.Debit_Non_Electronic <> 0 Then
                 Me.BarCreateTestggdata.Enabled = True
 
 
@@ -182,10 +182,10 @@ Public Class frmMetervGGData
     End Sub
 
     Private Sub BarCreateTestggdata_ItemClick_1(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarCreateTestggdata.ItemClick
-        Dim aaa As DAL.OBJ.AACurrentMeterData = TryCast(Me.gvMeterData.GetRow(Me.gvMeterData.FocusedRowHandle), DAL.OBJ.AACurrentMeterData)
-        If Not aaa Is Nothing Then
+        Dim meterData As DAL.OBJ.AACurrentMeterData = TryCast(Me.gvMeterData.GetRow(Me.gvMeterData.FocusedRowHandle), DAL.OBJ.AACurrentMeterData)
+        If Not meterData Is Nothing Then
             Dim msg As String = ""
-            aaa.CreateTestgg(Me._htegm, msg)
+            meterData.CreateTestgg(Me._htegm, msg)
             If msg <> "" Then
                 MsgBox(msg)
             End If
