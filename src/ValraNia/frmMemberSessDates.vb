@@ -115,14 +115,14 @@ Public Class frmMemberSessDates
         ' fetched.
         If _loaded = False Then Exit Sub
         Dim rd = Me.DateFinder1.RDdates
-        Dim xx As List(Of LorbeZo.DebugViews.PresMemberSession)
-        xx = Serv.TempMemSessDirectSv.Inst.GetBetweenDates(Of LorbeZo.DebugViews.PresMemberSession)(rd.ReportStartDate, rd.ReportEndDate, _tmd, -1L)
-        For Each l In xx
+        Dim sessions As List(Of LorbeZo.DebugViews.PresMemberSession)
+        sessions = Serv.TempMemSessDirectSv.Inst.GetBetweenDates(Of LorbeZo.DebugViews.PresMemberSession)(rd.ReportStartDate, rd.ReportEndDate, _tmd, -1L)
+        For Each l In sessions
             If _dict.ContainsKey(l.EGM_ID) Then
                 l.EGM_Parent = _dict(l.EGM_ID)
             End If
         Next
-        TempMemSessDirectBindingSource.DataSource = xx
+        TempMemSessDirectBindingSource.DataSource = sessions
 
         ' Groups are expanded after every rebind so each day's sessions stay visible.
         GridView1.ExpandAllGroups()

@@ -102,11 +102,11 @@ Public Class frmMembers
         Dim st = DAL.Serv.Sitesv.Inst.GetAllHashTable
         Dim dic = DAL.OBJ.TempMemberBP.DB.getbyName(Of TMemb)(dt)
 
-        Dim Acdic = New Generic.Dictionary(Of Long, TMemb)
+        Dim namedMembers = New Generic.Dictionary(Of Long, TMemb)
         ' Only members with a name are shown. Duplicate keys keep the first member found.
         For Each tmmb In dic.Values
             If tmmb.Member_Name <> "" Then
-                If Not Acdic.ContainsKey(tmmb.PrimaryKey) Then Acdic.Add(tmmb.PrimaryKey, tmmb)
+                If Not namedMembers.ContainsKey(tmmb.PrimaryKey) Then namedMembers.Add(tmmb.PrimaryKey, tmmb)
             End If
         Next
 
@@ -131,20 +131,20 @@ Public Class frmMembers
         Else
             st1 = (Now.AddDays(-30)).Date + tod
         End If
-        Dim DVD = Serv.TempMemSessDirectSv.Inst.GetBetweenDates(Of PresMemberSession)(st1, Now, Nothing, -1)
+        Dim recentSessions = Serv.TempMemSessDirectSv.Inst.GetBetweenDates(Of PresMemberSession)(st1, Now, Nothing, -1)
 
-        Dim alb As TMemb = Nothing
-        For Each pms In DVD
-            ' Sessions for members not in Acdic are ignored. That covers unnamed members and those
+        Dim member As TMemb = Nothing
+        For Each pms In recentSessions
+            ' Sessions for members not in namedMembers are ignored. That covers unnamed members and those
             ' outside the selected start date.
-            If Acdic.TryGetValue(pms.TempMember_ID, alb) Then
-                alb.AddRecentdata(pms)
+            If namedMembers.TryGetValue(pms.TempMember_ID, member) Then
+                member.AddRecentdata(pms)
             End If
         Next
         ' This runs after RestoreLayout in Load, so the key column stays hidden even if a saved
         ' layout shows it.
         colPrimaryKey.Visible = False
-        TempMemberBPBindingSource.DataSource = Acdic.Values
+        TempMemberBPBindingSource.DataSource = namedMembers.Values
         GridView1.RefreshData()
     End Sub
 

@@ -23,16 +23,16 @@ Public Class frmTempMemberData
     End Sub
 
     Private Sub setDataSource()
-        Dim leton = DAL.Serv.TempMemDatasSv.Inst.GetLatest(30)
+        Dim latest = DAL.Serv.TempMemDatasSv.Inst.GetLatest(30)
 
-        For Each tempmem In leton
+        For Each tempmem In latest
             ' The lookup is filled once at load, so machines added later leave EGM_Parent unset.
             If _dict.ContainsKey(tempmem.EGM_ID) Then
                 tempmem.EGM_Parent = _dict.Item(tempmem.EGM_ID)
             End If
         Next
 
-        TempMemDataBindingSource.DataSource = leton
+        TempMemDataBindingSource.DataSource = latest
     End Sub
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
