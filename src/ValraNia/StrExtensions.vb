@@ -123,9 +123,9 @@ Module StrExtensions
     End Function
     <Runtime.CompilerServices.Extension()>
     Public Function GetStartorfirstword(ByVal astring As String, len As String) As Object
-        Dim idxeight = astring.IndexOf(" ")
-        If idxeight > -1 Then
-            If idxeight < len Then Return astring.Substring(0, idxeight)
+        Dim idxSpace = astring.IndexOf(" ")
+        If idxSpace > -1 Then
+            If idxSpace < len Then Return astring.Substring(0, idxSpace)
             If len < astring.Length Then Return astring.Substring(0, len)
         Else
             If len < astring.Length Then Return astring.Substring(0, len)

@@ -50,22 +50,22 @@ Public Class frmAllsessions
         If inds.Count > 1 Then
             Dim ls As New List(Of AlertTest.AmcPres)
             Dim t As AlertTest.AmcPres
-            Dim lsll As New List(Of Long)
+            Dim sessionIds As New List(Of Long)
             For Each ind In inds
                 t = TryCast(GridView1.GetRow(ind), AlertTest.AmcPres)
                 If t IsNot Nothing Then
                     ls.Add(t)
                     ' Several selected readings can share a session, so each Session_ID is passed
                     ' once, in first-selected order.
-                    If Not lsll.Contains(t.Session_ID) Then
-                        lsll.Add(t.Session_ID)
+                    If Not sessionIds.Contains(t.Session_ID) Then
+                        sessionIds.Add(t.Session_ID)
                     End If
 
                 End If
 
             Next
             If psal IsNot Nothing Then
-                PMMachineInfoHandler.EGMHolder.ADLHolder.CheckNonMemberAlertsTest(lsll, psal.AlertType, ls)
+                PMMachineInfoHandler.EGMHolder.ADLHolder.CheckNonMemberAlertsTest(sessionIds, psal.AlertType, ls)
             End If
         Else
             Dim cp = TryCast(GridView1.GetRow(GridView1.FocusedRowHandle), AlertTest.AmcPres)

@@ -164,20 +164,20 @@ Public Class frmJackpotsandPSOConEdit
 
         Dim dt As DataTable = DAL.Serv.EGMJackpotLevelSv.Inst.GetDataTableFromsql(sql, 30)
         Dim lastegm As Integer
-        Dim skiplast As Integer
+        Dim lastCount As Integer
 
         For Each x As Object In dt.Rows
             firstegm = x("EGM_ID")
             level = x("JackpotLevel")
             If (x("Countejl") > 1) Then
                 If (firstegm = lastegm) Then
-                    If skiplast > 1 Then
+                    If lastCount > 1 Then
                         Exit For
                     End If
                 End If
 
             End If
-            skiplast = x("Countejl")
+            lastCount = x("Countejl")
             lastegm = firstegm
         Next
         Return firstegm
@@ -196,11 +196,11 @@ Public Class frmJackpotsandPSOConEdit
                 ' ListBox1 through LogMessage.
                 NMLogger.Inst.InitFormLogger(Me)
                 .InitFunctions()
-                Dim nmheh As ServiceFuncs.PMMachineInfoHandler.EGMHolder = .PMH.GetHolder(egmid)
+                Dim holder As ServiceFuncs.PMMachineInfoHandler.EGMHolder = .PMH.GetHolder(egmid)
                 Dim ej As DAL.OBJ.EGMJackpotLevel = DAL.Serv.EGMJackpotLevelSv.Inst.Getatlevel(egmid, level)
                 If ej IsNot Nothing Then
                     ListBox1.Items.Add("found ejl " & ej.EGM_Parent.ToString() & " " & ej.ToString())
-                    Dim lhholder As ServiceFuncs.PMMachineInfoHandler.EGMHolder.EgmJackpotUpdater.LastJLHolder = New ServiceFuncs.PMMachineInfoHandler.EGMHolder.EgmJackpotUpdater.LastJLHolder(ej, nmheh)
+                    Dim lhholder As ServiceFuncs.PMMachineInfoHandler.EGMHolder.EgmJackpotUpdater.LastJLHolder = New ServiceFuncs.PMMachineInfoHandler.EGMHolder.EgmJackpotUpdater.LastJLHolder(ej, holder)
                     lhholder.CreateTestincrement()
                     Dim ico As ServiceFuncs.OutputConnectionHandler2.IConnection2 = .OutputHandler.Getconnection(Me._OldAMConnection)
                     Dim amc As DAL.OBJ.AMConnection = Me.AMConnectionBindingSource.DataSource
@@ -212,7 +212,7 @@ Public Class frmJackpotsandPSOConEdit
                             Return
                     End Select
                     .OutputHandler.ConnectAll()
-                    nmheh.JackpotUpdater.TestJackpotsOutputsFromCon(lhholder, Now(), ico, True)
+                    holder.JackpotUpdater.TestJackpotsOutputsFromCon(lhholder, Now(), ico, True)
                     ' The one-second pause sits between the send and CloseAll. Without it,
                     ' connections close as soon as the send call returns.
                     System.Threading.Thread.Sleep(1000)

@@ -246,8 +246,8 @@ Public Class frmStatistics
         _colBuilder = New ColumnBuilder(Me.GridView1)
         ' The columns must exist in the view before AfterCreation attaches sorts and summaries to
         ' them.
-        Dim ails As DevExpress.XtraGrid.Columns.GridColumn() = _colBuilder.GetColumns
-        Me.GridView1.Columns.AddRange(ails)
+        Dim gridColumns As DevExpress.XtraGrid.Columns.GridColumn() = _colBuilder.GetColumns
+        Me.GridView1.Columns.AddRange(gridColumns)
         _colBuilder.AfterCreation()
 
 

@@ -68,8 +68,8 @@ Public Class frmTestInputConnectionFileUpdate
 
     End Sub
     Public Sub Serialise(str As String)
-        Dim KK As New CR.StringWrapper(str)
-        _ser.Serialise(KK)
+        Dim wrapper As New CR.StringWrapper(str)
+        _ser.Serialise(wrapper)
     End Sub
 
     Private Sub barReplaceMachineNos_ItemClick(sender As Object, e As ItemClickEventArgs) Handles barReplaceMachineNos.ItemClick
@@ -92,12 +92,12 @@ Public Class frmTestInputConnectionFileUpdate
             dlg.InitialDirectory = inidir
         End If
         If dlg.ShowDialog = DialogResult.OK Then
-            Dim finafo As New IO.FileInfo(dlg.FileName)
-            If finafo.Exists Then
+            Dim fi As New IO.FileInfo(dlg.FileName)
+            If fi.Exists Then
                 ' The folder is saved before reading, so the next dialog opens there.
-                Serialise(finafo.DirectoryName)
+                Serialise(fi.DirectoryName)
                 Dim str As String
-                Using sr As New IO.StreamReader(finafo.FullName)
+                Using sr As New IO.StreamReader(fi.FullName)
                     Dim SHH = _serv.CreateNewSHHoldertest
                     SHH.ISTEST = False
                     Dim baw As baws

@@ -182,9 +182,9 @@ Public Class frmMachineHistory
 
         ' GetRow gives Nothing for group rows and invalid handles, so the member list then keeps
         ' its last contents.
-        Dim wgltem = DirectCast(gv.GetRow(gv.FocusedRowHandle), LorbeZo.ReportObjects.WGD)
-        If wgltem IsNot Nothing Then
-            MemberDataDirectBindingSource.DataSource = _frmHB.GetMemberdata(CStr(wgltem.Session_ID))
+        Dim wgItem = DirectCast(gv.GetRow(gv.FocusedRowHandle), LorbeZo.ReportObjects.WGD)
+        If wgItem IsNot Nothing Then
+            MemberDataDirectBindingSource.DataSource = _frmHB.GetMemberdata(CStr(wgItem.Session_ID))
             gvMemberData.RefreshData()
         End If
     End Sub

@@ -14,11 +14,11 @@ Public Class EReportPres
     Private _RMaker As IReportmaker
 
     Public Overrides Function DBCloneMe() As SQLLib.SqlObject
-        Dim musqlo As SQLLib.SqlObject = SQLLib.TWMHolder.Inst.DBCloneobject(Me)
+        Dim cloned As SQLLib.SqlObject = SQLLib.TWMHolder.Inst.DBCloneobject(Me)
         ' The report maker is copied onto the clone so it shows the same filter text as this
         ' report.
-        TryCast(musqlo, EReportPres)._RMaker = _RMaker
-        Return musqlo
+        TryCast(cloned, EReportPres)._RMaker = _RMaker
+        Return cloned
     End Function
 
 
@@ -66,14 +66,14 @@ Public Class EReportPres
     ''' the file is missing or unreadable, that option keeps its default and serr holds the reason.
     ''' </summary>
     Public Shared Function Deserialise(frm As Form, ByRef serr As String) As EReportPres
-        Dim outtxh As EReportPres
+        Dim pres As EReportPres
 
         Dim solo As objser = Misc.SerialiserObject(Of objser).deserialise(frm, serr)
-        outtxh = New EReportPres()
+        pres = New EReportPres()
         If solo IsNot Nothing Then
-            outtxh.BreakDownByMachineType = solo.BarBreakByMachineType
+            pres.BreakDownByMachineType = solo.BarBreakByMachineType
         End If
-        Return outtxh
+        Return pres
 
     End Function
 
