@@ -22,12 +22,12 @@ Public Class frmAlertMachineHistory
         InitializeComponent()
 
 
-        ' Picks the report maker from the alert type and the registry report style. Style 2 always
-        ' gets the newer maker for types 1 and 2, and unknown types fall to it too. Type 3 leaves
-        ' the caption at its designer text.
+        ' Picks the report maker from the alert type and the registry report style. NewMoreModern
+        ' always gets the newer maker for AML and ILGA, and unknown types fall to it too. FundsOut
+        ' leaves the caption at its designer text.
         Select Case ad.AlertType
-            Case 1
-                If _amreg.AMLReportStyle = 2 Then
+            Case NMPApp.AlertdataType.AML
+                If _amreg.AMLReportStyle = NMPApp.Report.AMLReportStyles.NewMoreModern Then
                     'This is the new ALM.
 
                     _RptMaker = New LorbeZo.Reportmakers.AMLReportMaker(ad)
@@ -46,8 +46,8 @@ Public Class frmAlertMachineHistory
                         Me.Text = _RptMaker.Header
                     End If
                 End If
-            Case 2
-                If _amreg.AMLReportStyle = 2 Then
+            Case NMPApp.AlertdataType.ILGA
+                If _amreg.AMLReportStyle = NMPApp.Report.AMLReportStyles.NewMoreModern Then
                     'This is the new ALM.
 
                     _RptMaker = New LorbeZo.Reportmakers.AMLReportMaker(ad)
@@ -59,7 +59,7 @@ Public Class frmAlertMachineHistory
 
                 End If
                 Me.Text = _RptMaker.Header
-            Case 3
+            Case NMPApp.AlertdataType.FundsOut
                 _RptMaker = New LorbeZo.Reportmakers.FundsoutReportMakerALM(ad)
 
             Case Else
@@ -99,10 +99,10 @@ Public Class frmAlertMachineHistory
         ' for the life of the form.
         Barshowall.Checked = True 'Need to set this for now otherwise we can get a null report.
         'Initiate the report maker
-        If _amreg.AMLReportStyle = 1 Then
+        If _amreg.AMLReportStyle = NMPApp.Report.AMLReportStyles.OldandUgly Then
             Select Case _ad.AlertType
-                Case 3
-                Case 1
+                Case NMPApp.AlertdataType.FundsOut
+                Case NMPApp.AlertdataType.AML
                     If _ad.IsMultiSession = True Then
                         'n/a
                     Else
@@ -110,7 +110,7 @@ Public Class frmAlertMachineHistory
                         If direct IsNot Nothing Then direct.Paramaters = Me
                     End If
 
-                Case 2
+                Case NMPApp.AlertdataType.ILGA
                     Dim direct = TryCast(_RptMaker, AMReportLogic.HistoryIncTemp.IlgaWatchDataReport)
                     If direct IsNot Nothing Then
                         direct.Paramaters = Me
