@@ -41,8 +41,7 @@ Public Class frmControllJackpotLinks
         End If
     End Sub
     Private Function Getejl() As EGMJackpotLevel
-        Dim Row = TryCast(GVEjl.GetRow(GVEjl.FocusedRowHandle), EGMJackpotLevel)
-        Return Row
+        Return TryCast(GVEjl.GetRow(GVEjl.FocusedRowHandle), EGMJackpotLevel)
     End Function
 
     Private Sub GVEjl_FocusedRowChanged(sender As Object, e As DevExpress.XtraGrid.Views.Base.FocusedRowChangedEventArgs) Handles GVEjl.FocusedRowChanged
@@ -65,8 +64,7 @@ Public Class frmControllJackpotLinks
     ''' Returns Nothing when no row is focused.
     ''' </summary>
     Private Shared Function Getejlfromgv(GVEjl As DevExpress.XtraGrid.Views.Grid.GridView) As EGMJackpotLevel
-        Dim Row = TryCast(GVEjl.GetRow(GVEjl.FocusedRowHandle), EGMJackpotLevel)
-        Return Row
+        Return TryCast(GVEjl.GetRow(GVEjl.FocusedRowHandle), EGMJackpotLevel)
     End Function
     Private Shared Sub Rundelete(GVEjl As DevExpress.XtraGrid.Views.Grid.GridView, EGMJackpotLevelBindingSource As BindingSource)
 

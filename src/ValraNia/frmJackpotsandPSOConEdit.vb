@@ -132,16 +132,14 @@ Public Class frmJackpotsandPSOConEdit
     Private Function getunlinkeddegm(biscontroller As Boolean) As DAL.OBJ.EGMJackpotLevel
 
         Dim ls = DAL.Serv.EGMJackpotLevelSv.Inst.ZGetUnlinked(biscontroller)
-        Dim lastegm As DAL.OBJ.EGMJackpotLevel = Nothing
         Dim last As DAL.OBJ.EGMJackpotLevel = Nothing
         For Each obj In ls
             If (last IsNot Nothing) AndAlso (last.EGM_ID = obj.EGM_ID) Then
                 Return obj
             End If
-            lastegm = obj
             last = obj
         Next
-        Return lastegm
+        Return last
     End Function
 
     ''' <summary>

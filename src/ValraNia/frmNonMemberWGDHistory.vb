@@ -144,8 +144,7 @@ Public Class frmNonMemberWGDHistory
 
         Protected Overrides Function GetEr() As DAL.OBJ.EReport
             Dim er As NMPApp.Report.ActivationTypes = NMPApp.Report.ActivationTypes.ReportCoulmn
-            Dim report As DAL.OBJ.EReport = DAL.Serv.EReportSv.Inst.GetoneByReportTypes(NMPApp.Report.ReportTypes.NonMemberSessions, er)
-            Return report
+            Return DAL.Serv.EReportSv.Inst.GetoneByReportTypes(NMPApp.Report.ReportTypes.NonMemberSessions, er)
         End Function
 
 

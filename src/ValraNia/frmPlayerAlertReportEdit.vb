@@ -98,8 +98,7 @@ Public Class frmPlayerAlertReportEdit
             ' property means changing this string as well.
             If fieldName = "PSAAlertFilter" Then
                 Dim plist = PSLogic.Reports.ExternalLists.GetListofPlayerAlert(Nothing)
-                Dim lst = New ListData("AlertName", "PrimaryKey", plist)
-                Return lst
+                Return New ListData("AlertName", "PrimaryKey", plist)
             Else
                 If fieldName = EReport.Prop.UserIds Then
                     Dim lst As New ListData

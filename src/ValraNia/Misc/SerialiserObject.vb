@@ -102,8 +102,7 @@ Public MustInherit Class SerialiserObject(Of t)
 
                 Dim XML2Object As XmlSerializer = New XmlSerializer(GetType(t))
                 Using reader2 As FileStream = New FileStream(sPath, FileMode.Open)
-                    Dim Serobj = CType(XML2Object.Deserialize(reader2), t)
-                    Return Serobj
+                    Return CType(XML2Object.Deserialize(reader2), t)
                 End Using
             Else
                 serr = "File does not exist"
