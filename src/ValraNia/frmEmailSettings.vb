@@ -39,14 +39,14 @@ Public Class frmEmailSettings
 
 	Private Sub barSave_ItemClick(ByVal sender As System.Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles barSave.ItemClick
 		EmailSettingBindingSource.EndEdit()
-		Dim EvD As EmailSetting = CType(EmailSettingBindingSource.DataSource, EmailSetting)
-		If EvD.IsValid Then
-			EmailSettingSv.Inst.SaveObject(EvD)
+		Dim setting As EmailSetting = CType(EmailSettingBindingSource.DataSource, EmailSetting)
+		If setting.IsValid Then
+			EmailSettingSv.Inst.SaveObject(setting)
 			Me.DialogResult = Windows.Forms.DialogResult.OK
 			Me.Close()
 		Else
 			' Invalid settings leave the form open and nothing is saved.
-			MsgBox(EvD)
+			MsgBox(setting)
 		End If
 	End Sub
 

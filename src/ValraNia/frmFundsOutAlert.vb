@@ -39,9 +39,9 @@ Public Class frmFundsOutAlert
         ' DialogResult.
         Me.ControlBox = False
 
-        Dim CreateEnumLookup As New CRD.EditorBuilder()
-        CreateEnumLookup.SetService(PSDAL.Serv.PSAlertSv.Inst)
-        CreateEnumLookup.BuildEnumLookupandSpins(Of PSDAL.OBJ.PSAlert)(Me.LayoutControlGroup2)
+        Dim builder As New CRD.EditorBuilder()
+        builder.SetService(PSDAL.Serv.PSAlertSv.Inst)
+        builder.BuildEnumLookupandSpins(Of PSDAL.OBJ.PSAlert)(Me.LayoutControlGroup2)
 
     End Sub
 
