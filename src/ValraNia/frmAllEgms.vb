@@ -107,10 +107,10 @@ Public Class frmAllEgms
             Dim _workblankmachineids As New List(Of DAL.OBJ.EGM)
 
             If BarIncludeOnlyNull.Checked Then
-                For Each _egmlist As DAL.OBJ.EGM In PMSiteEGMBindingSource.DataSource
+                For Each egm As DAL.OBJ.EGM In PMSiteEGMBindingSource.DataSource
                     ' VB's string equality treats Nothing as equal to "", so machines with a null
                     ' MachineID are included too.
-                    If _egmlist.MachineID = "" Then _workblankmachineids.Add(_egmlist)
+                    If egm.MachineID = "" Then _workblankmachineids.Add(egm)
                 Next
             Else
                 _workblankmachineids = PMSiteEGMBindingSource.DataSource

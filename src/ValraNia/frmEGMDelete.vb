@@ -22,8 +22,8 @@ Public Class frmEGMDelete
     Private Sub BarRunDelete_ItemClick(sender As System.Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarRunDelete.ItemClick
         ' Deletes every machine in the list given to New, selected or not; a failing delete stops
         ' the loop, leaving earlier deletions done.
-        For Each lst As DAL.OBJ.EGM In CType(PMSiteEGMBindingSource.DataSource, Generic.List(Of DAL.OBJ.EGM))
-            DAL.Serv.EGMSv.Inst.Delete(lst)
+        For Each egm As DAL.OBJ.EGM In CType(PMSiteEGMBindingSource.DataSource, Generic.List(Of DAL.OBJ.EGM))
+            DAL.Serv.EGMSv.Inst.Delete(egm)
         Next
         Me.DialogResult = DialogResult.OK
         Me.Close()
