@@ -59,7 +59,7 @@ Public Enum AlertdataSeverity
     Minor = 31
     ' DBFGen.vb GetIlgaAlerts reads these where AlertDataSv.vb's GetIlgaAlerts reads ILGA.
     EFTIFailureWarning = ILGA
-    ' The service's misc alert builders (003) raise these.
+    ' The service's misc alert builders raise these.
     DisableNonLoggernHang = 33
     JustDiscoveredMachineOutOfService = 34
     AutoUnLockCardNotAtAllGamesMutigame = 35

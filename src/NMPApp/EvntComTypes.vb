@@ -36,7 +36,7 @@ Public Enum ConnectionTypes
     Neogate = Output.OutputTypes.Neogate
     Tito = 17
     Server = 18
-    ' The NotifyMe JSON outputs whose confirmation keys the service's output handler collects (003).
+    ' The NotifyMe JSON outputs whose confirmation keys the service's output handler collects.
     NotifyMeV1Json = 19
     NotifyMeJsonTcpip = Output.OutputTypes.NotifyMeJsonTcpip     ' the same ConType as the output type of that name
 End Enum

@@ -64,7 +64,7 @@ Namespace PlaySafe
         ImmediateTicketIn = One_Session_Funds_In
         PlayerInactivity = One_Session_Loss_Percent
         ExtendedPlay = One_Session_Time_At_Machine
-        ' The service (003) checks and raises these.
+        ' The service checks and raises these.
         CardoutZeroCredits = 45
         NoActivtyHandpay = 46
         ' The member alert raiser (ServiceFuncs.AllAlertBuilder Raiseall, one-session then multi-session type) over the rules its CheckRaiseAlert (ServiceFuncs.MemberAlertBuilder) tests.

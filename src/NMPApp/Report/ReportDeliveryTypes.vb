@@ -66,7 +66,7 @@ Namespace Output
         PlayerTrax = 25
         MIN_JACKPOT_DEC = 26
         SentinelMachineMeters = 27
-        ' The data types the service's output connections check before sending (003).
+        ' The data types the service's output connections check before sending.
         PlayerAlerts = 28
         MachineAlert = 29
         JackpotAlert = 30
