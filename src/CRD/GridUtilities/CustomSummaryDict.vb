@@ -36,24 +36,24 @@ Namespace GridUtilities
             Implements ISummaryCalcer
             Private ReadOnly _dividend As String
             Private ReadOnly _divisor As String
-            Private _sum1 As Decimal
-            Private _sum2 As Decimal
+            Private _dividendSum As Decimal
+            Private _divisorSum As Decimal
 
             Public Sub New(dividend As String, divisor As String)
                 _dividend = dividend
                 _divisor = divisor
             End Sub
             Public Sub Start() Implements ISummaryCalcer.Start
-                _sum1 = 0
-                _sum2 = 0
+                _dividendSum = 0
+                _divisorSum = 0
             End Sub
             Public Sub Incvalues(view As GridView, e As CustomSummaryEventArgs) Implements ISummaryCalcer.Incvalues
-                _sum1 += ToDec(view.GetRowCellValue(e.RowHandle, _dividend))
-                _sum2 += ToDec(view.GetRowCellValue(e.RowHandle, _divisor))
+                _dividendSum += ToDec(view.GetRowCellValue(e.RowHandle, _dividend))
+                _divisorSum += ToDec(view.GetRowCellValue(e.RowHandle, _divisor))
             End Sub
             Public Function getvalue() As Object Implements ISummaryCalcer.getvalue
-                If _sum2 = 0 Then Return 0D
-                Return _sum1 / _sum2
+                If _divisorSum = 0 Then Return 0D
+                Return _dividendSum / _divisorSum
             End Function
             Private Shared Function ToDec(v As Object) As Decimal
                 If v Is Nothing OrElse IsDBNull(v) Then Return 0
