@@ -233,12 +233,12 @@ Namespace EditForm.Solo
     ''' Items display their SpacedString, and the selected value is the EnumValue.
     ''' </summary>
     Private Shared Function CreateEnumWrapperLD(Of t)() As EditorBuilder.ListData
-      Dim ld2 As New EditorBuilder.ListData
+      Dim ld As New EditorBuilder.ListData
       Dim slt = GetType(t)
-      ld2.Lst = CR.EnumWrapper.CreateListFromEnum(slt)
-      ld2.DisplayMember = CR.EnumWrapper.prop.SpacedString
-      ld2.ValueMember = CR.EnumWrapper.prop.EnumValue
-      Return ld2
+      ld.Lst = CR.EnumWrapper.CreateListFromEnum(slt)
+      ld.DisplayMember = CR.EnumWrapper.prop.SpacedString
+      ld.ValueMember = CR.EnumWrapper.prop.EnumValue
+      Return ld
     End Function
 
     Private Sub UpdateLookupFromld(ld As EditorBuilder.ListData, rel As DevExpress.XtraEditors.LookUpEdit, Optional setTofirstValue As Boolean = False)
