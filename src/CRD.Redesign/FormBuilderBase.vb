@@ -55,9 +55,7 @@ Public Class FormBuilderBase(Of t As SqlObject)
   Protected Function GetNewDisplayobject() As INameObject
     ' Gives Nothing when t does not implement INameObject.
     Dim nobj As t = Activator.CreateInstance(Of t)
-    Dim dobj = TryCast(nobj, INameObject)
-
-    Return dobj
+    Return TryCast(nobj, INameObject)
   End Function
 
   Public Shared Function GetEnumListData(stype As Type, Optional evals As IEnumerable = Nothing) As ListData

@@ -574,8 +574,7 @@ Public Class AmRegistry
             ''' </summary>
             Public Overrides Function ToString() As String
                 If Not _fh Is Nothing Then
-                    Dim ret = " funds out dec" & _fh.FundOutDec & " funds in dec " & _fh.AllFundsInDec & " turnover dec " & _fh.TurnoverDec & " totwins dec " & _fh.TotalWinsDec
-                    Return ret
+                    Return " funds out dec" & _fh.FundOutDec & " funds in dec " & _fh.AllFundsInDec & " turnover dec " & _fh.TurnoverDec & " totwins dec " & _fh.TotalWinsDec
                 End If
                 Return ""
             End Function

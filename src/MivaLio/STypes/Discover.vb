@@ -56,14 +56,10 @@ Namespace STypes
             Return TypeDescriptor.GetProperties(GetType(t))
         End Function
         Public Shared Function GetWrapper(Of t)() As TDWrapper
-            Dim th As New TDWrapper(TypeDescriptor.GetProperties(GetType(t)))
-
-            Return th
+            Return New TDWrapper(TypeDescriptor.GetProperties(GetType(t)))
         End Function
         Public Shared Function GetWrapper(stype As Type) As TDWrapper
-            Dim th As New TDWrapper(TypeDescriptor.GetProperties(stype))
-
-            Return th
+            Return New TDWrapper(TypeDescriptor.GetProperties(stype))
         End Function
         ''' <summary>
         ''' Covers a few primitives and returns Nothing for any other type. The 0 is a boxed Integer
