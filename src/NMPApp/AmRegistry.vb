@@ -194,12 +194,12 @@ Public Class AmRegistry
             ' An empty LogFilePath falls back to the application directory.
             Dim pt As String = LogFilePath
             If pt = "" Then pt = My.Application.Info.DirectoryPath
-            Dim ptx = IO.Path.Combine(pt, "Docs")
+            Dim docsPath = IO.Path.Combine(pt, "Docs")
             ' CreateDirectory does nothing when the folder already exists, so every read of this
             ' property, or of LayoutPath, ensures Docs exists. It throws if the folder cannot be
             ' created.
-            IO.Directory.CreateDirectory(ptx)
-            Return ptx
+            IO.Directory.CreateDirectory(docsPath)
+            Return docsPath
         End Get
     End Property
 
