@@ -60,13 +60,13 @@ Public Class TwokeyHash
     End Sub
 
     Public Function GetKeyBList(Of c)(ByVal KeyB As Object) As List(Of c)
-        Dim synrecs As New List(Of c)
+        Dim lst As New List(Of c)
         For Each hash As Hashtable In _Hashtable.Values
             If hash.ContainsKey(KeyB) Then
-                synrecs.Add(CType(hash(KeyB), c))
+                lst.Add(CType(hash(KeyB), c))
             End If
         Next
-        Return synrecs
+        Return lst
     End Function
 
     Public Function Values(Of c)() As List(Of c)
