@@ -162,10 +162,10 @@ Public Class ServiceErrorHandler
 
     ''' <summary>
     ''' Every access to _lastSqlErrors goes through here under one lock. For shouldlog, ex must not
-    ''' be Nothing. bfoundex counts earlier exceptions, and bshouldlog becomes True if any message
+    ''' be Nothing. ifound counts earlier exceptions, and bshouldlog becomes True if any message
     ''' differs from ex.Message.
     ''' </summary>
-    Private Function Addremoveseshouldlog(la As listAction, sqe As SqlErrorrTime, ByRef bshouldlog As Boolean, ByRef bfoundex As Integer, Optional ex As Exception = Nothing) As ErrorStatusHolder
+    Private Function Addremoveseshouldlog(la As listAction, sqe As SqlErrorrTime, ByRef bshouldlog As Boolean, ByRef ifound As Integer, Optional ex As Exception = Nothing) As ErrorStatusHolder
         Dim esh As ErrorStatusHolder = Nothing
         SyncLock _lastSqlErrors
             Select Case la
@@ -198,7 +198,7 @@ Public Class ServiceErrorHandler
                 Case listAction.shouldlog
                     For Each sqe In _lastSqlErrors
                         If sqe.EX IsNot Nothing Then
-                            bfoundex += 1
+                            ifound += 1
                             If sqe.EX.Message <> ex.Message Then
                                 bshouldlog = True
                             End If
