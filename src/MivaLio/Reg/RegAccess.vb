@@ -154,11 +154,11 @@ Namespace Reg
         ''' Me rather than parentObject, and the callers here pass Me for both.
         ''' </summary>
         Sub ActionObject(ByVal pd As System.ComponentModel.PropertyDescriptor, ByVal parentObject As Object, ByVal actiontype As Object) Implements STypes.TDWrapper.IActionDoer.ActionObject
-            Dim bnRd = CType(actiontype, RW)
+            Dim readOrWrite = CType(actiontype, RW)
             Dim aEncryptProperties As String() = EncryptedProperties
             If Not pd.IsReadOnly Then
                 Dim prevaluefromobject As Object
-                If bnRd = RW.Write Then
+                If readOrWrite = RW.Write Then
 
                     prevaluefromobject = pd.GetValue(parentObject)
                     ' The null check comes before the encryption check, so a Nothing in an
@@ -178,7 +178,7 @@ Namespace Reg
                 Else
                     ' Me(pd.Name) is the default ShouldRead property, which lets subclasses
                     ' exclude properties from reading.
-                    If bnRd = RW.Read AndAlso Me(pd.Name) Then
+                    If readOrWrite = RW.Read AndAlso Me(pd.Name) Then
                         If aEncryptProperties.Contains(pd.Name) Then
 
                             ' An encrypted property is assigned the decrypted string directly,
