@@ -504,7 +504,7 @@ Namespace Reg
 
         Private Const DateNotSet As Date = #1/1/1900#
 
-        Protected Function ReadLongDate(Optional defaultval As Date = #1/1/1900#, <CallerMemberName>
+        Protected Function ReadLongDate(Optional defaultval As Date = DateNotSet, <CallerMemberName>
                 Optional KeyName As STR = Nothing) As Date
             Dim Value = CStr(Read(KeyName, defaultval))
             If Value <> "" Then
@@ -524,7 +524,7 @@ Namespace Reg
             End If
         End Function
 
-        Protected Function ReadShortDate(Optional defaultval As DateTime = #1/1/1900#,
+        Protected Function ReadShortDate(Optional defaultval As DateTime = DateNotSet,
           <CallerMemberName> Optional KeyName As STR = Nothing) As Date
             Dim Value = CStr(Read(KeyName, defaultval))
             If Value <> "" Then
