@@ -248,7 +248,7 @@ Public Class LaunchFlow
                           "Check the shortcut, or contact your SelteTo " &
                           "administrator or PRIROBEX support." & LogLine())
             End If
-            Return 2
+            Return ExitCodes.BadUsage
         End If
 
         If app.Folder = "" Then Return FolderNotFound(app)
@@ -259,7 +259,7 @@ Public Class LaunchFlow
             _log.Write("Warning", "LAUNCHER_NO_SERVER",
                 "cannot check " & app.DisplayName & ": " & problem &
                 ". Starting it as it is.", Nothing, Nothing)
-            If _o.CheckOnly Then Return 1
+            If _o.CheckOnly Then Return ExitCodes.Failed
             Warn("SelteTo could not be checked against the server: " &
                  problem & "." & vbCrLf & vbCrLf &
                  app.DisplayName & " will start as it is.")
@@ -268,14 +268,14 @@ Public Class LaunchFlow
 
         Select Case Connect(server)
             Case ConnectResult.GaveUp
-                If _o.CheckOnly Then Return 3
+                If _o.CheckOnly Then Return ExitCodes.SqlUnreachable
                 _log.Write("Warning", "LAUNCHER_SQL_GAVE_UP",
                     "the person closed the wait for " & server.Describe &
                     "; " & app.DisplayName & " was not started.",
                     Nothing, LauncherLog.Fields("app", app.Key,
                                                 "reason", _sqlFailure?.Reason.ToString(),
                                                 "tries", _sqlTries))
-                Return 3
+                Return ExitCodes.SqlUnreachable
             Case ConnectResult.StartAnyway
                 ' The person chose to start before the database
                 ' answered: the program starts as it is, unchecked.
@@ -310,7 +310,7 @@ Public Class LaunchFlow
                     "the server holds launcher " & newer & ", newer than this one (" & version &
                     "); a normal start updates itself first, then checks " & app.DisplayName & ".",
                     Nothing, LauncherLog.Fields("server_launcher", newer, "launcher_version", version))
-                Return 7
+                Return ExitCodes.NewerLauncherOnServer
             End If
         End If
 
@@ -321,7 +321,7 @@ Public Class LaunchFlow
             updater.CleanUpOld()
             If Not _o.AfterSelfUpdate AndAlso
                updater.Run(_o.RawArgs) = SelfUpdater.Outcome.Restarted Then
-                Return 0
+                Return ExitCodes.Ok
             End If
             ' The launcher's own line on the server, with its version.
             _recorder.Record("SelteTo Client Launcher", version)
@@ -406,9 +406,9 @@ Public Class LaunchFlow
                         _boxesAtCrash = _boxesShown
                         TellSilentCrash(app, "It had just been repaired after an earlier crash, " &
                                              "so it was not started again.")
-                        Return 1
+                        Return ExitCodes.Failed
                     End If
-                    Return 0 ' Started again and running
+                    Return ExitCodes.Ok ' Started again and running
                 End If
 
                 ' Nothing was repaired, so the launcher does not start
@@ -420,10 +420,10 @@ Public Class LaunchFlow
                             "so it was not restarted. Its own crash box and report say what happened.",
                             Nothing, LauncherLog.Fields("app", app.Key))
                         TellSilentCrash(app, "Its files match the server's, so it was not started again.")
-                        Return 1
+                        Return ExitCodes.Failed
                     Case FolderOutcome.Capped
                         Return CrashNotRestarted(app, "the repair cap blocked the repair (" &
-                            _cappedNames & " already replaced " & 3 & " times in the last 24 hours)")
+                            _cappedNames & " already replaced " & LauncherState.MaxReplacementsPerDay & " times in the last 24 hours)")
                     Case FolderOutcome.InUse
                         Return CrashNotRestarted(app, "its folder was in use, so no file was replaced")
                     Case FolderOutcome.RepairFailed
@@ -440,7 +440,7 @@ Public Class LaunchFlow
                 End Select
 
             Case Else
-                Return 0 ' Started and still running
+                Return ExitCodes.Ok ' Started and still running
         End Select
     End Function
 
@@ -450,7 +450,7 @@ Public Class LaunchFlow
     ''' </summary>
     Private Shared Function SilentCrash(r As IProgramRunner) As Boolean
         Return r.LastExitCode.HasValue AndAlso
-               r.LastExitCode.Value <> 70 AndAlso
+               r.LastExitCode.Value <> ProgramRunner.CrashExitCode AndAlso
                r.LastCrashReport = ""
     End Function
 
@@ -470,7 +470,7 @@ Public Class LaunchFlow
     End Sub
 
     Private Function StartFailed(app As AppTarget) As Integer
-        If _o.CheckOnly Then Return 1
+        If _o.CheckOnly Then Return ExitCodes.Failed
         ' Windows did not start the program at all. The box says why,
         ' and whether the .exe is missing from this and the other
         ' folders that were checked.
@@ -497,7 +497,7 @@ Public Class LaunchFlow
             If(fnf, "SelteTo is not set up on this PC: contact your SelteTo " &
                     "administrator or PRIROBEX support.",
                     "Contact your SelteTo administrator or PRIROBEX support.") & LogLine())
-        Return 1
+        Return ExitCodes.Failed
     End Function
 
     Private Function CrashNotRestarted(app As AppTarget, why As String) As Integer
@@ -507,7 +507,7 @@ Public Class LaunchFlow
             Nothing, LauncherLog.Fields("app", app.Key, "outcome", _lastOutcome.ToString()))
         ' A silent crash is also told on screen.
         TellSilentCrash(app, "It was not started again: " & why & ".")
-        Return 1
+        Return ExitCodes.Failed
     End Function
 
     Private Sub NoRelease(app As AppTarget, why As String)
@@ -657,7 +657,7 @@ Public Class LaunchFlow
             Return WarnAndStart(app, "LAUNCHER_REPAIR_FAILED",
                 "the server's release of " & app.Component &
                 " could not be read (" & SqlReleaseSource.FirstLine(ex.Message) & ")",
-                ex.ToString(), 1,
+                ex.ToString(), ExitCodes.Failed,
                 "SelteTo could not read the update information from the server, " &
                 "so " & app.DisplayName & " was not checked")
         End Try
@@ -666,7 +666,7 @@ Public Class LaunchFlow
             ' No release at all for this program on the server.
             _lastOutcome = FolderOutcome.NoRelease
             NoRelease(app, why)
-            Return 6
+            Return ExitCodes.NoRelease
         End If
 
         Dim list As FileListFormat
@@ -711,7 +711,7 @@ Public Class LaunchFlow
                      app.DisplayName & " will start now.")
             End If
             _lastOutcome = FolderOutcome.NewerThanServer
-            Return 5
+            Return ExitCodes.NewerThanServer
         End If
 
         Dim inspector = New FolderInspector()
@@ -734,7 +734,7 @@ Public Class LaunchFlow
                                    "files", list.Entries.Count,
                                    "seconds", result.Elapsed.TotalSeconds.ToString("0.0")))
             _lastOutcome = FolderOutcome.Matched
-            Return 0
+            Return ExitCodes.Ok
         End If
 
         Dim relation = If(known AndAlso cmp < 0, "older than", "the same release as")
@@ -748,7 +748,7 @@ Public Class LaunchFlow
                                "missing", result.Missing, "unreadable", result.Unreadable,
                                "why", why))
 
-        If _o.CheckOnly Then Return 4
+        If _o.CheckOnly Then Return ExitCodes.WouldRepair
 
         Dim needed = result.Needed.Select(Function(e) e.RelPath).ToList()
         Dim capped = _state.CappedFiles(app.Component, needed)
@@ -764,13 +764,13 @@ Public Class LaunchFlow
             _cappedNames = Names(capped, 5)
             Return WarnAndStart(app, "LAUNCHER_REPAIR_CAPPED",
                 app.DisplayName & " needs " & needed.Count & " file(s) replaced, but " & _cappedNames &
-                If(capped.Count = 1, " has", " have") & " already been replaced " & 3 &
+                If(capped.Count = 1, " has", " have") & " already been replaced " & LauncherState.MaxReplacementsPerDay &
                 " times in the last 24 hours and keep" & If(capped.Count = 1, "s", "") &
                 " coming back, so nothing was replaced (something on this PC, or a broken copy" &
                 " on the server, keeps changing " & If(capped.Count = 1, "it", "them") & "; a repair must not loop)",
-                Nothing, 1,
+                Nothing, ExitCodes.Failed,
                 "SelteTo has already replaced " & If(capped.Count = 1, "this file ", "these files ") &
-                    3 & " times today and " & If(capped.Count = 1, "it keeps", "they keep") &
+                    LauncherState.MaxReplacementsPerDay & " times today and " & If(capped.Count = 1, "it keeps", "they keep") &
                     " changing back:" & vbCrLf & _cappedNames & vbCrLf & vbCrLf & "Nothing was replaced this time",
                 LauncherLog.Fields("app", app.Key, "why", _why,
                                    "capped_files", String.Join("|", capped),
@@ -788,7 +788,7 @@ Public Class LaunchFlow
                 "), so its files are not replaced now; they will be at a start when nothing runs " &
                 "from it.",
                 Nothing, LauncherLog.Fields("app", app.Key))
-            Return 0
+            Return ExitCodes.Ok
         End If
 
         ' The replacement is counted for the repair cap before it is
@@ -807,7 +807,7 @@ Public Class LaunchFlow
             _lastOutcome = FolderOutcome.RepairFailed
             Return WarnAndStart(app, "LAUNCHER_REPAIR_FAILED",
                 app.DisplayName & " could not be updated to " & rel.Version &
-                ": " & repair.Problem, repair.Detail, 1,
+                ": " & repair.Problem, repair.Detail, ExitCodes.Failed,
                 app.DisplayName & " could not be updated to " & Versions.ShortVersion(rel.Version) &
                     If(repair.Problem.Contains("SelteTo.update.lock"),
                        " because another program was updating it at the same time", "") &
@@ -829,7 +829,7 @@ Public Class LaunchFlow
         ' count.
         _recorder.Record(ClientRecorder.RepairAppType(app.Component),
                          rel.Version & " (" & repair.Replaced & " files)")
-        Return 0
+        Return ExitCodes.Ok
     End Function
 
     ''' <summary>
@@ -1163,7 +1163,7 @@ Public Class LaunchFlow
                       "Nothing was started. " &
                       "Contact your SelteTo administrator or PRIROBEX support." & LogLine())
         End If
-        Return 8
+        Return ExitCodes.ProgramFolderNotFound
     End Function
 
     Private Function StagingRoot() As String

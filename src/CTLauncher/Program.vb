@@ -24,7 +24,7 @@ Public Module Program
             If options.CheckOnly = False AndAlso options.SaveSqlLoginFile = "" Then MessageBox.Show(
                 "SelteTo Launcher: " & cmd & ".",
                 "SelteTo Launcher", MessageBoxButtons.OK, MessageBoxIcon.[Error])
-            Return 2
+            Return ExitCodes.BadUsage
         End If
 
         ' One mode per run.
@@ -241,7 +241,7 @@ Public Module Program
                 If(options Is Nothing, ".", "; starting the program directly, without a check."), ex.ToString(), Nothing)
             ' options is Nothing in check mode, so a failed check never starts the program.
             If options IsNot Nothing Then FallbackStart(options, log)
-            Return 1
+            Return ExitCodes.Failed
         End Try
     End Function
 

@@ -274,7 +274,7 @@ Public Class SqlLoginStore
                 log.Write("Error", "LAUNCHER_SQL_LOGIN_NOT_SAVED",
                     "the administrator copy was given a file it could not read; nothing was changed.",
                     Nothing, Nothing)
-                Return 1
+                Return ExitCodes.Failed
             End If
             Dim user As String = lines(0).Trim()
             ' This undoes WriteTransferFile step by step: Base64, then UTF-8, then Decrypt. Bad
@@ -292,17 +292,17 @@ Public Class SqlLoginStore
                 log.Write("Info", "LAUNCHER_SQL_LOGIN_WRITTEN",
                     "the administrator copy saved the SQL login '" & user & "' in " & place.Describe & ".",
                     Nothing, LauncherLog.Fields("user", user, "how", "administrator"))
-                Return 0
+                Return ExitCodes.Ok
             End If
             log.Write("Error", "LAUNCHER_SQL_LOGIN_NOT_SAVED",
                 "the administrator copy could not save the SQL login: " & problem & ".",
                 Nothing, LauncherLog.Fields("user", user, "how", "administrator"))
-            Return 1
+            Return ExitCodes.Failed
         Catch ex As Exception
             log.Write("Error", "LAUNCHER_SQL_LOGIN_NOT_SAVED",
                 "the administrator copy failed (" & ex.GetType().Name & ": " & ex.Message & "); nothing more was changed.",
                 Nothing, Nothing)
-            Return 1
+            Return ExitCodes.Failed
         End Try
     End Function
 
