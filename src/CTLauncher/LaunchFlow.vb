@@ -324,7 +324,7 @@ Public Class LaunchFlow
                 Return ExitCodes.Ok
             End If
             ' The launcher's own line on the server, with its version.
-            _recorder.Record("SelteTo Client Launcher", version)
+            _recorder.Record(ClientRecorder.LauncherAppType, version)
         End If
 
         ' The program's folder is checked against the server's release
@@ -970,7 +970,7 @@ Public Class LaunchFlow
                 Return "The server " & where & " isn't answering. Check the server PC is on " &
                        "and SelteTo's SQL Server is running."
             Case SqlFailReason.TimedOut
-                Return "No reply from " & where & " in " & 15 & " s."
+                Return "No reply from " & where & " in " & ServerLocator.ConnectTimeoutSeconds & " s."
             Case Else
                 Return "Can't reach the SelteTo server " & where & ": " &
                        If(failure.FirstLine = "", failure.Problem, failure.FirstLine)
