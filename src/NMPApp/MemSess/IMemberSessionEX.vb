@@ -1,4 +1,0 @@
-Imports NMPApp.PlaySafe
-
-Namespace MemSess
-End Namespace

@@ -1,5 +1,0 @@
-Imports NMPApp.PlaySafe
-
-Namespace NotifyMe
-
-End Namespace
