@@ -252,14 +252,14 @@ Public Class FundsInTurnover
     ''' in is not above zero.
     ''' </summary>
     Private Shared Function GetAverageTurnToFundsIn(_lst As List(Of FundsInTurnover)) As Double
-        Dim fitot As Long
-        Dim totot As Long
+        Dim totalFundsIn As Long
+        Dim totalTurnover As Long
         For Each fit In _lst
-            fitot += fit.TotalFundsIn
-            totot += fit.TotalTurnover
+            totalFundsIn += fit.TotalFundsIn
+            totalTurnover += fit.TotalTurnover
         Next
-        If fitot > 0 Then
-            Return CDbl(totot) / fitot
+        If totalFundsIn > 0 Then
+            Return CDbl(totalTurnover) / totalFundsIn
         Else
             Return 0
         End If
@@ -271,13 +271,13 @@ Public Class FundsInTurnover
     ''' </summary>
     Private Shared Function GetAverageBetSize(_lst As List(Of FundsInTurnover)) As Double
         Dim totcount As Long
-        Dim totot As Long
+        Dim totalTurnover As Long
         For Each fit In _lst
             totcount += fit.TotalGamesPlayed
-            totot += fit.TotalTurnover
+            totalTurnover += fit.TotalTurnover
         Next
         If totcount > 0 Then
-            Return CDbl(totot) / totcount
+            Return CDbl(totalTurnover) / totcount
         Else
             Return 0
         End If
@@ -288,14 +288,14 @@ Public Class FundsInTurnover
     ''' 0 when the count is 0.
     ''' </summary>
     Private Shared Function GetAverageFundsIn(_lst As List(Of FundsInTurnover)) As Double
-        Dim totfitot As Long
+        Dim totalFundsIn As Long
         Dim totcount As Long
         For Each fit In _lst
-            totfitot += fit.TotalFundsIn
+            totalFundsIn += fit.TotalFundsIn
             totcount += fit.FundsInCount
         Next
         If totcount > 0 Then
-            Return CDbl(totfitot) / totcount
+            Return CDbl(totalFundsIn) / totcount
         Else
             Return 0
         End If
@@ -307,13 +307,13 @@ Public Class FundsInTurnover
     ''' </summary>
     Private Shared Function GetAverageCashOuttoWin(_lst As List(Of FundsInTurnover)) As Double
         Dim totwin As Long
-        Dim totcout As Long
+        Dim totalCashOut As Long
         For Each fit In _lst
             totwin += fit.TotalWins
-            totcout += fit.TotalCashOut
+            totalCashOut += fit.TotalCashOut
         Next
         If totwin > 0 Then
-            Return CDbl(totcout) / totwin
+            Return CDbl(totalCashOut) / totwin
         Else
             Return 0
         End If
