@@ -7,10 +7,10 @@ Public Class BaseEncrypter
     ''' the same site name.
     ''' </summary>
     Public Shared Function EncryptAsBytes(str As String) As Byte()
-        Dim asimilar = ""
+        Dim serr = ""
 
 
-        Return MarCrypt.EncryptAsByte(str, asimilar, Getsn())
+        Return MarCrypt.EncryptAsByte(str, serr, Getsn())
     End Function
 
     Private Shared Function Getsn() As String
@@ -23,8 +23,8 @@ Public Class BaseEncrypter
     End Function
 
     Public Shared Function DecryptasString(buff As Byte()) As String
-        Dim asimilar = ""
-        Return MarCrypt.DecryptasString(buff, asimilar, Getsn())
+        Dim serr = ""
+        Return MarCrypt.DecryptasString(buff, serr, Getsn())
 
     End Function
 
