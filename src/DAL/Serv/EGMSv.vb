@@ -272,9 +272,9 @@ Public Class EGMSv
 
     End Function
     Public Function ZGetSitesHT() As Hashtable
-        Dim taredef = GetNewJoin()
-        taredef.InnerJoin(prop.Site_Parent)
-        Return GetHashTableFromQuery(taredef.GetMe)
+        Dim jn = GetNewJoin()
+        jn.InnerJoin(prop.Site_Parent)
+        Return GetHashTableFromQuery(jn.GetMe)
     End Function
     Public Function ZGetSiteparent(pk As Integer) As OBJ.EGM
         Dim itm = GetNewJoin()
@@ -389,13 +389,13 @@ Public Class EGMSv
     Public Function GetUnknownEGMId(site As OBJ.Site) As String
         Dim ams = GetNewJoin()
         ams.OrderAscending(prop.egmElectronicId)
-        Dim macheliid As Long
+        Dim maxElectronicId As Long
         For Each es As OBJ.EGM In GetListFromQuery(ams.GetMe)
-            macheliid = Math.Max(macheliid, CLng(es.egmElectronicId))
+            maxElectronicId = Math.Max(maxElectronicId, CLng(es.egmElectronicId))
         Next
 
-        macheliid += 195
-        Return macheliid
+        maxElectronicId += 195
+        Return maxElectronicId
     End Function
     ''' <summary>
     ''' Returns the machine with the next higher primary key. Nothing starts from the lowest key,
