@@ -160,9 +160,9 @@ Public Class EGMJackpotLevelSv
 
         Dim sql = GetNewJoin()
         sql.Where(prop.JackpotLevel, level)
-        Dim precinct = sql.InnerJoin(prop.EGM_Parent)
-        precinct.Where(EGM.Prop.GameType, gametype)
-        precinct.InnerJoin(EGM.Prop.MachineGroup_Parent).
+        Dim egmJoin = sql.InnerJoin(prop.EGM_Parent)
+        egmJoin.Where(EGM.Prop.GameType, gametype)
+        egmJoin.InnerJoin(EGM.Prop.MachineGroup_Parent).
             Where(MachineGroup.Prop.Site_Parent, site)
 
         Return GetListFromQuery(sql.GetMe)
