@@ -280,36 +280,36 @@ Namespace OBJ
 		''' </summary>
 		Public Function GetValue(name As String) As Long
 			Dim propName As String
-			Dim sth = Prop
+			Dim propNames = Prop
 			Select Case name
 				Case "protocol.GamePlay.NonMonetary.GamesPlayedCount"
-					propName = sth.GamesPlayedCount
+					propName = propNames.GamesPlayedCount
 					Return GamesPlayed
 				Case "protocol.FundsIn.Debit.NonElectronic"
-					propName = sth.NonElectronic
+					propName = propNames.NonElectronic
 					Return NonElectronic
 				Case "protocol.FundsIn.Debit.Electronic"
-					propName = sth.Electronic
+					propName = propNames.Electronic
 					Return Electronic
 				Case "protocol.FundsOut.Credit.HandpayAndVoucher"
-					propName = sth.HandpayAndVoucher
+					propName = propNames.HandpayAndVoucher
 					Return HandpayAndVoucher
 				Case "protocol.FundsOut.Credit.Cash"
-					propName = sth.Credit_Cash
+					propName = propNames.Credit_Cash
 					Return Credit_Cash
 				Case "protocol.FundsOut.Credit.Electronic"
-					propName = sth.Credit_Electronic
+					propName = propNames.Credit_Electronic
 					Return Credit_Electronic
 				Case "protocol.GamePlay.Credit.Turnover"
-					propName = sth.Turnover
+					propName = propNames.Turnover
 					Return Turnover
 				Case "protocol.GamePlay.Debit.GameAndSAPWon"
-					propName = sth.GameAndSAPWon
+					propName = propNames.GameAndSAPWon
 					' This reads the field, not the Overridable property, so a subclass override
 					' of GameAndSAPWon is not used here.
 					Return _GameAndSAPWon
 				Case "protocol.Credit.Credit.Cashable"
-					propName = sth.Cashable
+					propName = propNames.Cashable
 					Return Cashable
 				Case Else
 					Return 0
@@ -321,40 +321,40 @@ Namespace OBJ
 		''' </summary>
 		Public Sub SetValue(name As String, current As Long)
 			Dim propName As String
-			Dim sth = Prop
+			Dim propNames = Prop
 			Select Case name
 				Case "protocol.GamePlay.NonMonetary.GamesPlayedCount"
-					propName = sth.GamesPlayedCount
+					propName = propNames.GamesPlayedCount
 					GamesPlayed = current
 				Case "protocol.FundsIn.Debit.NonElectronic"
-					propName = sth.NonElectronic
+					propName = propNames.NonElectronic
 					NonElectronic = current
 				Case "protocol.FundsIn.Debit.Electronic"
-					propName = sth.Electronic
+					propName = propNames.Electronic
 					Electronic = current
 				Case "protocol.FundsOut.Credit.HandpayAndVoucher"
-					propName = sth.HandpayAndVoucher
+					propName = propNames.HandpayAndVoucher
 					HandpayAndVoucher = current
 				Case "protocol.FundsOut.Credit.Cash"
-					propName = sth.Credit_Cash
+					propName = propNames.Credit_Cash
 					Credit_Cash = current
 				Case "protocol.FundsOut.Credit.Electronic"
-					propName = sth.Credit_Electronic
+					propName = propNames.Credit_Electronic
 					Credit_Electronic = current
 				Case "protocol.GamePlay.Credit.Turnover"
-					propName = sth.Turnover
+					propName = propNames.Turnover
 					Turnover = current
 				Case "protocol.GamePlay.Debit.GameAndSAPWon"
-					propName = sth.GameAndSAPWon
+					propName = propNames.GameAndSAPWon
 					' This writes the field directly, so a subclass setter for GameAndSAPWon is
 					' skipped.
 					_GameAndSAPWon = current
 				Case "protocol.Credit.Credit.Cashable"
-					propName = sth.Cashable
+					propName = propNames.Cashable
 					Cashable = current
 
 			End Select
-			sth = Nothing
+			propNames = Nothing
 		End Sub
 
 		''' <summary>
@@ -363,38 +363,38 @@ Namespace OBJ
 		''' </summary>
 		Public Sub SetValueSave(name As String, current As Long)
 			Dim propName As String = ""
-			Dim sth = Prop
+			Dim propNames = Prop
 			Select Case name
 				Case "protocol.GamePlay.NonMonetary.GamesPlayedCount"
-					propName = sth.GamesPlayedCount
+					propName = propNames.GamesPlayedCount
 					GamesPlayed = current
 				Case "protocol.FundsIn.Debit.NonElectronic"
-					propName = sth.NonElectronic
+					propName = propNames.NonElectronic
 					NonElectronic = current
 				Case "protocol.FundsIn.Debit.Electronic"
-					propName = sth.Electronic
+					propName = propNames.Electronic
 					Electronic = current
 				Case "protocol.FundsOut.Credit.HandpayAndVoucher"
-					propName = sth.HandpayAndVoucher
+					propName = propNames.HandpayAndVoucher
 					HandpayAndVoucher = current
 				Case "protocol.FundsOut.Credit.Cash"
-					propName = sth.Credit_Cash
+					propName = propNames.Credit_Cash
 					Credit_Cash = current
 				Case "protocol.FundsOut.Credit.Electronic"
-					propName = sth.Credit_Electronic
+					propName = propNames.Credit_Electronic
 					Credit_Electronic = current
 				Case "protocol.GamePlay.Credit.Turnover"
-					propName = sth.Turnover
+					propName = propNames.Turnover
 					Turnover = current
 				Case "protocol.GamePlay.Debit.GameAndSAPWon"
-					propName = sth.GameAndSAPWon
+					propName = propNames.GameAndSAPWon
 					_GameAndSAPWon = current
 				Case "protocol.Credit.Credit.Cashable"
-					propName = sth.Cashable
+					propName = propNames.Cashable
 					Cashable = current
 			End Select
 			SaveProperty(propName)
-			sth = Nothing
+			propNames = Nothing
 		End Sub
 
 
@@ -404,40 +404,40 @@ Namespace OBJ
 		''' </summary>
 		Public Sub SetValues(name As String, current As Long, lst As List(Of String))
 			Dim propName As String = ""
-			Dim sth = Prop
+			Dim propNames = Prop
 			Select Case name
 				Case "protocol.GamePlay.NonMonetary.GamesPlayedCount"
-					propName = sth.GamesPlayedCount
+					propName = propNames.GamesPlayedCount
 					GamesPlayed = current
 				Case "protocol.FundsIn.Debit.NonElectronic"
-					propName = sth.NonElectronic
+					propName = propNames.NonElectronic
 					NonElectronic = current
 				Case "protocol.FundsIn.Debit.Electronic"
-					propName = sth.Electronic
+					propName = propNames.Electronic
 					Electronic = current
 				Case "protocol.FundsOut.Credit.HandpayAndVoucher"
-					propName = sth.HandpayAndVoucher
+					propName = propNames.HandpayAndVoucher
 					HandpayAndVoucher = current
 				Case "protocol.FundsOut.Credit.Cash"
-					propName = sth.Credit_Cash
+					propName = propNames.Credit_Cash
 					Credit_Cash = current
 				Case "protocol.FundsOut.Credit.Electronic"
-					propName = sth.Credit_Electronic
+					propName = propNames.Credit_Electronic
 					Credit_Electronic = current
 				Case "protocol.GamePlay.Credit.Turnover"
-					propName = sth.Turnover
+					propName = propNames.Turnover
 					Turnover = current
 				Case "protocol.GamePlay.Debit.GameAndSAPWon"
-					propName = sth.GameAndSAPWon
+					propName = propNames.GameAndSAPWon
 					_GameAndSAPWon = current
 				Case "protocol.Credit.Credit.Cashable"
-					propName = sth.Cashable
+					propName = propNames.Cashable
 					Cashable = current
 			End Select
 			If Not propName = "" Then
 				lst.Add(propName)
 			End If
-			sth = Nothing
+			propNames = Nothing
 		End Sub
 
 #End Region ' setters getters
