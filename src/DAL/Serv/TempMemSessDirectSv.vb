@@ -237,12 +237,12 @@ Public Class TempMemSessDirectSv
     ''' GetDataTableFromsql.
     ''' </summary>
     Public Function GetAllLatestCardIns(lastupdatetimePlus As Date) As DataTable
-        Dim sss As String = "SELECT        MAX(MemberSession_ID) AS MemberSession_ID, EGM_ID, MovementStatus " &
+        Dim sql As String = "SELECT        MAX(MemberSession_ID) AS MemberSession_ID, EGM_ID, MovementStatus " &
                 "FROM TempMemberSessions "
-        sss &= " WHERE(LastWGDUpdateTime < " & DAL.DateExtensions.Sqlstring(lastupdatetimePlus) & ")"
-        sss &= " GROUP BY EGM_ID, MovementStatus"
-        sss &= " HAVING    (MovementStatus = 6)"
-        Return GetDataTableFromsql(sss, 30)
+        sql &= " WHERE(LastWGDUpdateTime < " & DAL.DateExtensions.Sqlstring(lastupdatetimePlus) & ")"
+        sql &= " GROUP BY EGM_ID, MovementStatus"
+        sql &= " HAVING    (MovementStatus = 6)"
+        Return GetDataTableFromsql(sql, 30)
     End Function
     ''' <summary>
     ''' Highest-keyed session on the machine, whatever its status.
