@@ -25,13 +25,13 @@ Public Class SiteDataHoder
     Public Shared ReadOnly Property GetSiteEncrytionName As String
         Get
             init()
-            Dim letter As String
+            Dim siteName As String
             If _siteList.Count > 1 Then
-                letter = Serv.SiteConfigSettingSv.Inst.ZGetSiteConfig().SiteName
+                siteName = Serv.SiteConfigSettingSv.Inst.ZGetSiteConfig().SiteName
             ElseIf _siteList.Count = 1 Then
 
             End If
-            Return letter
+            Return siteName
         End Get
     End Property
 End Class
