@@ -195,20 +195,20 @@ Public Class MachineGroupSv
         ' The shortened site name is computed once and used as the prefix for all three names, for
         ' example prefix followed by " EGM".
         Dim sn = Site.SiteName.GetStartorfirstword(10)
-        If Not ContainsType(1, lst) Then
+        If Not ContainsType(NMPApp.MachineTypes.EGM, lst) Then
             Dim mg As New MachineGroup
             mg.Name = sn & " EGM"
-            mg.MachineType = 1
+            mg.MachineType = NMPApp.MachineTypes.EGM
             mg.IsDefault = True
             mg.Site_Parent = Site
             lst.Add(mg)
             SaveObject(mg)
         End If
 
-        If Not ContainsType(2, lst) Then
+        If Not ContainsType(NMPApp.MachineTypes.MGTM, lst) Then
             Dim mg As New MachineGroup
             mg.Name = sn & " MGTM"
-            mg.MachineType = 2
+            mg.MachineType = NMPApp.MachineTypes.MGTM
             mg.IsDefault = True
             mg.Site_Parent = Site
             lst.Add(mg)
@@ -216,10 +216,10 @@ Public Class MachineGroupSv
 
         End If
 
-        If Not ContainsType(3, lst) Then
+        If Not ContainsType(NMPApp.MachineTypes.LinkedController, lst) Then
             Dim mg As New MachineGroup
             mg.Name = sn & " Link Controller"
-            mg.MachineType = 3
+            mg.MachineType = NMPApp.MachineTypes.LinkedController
             mg.IsDefault = True
             mg.Site_Parent = Site
             lst.Add(mg)
