@@ -28,7 +28,7 @@ Public Class AnUser
     ''' </summary>
     Public Property PlayerTraxFilter As String = ""
 
-    Public Property ReceiveConnectionDataAlerts As NMPApp.ConnectionAlertType = 0
+    Public Property ReceiveConnectionDataAlerts As NMPApp.ConnectionAlertType = NMPApp.ConnectionAlertType.None
     Public Property ReceivePlayerTraxAlerts As Boolean Implements NMPApp.PlaySafe.IPSAUser.ReceivePlayerTraxAlerts
 
     ''' <summary>

@@ -105,7 +105,7 @@ Namespace OBJ
     ''' <summary>
     ''' Starts at enum value 0 until a type is assigned.
     ''' </summary>
-    Protected _NotifyType As NotifyTypes = 0
+    Protected _NotifyType As NotifyTypes = NotifyTypes.Unknown
     Public Overridable Property NotifyType() As NotifyTypes Implements IMemberData.NotifyType
       Get
         Return _NotifyType
