@@ -56,7 +56,7 @@ Public Class MapItemSv
     ''' just to count them.
     ''' </summary>
     Public Function HasCreationTime() As Boolean Implements DecodeSettings.IServ.HasCreationTime
-        Dim creationtime As Integer = 8
+        Dim creationtime As Integer = NMPApp.MessageParts.TimeCreatedString
         Dim jn = GetNewJoin()
         jn.Where(prop.PartName, creationtime)
         Return GetListFromQuery(jn.GetMe).Count > 0
