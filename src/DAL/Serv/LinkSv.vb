@@ -32,8 +32,7 @@ Public Class LinkSv
 
         Dim jn = GetNewJoin()
         jn.Where(prop.EGM_Parent, egm)
-        Dim result = GetListFromQuery(jn.GetMe).Count > 0
-        Return result
+        Return GetListFromQuery(jn.GetMe).Count > 0
     End Function
     ''' <summary>
     ''' Inner joins keep only links that have an EGMLink to an EGM and a parent EGM with a site.
@@ -43,16 +42,14 @@ Public Class LinkSv
         jn.InnerJoin(prop.EGMLink_List).InnerJoin(OBJ.EGMLink.Prop.EGM_Parent)
         jn.InnerJoin(prop.EGM_Parent).InnerJoin(OBJ.EGM.Prop.Site_Parent)
 
-        Dim result = GetListFromQuery(jn.GetMe)
-        Return result
+        Return GetListFromQuery(jn.GetMe)
     End Function
     Public Function ZGetwithouterEGM() As List(Of OBJ.Link)
         Dim jn = GetNewJoin()
         jn.OuterJoin(OBJ.EGMLink.Prop.EGM_Parent).OuterJoin(OBJ.EGM.Prop.Site_Parent)
 
 
-        Dim result = GetListFromQuery(jn.GetMe)
-        Return result
+        Return GetListFromQuery(jn.GetMe)
     End Function
 
     Public Function ZGetwithouterEGMSiteid(siteid As Integer) As List(Of OBJ.Link)

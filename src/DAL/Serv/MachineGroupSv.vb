@@ -162,8 +162,7 @@ Public Class MachineGroupSv
         Dim sql = GetNewJoin()
         sql.InnerJoin(prop.Site_Parent)
         sql.Where(prop.IsDefault, True)
-        Dim lst = GetListFromQuery(sql.GetMe)
-        Return lst
+        Return GetListFromQuery(sql.GetMe)
 
     End Function
 

@@ -393,8 +393,7 @@ Public Class TempMemSessDirectSv
         j.Where(stg)
         j.OrderDescending(prop.PrimaryKey)
 
-        Dim lst As List(Of t) = GetListFromQuery(j.GetMe)
-        Return lst
+        Return GetListFromQuery(j.GetMe)
 
     End Function
 
