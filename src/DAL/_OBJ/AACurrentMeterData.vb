@@ -595,8 +595,7 @@ Namespace OBJ
         <Newtonsoft.Json.JsonProperty(PropertyName:="ReadTime")>
         Public Property ReadTimeString() As String
             Get
-                Dim s As String = Me.ReadTime.ToString("dd/MM/yyyy HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture)
-                Return s
+                Return Me.ReadTime.ToString("dd/MM/yyyy HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture)
 
             End Get
             Set(ByVal Value As String)
@@ -624,8 +623,7 @@ Namespace OBJ
         <Newtonsoft.Json.JsonProperty(PropertyName:="from.updatedTime")>
         Public Property UpdateTimeString() As String
             Get
-                Dim s As String = Me.UpdateTime.ToString("dd/MM/yyyy HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture)
-                Return s
+                Return Me.UpdateTime.ToString("dd/MM/yyyy HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture)
             End Get
             Set(ByVal Value As String)
                 Dim dt As DateTime
@@ -1357,8 +1355,7 @@ Namespace OBJ
                 q.Wherein(Prop.EGM_ID, lstegm)
                 q.OrderAscending(Prop.EGM_ID)
                 q.OrderAscending(Prop.PrimaryKey)
-                Dim lst = q.GetDictFromQuery(Of t)(srv)
-                Return lst
+                Return q.GetDictFromQuery(Of t)(srv)
             End Function
 
             ''' <summary>
@@ -1385,8 +1382,7 @@ Namespace OBJ
                 q.WhereGreaterOrEqual(Prop.UpdateTime, dtstart)
                 q.WhereLessorEqual(Prop.UpdateTime, dtend)
                 q.OrderAscending(Prop.PrimaryKey)
-                Dim lst = q.GetDictFromQuery(Of t)(srv)
-                Return lst
+                Return q.GetDictFromQuery(Of t)(srv)
             End Function
 
             ''' <summary>
@@ -1841,9 +1837,8 @@ Namespace OBJ
                 q.OrderDescending(Prop.PrimaryKey)
 
                 q.Where(Prop.EGM_ID, egm.PrimaryKey)
-                Dim dcta = q.GetDictFromQuery(Of t)(srv)
 
-                Return dcta
+                Return q.GetDictFromQuery(Of t)(srv)
 
 
             End Function

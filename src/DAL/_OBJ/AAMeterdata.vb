@@ -311,8 +311,7 @@ Public Class AAMeterdata
         Get
             ' Formatted and parsed with the invariant culture, so "/" stays the separator whatever
             ' the current culture is.
-            Dim s As String = ReadTime.ToString("dd/MM/yyyy HH:mm:ss.fff", CultureInfo.InvariantCulture)
-            Return s
+            Return ReadTime.ToString("dd/MM/yyyy HH:mm:ss.fff", CultureInfo.InvariantCulture)
         End Get
         Set(value As String)
             ' TryParseExact needs exactly two-digit day and month, a four-digit year, a 24-hour
@@ -327,8 +326,7 @@ Public Class AAMeterdata
     <JsonProperty(PropertyName:="from.updatedTime")>
     Public Property UpdateTimeString As String
         Get
-            Dim s As String = UpdateTime.ToString("dd/MM/yyyy HH:mm:ss.fff", CultureInfo.InvariantCulture)
-            Return s
+            Return UpdateTime.ToString("dd/MM/yyyy HH:mm:ss.fff", CultureInfo.InvariantCulture)
         End Get
         Set(value As String)
             ' Same exact pattern as ReadTimeString. A value that does not match leaves UpdateTime
@@ -487,8 +485,7 @@ Public Class AAMeterdata
             sq.OrderDescending(Prop.PrimaryKey, -1)
 
             sq.WhereGreaterThan(Prop.UpdateTime, Now.AddMinutes(-50), False)
-            Dim dict As Dictionary(Of Object, t) = sq.GetDictFromQuery(Of t)(Serv, Nothing)
-            Return dict
+            Return sq.GetDictFromQuery(Of t)(Serv, Nothing)
 
         End Function
 
@@ -503,8 +500,7 @@ Public Class AAMeterdata
             sq.Where(Prop.ResetNo, resetno, False)
             sq.OrderAscending(Prop.PrimaryKey, -1)
 
-            Dim dict As Dictionary(Of Object, t) = sq.GetDictFromQuery(Of t)(Serv, Nothing)
-            Return dict
+            Return sq.GetDictFromQuery(Of t)(Serv, Nothing)
 
         End Function
         ''' <summary>
@@ -517,8 +513,7 @@ Public Class AAMeterdata
             sq.Where(Prop.ResetNo, resetno, False)
             sq.OrderAscending(Prop.PrimaryKey, -1)
 
-            Dim dict As Dictionary(Of Object, t) = sq.GetDictFromQuery(Of t)(Serv, Nothing)
-            Return dict
+            Return sq.GetDictFromQuery(Of t)(Serv, Nothing)
 
 
         End Function
@@ -534,8 +529,7 @@ Public Class AAMeterdata
 
             sq.WhereLessorEqual(Prop.FundsOut, gg.TicketOutAmount, False)
             sq.Where(Prop.EGM_ID, egmout.PrimaryKey, False)
-            Dim dict As Dictionary(Of Object, t) = sq.GetDictFromQuery(Of t)(Serv, Nothing)
-            Return dict
+            Return sq.GetDictFromQuery(Of t)(Serv, Nothing)
 
         End Function
 
@@ -590,8 +584,7 @@ Public Class AAMeterdata
 
             sq.OrderAscending(Prop.EGM_ID, -1)
 
-            Dim meters As Dictionary(Of Object, t) = sq.GetDictFromQuery(Of t)(Serv, Nothing)
-            Return meters
+            Return sq.GetDictFromQuery(Of t)(Serv, Nothing)
         End Function
         Public Function GetDataByLongsession(Of t As {New, AAMeterdata})(longsessionid As Long, bincludecurrent As IncludeCurrent) As Dictionary(Of Object, t)
             Dim sq As Bpobject.SelectQuery = Bpobject.BPQuery.GetNewSelectquery(Of t)()
@@ -600,8 +593,7 @@ Public Class AAMeterdata
             End If
             sq.Where(Prop.LongSession_ID, longsessionid, False)
 
-            Dim meters As Dictionary(Of Object, t) = sq.GetDictFromQuery(Of t)(Serv, Nothing)
-            Return meters
+            Return sq.GetDictFromQuery(Of t)(Serv, Nothing)
         End Function
         ''' <summary>
         ''' Both filters apply, so a session ID is matched only on the given machine.
@@ -611,8 +603,7 @@ Public Class AAMeterdata
             sq.Where(Prop.Session_ID, sessionid, False)
             sq.Where(Prop.EGM_ID, egmid, False)
 
-            Dim meters As Dictionary(Of Object, t) = sq.GetDictFromQuery(Of t)(Serv, Nothing)
-            Return meters
+            Return sq.GetDictFromQuery(Of t)(Serv, Nothing)
         End Function
         Public Sub saveMe()
 

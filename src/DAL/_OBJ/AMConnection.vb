@@ -284,8 +284,7 @@ Public Class AMConnection
     Public Property DecryptedPassword As String
 
         Get
-            Dim s As String = SiteConfigSetting.SiteEncrypter.DecryptBytestoString(Password)
-            Return s
+            Return SiteConfigSetting.SiteEncrypter.DecryptBytestoString(Password)
         End Get
 
         Set(value As String)

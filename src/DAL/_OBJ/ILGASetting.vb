@@ -128,8 +128,7 @@ Namespace OBJ
             End Function
             Public Function SampleSelecttDictionary(Of t As {ILGASetting, New})() As Dictionary(Of Object, t)
                 Dim q = GetNewSelectquery()
-                Dim res = q.GetDictFromQuery(Of t)(Me.srv)
-                Return res
+                Return q.GetDictFromQuery(Of t)(Me.srv)
             End Function
 
             Public Sub SampleDelete()

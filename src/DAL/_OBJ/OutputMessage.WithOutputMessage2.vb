@@ -73,8 +73,7 @@ Namespace OBJ
 
             Public Function SampleSelecttDictionary(Of t As {New, OutputMessage})() As System.Collections.Generic.Dictionary(Of Object, t)
                 Dim qry As SelectQuery = GetNewSelectquery()
-                Dim lst = qry.GetDictFromQuery(Of t)(srv)
-                Return lst
+                Return qry.GetDictFromQuery(Of t)(srv)
             End Function
             Public Sub SampleDelete()
                 Dim cmd As DeleteQuery = GetNewDeletequery()

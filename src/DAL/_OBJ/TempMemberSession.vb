@@ -138,15 +138,13 @@ Public Class TempMemberSession : Inherits SqlObject : Implements IMemberSession,
         Dim dtdiff = AlertCheckTime - CardTimeStart
         ' Hours are counted in total, so a span of 25h30m prints as 25:30:00. AlertCheckTime is
         ' set only by TimeatMachine, so call that first.
-        Dim s = String.Format("{0:00}:{1:mm\:ss}", Math.Floor(dtdiff.TotalHours), dtdiff)
-        Return s
+        Return String.Format("{0:00}:{1:mm\:ss}", Math.Floor(dtdiff.TotalHours), dtdiff)
     End Function
     Public Function ActualTimeatMachine() As String
         ' CardTimeFinish uses #1/1/1900# as not set, while CardOutTime uses CR.DateFMT.DATENOTSET.
         If CardTimeFinish <> #1/1/1900# Then
             Dim dtdiff = CardTimeFinish - CardTimeStart
-            Dim s = String.Format("{0:00}:{1:mm\:ss}", Math.Floor(dtdiff.TotalHours), dtdiff)
-            Return s
+            Return String.Format("{0:00}:{1:mm\:ss}", Math.Floor(dtdiff.TotalHours), dtdiff)
         End If
         Return "00:00:00"
     End Function
