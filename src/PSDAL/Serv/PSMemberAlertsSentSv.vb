@@ -35,8 +35,7 @@ Public Class PSMemberAlertsSentSv : Inherits BaseService(Of OBJ.PSMemberAlertsSe
         Dim jn As SqlObject.JoinInfo(Of t) = GetNewJoin(Of t)()
         jn.OrderAscending(prop.Severity)
         jn.InnerJoin(prop.PSAlert_Parent).OrderAscending(OBJ.PSAlert.Prop.AlertType)
-        Dim lst As List(Of t) = GetListFromQuery(jn.GetMe)
-        Return lst
+        Return GetListFromQuery(jn.GetMe)
     End Function
 
 End Class

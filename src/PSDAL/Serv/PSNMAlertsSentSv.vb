@@ -31,8 +31,7 @@ Public Class PSNMAlertsSentSv : Inherits BaseService(Of OBJ.PSNMAlertsSent)
     Public Function GetinitList(Of t As {OBJ.PSNMAlertsSent, New})() As List(Of t)
         Dim jn As SqlObject.JoinInfo(Of t) = GetNewJoin(Of t)()
         jn.InnerJoin(prop.PSAlert_Parent).OrderAscending(OBJ.PSAlert.Prop.AlertType)
-        Dim lst As List(Of t) = GetListFromQuery(jn.GetMe)
-        Return lst
+        Return GetListFromQuery(jn.GetMe)
     End Function
 
 End Class
