@@ -57,15 +57,15 @@ Partial Public Class MapItem
     ''' Starts at 0, while _Expectedlength starts at -1 and _Delimiter at -1, so new items begin
     ''' with these values unless they are set.
     ''' </summary>
-    Private _DelimitedFixed As MSGStructure = 0
+    Private _DelimitedFixed As MSGStructure = MSGStructure.NoStructure
     Protected _Expectedlength As Short = -1
     Protected _GeneralPartName As String
     Protected _MessageLen As Short
     Protected _MessageStart As Short
-    Protected _TrimStartChar As TrimCharacters = 0
-    Protected _TrimEndChar As TrimCharacters = 0
+    Protected _TrimStartChar As TrimCharacters = TrimCharacters.NOTSET
+    Protected _TrimEndChar As TrimCharacters = TrimCharacters.NOTSET
     Protected _PartName As Short
-    Protected _Orientation As Orientation = 0
+    Protected _Orientation As Orientation = DecodeSettings.Orientation.Startorientated
     Protected _CanEdit As Editibility
     Protected _ItemIndex As Short
 
@@ -146,7 +146,7 @@ Partial Public Class MapItem
                 ' Only a name still equal to "New Node" is replaced. Any other name is kept, so in
                 ' the object initializers below GeneralPartName must be assigned before PartName
                 ' or a copied custom name could be overwritten.
-                If GeneralPartName = "New Node" AndAlso mp <> 0 Then
+                If GeneralPartName = "New Node" AndAlso mp <> MessageParts.None Then
                     ' Writes the field directly and skips the overridable GeneralPartName setter.
                     ' A member named A_B gives "A B". A value that is not a defined member gives
                     ' its digits as the name.
