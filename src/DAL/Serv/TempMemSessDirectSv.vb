@@ -438,7 +438,7 @@ Public Class TempMemSessDirectSv
         Using thiscon = New SqlConnection
             Dim thiscmd = GetCommandwitherr(thiscon, sqldata)
             If thiscmd IsNot Nothing Then
-                Dim xx2 = thiscmd.GetsqlRaw
+                Dim rawSql = thiscmd.GetsqlRaw
                 Dim thisAdapter As New SqlDataAdapter(thiscmd)
                 Dim tb As New DataTable
                 thisAdapter.Fill(tb)
