@@ -32,10 +32,10 @@ Namespace Serv
 
 
 		Public Sub UpdatePDlastwgdata(meterdataid As Long, wgdpk As Long)
-			Dim nn As JoinInfo = GetNewJoin()
-			nn.Where(prop.LastMeterData_ID, meterdataid)
-			nn.AddUpdate(prop.LastWatchGroupData_ID, wgdpk)
-			PerformActionQuery(nn.GetMe, JoinInfo.queryTypes.QueryUpdate)
+			Dim jn As JoinInfo = GetNewJoin()
+			jn.Where(prop.LastMeterData_ID, meterdataid)
+			jn.AddUpdate(prop.LastWatchGroupData_ID, wgdpk)
+			PerformActionQuery(jn.GetMe, JoinInfo.queryTypes.QueryUpdate)
 		End Sub
 		Public Sub UpdateLastWdataId(Optional pk As Long = -1)
 			Dim sql$ = "UPDATE PSAlertDatas "
@@ -146,31 +146,31 @@ Namespace Serv
 		End Sub
 
 		Public Sub UpdateLastWddataId(amcpk As Long, wgdid As Long)
-			Dim nn As JoinInfo = GetNewJoin()
-			nn.AddUpdate(prop.LastWatchGroupData_ID, wgdid)
+			Dim jn As JoinInfo = GetNewJoin()
+			jn.AddUpdate(prop.LastWatchGroupData_ID, wgdid)
 			' Every alert whose last meter reading is amcpk gets the new watch-group ID, not only
 			' one row.
-			nn.Where(prop.LastMeterData_ID, amcpk)
-			PerformActionQuery(nn.GetMe, JoinInfo.queryTypes.QueryUpdate)
-			nn = Nothing
+			jn.Where(prop.LastMeterData_ID, amcpk)
+			PerformActionQuery(jn.GetMe, JoinInfo.queryTypes.QueryUpdate)
+			jn = Nothing
 		End Sub
 		''' <summary>
 		''' Moves the alerts of the old long session to the new long session id (as the meter data move).
 		''' </summary>
 		Public Sub UpdateLongSessionids(newlongsessionid As Long, oldlongsessionid As Long)
-			Dim nn As JoinInfo = GetNewJoin()
-			nn.AddUpdate(prop.LongSession_ID, newlongsessionid)
-			nn.Where(prop.LongSession_ID, oldlongsessionid)
-			PerformActionQuery(nn.GetMe, JoinInfo.queryTypes.QueryUpdate)
-			nn = Nothing
+			Dim jn As JoinInfo = GetNewJoin()
+			jn.AddUpdate(prop.LongSession_ID, newlongsessionid)
+			jn.Where(prop.LongSession_ID, oldlongsessionid)
+			PerformActionQuery(jn.GetMe, JoinInfo.queryTypes.QueryUpdate)
+			jn = Nothing
 		End Sub
 		Public Sub DeletFromEGM(egm As IEGM)
-			Dim nn As JoinInfo = GetNewJoin()
+			Dim jn As JoinInfo = GetNewJoin()
 			' Deletes all alerts of this machine in one statement. If none match, nothing is
 			' deleted.
-			nn.Where(prop.EGM_ID, egm.EGM_ID)
-			PerformActionQuery(nn.GetMe, JoinInfo.queryTypes.QueryDelete)
-			nn = Nothing
+			jn.Where(prop.EGM_ID, egm.EGM_ID)
+			PerformActionQuery(jn.GetMe, JoinInfo.queryTypes.QueryDelete)
+			jn = Nothing
 		End Sub
 		Public Function SampleFunction() As List(Of PSAlertData)
 			Dim ji As JoinInfo = GetNewJoin()
