@@ -27,7 +27,7 @@ Public Class CSObject
 
         ' Commas are removed so a value cannot split into two CSV fields. For example, 1234.5 with
         ' "N02" gives "1,234.50", which becomes "1234.50".
-        If sformat <> "" Then Return CStr(Format(obj, sformat)).Replace(",", "") ''Format the string and strip out any commas
+        If sformat <> "" Then Return Format(obj, sformat).Replace(",", "") ''Format the string and strip out any commas
         ' With no format the value is used as is, and Nothing gives an empty field.
         If obj Is Nothing Then Return ""
         Return obj.ToString.Replace(",", "")

@@ -945,7 +945,7 @@ Namespace OBJ
                 Dim q As SQLLib.ObjectBased.BPObject.SelectQuery = SQLLib.ObjectBased.BPObject.BPQuery.GetNewSelectquery(Of t)
                 ' CInt rounds half to even, so a 90-second span becomes 2 minutes and a 150-second
                 ' span also becomes 2.
-                Dim timeinminutes As Integer = CInt(CInt(ts.TotalMinutes))
+                Dim timeinminutes As Integer = CInt(ts.TotalMinutes)
                 q.WhereGreaterOrEqual(Prop.UpdateTime, TicketInDateTime.AddMinutes(-timeinminutes))
                 ' Raw condition on the unexplained remainder. For example, Debit_Non_Electronic
                 ' 5000 with TicketedFundsIn 2000 leaves 3000, which matches a 3000 ticket. Only a
@@ -1700,7 +1700,7 @@ Namespace OBJ
                                                                                       TicketAmount As Long,
                                                                                       ts As TimeSpan) As Dictionary(Of Object, t)
                 Dim q As SQLLib.ObjectBased.BPObject.SelectQuery = SQLLib.ObjectBased.BPObject.BPQuery.GetNewSelectquery(Of t)
-                Dim timeinminutes As Integer = CInt(CInt(ts.TotalMinutes))
+                Dim timeinminutes As Integer = CInt(ts.TotalMinutes)
                 ' Amounts that are not multiples of 5000 get 50 more minutes of look-back. For
                 ' example, a 10-minute span with 7500 searches 60 minutes back, while with 10000
                 ' it searches only 10.
@@ -1732,7 +1732,7 @@ Namespace OBJ
                                                                                       TicketOutAmount As Long,
                                                                                       ts As TimeSpan) As Dictionary(Of Object, t)
                 Dim q As SQLLib.ObjectBased.BPObject.SelectQuery = SQLLib.ObjectBased.BPObject.BPQuery.GetNewSelectquery(Of t)
-                Dim timeinminutes As Integer = CInt(CInt(ts.TotalMinutes))
+                Dim timeinminutes As Integer = CInt(ts.TotalMinutes)
                 ' Same widening rule: a non-multiple of 5000 adds 50 minutes to the look-back.
                 If TicketOutAmount Mod 5000 <> 0 Then
                     timeinminutes = timeinminutes + 50

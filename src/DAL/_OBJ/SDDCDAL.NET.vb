@@ -29,10 +29,10 @@ Namespace OBJ
         ''' Prop.RecordCount). Both forms hand the list to DB.SaveObject.
         ''' </summary>
         Public Sub SaveParamProps(ParamArray sprops() As Bpobject.BuilderProp)
-            DB.SaveObject(DirectCast(Me, WGD_ArchTable), sprops)
+            DB.SaveObject(Me, sprops)
         End Sub
         Public Sub SaveProps(sprops As IEnumerable(Of Bpobject.BuilderProp))
-            DB.SaveObject(DirectCast(Me, WGD_ArchTable), sprops)
+            DB.SaveObject(Me, sprops)
         End Sub
         Public Sub SaveoneProperty(sprop As Bpobject.BuilderProp)
             ' DB is Shared, so Me.DB is the same DBF as DB.

@@ -365,7 +365,7 @@ Public Class WGD
     Public ReadOnly Property TicketsOutDec As Double
         Get
             ' Cents to dollars. For example, 1234 gives 12.34.
-            Return Math.Round(CDbl(TicketsOut / 100), 2)
+            Return Math.Round(TicketsOut / 100, 2)
         End Get
     End Property
     Public ReadOnly Property SessionIdRaw As Long

@@ -83,7 +83,7 @@ Public MustInherit Class Bpobject
                 Dim pi = obj.GetType.GetProperty(PropName.Substring(0, PropName.Length - 3) & "_Parent", BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase)
                 Dim fi = If(pi Is Nothing, obj.GetType.GetField(PropName.Substring(0, PropName.Length - 3) & "_Parent", BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.IgnoreCase), Nothing)
                 Dim parent = If(pi IsNot Nothing, pi.GetValue(obj, Nothing), If(fi IsNot Nothing, fi.GetValue(obj), Nothing))
-                If parent IsNot Nothing Then Return CObj(parent).PrimaryKey
+                If parent IsNot Nothing Then Return parent.PrimaryKey
             End If
             Return DBNull.Value
         End Function

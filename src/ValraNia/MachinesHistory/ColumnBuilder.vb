@@ -9,7 +9,7 @@ Namespace MachinesHistory
         ''' <summary>
         ''' Field-name constants used to build every column and to match columns in OnSetColumn.
         ''' </summary>
-        Protected prop As LorbeZo.ReportObjects.WGD.ExtraProp = DirectCast(LorbeZo.ReportObjects.WGD.EProp, LorbeZo.ReportObjects.WGD.ExtraProp)
+        Protected prop As LorbeZo.ReportObjects.WGD.ExtraProp = LorbeZo.ReportObjects.WGD.EProp
         Public colGroup As DevExpress.XtraGrid.Columns.GridColumn
         Public colUpdateTime As DevExpress.XtraGrid.Columns.GridColumn
         Protected Overridable ReadOnly Property ShowsiteNames() As Boolean
