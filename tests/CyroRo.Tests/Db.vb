@@ -18,7 +18,7 @@ Friend Module Db
         reg.Password = If(Environment.GetEnvironmentVariable("BACKEND_SQL_PASSWORD"), "StandIn#1")
         _done = True
         ' The venue is open round the clock: the service refuses collector readings from ClosingTime to the opening time.
-        Dim opening = CDate(DAL.Serv.SiteConfigSettingSv.Inst.ZGetSiteConfig().SiteOpeningDT)
+        Dim opening = DAL.Serv.SiteConfigSettingSv.Inst.ZGetSiteConfig().SiteOpeningDT
         Scalar("UPDATE SiteConfigSettings SET ClosingTime = @c", New Data.SqlClient.SqlParameter("@c", opening.AddSeconds(-1)))
         ' The service ran until now: a first start on a new database (LastRunTime unset) is an outage, whose first
         ' readings only set each machine's baseline, and whichever test runs first would see no new money.

@@ -15,7 +15,7 @@ Friend Module Db
         reg.Password = If(Environment.GetEnvironmentVariable("BACKEND_SQL_PASSWORD"), "StandIn#1")
         _done = True
         ' The venue is open round the clock: the service refuses collector readings from ClosingTime to the opening time.
-        Dim opening = CDate(DAL.Serv.SiteConfigSettingSv.Inst.ZGetSiteConfig().SiteOpeningDT)
+        Dim opening = DAL.Serv.SiteConfigSettingSv.Inst.ZGetSiteConfig().SiteOpeningDT
         Scalar("UPDATE SiteConfigSettings SET ClosingTime = @c", New Data.SqlClient.SqlParameter("@c", opening.AddSeconds(-1)))
         ' The mailer (AnEmailCreator2) reads the mail settings once, when first used: they point at the SMTP sink.
         Dim smtp = Environment.GetEnvironmentVariable("BACKEND_SMTP_PORT")

@@ -31,7 +31,7 @@ Public Class SettingsEditTests
         End Using
         Assert.Equal(CInt(NMPApp.ConnectionTypes.Persentec), CInt(Db.Scalar("SELECT ConType FROM AMConnections WHERE AMName = @n", New SqlParameter("@n", name))))
         Dim con = DAL.Serv.AMConnectionSv.Inst.GetConnections().Cast(Of DAL.OBJ.AMConnection)().Single(Function(c) c.AMName = name)
-        Assert.Equal(port, CInt(con.ListeningPort))
+        Assert.Equal(port, con.ListeningPort)
     End Sub
 
     ''' <summary>
@@ -100,7 +100,7 @@ Public Class SettingsEditTests
             Ui.Pick(frm.GridView, "AdminLimitedAccessLevel", "Admin")
         End Using
         Dim u = DAL.Serv.AnUserSv.Inst.GetAdminorLessUsers().Single(Function(x) x.UserID = id)
-        Assert.Equal(NMPApp.UserAcess.Admin, CType(u.AccessLevel, NMPApp.UserAcess))
+        Assert.Equal(NMPApp.UserAcess.Admin, u.AccessLevel)
     End Sub
 
     ''' <summary>
@@ -120,7 +120,7 @@ Public Class SettingsEditTests
             Next
         End Using
         Dim u = DAL.Serv.AnUserSv.Inst.GetEmailUsers().Single(Function(x) x.UserID = id)
-        Assert.Equal(NMPApp.UserAcess.Admin, CType(u.AccessLevel, NMPApp.UserAcess))
+        Assert.Equal(NMPApp.UserAcess.Admin, u.AccessLevel)
         Assert.True(u.ShouldRecieveEmail AndAlso u.ContainAlertType(NMPApp.AlertdataType.EGM_FundsOut) AndAlso Not u.ContainAlertType(NMPApp.AlertdataType.AML))
         Assert.Equal(NMPApp.ConnectionAlertType.Email, u.ReceiveConnectionDataAlerts)
     End Sub
