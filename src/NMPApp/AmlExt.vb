@@ -13,7 +13,7 @@ Public Enum AlertdataReportSeverity
     Funds_out_immediately = 8
     Duration = 9
     all = 10
-    ' The alert list hides these when ILGA alerts are not viewed (DAL Serv/DBFGen.vb:518; AlertDataSv.vb:168 names ILGA there).
+    ' The alert list hides these when ILGA alerts are not viewed (DAL's DBFGen and AlertDataSv name ILGA there).
     EFTIFailureWarning = ILGA
 End Enum
 Public Enum AlertdataSeverity

@@ -273,7 +273,7 @@ Public Class itSession
 
 End Class
 
-'Indexers probably contributed to unreliability of PMWatchData collections as in Case 356
+'Indexers probably contributed to unreliability of PMWatchData collections
 Public Class PMWatchDataDirect
     Inherits SqlDirectObject
     Implements IComparable(Of PMWatchDataDirect)

@@ -62,9 +62,7 @@ Public Class PSAlert
         Public Notification_ID As String = "Notification_ID"
 
         'Start of new props to record Filters data for rebuilding filters 
-        ' CR_ID:54460 Version 1.4.8.61
         Public MaxThreshold2 As String = "MaxThreshold2"
-        ' ...end CR_ID:54460.
 
         Public MachineType As String = "MachineType"
         Public MaxIntThreshold As String = "MaxIntThreshold" ' As Int64 - to hold MaxGamesPlayed
@@ -75,7 +73,7 @@ Public Class PSAlert
         Public ReservedInt1 As String = "ReservedInt1"
 
         Public MaxLongThreshold As String = "MaxLongThreshold"
-        ' CR_ID: 66001 - Added Colour for Alert
+        ' Colour for Alert
         Public ColourValue As String = "ColourValue"
 
         Public Active As String = "Active"
@@ -557,7 +555,6 @@ Public Class PSAlert
             'Division of loss by tfi gives the ratio
             res = CSng(netloss / tfi)
             ' Limiting values from 0.00 to 1.00 
-            ' CR_ID: 54512 - Version 1.4.8.87
 
             If res > 1.5 Then
                 'This should never be the answer
@@ -570,7 +567,6 @@ Public Class PSAlert
                 res = 1
             End If
 
-            ' ...end CR_ID: 54512 - Version 1.4.8.87
 
             Return res
         End If
@@ -589,7 +585,6 @@ Public Class PSAlert
             'Division of loss by tfi gives the ratio
             res = CSng(netloss / tfi)
             ' Limiting values from 0.00 to 1.00 
-            ' CR_ID: 54512 - Version 1.4.8.87
 
             If res > 1.5 Then
                 'This should never be the answer
@@ -600,7 +595,6 @@ Public Class PSAlert
                 Return 1
             End If
 
-            ' ...end CR_ID: 54512 - Version 1.4.8.87
             Return res
         End If
 
