@@ -335,10 +335,10 @@ Partial Public Class ServiceFuncs
                         ' Every AddupdaterDict2 is reset to its last increment, and
                         ' SaveResetValues is called once for each such updater.
                         For Each u In _lstAddupdater
-                            Dim xcv = TryCast(u, AddupdaterDict2)
-                            If xcv IsNot Nothing Then
+                            Dim dictUpdater = TryCast(u, AddupdaterDict2)
+                            If dictUpdater IsNot Nothing Then
                                 SI.LastAction = "ResetToLastIncrement"
-                                xcv.ResetToLastIncrement()
+                                dictUpdater.ResetToLastIncrement()
                                 SI.LastAction = "SaveResetValues"
                                 _parent.SaveResetValues()
                             End If
