@@ -258,8 +258,8 @@ Partial Public Class ServiceFuncs
                     Public Function ShouldResetandIncrementSessionBool(cfg As SiteConfigSetting, amresult As AMC, pm As PMMachineInfo, site As Site) As Boolean
                         ' 1/1/1900 is the seed time written by InitLastmeterDataIfnotfound, so the
                         ' first reading after seeding never restarts a session.
-                        Dim bKya = _LastMeterData.LastUpdatedTime = #1/1/1900#
-                        If bKya Then
+                        Dim isSeedTime = _LastMeterData.LastUpdatedTime = #1/1/1900#
+                        If isSeedTime Then
                             Return False
                         End If
                         If amresult.WasSplit AndAlso Not amresult.HasFundsout Then
