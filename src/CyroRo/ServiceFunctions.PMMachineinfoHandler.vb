@@ -46,7 +46,7 @@ Partial Public Class ServiceFuncs
                                 End If
                             End If
                         Next
-                        Dim openlgold As AMC = Nothing
+                        Dim previousDup As AMC = Nothing
                         Dim opencontrol As AMC = Nothing
                         If TicketOutDateTime.HasValue Then
                             For Each dup In lstdups     ' search earliest to latest.
@@ -54,9 +54,9 @@ Partial Public Class ServiceFuncs
                                     ' Each pass hands GetClosestbyTime the previous candidate,
                                     ' which is Nothing on the first pass. opencontrol keeps only
                                     ' the result of the final call.
-                                    opencontrol = dup.GetClosestbyTime(openlgold, TicketOutDateTime.Value)
+                                    opencontrol = dup.GetClosestbyTime(previousDup, TicketOutDateTime.Value)
                                 End If
-                                openlgold = dup
+                                previousDup = dup
                             Next
                         ElseIf lstdups.Count = 1 Then
                             ' Without a ticket-out time, a fallback is used only when it is the
