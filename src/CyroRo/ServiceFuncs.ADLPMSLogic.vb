@@ -451,7 +451,7 @@ Partial Public Class ServiceFuncs
                     ' Only the first entry is used because of the Exit For. With an empty
                     ' dictionary serr is set and nothing else happens.
                     For Each ejl In _dict.Values
-                        Dim ouch = _parent._parent._parent._OutputHandler2
+                        Dim outputHandler = _parent._parent._parent._OutputHandler2
                         ' CreateTest must run before GetjackpotList so the test amount is what
                         ' produces the jackpots, and RestettoTest must run after the outputs are
                         ' queued.
