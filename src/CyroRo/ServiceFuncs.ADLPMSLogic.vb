@@ -463,7 +463,7 @@ Partial Public Class ServiceFuncs
                             ' both see the same jackpot.
                             _parent._parent._TotalFundKeeper5.IncJackpot(_parent.egm, updatetime, jp.Jackpot.RawJackpot, CInt(jp.Jackpot.HitIncrement))
                             SI.LogInDebug("adding to output handler que " & jp.Jackpot.ToString)
-                            ouch.AddOutPut(jp)
+                            outputHandler.AddOutPut(jp)
                         Next
                         ejl.RestettoTest(amt)
                         Exit For
@@ -491,18 +491,18 @@ Partial Public Class ServiceFuncs
 
                 Public Function GetPsoList(lst As List(Of JackpotMessageTypes), updatetime As Date) As List(Of OutputConnectionHandler2.Outputdata)
                     Dim plist As New List(Of OutputConnectionHandler2.Outputdata)
-                    For Each jkst In lst
+                    For Each messageType In lst
                         ' Only Increment and Complete produce output; other message types are
                         ' skipped.
-                        Select Case jkst
+                        Select Case messageType
                             Case JackpotMessageTypes.Increment, JackpotMessageTypes.Complete
                                 For Each lastvals In _dict.Values
                                     ' Entries without an increment are skipped. Each repeat of a
                                     ' message type in lst adds another output per entry.
                                     If lastvals.HasIncrement Then
-                                        Dim psoinc = lastvals.GetPsodata(_parent.egm, updatetime, jkst)
+                                        Dim psoinc = lastvals.GetPsodata(_parent.egm, updatetime, messageType)
                                         If Not psoinc Is Nothing Then
-                                            plist.Add(New OutputConnectionHandler2.PsoData(psoinc, jkst, _parent.egm, lastvals.Ejl))
+                                            plist.Add(New OutputConnectionHandler2.PsoData(psoinc, messageType, _parent.egm, lastvals.Ejl))
                                         End If
                                     End If
                                 Next
