@@ -131,18 +131,18 @@ Partial Public Class ServiceFuncs
                 Friend Sub SendMemberalert(ad As PSDAL.OBJ.PSAlertData, tots As ServiceFuncs.AllAlertBuilder.MemberAlertBuilder.MSTotals, mlb As ServiceFuncs.AllAlertBuilder.MemberAlertBuilder.MembersessionListBulder)
                     Dim rm = New LorbeZo.Reportmakers.MSessReportMaker(ad)
 
-                    Dim aloe As New List(Of DAL.OBJ.AnUser)
+                    Dim emailUsers As New List(Of DAL.OBJ.AnUser)
                     For Each us In DAL.Serv.AnUserSv.Inst.GetEmailUsers
                         If us.ReceivePlayerTraxAlerts AndAlso us.PassPlayerFilter(ad.PSAlertPk) AndAlso us.PassSiteFilter(mlb.Site_Id) Then
-                            aloe.Add(us)
+                            emailUsers.Add(us)
                         End If
                     Next
-                    If aloe.Count > 0 Then
+                    If emailUsers.Count > 0 Then
                         ' The asynchronous e-mail build gets its own copy of the report maker. The
                         ' original is passed to SendPlayerAlerts.
                         Dim clonerm = rm.CloneMe
                         Dim erros = ""
-                        clonerm.BuildEmailSendAsync(aloe, Emails.AnEmailCreator2.Inst, erros)
+                        clonerm.BuildEmailSendAsync(emailUsers, Emails.AnEmailCreator2.Inst, erros)
                     End If
                     SI._OutputHandler2.SendPlayerAlerts(ad, rm, tots, mlb)
                 End Sub
