@@ -604,18 +604,18 @@ Partial Public Class ServiceFuncs
                     ''' </summary>
                     Private ReadOnly Property WasNearCardStart(ByVal updatetime As Date) As Boolean
                         Get
-                            Dim caard = Me.CardTimeStart
+                            Dim cardstart = Me.CardTimeStart
                             If _nextTMS Is Nothing Then
-                                If updatetime <= caard.AddSeconds(-20) Then
+                                If updatetime <= cardstart.AddSeconds(-20) Then
                                     Return False
                                 End If
-                                If updatetime >= caard.AddSeconds(5 * 60) Then
+                                If updatetime >= cardstart.AddSeconds(5 * 60) Then
                                     Return False
                                 End If
                                 Return True
                             End If
-                            If updatetime > caard.AddSeconds(-20) Then
-                                If updatetime < caard.AddSeconds(5 * 60) Then
+                            If updatetime > cardstart.AddSeconds(-20) Then
+                                If updatetime < cardstart.AddSeconds(5 * 60) Then
                                     If getTimedif(updatetime) < _nextTMS.getTimedif(updatetime) Then
                                         Return True
                                     End If
