@@ -524,8 +524,8 @@ Partial Public Class ServiceFuncs
             _Parent = parent
         End Sub
         Friend Sub Init()
-            Dim phab As List(Of PMFieldData) = DAL.Serv.PMFieldDataSv.Inst.Getall
-            _undict.Init(phab)
+            Dim fieldDataList As List(Of PMFieldData) = DAL.Serv.PMFieldDataSv.Inst.Getall
+            _undict.Init(fieldDataList)
         End Sub
         Public ReadOnly Property PKName As String Implements CSVTranslater.IFielddataGetter.PKName
             Get
