@@ -118,9 +118,9 @@ Partial Public Class ServiceFuncs
                     If dictallmatched.Count > 0 Then
                         Dim listcloseones As New List(Of AMCthis)
                         Dim aFoutComparer As New FoutComparer(amdCurrent)
-                        For Each tep In dictallmatched.Values.ToList
-                            If aFoutComparer.Compare(tep) = True Then
-                                listcloseones.Add(tep)
+                        For Each candidate In dictallmatched.Values.ToList
+                            If aFoutComparer.Compare(candidate) = True Then
+                                listcloseones.Add(candidate)
                             End If
                         Next
                         If listcloseones.Count > 0 Then
@@ -147,9 +147,9 @@ Partial Public Class ServiceFuncs
                     If dictallmatched.Count > 0 Then
                         Dim listcloseones As New List(Of AMCthis)
                         Dim aFinComparer As New FinComparer(amdCurrent)
-                        For Each tep In dictallmatched.Values
-                            If aFinComparer.Compare(tep) = True Then
-                                listcloseones.Add(tep)
+                        For Each candidate In dictallmatched.Values
+                            If aFinComparer.Compare(candidate) = True Then
+                                listcloseones.Add(candidate)
                             End If
                         Next
                         If listcloseones.Count > 0 Then
