@@ -570,8 +570,8 @@ Partial Public Class ServiceFuncs
                     lst.Add(ba)
                 End If
 
-                For Each nzb In lst
-                    Dim m As MappingObject = _decoder.Decode(nzb)
+                For Each msgBa In lst
+                    Dim m As MappingObject = _decoder.Decode(msgBa)
                     ' A skip: messages after one that fails to decode are still handled in
                     ' this call.
                     If m Is Nothing Then
