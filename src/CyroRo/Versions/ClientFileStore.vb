@@ -516,8 +516,8 @@ Namespace Versions
                     ' The +1 rounds up to whole MB. For example, 9400 MB used plus 150 MiB needed
                     ' gives 9551, which is over 9500 and refused. Other engine editions are never
                     ' refused.
-                    Dim neevMB As Long = usedMB + neededBytes \ (1024 * 1024) + 1
-                    If engine = 4 AndAlso neevMB > ExpressDataCapMB Then _
+                    Dim newUsedMB As Long = usedMB + neededBytes \ (1024 * 1024) + 1
+                    If engine = 4 AndAlso newUsedMB > ExpressDataCapMB Then _
                         Throw New InvalidOperationException(
                             "not enough room: SQL Express caps the database at 10 GB; it holds " _
                             & usedMB & " MB of data and this needs " & (neededBytes \ (1024 * 1024) + 1) _
