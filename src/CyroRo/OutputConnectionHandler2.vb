@@ -109,10 +109,10 @@ Partial Public Class ServiceFuncs
                     End If
                     ' Returns a Task only to fit the async signature. The send above has already
                     ' happened synchronously.
-                    Return Task.Run(AddressOf dumbo)
+                    Return Task.Run(AddressOf DoNothing)
                 End Function
 
-                Private Sub dumbo()
+                Private Sub DoNothing()
                 End Sub
 
                 Public Overrides Function Connect() As Boolean

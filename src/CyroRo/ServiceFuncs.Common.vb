@@ -84,7 +84,7 @@ Partial Public Class ServiceFuncs
                     ba.Append(ETX)
                     _con.SendBuff(ba, False)
                     _lastmessage = Now
-                    Return Task.Run(AddressOf dumbo)
+                    Return Task.Run(AddressOf DoNothing)
                 End Function
 
             End Class

@@ -187,7 +187,7 @@ Partial Public Class ServiceFuncs
                 Public Overrides Sub Close()
 
                 End Sub
-                Private Sub dumbo()
+                Private Sub DoNothing()
 
                 End Sub
                 ''' <summary>

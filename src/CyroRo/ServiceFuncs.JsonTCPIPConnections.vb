@@ -214,7 +214,7 @@ Partial Public Class ServiceFuncs
 
         End Function
 
-        Private Sub dumbo()
+        Private Sub DoNothing()
 
         End Sub
 
@@ -290,12 +290,12 @@ Partial Public Class ServiceFuncs
 
           ' The returned task only runs an empty method, so it completes regardless of whether the
           ' socket send succeeded; awaiting it does not confirm delivery.
-          Dim t = New Task(AddressOf dumbo)
+          Dim t = New Task(AddressOf DoNothing)
           t.Start()
           Return t
         End Function
 
-        Private Sub dumbo()
+        Private Sub DoNothing()
 
         End Sub
 
