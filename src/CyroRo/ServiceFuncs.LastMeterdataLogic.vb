@@ -41,8 +41,8 @@ Partial Public Class ServiceFuncs
                     Public Shared Sub CreateCardUpdateMembersessions()
                         Dim slocation = ""
                         Try
-                            Dim ebeteddd = DAL.OBJ.EbetCardData.DB.GetallRecentNotUpdated(Of EbetCardLogic)(SI.GetDate)
-                            For Each cardData As EbetCardLogic In ebeteddd.Values
+                            Dim recentCards = DAL.OBJ.EbetCardData.DB.GetallRecentNotUpdated(Of EbetCardLogic)(SI.GetDate)
+                            For Each cardData As EbetCardLogic In recentCards.Values
                                 Dim holdr = SI._PMMachineInfoHandler.GetHolder(cardData.EGM_ID)
                                 ' Cards for machines without a live holder are skipped.
                                 If holdr Is Nothing Then Continue For
