@@ -38,8 +38,7 @@ Partial Public Class ServiceFuncs : Inherits CR.ThreadClasses.SafeThread
                         ''' 3000. A meter that has gone lower gives a negative delta.
                         ''' </summary>
                         Public Function GetPmDelta(adl As AMC) As TicketCashResult
-                            Dim cash = New TicketCashResult With {.Tickets = adl.TicketedFundsIn - Me.Tickets, .cash = adl.UnallocatedDebitIn - Me.cash}
-                            Return cash
+                            Return New TicketCashResult With {.Tickets = adl.TicketedFundsIn - Me.Tickets, .cash = adl.UnallocatedDebitIn - Me.cash}
                         End Function
 
                         ''' <summary>

@@ -478,8 +478,7 @@ Partial Public Class ServiceFuncs
                             Get
                                 ' Meter values are in cents. For example, 1234 gives 12.34. The
                                 ' setter ignores its value.
-                                Dim tt As Double = (Credit_Cash + Credit_Electronic + HandpayAndVoucher) / 100
-                                Return tt
+                                Return (Credit_Cash + Credit_Electronic + HandpayAndVoucher) / 100
                             End Get
                             Set(value As Double)
 

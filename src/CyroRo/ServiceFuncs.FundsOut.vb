@@ -462,8 +462,7 @@ Partial Public Class ServiceFuncs
 
                     Public Overrides ReadOnly Property NotifyMeCSVSting As String
                         Get
-                            Dim ret = MyBase.NotifyMeCSVSting
-                            Return ret
+                            Return MyBase.NotifyMeCSVSting
                         End Get
                     End Property
 

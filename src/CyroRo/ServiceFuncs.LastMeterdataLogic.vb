@@ -333,8 +333,7 @@ Partial Public Class ServiceFuncs
                     Public Function Cloneme() As LastMeterdataLogic
                         ' Copies the stored meter fields only. The run dates and the saved flag
                         ' are not carried over.
-                        Dim lastmeter As New LastMeterdataLogic With {.Cashable = Cashable, .Credit_Cash = Credit_Cash, .HandpayAndVoucher = HandpayAndVoucher, .Turnover = Turnover, .GamesPlayed = GamesPlayed, .Debit_Non_Electronic = Debit_Non_Electronic, .Debit_Electronic = Debit_Electronic, .Credit_Electronic = Credit_Electronic, .GameAndSAPWon = GameAndSAPWon, .UpdateTime = UpdateTime, .LastResetTime = LastResetTime, .Site_ID = Site_ID, .EGM_ID = EGM_ID, .ReadTime = ReadTime, .HadFundsOut = HadFundsOut, .LastNetFundsOut = LastNetFundsOut, .LastUpdatedTime = LastUpdatedTime}
-                        Return lastmeter
+                        Return New LastMeterdataLogic With {.Cashable = Cashable, .Credit_Cash = Credit_Cash, .HandpayAndVoucher = HandpayAndVoucher, .Turnover = Turnover, .GamesPlayed = GamesPlayed, .Debit_Non_Electronic = Debit_Non_Electronic, .Debit_Electronic = Debit_Electronic, .Credit_Electronic = Credit_Electronic, .GameAndSAPWon = GameAndSAPWon, .UpdateTime = UpdateTime, .LastResetTime = LastResetTime, .Site_ID = Site_ID, .EGM_ID = EGM_ID, .ReadTime = ReadTime, .HadFundsOut = HadFundsOut, .LastNetFundsOut = LastNetFundsOut, .LastUpdatedTime = LastUpdatedTime}
                     End Function
                     Public Sub SetValsSave(adl As MeterdataLogic, brestartValues As Boolean, amc As AMC)
                         _Valuesweresaved = True

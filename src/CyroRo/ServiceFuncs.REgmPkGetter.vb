@@ -356,8 +356,7 @@ Partial Public Class ServiceFuncs
 
                     Return _dictMGDefault(mctype)
                 Else
-                    Dim mg As OBJ.MachineGroup = DAL.Serv.MachineGroupSv.Inst.MI_GetDefaultForSite(Me, mctype)
-                    Return mg
+                    Return DAL.Serv.MachineGroupSv.Inst.MI_GetDefaultForSite(Me, mctype)
                 End If
             End Function
 

@@ -90,8 +90,7 @@ Partial Public Class ServiceFuncs
                     lstegm.Add(pm)
                 End If
             Next
-            Dim mt = SessionTotalBuilder.Inst.GetTotalsFromList(finallst, lstegm, NMPApp.MultiSessionStat.NotSet)
-            Return mt
+            Return SessionTotalBuilder.Inst.GetTotalsFromList(finallst, lstegm, NMPApp.MultiSessionStat.NotSet)
         End Function
 
         Private Class sholder
