@@ -27,7 +27,7 @@ Partial Public Class ImportSpecLogic
 
         Friend Sub AddEgm(egm As DAL.OBJ.EGM)
             ' Machine type 3 is counted as a controller, and any other type as an EGM.
-            If egm.MachineType = 3 Then
+            If egm.MachineType = NMPApp.MachineTypes.Jackpot_Link_Controller Then
                 NewControllerCount += 1
             Else
                 NewEGmCount += 1

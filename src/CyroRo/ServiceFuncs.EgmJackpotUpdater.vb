@@ -130,7 +130,7 @@ Partial Public Class ServiceFuncs
                 Public Sub RefreshIfNeeded()
                     ' Only machine type 3 with a loaded egm is refreshed. Every other machine
                     ' returns without doing anything.
-                    If _parent.egm Is Nothing OrElse _parent.MachineType <> 3 Then
+                    If _parent.egm Is Nothing OrElse _parent.MachineType <> MachineTypes.Jackpot_Link_Controller Then
                     Else
                         ' When _lastRefresh equals DATENOTSET, the first call only starts the
                         ' clock, so the first reload comes at least a minute later.
