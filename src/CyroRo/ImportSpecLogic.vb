@@ -158,7 +158,7 @@ Partial Public Class ImportSpecLogic
                         ' This column type sets ActiveInactive rather than a named property. Text
                         ' equal to ActiveDescription, ignoring case, means active; any other text,
                         ' blank included, means inactive.
-                        If ic.ColType = 10 Then
+                        If ic.ColType = NMPApp.JackpotImportColumns.ActiveInactive Then
                             If lc.Coltext.ToUpper() = ActiveDescription.ToUpper() Then
                                 m.ActiveInactive = True
                             Else
