@@ -124,7 +124,7 @@ Partial Public Class ServiceFuncs
                             Dim tms = DAL.Serv.TempMemberSessionSv.Inst.GetLastMovement(Of AllTempMemberSessionhandler.SiteTempsessionHandler.TMSLogic)(egm.PrimaryKey, amc.UpdateTime.AddMinutes(-30))
                             Dim doits = False
                             If tms IsNot Nothing Then
-                                If tms.MovementStatus = 7 Then doits = True
+                                If tms.MovementStatus = CardInOutStatus.MemberCardOut Then doits = True
                             Else
                                 doits = True
                             End If
@@ -145,7 +145,7 @@ Partial Public Class ServiceFuncs
                         End If
                         If createOutType <> SelteToEventTypes.CashoutVoucher Then
                             Dim tms = DAL.Serv.TempMemberSessionSv.Inst.GetLastMovement(Of AllTempMemberSessionhandler.SiteTempsessionHandler.TMSLogic)(egm.PrimaryKey, amc.UpdateTime.AddMinutes(-30))
-                            If tms IsNot Nothing AndAlso tms.MovementStatus = 6 Then
+                            If tms IsNot Nothing AndAlso tms.MovementStatus = CardInOutStatus.Card_In_Only Then
                                 Creatnewebetout(amc, createOutType, egm)
                             End If
                         End If

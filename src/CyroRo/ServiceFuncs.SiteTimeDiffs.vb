@@ -116,7 +116,7 @@ Partial Public Class ServiceFuncs
                     .MachineId = cm.MachineId,
                     .MemberData_ID_Out = cm.MemberData_ID,
                     .TempMemberOut_ID = cm.TempMember_ID,
-                    .MovementStatus = 1,
+                    .MovementStatus = CardInOutStatus.Card_Out_Only,
                     .EGM_ID = cm.EGM_ID
                 }
                     r.SaveMe()
