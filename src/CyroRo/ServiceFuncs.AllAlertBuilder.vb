@@ -69,7 +69,7 @@ Partial Public Class ServiceFuncs
                     TotalRating = rs.TotalRating
 
                     ' A severity of 0 means the rating raised no alert.
-                    If Not rs Is Nothing AndAlso rs.SeverityType <> 0 Then
+                    If Not rs Is Nothing AndAlso rs.SeverityType <> AlertdataSeverity.NoAlert Then
                         ' Repeats are matched on severity, long session ID and session ID, so each
                         ' severity is raised once per session.
                         If Not _AmlSentKeeper.AlertAlreadySent(rs.SeverityType, BestADNMSession.LongSession_ID, BestADNMSession.Session_ID, BestADNMSession.LastUpdateTime) Then
