@@ -588,12 +588,12 @@ Partial Public Class ServiceFuncs
                     _LinkType = value
                 End Set
             End Property
-            Private _JackpotState As NMPApp.JackpotLevelState = 0
+            Private _JackpotState As NMPApp.JackpotLevelState = NMPApp.JackpotLevelState.Null
             Public ReadOnly Property JackpotLevelState() As String
                 Get
                     ' 0 means no state was set. Any other value is shown as its name with
                     ' underscores turned into spaces.
-                    If _JackpotState = 0 Then
+                    If _JackpotState = NMPApp.JackpotLevelState.Null Then
                         Return Nothing
                     End If
                     Return _JackpotState.ToString.Replace("_", " ")
