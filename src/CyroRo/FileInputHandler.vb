@@ -397,7 +397,7 @@ Partial Public Class ServiceFuncs
                     ' Zero means the notify characters were not in the table, or mapped to type 0.
                     ' The Notification_Type map item is marked with an error and Nothing is
                     ' returned.
-                    If mi.NotifyType = 0 Then
+                    If mi.NotifyType = NMPApp.NotifyTypes.NOT_SET_ Then
                         Dim mapitem = MsgDecoding.MapItemHolder.GetMappedpart(NMPApp.MessageParts.Notification_Type, _lst)
                         If mapitem IsNot Nothing Then
                             mapitem.SetError("Notification Type not found")

@@ -482,7 +482,7 @@ Partial Public Class ServiceFuncs
                         ' Checks the backing field directly. A NotifyType of 0 counts as unset.
                         If _MemberId = "" Then Return False
                         If MachineId = "" Then Return False
-                        If NotifyType = 0 Then Return False
+                        If NotifyType = NotifyTypes.NOT_SET_ Then Return False
                         Return True
                     End Get
                 End Property
