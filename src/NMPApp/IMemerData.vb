@@ -12,12 +12,12 @@ Public Enum NotifyTypes
 
     Unknown = 0
     ECard = cardin     ' TMemberInfo's card-in (another version of it reads cardin/cardout)
-    ' A member card-out row: the report makers write card-outs as 2 (FundsoutReportMakerALM.AddTolist).
+    ' A member card-out row.
     CardOut = Card_Out
-    ' A decoded line with no notify type: FileInputHandler.Decode tests it as 0 where InputConHandler.Decode tests NOT_SET_.
+    ' A decoded line with no notify type (FileInputHandler.Decode and InputConHandler.Decode test NOT_SET_).
     NOT_SET_ = Unknown
     None = 8
-    ' A member card-in row: the report makers write card-ins as 1 (FundsoutReportMakerALM.AddTolist).
+    ' A member card-in row.
     cardin = Card_In
     MechLogIn = 10
     MechLogOut = 11
@@ -28,7 +28,7 @@ Public Enum NotifyTypes
     [Event] = 14
     NotSet = 15
     Ends = 16
-    ' ALMReportMakerBase.AddTolist writes what FundsoutReportMakerALM.AddTolist writes as 1 and 2.
+    ' The card-ins and card-outs the ALM report makers' AddTolist write.
     CardsIn = Card_In
     CardsOut = Card_Out
     carded_out = 19
