@@ -398,7 +398,7 @@ Partial Public Class ServiceFuncs
                         For inext = ipos To Math.Min(lstkeys.Count - 1, ipos + 20)
                             lstid.Add(lstkeys(inext))
                         Next
-                        For Each at As t In CType(DAL.OBJ.AACurrentMeterData.DB.GetDatabylongSesslist(Of t)(lstid), Dictionary(Of Object, t)).Values
+                        For Each at As t In DAL.OBJ.AACurrentMeterData.DB.GetDatabylongSesslist(Of t)(lstid).Values
                             ' A Nothing filter list takes every reading that was returned.
                             If lstamc Is Nothing Then
                                 binlist = True

@@ -623,7 +623,7 @@ Partial Public Class ServiceFuncs
                         ' Reaching the last index resets the cursor to -1, so the next call starts
                         ' again at index 0. With 120 ids and MaxCountMemSess = 50, successive
                         ' calls cover indexes 0-49, 50-99 and 100-119, and then 0-49 again.
-                        If _lastuploadindex >= CInt(_lstEgmsId.Count - 1) Then
+                        If _lastuploadindex >= _lstEgmsId.Count - 1 Then
                             _lastuploadindex = -1
                         End If
                         SI.LogAlways(" Minmax set to " & _minmax.ToString())

@@ -536,7 +536,7 @@ Partial Public Class ServiceFuncs
                         ' never zero here. An empty list, a single message, or no rising pairs all
                         ' return -1.
                         If totdelta > 0 Then
-                            lst = CSng(totdelta / (entries * 1000))
+                            lst = totdelta / (entries * 1000)
                         Else
                             lst = -1
                         End If

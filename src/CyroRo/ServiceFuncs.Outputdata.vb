@@ -331,7 +331,7 @@ Partial Public Class ServiceFuncs
 
                     If val IsNot Nothing Then
                         If TypeOf (val) Is OutputConnectionHandler2.Outputdata Then
-                            _del(CType(val, OutputConnectionHandler2.Outputdata))
+                            _del(val)
                         Else
                             SI.LogAlways("Invalid object in output data queue " & val.ToString & " " & val.GetType.ToString)
                         End If

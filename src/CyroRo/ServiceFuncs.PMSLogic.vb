@@ -690,7 +690,7 @@ Partial Public Class ServiceFuncs
         Public Function GetStatusString() As String
             Return CStr(Status) & " Ticketed funds in " & CStr(TicketedFundsIn) & " CashIn " & CStr(_FundsIn) & " FundsOut " & CStr(_FundsOut) &
                 " Turnover " & CStr(Turnover) & " GameAndSAPWon " & CStr(GameAndSAPWon) & " Winmeters " & CStr(WinsMeter) &
-                " Cashable " & CStr(Cashable) & " Status  " & CStr(Status.ToString)
+                " Cashable " & CStr(Cashable) & " Status  " & Status.ToString
         End Function
 
         Friend ReadOnly Property Dormancy As Dormantimeout

@@ -308,7 +308,7 @@ Partial Public Class ServiceFuncs
                 GamngDiffCount = gc
                 tds += timdiffsecs
                 GamingDiffSeconds = tds
-                AverageGamingDiff = CDbl(tds) / gc
+                AverageGamingDiff = tds / gc
                 ' At 3000 samples the count and total collapse to one sample holding the average.
                 ' E.g. 2999 samples totalling 5998 plus a 2 gives 3000, 6000 and 2, then 1 and 2,
                 ' so later samples move the average faster.

@@ -534,9 +534,9 @@ Partial Public Class ServiceFuncs
                         End If
                         If Not _dictstmg.ContainsKey(CInt(mg.PrimaryKey)) Then
                             SI.LogAlways("added fit" & fit.ToString)
-                            _dictstmg.TryAdd(CInt(mg.PrimaryKey), DirectCast(fit, FundsInTurnoverLGC))
+                            _dictstmg.TryAdd(CInt(mg.PrimaryKey), fit)
                         Else
-                            _dictstmg.TryUpdate((CInt(mg.PrimaryKey)), DirectCast(fit, FundsInTurnoverLGC), _dictstmg(CInt(mg.PrimaryKey)))
+                            _dictstmg.TryUpdate((CInt(mg.PrimaryKey)), fit, _dictstmg(CInt(mg.PrimaryKey)))
                         End If
                     End If
                 Next

@@ -93,7 +93,7 @@ Module StringExtensions
         If aString.Length < len Then
             Return False
         End If
-        Return (aString.Substring(aString.Length - CInt(len))) = (comareobj.ToString.Substring(comareobj.Length - CInt(len)))
+        Return (aString.Substring(aString.Length - len)) = (comareobj.ToString.Substring(comareobj.Length - len))
     End Function
     <Extension()>
     Function IsIPEqual(aString As String, comareobj As String) As Boolean
