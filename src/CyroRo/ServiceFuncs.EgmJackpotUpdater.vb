@@ -528,9 +528,9 @@ Partial Public Class ServiceFuncs
                                 If _amc IsNot Nothing Then
                                     Return _amc.MachineID
                                 Else
-                                    ' A set ACMLogic takes priority. Without one, group machine
-                                    ' type 3 reports the link name instead of the machine ID.
-                                    If EGMMachinetype <> 3 Then
+                                    ' A set ACMLogic takes priority. Without one, a jackpot link
+                                    ' controller reports the link name instead of the machine ID.
+                                    If EGMMachinetype <> MachineTypes.Jackpot_Link_Controller Then
                                         Return _egm.MachineID
                                     Else
                                         Return _egm.LinkName
