@@ -17,9 +17,7 @@ Partial Public Class ServiceFuncs
                     Public Overrides Function GetAMCDict(EgmDict As EgmDictionary) As Dictionary(Of Object, AMC)
 
                         Dim minmax As EgmDictionary.PartialEgmListGetter.Minmax = EgmDict.PartialListGetter.MaxMinvalues
-                        Dim dict = DAL.OBJ.AACurrentMeterData.DB.GetWithGSAPWon(Of AMC)(LastAMCPk, MinLongThreshold, minmax.MinId, minmax.MaxID)
-
-                        Return dict
+                        Return DAL.OBJ.AACurrentMeterData.DB.GetWithGSAPWon(Of AMC)(LastAMCPk, MinLongThreshold, minmax.MinId, minmax.MaxID)
                     End Function
                     ''' <summary>
                     ''' Expects Init to have run; unlike Checkall, this does not build _dict.

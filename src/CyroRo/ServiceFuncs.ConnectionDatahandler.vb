@@ -483,9 +483,7 @@ Partial Public Class ServiceFuncs
                 _AlertData.SetanytihngReceived()
             End Sub
             Public Function ShouldSend(ft As OutputConnectionHandler2.ConImplements.SmsCon.FailType) As Boolean
-                Dim bret = _AlertData.Shouldsend(ft)
-
-                Return bret
+                Return _AlertData.Shouldsend(ft)
             End Function
             Public Sub setAlertSent(ft As OutputConnectionHandler2.ConImplements.SmsCon.FailType)
                 _AlertData.setAlertSent(ft)

@@ -734,9 +734,7 @@ Partial Public Class ServiceFuncs
         ''' </summary>
         Public Overrides Function ToString() As String
             Dim tx = currentruntime - LastRunTime
-            Dim s = " Interruption Time " & tx.Minutes.ToString & "m " & tx.Seconds.ToString & "s "
-
-            Return s
+            Return " Interruption Time " & tx.Minutes.ToString & "m " & tx.Seconds.ToString & "s "
         End Function
     End Class
     Class VSLogic
