@@ -18,11 +18,11 @@ Friend Module Db
         reg.Password = If(Environment.GetEnvironmentVariable("BACKEND_SQL_PASSWORD"), "StandIn#1")
         _done = True
         ' The venue is open round the clock: the service refuses collector readings from ClosingTime to the opening time.
-        Dim opening = DAL.Serv.SiteConfigSettingSv.Inst.ZGetSiteConfig().SiteOpeningDT
-        Scalar("UPDATE SiteConfigSettings SET ClosingTime = @c", New Data.SqlClient.SqlParameter("@c", opening.AddSeconds(-1)))
         ' The service ran until now: a first start on a new database (LastRunTime unset) is an outage, whose first
         ' readings only set each machine's baseline, and whichever test runs first would see no new money.
-        Scalar("UPDATE SiteConfigSettings SET LastRunTime = @t", New Data.SqlClient.SqlParameter("@t", Now))
+        Dim opening = DAL.Serv.SiteConfigSettingSv.Inst.ZGetSiteConfig().SiteOpeningDT
+        Scalar("UPDATE SiteConfigSettings SET ClosingTime = @c, LastRunTime = @t",
+               New Data.SqlClient.SqlParameter("@c", opening.AddSeconds(-1)), New Data.SqlClient.SqlParameter("@t", Now))
         ' The service reads the mail settings once, when it first starts: they point at the SMTP sink.
         Dim smtp = Environment.GetEnvironmentVariable("BACKEND_SMTP_PORT")
         If Not String.IsNullOrEmpty(smtp) Then
