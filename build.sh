@@ -51,7 +51,7 @@ for proj in tests/*/*.Tests.vbproj; do
   grep -q "$name" Backend.slnx || continue
   [ $# -gt 0 ] && [[ " $* " != *" $name "* ]] && continue
   if [ -z "$dll" ] || [ -z "$runner" ]; then echo "$name: not built"; failed=$((failed+1)); continue; fi
-  out=$(cd "$(dirname "$dll")" && timeout 900 xvfb-run -a mono "$runner" "$(basename "$dll")" -noshadow -noappdomain 2>&1)
+  out=$(cd "$(dirname "$dll")" && timeout 900 xvfb-run -a mono "$runner" "$(basename "$dll")" -noshadow -noappdomain -verbose 2>&1)
   echo "$out" | grep -E "\[FAIL\]|Total:" | sed "s/^/$name: /"
   echo "$out" | grep -q "\[FAIL\]" && echo "$out" | grep -A12 "\[FAIL\]" | head -60
   line=$(echo "$out" | grep -E "Total: [0-9]+" | tail -1)

@@ -120,7 +120,8 @@ Public Class AmlAlertTests
                 nm.ReceiveTimeout = 60000
                 SendReadings(port, venue)
                 Dim buf(8191) As Byte
-                While Not msgs().Any()
+                Dim until = Now.AddSeconds(60) ' other alerts may keep coming: reading stops at the deadline too
+                While Not msgs().Any() AndAlso Now < until
                     Dim n = nm.GetStream().Read(buf, 0, buf.Length)
                     If n = 0 Then Exit While
                     got &= Text.Encoding.ASCII.GetString(buf, 0, n)

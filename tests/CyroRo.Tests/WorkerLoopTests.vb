@@ -91,7 +91,8 @@ Public Class WorkerLoopTests
             Using sign = accepted.Result
                 sign.ReceiveTimeout = 30000
                 Dim buf(65535) As Byte
-                While Not got.Contains(want)
+                Dim until = Now.AddSeconds(60) ' the sign gets a summary each worker pass: a wrong one would keep it reading
+                While Not got.Contains(want) AndAlso Now < until
                     Dim n = sign.GetStream().Read(buf, 0, buf.Length)
                     If n = 0 Then Exit While
                     got &= Text.Encoding.ASCII.GetString(buf, 0, n)
@@ -102,6 +103,7 @@ Public Class WorkerLoopTests
             peer.Stop()
             Db.Scalar("DELETE FROM AMConnections WHERE AMConnection_ID = @c", New SqlParameter("@c", conId))
         End Try
+        Assert.Contains(want, got)
         Dim msg = got.Substring(0, got.IndexOf(ChrW(3), got.IndexOf(want)))
         msg = msg.Substring(msg.LastIndexOf(ChrW(3)) + 1)
         Assert.StartsWith("{""Name"":""Daily Fund Movement Summary""", msg)
