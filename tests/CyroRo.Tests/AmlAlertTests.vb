@@ -112,27 +112,20 @@ Public Class AmlAlertTests
         Dim port As Integer
         Dim ws = SiteCollectorTests.StartService(port)
         Dim got = ""
-        Dim msgs = Function() got.Split(ChrW(3)).Reverse().Skip(1).Where(Function(m) m.Contains(venue))
+        Dim msgs = Function(text As String) text.Split(ChrW(3)).Reverse().Skip(1).Where(Function(m) m.Contains(venue))
         Try
             Dim accepted = peer.AcceptTcpClientAsync()
             Assert.True(accepted.Wait(40000), "the service did not connect to the output's peer")
             Using nm = accepted.Result
-                nm.ReceiveTimeout = 60000
                 SendReadings(port, venue)
-                Dim buf(8191) As Byte
-                Dim until = Now.AddSeconds(60) ' other alerts may keep coming: reading stops at the deadline too
-                While Not msgs().Any() AndAlso Now < until
-                    Dim n = nm.GetStream().Read(buf, 0, buf.Length)
-                    If n = 0 Then Exit While
-                    got &= Text.Encoding.ASCII.GetString(buf, 0, n)
-                End While
+                got = SiteCollectorTests.ReadUntil(nm, Function(text) msgs(text).Any())
             End Using
         Finally
             ws.StopMe()
             peer.Stop()
             Db.Scalar("DELETE FROM AMConnections WHERE AMName = @n", New SqlParameter("@n", "NM " & venue))
         End Try
-        Dim alert = Newtonsoft.Json.Linq.JObject.Parse(msgs().Single())
+        Dim alert = Newtonsoft.Json.Linq.JObject.Parse(msgs(got).Single())
         Assert.Equal("SELTETO", CStr(alert("CustomIdentifier")))
         Assert.Equal("66554433", CStr(alert("GMID")))
         Assert.Equal(NMPApp.AlertdataType.RatingExceed.ToString(), CStr(alert("AlertType")))

@@ -29,14 +29,8 @@ Public Class PassThroughTests
             Assert.True(accepted.Wait(40000), "the service did not connect to the pass-through peer")
             Using fwd = accepted.Result, c As New TcpClient("127.0.0.1", port)
                 c.ReceiveTimeout = 5000
-                fwd.ReceiveTimeout = 10000
                 Assert.Equal(CByte(6), SiteCollectorTests.SendFrame(c, json))
-                Dim buf(4095) As Byte
-                While Not got.Contains(json)
-                    Dim n = fwd.GetStream().Read(buf, 0, buf.Length)
-                    If n = 0 Then Exit While
-                    got &= Text.Encoding.ASCII.GetString(buf, 0, n)
-                End While
+                got = SiteCollectorTests.ReadUntil(fwd, Function(text) text.Contains(json))
             End Using
         Finally
             ws.StopMe()
@@ -67,14 +61,8 @@ Public Class PassThroughTests
             Dim accepted = peer.AcceptTcpClientAsync()
             Assert.True(accepted.Wait(40000), "the service did not connect to the member pass-through peer")
             Using fwd = accepted.Result, c As New TcpClient("127.0.0.1", inPort)
-                fwd.ReceiveTimeout = 10000
                 c.GetStream().Write(Text.Encoding.ASCII.GetBytes(line), 0, line.Length)
-                Dim buf(4095) As Byte
-                While Not got.Contains(line)
-                    Dim n = fwd.GetStream().Read(buf, 0, buf.Length)
-                    If n = 0 Then Exit While
-                    got &= Text.Encoding.ASCII.GetString(buf, 0, n)
-                End While
+                got = SiteCollectorTests.ReadUntil(fwd, Function(text) text.Contains(line))
             End Using
         Finally
             ws.StopMe()

@@ -15,6 +15,20 @@ Public Class SiteCollectorTests
         Return p
     End Function
 
+    ' What a peer reads until done says it is enough, the link closes or 60 s pass. The wait is the task's: a blocking
+    ' Read's ReceiveTimeout starts again each time Mono's runtime interrupts the read, so it may never end.
+    Friend Shared Function ReadUntil(peer As TcpClient, done As Func(Of String, Boolean)) As String
+        Dim got = ""
+        Dim buf(65535) As Byte
+        Dim until = Now.AddSeconds(60)
+        While Not done(got) AndAlso Now < until
+            Dim read = peer.GetStream().ReadAsync(buf, 0, buf.Length)
+            If Not read.Wait(CInt(Math.Max(0, (until - Now).TotalMilliseconds))) OrElse read.Result = 0 Then Exit While
+            got &= Text.Encoding.ASCII.GetString(buf, 0, read.Result)
+        End While
+        Return got
+    End Function
+
     ' The service as its host starts it (WinServiceInit: Init, then the start-up functions), listening on the registry's
     ' IPAddress/ListeningPort (a free port of 127.0.0.1).
     Friend Shared Function StartService(ByRef port As Integer) As SQLLib.Serv.Init.WinServiceInit

@@ -89,14 +89,7 @@ Public Class WorkerLoopTests
             Assert.True(accepted.Wait(40000), "the service did not connect to the sign")
             SendReadings(port, venue)
             Using sign = accepted.Result
-                sign.ReceiveTimeout = 30000
-                Dim buf(65535) As Byte
-                Dim until = Now.AddSeconds(60) ' the sign gets a summary each worker pass: a wrong one would keep it reading
-                While Not got.Contains(want) AndAlso Now < until
-                    Dim n = sign.GetStream().Read(buf, 0, buf.Length)
-                    If n = 0 Then Exit While
-                    got &= Text.Encoding.ASCII.GetString(buf, 0, n)
-                End While
+                got = SiteCollectorTests.ReadUntil(sign, Function(text) text.Contains(want))
             End Using
         Finally
             ws.StopMe()
