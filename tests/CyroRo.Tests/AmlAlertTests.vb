@@ -28,7 +28,6 @@ Public Class AmlAlertTests
     ' payout; they rate 6.
     Friend Shared Sub SendReadings(port As Integer, venue As String)
         Using c As New Sockets.TcpClient("127.0.0.1", port)
-            c.ReceiveTimeout = 5000
             For i = 1 To 2
                 Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""66554433""," &
                            """from.venueId"":""" & venue & """,""from.egmElectronicId"":""66554433""," &

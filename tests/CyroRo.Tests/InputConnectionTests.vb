@@ -147,7 +147,6 @@ Public Class InputConnectionTests
             Dim accepted = peer.AcceptTcpClientAsync()
             Assert.True(accepted.Wait(40000), "the service did not connect to the card peer")
             Using c As New TcpClient("127.0.0.1", collectorPort)
-                c.ReceiveTimeout = 5000
                 Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""67" & tag.Substring(0, 4) & """," &
                            """from.venueId"":""" & venue & """,""from.egmElectronicId"":""67" & tag.Substring(0, 4) & """," &
                            """from.updatedTime"":""" & SiteCollectorTests.UpdatedTime() & """}"

@@ -27,7 +27,6 @@ Public Class JackpotTests
         Dim q = Function(sql As String) CLng(Db.Scalar(sql, New SqlParameter("@l", levelId)))
         Try
             Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
-                c.ReceiveTimeout = 5000
                 Dim json = "{""Name"":""JackpotGroupMeterReading"",""MsgTypeName"":""JackpotGroupMeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""77665544""," &
                            """from.venueId"":""" & venue & """,""from.egmElectronicId"":""77665544""," &
                            """from.updatedTime"":""" & Now.ToString("dd/MM/yyyy HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & """," &

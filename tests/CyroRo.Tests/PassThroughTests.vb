@@ -28,7 +28,6 @@ Public Class PassThroughTests
             Dim accepted = peer.AcceptTcpClientAsync()
             Assert.True(accepted.Wait(40000), "the service did not connect to the pass-through peer")
             Using fwd = accepted.Result, c As New TcpClient("127.0.0.1", port)
-                c.ReceiveTimeout = 5000
                 Assert.Equal(CByte(6), SiteCollectorTests.SendFrame(c, json))
                 got = SiteCollectorTests.ReadUntil(fwd, Function(text) text.Contains(json))
             End Using

@@ -67,7 +67,6 @@ Public Class PlaySafeAlertTests
         Dim ws = SiteCollectorTests.StartService(port)
         Try
             Using c As New Net.Sockets.TcpClient("127.0.0.1", port)
-                c.ReceiveTimeout = 5000
                 For i = 1 To 2
                     Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""V" & tag & """,""egmElectronicId"":""" & machine & """,""from.venueId"":""V" & tag & """," &
                                """from.egmElectronicId"":""" & machine & """,""from.updatedTime"":""" & Now.AddMinutes(i - 10).ToString("dd/MM/yyyy HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & """," &

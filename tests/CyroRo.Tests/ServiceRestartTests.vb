@@ -28,7 +28,6 @@ Public Class ServiceRestartTests
         Dim ws = SiteCollectorTests.StartService(port)
         Try
             Using c As New TcpClient("127.0.0.1", port)
-                c.ReceiveTimeout = 5000
                 For Each r In readings
                     Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & _venue & """,""egmElectronicId"":""" & r.Item1 & """," &
                                """from.venueId"":""" & _venue & """,""from.egmElectronicId"":""" & r.Item1 & """," &

@@ -43,12 +43,15 @@ Public Class SiteCollectorTests
         Return ws
     End Function
 
-    ' A collector's frame: the event byte (DataSent), the event time, the JSON, ETX; returns the service's reply byte.
+    ' A collector's frame: the event byte (DataSent), the event time, the JSON, ETX; returns the service's reply byte,
+    ' waited for 5 s on the read task (see ReadUntil).
     Friend Shared Function SendFrame(c As TcpClient, json As String) As Byte
         Dim frame = {CByte(NMPApp.DataEvent.DataSent)}.Concat(Text.Encoding.ASCII.GetBytes(Now.ToString(CR.DateFMT.LongDate) & json)).Concat({CByte(3)}).ToArray()
         c.GetStream().Write(frame, 0, frame.Length)
         Dim reply(0) As Byte
-        Assert.Equal(1, c.GetStream().Read(reply, 0, 1))
+        Dim read = c.GetStream().ReadAsync(reply, 0, 1)
+        Assert.True(read.Wait(5000), "the service did not reply to the frame")
+        Assert.Equal(1, read.Result)
         Return reply(0)
     End Function
 
@@ -65,7 +68,6 @@ Public Class SiteCollectorTests
         Dim ws = StartService(port)
         Try
             Using c As New TcpClient("127.0.0.1", port)
-                c.ReceiveTimeout = 5000
                 Dim json = "{""MsgTypeName"":""MeterReading"",""from.venueId"":""V1"",""from.egmElectronicId"":""123456""," &
                            """from.updatedTime"":""" & UpdatedTime() & """}"
                 Assert.Equal(CByte(6), SendFrame(c, json))
@@ -89,7 +91,6 @@ Public Class SiteCollectorTests
         Dim ws = StartService(port)
         Try
             Using c As New TcpClient("127.0.0.1", port)
-                c.ReceiveTimeout = 5000
                 For i = 1 To 3
                     Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""55443322""," &
                                """from.venueId"":""" & venue & """,""from.egmElectronicId"":""55443322""," &
@@ -138,7 +139,6 @@ Public Class SiteCollectorTests
         Dim ws = StartService(port)
         Try
             Using c As New TcpClient("127.0.0.1", port)
-                c.ReceiveTimeout = 5000
                 Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""44332211""," &
                            """from.venueId"":""" & venue & """,""from.egmElectronicId"":""44332211""," &
                            """from.updatedTime"":""" & UpdatedTime() & """,""protocol.FundsIn.Debit.NonElectronic"":5000," &

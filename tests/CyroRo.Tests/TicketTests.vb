@@ -36,7 +36,6 @@ Public Class TicketTests
         Dim ws = SiteCollectorTests.StartService(port)
         Try
             Using c As New TcpClient("127.0.0.1", port)
-                c.ReceiveTimeout = 5000
                 ' Each machine's first reading is its base (301 holds 12.50 credit); the second moves its meters by the ticket.
                 Dim play = ",""protocol.GamePlay.Credit.Turnover"":1000,""protocol.GamePlay.NonMonetary.GamesPlayedCount"":10,""protocol.Credit.Credit.Cashable"":"
                 Dim frames = {({"301", play & "1250"}), ({"302", play & "0"}),

@@ -21,7 +21,6 @@ Public Class WorkerLoopTests
     ' Two readings of machine 77665544: the second adds 5000.00 in and pays 3000.00 out by handpay/voucher.
     Private Shared Sub SendReadings(port As Integer, venue As String)
         Using c As New TcpClient("127.0.0.1", port)
-            c.ReceiveTimeout = 5000
             For i = 0 To 1
                 Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""77665544""," &
                            """from.venueId"":""" & venue & """,""from.egmElectronicId"":""77665544""," &
