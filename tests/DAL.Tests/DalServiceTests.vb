@@ -135,4 +135,22 @@ Public Class DalServiceTests
         Assert.True(DAL.Serv.TempMemSessDirectSv.Inst.SaveObject(ms))
         Assert.Equal(TimeSpan.FromMinutes(40), DAL.Serv.TempMemSessDirectSv.Inst.GetOneByPk(ms.PrimaryKey).TimeAtMachine)
     End Sub
+
+    Private Shared Function NewWgdsOfSessions(ParamArray sessions() As Long) As Integer
+        Dim egm = New Random().Next(100000, 999999)
+        For Each sess In sessions
+            Assert.True(DAL.Serv.WGDSv.Inst.SaveObject(New DAL.OBJ.WatchGroupDataDirect With {.EGM_ID = egm, .Session_ID = sess, .UpdateTime = #3/1/2024 10:00:00 AM#.AddHours(sess)}))
+        Next
+        Return egm
+    End Function
+
+    <Fact>
+    Public Sub LastBeforeSessionIsTheRecordJustBeforeIt()
+        Assert.Equal(2L, DAL.Serv.WGDSv.Inst.ZGetLastBeforeSession(3, NewWgdsOfSessions(1, 2, 4)).Session_ID)
+    End Sub
+
+    <Fact>
+    Public Sub NextAfterSessionIsTheRecordJustAfterIt()
+        Assert.Equal(4L, DAL.Serv.WGDSv.Inst.ZGetNextAfterSession(3, NewWgdsOfSessions(2, 4, 5)).Session_ID)
+    End Sub
 End Class

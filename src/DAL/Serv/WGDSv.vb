@@ -237,15 +237,15 @@ Public Class WGDSv
     End Function
 
     ''' <summary>
-    ''' Ascending key order with Top 1 picks the lowest-keyed record on the machine whose session id
-    ''' is below session_id.
+    ''' Descending key order with Top 1 picks the highest-keyed record on the machine whose session
+    ''' id is below session_id.
     ''' </summary>
     Public Function ZGetLastBeforeSession(session_id As Long, egmpk As Integer) As OBJ.WatchGroupDataDirect
         Dim ji As SqlLib.SqlObject.JoinInfo = Me.GetNewJoin
         ji.Top(1)
         ji.WhereLess(prop.Session_ID, session_id)
         ji.Where(prop.EGM_ID, egmpk)
-        ji.OrderAscending(prop.PrimaryKey)
+        ji.OrderDescending(prop.PrimaryKey)
 
         Dim fnds As IList = Me.GetListFromQuery(ji.GetMe)
         If fnds.Count > 0 Then
@@ -256,15 +256,15 @@ Public Class WGDSv
         End If
     End Function
     ''' <summary>
-    ''' Descending key order with Top 1 picks the highest-keyed record on the machine whose session
-    ''' id is above session_id.
+    ''' Ascending key order with Top 1 picks the lowest-keyed record on the machine whose session id
+    ''' is above session_id.
     ''' </summary>
     Public Function ZGetNextAfterSession(session_id As Long, egmpk As Integer) As OBJ.WatchGroupDataDirect
         Dim ji As SqlLib.SqlObject.JoinInfo = Me.GetNewJoin
         ji.Top(1)
         ji.WhereGreater(prop.Session_ID, session_id)
         ji.Where(prop.EGM_ID, egmpk)
-        ji.OrderDescending(prop.PrimaryKey)
+        ji.OrderAscending(prop.PrimaryKey)
 
         Dim fnds As IList = Me.GetListFromQuery(ji.GetMe)
         If fnds.Count > 0 Then
