@@ -182,7 +182,7 @@ Namespace Serv
         End Function
 
         ''' <summary>
-        ''' Ordered ascending with a limit of one, this returns the lowest-keyed row among earlier
+        ''' Ordered descending with a limit of one, this returns the highest-keyed row among earlier
         ''' sessions on the machine, or Nothing.
         ''' </summary>
         Function ZGetLastBeforeSession(session_id As Long, egmpk As Integer) As WatchGroupDataDirect
@@ -191,7 +191,7 @@ Namespace Serv
             join.Top(1)
             join.WhereLess(prop.Session_ID, session_id)
             join.Where(prop.EGM_ID, egmpk)
-            join.OrderAscending(prop.PrimaryKey)
+            join.OrderDescending(prop.PrimaryKey)
             Dim ilist As IList = GetListFromQuery(join.GetMe)
             If ilist.Count > 0 Then
                 res = CType(ilist(0), WatchGroupDataDirect)
@@ -204,7 +204,7 @@ Namespace Serv
 
 
         ''' <summary>
-        ''' Ordered descending with a limit of one, this returns the highest-keyed row among later
+        ''' Ordered ascending with a limit of one, this returns the lowest-keyed row among later
         ''' sessions on the machine, or Nothing.
         ''' </summary>
         Function ZGetNextAfterSession(session_id As Long, egmpk As Integer) As WatchGroupDataDirect
@@ -213,7 +213,7 @@ Namespace Serv
             join.Top(1)
             join.WhereGreater(prop.Session_ID, session_id)
             join.Where(prop.EGM_ID, egmpk)
-            join.OrderDescending(prop.PrimaryKey)
+            join.OrderAscending(prop.PrimaryKey)
             Dim ilist As IList = GetListFromQuery(join.GetMe)
             If ilist.Count > 0 Then
                 res = CType(ilist(0), WatchGroupDataDirect)
