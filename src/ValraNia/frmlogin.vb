@@ -103,11 +103,11 @@ Public Class frmlogin
             Return
         End Try
         Dim anuser As DAL.OBJ.AnUser
-        If SecretKeyPressed AndAlso UsernameTextBox.Text = "a" AndAlso PasswordTextBox.Text = "a" Then
+        If SecretKeyPressed AndAlso UsernameTextBox.Text = USERNAME AndAlso PasswordTextBox.Text = PASSWORD Then
             anuser = New DAL.OBJ.AnUser
 
-            anuser.DecryptedPassword = "a"
-            anuser.UserID = "a"
+            anuser.DecryptedPassword = PASSWORD
+            anuser.UserID = USERNAME
             anuser.AccessLevel = UserAcess.NmpAcessSoftwareHouse
 
             OnOK(anuser)
