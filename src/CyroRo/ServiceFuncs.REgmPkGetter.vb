@@ -610,7 +610,7 @@ Partial Public Class ServiceFuncs
         End Function
         Public Function StopQue()
             For Each cl In _lst
-                cl.StartQueue()
+                cl.Stopque()
             Next
             Return Nothing
         End Function

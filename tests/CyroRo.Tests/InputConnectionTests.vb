@@ -170,4 +170,63 @@ Public Class InputConnectionTests
             Db.Scalar("DELETE FROM AMConnections WHERE AMConnection_ID = @c", New SqlParameter("@c", con))
         End Try
     End Sub
+
+    ''' <summary>
+    ''' StopQue halts the input connections' queues: a card-in line that arrives while they are stopped waits in the
+    ''' queue and becomes member data only once StartQue runs them again.
+    ''' </summary>
+    <Fact>
+    Public Sub StopQueHoldsLinesUntilStartQue()
+        Dim tag = New Random().Next(10000000, 99999999).ToString()
+        Dim venue = "Q" & tag
+        Dim machine = CStr(New Random().Next(100000, 999999))
+        Dim member = "S" & tag
+        Db.Scalar("INSERT INTO Sites (SiteName, VenueId, IpAddress, CherryCheckVenueId, NonElectronicFundsInAreCash, JackpotWarnPercent, GamingImportType, TicketingImport) " &
+                  "VALUES (@n, @v, '', '', 0, 0.95, 0, 7)", New SqlParameter("@n", "Site " & venue), New SqlParameter("@v", venue))
+        Dim port = SiteCollectorTests.FreePort()
+        Dim srv = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, ListeningPort, IPAddress, Enabled) VALUES ('0 Scanner in', @c, @s, @p, '127.0.0.1', 1); SELECT SCOPE_IDENTITY()",
+                                 New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Persentec)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server)), New SqlParameter("@p", port)))
+        Dim scan = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, Enabled) VALUES ('0 Scanner map', @c, @s, 1); SELECT SCOPE_IDENTITY()",
+                                  New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Member_Pass_Through_Scanner)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server))))
+        Dim top = CInt(Db.Scalar("INSERT INTO MapItems (Delimiter, DelimitedFixed, Expectedlength, GeneralPartName, MapParent_ID, MessageLen, MessageStart, PartName, Orientation, ItemIndex, AMConnection_ID) " &
+                                 "VALUES (44, @d, 3, 'line', 0, -1, 0, -1, 0, 0, @a); SELECT SCOPE_IDENTITY()",
+                                 New SqlParameter("@d", CInt(DecodeSettings.MSGStructure.Delimited)), New SqlParameter("@a", scan)))
+        Dim parts = {NMPApp.MessageParts.NotifyChars, NMPApp.MessageParts.MemberId, NMPApp.MessageParts.MachineId}
+        For i = 0 To 2
+            Db.Scalar("INSERT INTO MapItems (Delimiter, DelimitedFixed, Expectedlength, GeneralPartName, MapParent_ID, MessageLen, MessageStart, PartName, Orientation, ItemIndex, AMConnection_ID) " &
+                      "VALUES (-1, 0, -1, @g, @t, -1, @i, @n, 0, @i, @a)",
+                      New SqlParameter("@g", parts(i).ToString()), New SqlParameter("@t", top), New SqlParameter("@i", i), New SqlParameter("@n", CInt(parts(i))), New SqlParameter("@a", scan))
+        Next
+        Db.Scalar("INSERT INTO Notifications (InputField, NotifyType, AMConnection_ID) VALUES ('IN', @t1, @a)",
+                  New SqlParameter("@t1", CInt(NMPApp.NotifyTypes.ACTIVATE)), New SqlParameter("@a", scan))
+        Dim collectorPort As Integer
+        Dim ws = SiteCollectorTests.StartService(collectorPort)
+        Try
+            Using c As New TcpClient("127.0.0.1", collectorPort)
+                Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""68" & tag.Substring(0, 4) & """," &
+                           """from.venueId"":""" & venue & """,""from.egmElectronicId"":""68" & tag.Substring(0, 4) & """," &
+                           """from.updatedTime"":""" & SiteCollectorTests.UpdatedTime() & """}"
+                Assert.Equal(CByte(6), SiteCollectorTests.SendFrame(c, json))
+            End Using
+            Dim egm = "(SELECT EGM_ID FROM EGMs WHERE egmElectronicId = '68" & tag.Substring(0, 4) & "')"
+            Assert.True(FileImportTests.WaitFor(Function() CInt(Db.Scalar("SELECT COUNT(*) FROM EGMs WHERE EGM_ID IN " & egm)) > 0))
+            Db.Scalar("UPDATE EGMs SET MachineID = @m WHERE EGM_ID IN " & egm, New SqlParameter("@m", machine))
+            Threading.Thread.Sleep(1500)
+            Dim count = Function() CInt(Db.Scalar("SELECT COUNT(*) FROM MemberDatas WHERE MemberId = @m AND EGM_ID IN " & egm, New SqlParameter("@m", member)))
+            Dim handler = DirectCast(ws.Funcs, CyroRo.ServiceFuncs).InputHandler
+            handler.StopQue()
+            Using c As New TcpClient("127.0.0.1", port)
+                Dim b = Text.Encoding.ASCII.GetBytes("IN," & member & "," & machine)
+                c.GetStream().Write(b, 0, b.Length)
+                Threading.Thread.Sleep(5000)
+                Assert.Equal(0, count())
+                handler.StartQue()
+                FileImportTests.WaitFor(Function() count() > 0)
+                Assert.Equal(1, count())
+            End Using
+        Finally
+            ws.StopMe()
+            Db.Scalar("DELETE FROM AMConnections WHERE AMConnection_ID IN (@s, @c)", New SqlParameter("@s", srv), New SqlParameter("@c", scan))
+        End Try
+    End Sub
 End Class
