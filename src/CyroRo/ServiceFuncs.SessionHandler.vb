@@ -593,14 +593,14 @@ Partial Public Class ServiceFuncs
                 ''' <summary>
                 ''' A lock card that falls between sessions, together with its linked card, is taken
                 ''' out of the chain by skipping two entries. When it is at the head, the head moves
-                ''' past both.
+                ''' past both. crd is left on the card after the pair, for the walk to go on from.
                 ''' </summary>
-                Private Function FindBetweenSessions(crd As Temp.TMemberInfo, sess As Temp.TSessDirLogic, parentcd As Temp.TMemberInfo) As Boolean
+                Private Function FindBetweenSessions(ByRef crd As Temp.TMemberInfo, sess As Temp.TSessDirLogic, parentcd As Temp.TMemberInfo) As Boolean
                     If crd.NotifyType = NotifyTypes.LockCard AndAlso sess.IsBetweenSessions(crd, crd.LinkedCard) Then
                         If parentcd IsNot Nothing Then
                             crd = parentcd.RemovePrevprev
                         Else
-                            _currentCard = crd.GetPrevprev
+                            _currentCard = crd.Previous?.Previous
                             crd = _currentCard
                         End If
                         Return True
@@ -649,7 +649,7 @@ Partial Public Class ServiceFuncs
                                 'crd cant be nothing in this loop.
                                 If parentcd IsNot Nothing Then crd = parentcd.Previous
                             End If
-                        ElseIf crd IsNot Nothing Then
+                        ElseIf Not bAllow Then
                             crd = crd.Previous
                         End If
                         level += 1
