@@ -208,7 +208,7 @@ Partial Public Class ServiceFuncs
                 Dim cont As DAL.OBJ.EGM = EGMSv.Inst.MI_GetFromSiteandGMID(site, controller_gmid)
                 Dim mgdef As MachineGroup = MachineGroupSv.Inst.MI_GetDefaultForSite(site, MachineTypes.Link)
                 If cont IsNot Nothing Then
-                    UpdateController(cont, mgdef, egmach, site, 1)
+                    cont.SaveObjectProps(UpdateController(cont, mgdef, egmach, site, 1))
                 Else
                     ' A controller not yet in the site is created as a Link machine and counted as
                     ' a new EGM in ii.

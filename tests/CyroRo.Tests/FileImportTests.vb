@@ -93,4 +93,43 @@ Public Class FileImportTests
             Db.Scalar("DELETE FROM ImportSpecs WHERE ImportSpec_ID = @s", New SqlParameter("@s", spec))
         End Try
     End Sub
+
+    ''' <summary>
+    ''' An EGM list line that names a link controller the site already has (its GMID and serial in the Link 1 columns):
+    ''' the controller row becomes a Link machine with the line's serial.
+    ''' </summary>
+    <Fact>
+    Public Sub EgmListLineUpdatesItsExistingController()
+        Dim tag = New Random().Next(10000000, 99999999).ToString()
+        Dim reg As New NMPApp.AmRegistry
+        reg.VenuePrefix = "vp-"
+        Dim venue = "L" & tag
+        Dim dir = NewFolder()
+        Dim site = CInt(Db.Scalar("INSERT INTO Sites (SiteName, VenueId, IpAddress, CherryCheckVenueId, NonElectronicFundsInAreCash, JackpotWarnPercent, GamingImportType, TicketingImport) " &
+                                  "VALUES (@n, @v, '', '', 0, 0.95, 0, 7); SELECT SCOPE_IDENTITY()", New SqlParameter("@n", "Site " & venue), New SqlParameter("@v", "vp-" & venue)))
+        Dim controller = "79" & tag.Substring(0, 4)
+        Db.Scalar("INSERT INTO EGMs (egmElectronicId, MachineType, SerialNo, Site_ID) VALUES (@g, @t, 'OLD', @s)",
+                  New SqlParameter("@g", controller), New SqlParameter("@t", CInt(NMPApp.MachineTypes.Slot)), New SqlParameter("@s", site))
+        Dim spec = CInt(Db.Scalar("INSERT INTO ImportSpecs (SpecName, ColDelimiter, RowDelimiter, FileExtension, ImportDirectory, LastLine, FileStartLine, ActiveDescription, ColumnNameIndex, ImportType) " &
+                                  "VALUES ('EGM list', 44, 0, 'csv', @d, -1, 1, 'Active', 0, @t); SELECT SCOPE_IDENTITY()",
+                                  New SqlParameter("@d", dir), New SqlParameter("@t", CInt(NMPApp.ImportTypes.EGMimport))))
+        Dim cols = {NMPApp.EGMImportColumns.GMID, NMPApp.EGMImportColumns.Floor_Number, NMPApp.EGMImportColumns.Venue_ID, NMPApp.EGMImportColumns.Link1_ID, NMPApp.EGMImportColumns.Link1_Serial}
+        For i = 0 To cols.Length - 1
+            Db.Scalar("INSERT INTO ImportCols (ImportSpec_ID, ColIndex, ColType, ConvertToInteger) VALUES (@s, @i, @t, 0)",
+                      New SqlParameter("@s", spec), New SqlParameter("@i", i), New SqlParameter("@t", CInt(cols(i))))
+        Next
+        Dim file = "Egms_" & tag & ".csv"
+        IO.File.WriteAllLines(IO.Path.Combine(dir, file), {"GMID,Floor,Venue,Link,LinkSerial", "78" & tag.Substring(0, 4) & ",103," & venue & "," & controller & ",NEW"})
+        Dim port As Integer
+        Dim ws = SiteCollectorTests.StartService(port)
+        Try
+            Assert.True(WaitFor(Function() IO.File.Exists(IO.Path.Combine(dir, "ArchiveFiles", file))))
+            Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM EGMs WHERE Site_ID = @s AND egmElectronicId = @g AND SerialNo = 'NEW' AND MachineType = @t",
+                                           New SqlParameter("@s", site), New SqlParameter("@g", controller), New SqlParameter("@t", CInt(NMPApp.MachineTypes.Link)))))
+        Finally
+            ws.StopMe()
+            Db.Scalar("DELETE FROM ImportCols WHERE ImportSpec_ID = @s", New SqlParameter("@s", spec))
+            Db.Scalar("DELETE FROM ImportSpecs WHERE ImportSpec_ID = @s", New SqlParameter("@s", spec))
+        End Try
+    End Sub
 End Class
