@@ -877,10 +877,10 @@ Partial Public Class ServiceFuncs
                                 Dim lst = DAL.Serv.TempWgdDataDirectSv.Inst.ZGetBySession(sessionId)
 
                                 ' Totals are reset before summing so the new object holds only
-                                ' this session's record values.
+                                ' this session's records and their values.
                                 .Clear()
                                 For Each wgd In lst
-                                    .AddToTotals(wgd)
+                                    .AddWgd(wgd)
                                 Next
 
                                 ._lstad = DAL.Serv.AlertDataSv.Inst.ZGgetBySession(sessionId)

@@ -1,0 +1,34 @@
+Imports System.Data.SqlClient
+
+Public Class SessionDataTests
+    Public Sub New()
+        Db.UseStandIn()
+    End Sub
+
+    ''' <summary>
+    ''' A stored session that follows an earlier one (its PrevSession_ID), each with watch-group records: the session's
+    ''' data built from the database with its earlier sessions holds the earlier session's records too.
+    ''' </summary>
+    <Fact>
+    Public Sub EarlierSessionBuiltFromTheDatabaseHoldsItsRecords()
+        Dim prev = 9800000L + New Random().Next(1, 99999) * 2
+        Dim cur = prev + 1
+        Dim t0 = Now.AddHours(-2)
+        Db.Scalar("INSERT INTO TempSess (Session_ID, PrevSession_ID, EGM_ID, FirstUpdate, LastUpdate) VALUES (@p, 0, -1, @t0, @t1), (@c, @p, -1, @t2, @t3)",
+                  New SqlParameter("@p", prev), New SqlParameter("@c", cur), New SqlParameter("@t0", t0), New SqlParameter("@t1", t0.AddMinutes(10)),
+                  New SqlParameter("@t2", t0.AddMinutes(11)), New SqlParameter("@t3", t0.AddMinutes(20)))
+        Db.Scalar("INSERT INTO TempWGDatas (EGM_ID, Session_ID, UpdateTime, Turnover) VALUES (-1, @p, @t0, 100), (-1, @p, @t1, 200), (-1, @c, @t2, 300)",
+                  New SqlParameter("@p", prev), New SqlParameter("@c", cur), New SqlParameter("@t0", t0), New SqlParameter("@t1", t0.AddMinutes(10)),
+                  New SqlParameter("@t2", t0.AddMinutes(11)))
+        Dim port As Integer
+        Dim ws = SiteCollectorTests.StartService(port)
+        Try
+            Dim sd = CyroRo.ServiceFuncs.Overriders.Temp.TSessDirLogic.TempSData2.BuildFromDatabase(cur, -1)
+            sd.BuildPrevious()
+            Assert.True(sd.HasPrevioussession)
+            Assert.Equal(3, sd.FirstAd.AddWGDToList().Count)
+        Finally
+            ws.StopMe()
+        End Try
+    End Sub
+End Class
