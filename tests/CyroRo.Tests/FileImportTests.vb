@@ -20,6 +20,20 @@ Public Class FileImportTests
     End Function
 
     ''' <summary>
+    ''' An EGM import spec on dir (comma columns as cols, one header line); returns its ImportSpec_ID.
+    ''' </summary>
+    Private Shared Function AddEgmImportSpec(dir As String, cols As NMPApp.EGMImportColumns()) As Integer
+        Dim spec = CInt(Db.Scalar("INSERT INTO ImportSpecs (SpecName, ColDelimiter, RowDelimiter, FileExtension, ImportDirectory, LastLine, FileStartLine, ActiveDescription, ColumnNameIndex, ImportType) " &
+                                  "VALUES ('EGM list', 44, 0, 'csv', @d, -1, 1, 'Active', 0, @t); SELECT SCOPE_IDENTITY()",
+                                  New SqlParameter("@d", dir), New SqlParameter("@t", CInt(NMPApp.ImportTypes.EGMimport))))
+        For i = 0 To cols.Length - 1
+            Db.Scalar("INSERT INTO ImportCols (ImportSpec_ID, ColIndex, ColType, ConvertToInteger) VALUES (@s, @i, @t, 0)",
+                      New SqlParameter("@s", spec), New SqlParameter("@i", i), New SqlParameter("@t", CInt(cols(i))))
+        Next
+        Return spec
+    End Function
+
+    ''' <summary>
     ''' A file-input connection (its AMCFileMapInfo gives the folder, *.csv, the header line count and the site; the
     ''' connection gives the date format): a ticket file dropped in the folder (recorded time, barcode, machine,
     ''' amount, NULL for a ticket out) becomes a TempGlobalGamings row of the site's venue, and the file moves to the
@@ -69,14 +83,7 @@ Public Class FileImportTests
         Dim dir = NewFolder()
         Dim site = CInt(Db.Scalar("INSERT INTO Sites (SiteName, VenueId, IpAddress, CherryCheckVenueId, NonElectronicFundsInAreCash, JackpotWarnPercent, GamingImportType, TicketingImport) " &
                                   "VALUES (@n, @v, '', '', 0, 0.95, 0, 7); SELECT SCOPE_IDENTITY()", New SqlParameter("@n", "Site " & venue), New SqlParameter("@v", "vp-" & venue)))
-        Dim spec = CInt(Db.Scalar("INSERT INTO ImportSpecs (SpecName, ColDelimiter, RowDelimiter, FileExtension, ImportDirectory, LastLine, FileStartLine, ActiveDescription, ColumnNameIndex, ImportType) " &
-                                  "VALUES ('EGM list', 44, 0, 'csv', @d, -1, 1, 'Active', 0, @t); SELECT SCOPE_IDENTITY()",
-                                  New SqlParameter("@d", dir), New SqlParameter("@t", CInt(NMPApp.ImportTypes.EGMimport))))
-        Dim cols = {NMPApp.EGMImportColumns.GMID, NMPApp.EGMImportColumns.Floor_Number, NMPApp.EGMImportColumns.Game_Name, NMPApp.EGMImportColumns.Venue_ID}
-        For i = 0 To cols.Length - 1
-            Db.Scalar("INSERT INTO ImportCols (ImportSpec_ID, ColIndex, ColType, ConvertToInteger) VALUES (@s, @i, @t, 0)",
-                      New SqlParameter("@s", spec), New SqlParameter("@i", i), New SqlParameter("@t", CInt(cols(i))))
-        Next
+        Dim spec = AddEgmImportSpec(dir, {NMPApp.EGMImportColumns.GMID, NMPApp.EGMImportColumns.Floor_Number, NMPApp.EGMImportColumns.Game_Name, NMPApp.EGMImportColumns.Venue_ID})
         Dim file = "Egms_" & tag & ".csv"
         IO.File.WriteAllLines(IO.Path.Combine(dir, file), {"GMID,Floor,Game,Venue", "71" & tag.Substring(0, 4) & ",101,Lucky Dragon," & venue, "72" & tag.Substring(0, 4) & ",102,Gold Coins," & venue})
         Dim port As Integer
@@ -110,14 +117,7 @@ Public Class FileImportTests
         Dim controller = "79" & tag.Substring(0, 4)
         Db.Scalar("INSERT INTO EGMs (egmElectronicId, MachineType, SerialNo, Site_ID) VALUES (@g, @t, 'OLD', @s)",
                   New SqlParameter("@g", controller), New SqlParameter("@t", CInt(NMPApp.MachineTypes.Slot)), New SqlParameter("@s", site))
-        Dim spec = CInt(Db.Scalar("INSERT INTO ImportSpecs (SpecName, ColDelimiter, RowDelimiter, FileExtension, ImportDirectory, LastLine, FileStartLine, ActiveDescription, ColumnNameIndex, ImportType) " &
-                                  "VALUES ('EGM list', 44, 0, 'csv', @d, -1, 1, 'Active', 0, @t); SELECT SCOPE_IDENTITY()",
-                                  New SqlParameter("@d", dir), New SqlParameter("@t", CInt(NMPApp.ImportTypes.EGMimport))))
-        Dim cols = {NMPApp.EGMImportColumns.GMID, NMPApp.EGMImportColumns.Floor_Number, NMPApp.EGMImportColumns.Venue_ID, NMPApp.EGMImportColumns.Link1_ID, NMPApp.EGMImportColumns.Link1_Serial}
-        For i = 0 To cols.Length - 1
-            Db.Scalar("INSERT INTO ImportCols (ImportSpec_ID, ColIndex, ColType, ConvertToInteger) VALUES (@s, @i, @t, 0)",
-                      New SqlParameter("@s", spec), New SqlParameter("@i", i), New SqlParameter("@t", CInt(cols(i))))
-        Next
+        Dim spec = AddEgmImportSpec(dir, {NMPApp.EGMImportColumns.GMID, NMPApp.EGMImportColumns.Floor_Number, NMPApp.EGMImportColumns.Venue_ID, NMPApp.EGMImportColumns.Link1_ID, NMPApp.EGMImportColumns.Link1_Serial})
         Dim file = "Egms_" & tag & ".csv"
         IO.File.WriteAllLines(IO.Path.Combine(dir, file), {"GMID,Floor,Venue,Link,LinkSerial", "78" & tag.Substring(0, 4) & ",103," & venue & "," & controller & ",NEW"})
         Dim port As Integer

@@ -7,6 +7,39 @@ Public Class InputConnectionTests
     End Sub
 
     ''' <summary>
+    ''' Gives the connection its line map: comma-delimited notify chars, member id and machine id.
+    ''' </summary>
+    Private Shared Sub AddLineMap(con As Integer)
+        Dim top = CInt(Db.Scalar("INSERT INTO MapItems (Delimiter, DelimitedFixed, Expectedlength, GeneralPartName, MapParent_ID, MessageLen, MessageStart, PartName, Orientation, ItemIndex, AMConnection_ID) " &
+                                 "VALUES (44, @d, 3, 'line', 0, -1, 0, -1, 0, 0, @a); SELECT SCOPE_IDENTITY()",
+                                 New SqlParameter("@d", CInt(DecodeSettings.MSGStructure.Delimited)), New SqlParameter("@a", con)))
+        Dim parts = {NMPApp.MessageParts.NotifyChars, NMPApp.MessageParts.MemberId, NMPApp.MessageParts.MachineId}
+        For i = 0 To 2
+            Db.Scalar("INSERT INTO MapItems (Delimiter, DelimitedFixed, Expectedlength, GeneralPartName, MapParent_ID, MessageLen, MessageStart, PartName, Orientation, ItemIndex, AMConnection_ID) " &
+                      "VALUES (-1, 0, -1, @g, @t, -1, @i, @n, 0, @i, @a)",
+                      New SqlParameter("@g", parts(i).ToString()), New SqlParameter("@t", top), New SqlParameter("@i", i), New SqlParameter("@n", CInt(parts(i))), New SqlParameter("@a", con))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The machine comes from its collector's first reading (electronic id gmid); the scanner knows it by its machine
+    ''' number. Returns a query for its EGM_ID.
+    ''' </summary>
+    Private Shared Function NumberMachine(collectorPort As Integer, venue As String, gmid As String, machine As String) As String
+        Using c As New TcpClient("127.0.0.1", collectorPort)
+            Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""" & gmid & """," &
+                       """from.venueId"":""" & venue & """,""from.egmElectronicId"":""" & gmid & """," &
+                       """from.updatedTime"":""" & SiteCollectorTests.UpdatedTime() & """}"
+            Assert.Equal(CByte(6), SiteCollectorTests.SendFrame(c, json))
+        End Using
+        Dim egm = "(SELECT EGM_ID FROM EGMs WHERE egmElectronicId = '" & gmid & "')"
+        Assert.True(FileImportTests.WaitFor(Function() CInt(Db.Scalar("SELECT COUNT(*) FROM EGMs WHERE EGM_ID IN " & egm)) > 0))
+        Db.Scalar("UPDATE EGMs SET MachineID = @m WHERE EGM_ID IN " & egm, New SqlParameter("@m", machine))
+        Threading.Thread.Sleep(1500)
+        Return egm
+    End Function
+
+    ''' <summary>
     ''' An input connection listens on its AMConnection port; each line is decoded by the scanner connection's map
     ''' (comma-delimited: notify chars, member id, machine id) and a card-in then a card-out line become member data
     ''' rows (member data) of the machine and the member's session on it.
@@ -25,15 +58,7 @@ Public Class InputConnectionTests
                                  New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Persentec)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server)), New SqlParameter("@p", port)))
         Dim scan = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, Enabled) VALUES ('0 Scanner map', @c, @s, 1); SELECT SCOPE_IDENTITY()",
                                   New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Member_Pass_Through_Scanner)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server))))
-        Dim top = CInt(Db.Scalar("INSERT INTO MapItems (Delimiter, DelimitedFixed, Expectedlength, GeneralPartName, MapParent_ID, MessageLen, MessageStart, PartName, Orientation, ItemIndex, AMConnection_ID) " &
-                                 "VALUES (44, @d, 3, 'line', 0, -1, 0, -1, 0, 0, @a); SELECT SCOPE_IDENTITY()",
-                                 New SqlParameter("@d", CInt(DecodeSettings.MSGStructure.Delimited)), New SqlParameter("@a", scan)))
-        Dim parts = {NMPApp.MessageParts.NotifyChars, NMPApp.MessageParts.MemberId, NMPApp.MessageParts.MachineId}
-        For i = 0 To 2
-            Db.Scalar("INSERT INTO MapItems (Delimiter, DelimitedFixed, Expectedlength, GeneralPartName, MapParent_ID, MessageLen, MessageStart, PartName, Orientation, ItemIndex, AMConnection_ID) " &
-                      "VALUES (-1, 0, -1, @g, @t, -1, @i, @n, 0, @i, @a)",
-                      New SqlParameter("@g", parts(i).ToString()), New SqlParameter("@t", top), New SqlParameter("@i", i), New SqlParameter("@n", CInt(parts(i))), New SqlParameter("@a", scan))
-        Next
+        AddLineMap(scan)
         Db.Scalar("INSERT INTO Notifications (InputField, NotifyType, AMConnection_ID) VALUES ('IN', @t1, @a), ('OUT', @t2, @a)",
                   New SqlParameter("@t1", CInt(NMPApp.NotifyTypes.ACTIVATE)), New SqlParameter("@t2", CInt(NMPApp.NotifyTypes.DEACIVATE)), New SqlParameter("@a", scan))
         Dim collectorPort As Integer
@@ -130,15 +155,7 @@ Public Class InputConnectionTests
         Dim con = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, IPAddress, RemotePort, Enabled) VALUES ('0 Card client', @c, @s, '127.0.0.1', @p, 1); SELECT SCOPE_IDENTITY()",
                                  New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Persentec)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Client)),
                                  New SqlParameter("@p", CType(peer.LocalEndpoint, Net.IPEndPoint).Port)))
-        Dim top = CInt(Db.Scalar("INSERT INTO MapItems (Delimiter, DelimitedFixed, Expectedlength, GeneralPartName, MapParent_ID, MessageLen, MessageStart, PartName, Orientation, ItemIndex, AMConnection_ID) " &
-                                 "VALUES (44, @d, 3, 'line', 0, -1, 0, -1, 0, 0, @a); SELECT SCOPE_IDENTITY()",
-                                 New SqlParameter("@d", CInt(DecodeSettings.MSGStructure.Delimited)), New SqlParameter("@a", con)))
-        Dim parts = {NMPApp.MessageParts.NotifyChars, NMPApp.MessageParts.MemberId, NMPApp.MessageParts.MachineId}
-        For i = 0 To 2
-            Db.Scalar("INSERT INTO MapItems (Delimiter, DelimitedFixed, Expectedlength, GeneralPartName, MapParent_ID, MessageLen, MessageStart, PartName, Orientation, ItemIndex, AMConnection_ID) " &
-                      "VALUES (-1, 0, -1, @g, @t, -1, @i, @n, 0, @i, @a)",
-                      New SqlParameter("@g", parts(i).ToString()), New SqlParameter("@t", top), New SqlParameter("@i", i), New SqlParameter("@n", CInt(parts(i))), New SqlParameter("@a", con))
-        Next
+        AddLineMap(con)
         Db.Scalar("INSERT INTO Notifications (InputField, NotifyType, AMConnection_ID) VALUES ('IN', @t1, @a)",
                   New SqlParameter("@t1", CInt(NMPApp.NotifyTypes.ACTIVATE)), New SqlParameter("@a", con))
         Dim collectorPort As Integer
@@ -146,16 +163,7 @@ Public Class InputConnectionTests
         Try
             Dim accepted = peer.AcceptTcpClientAsync()
             Assert.True(accepted.Wait(40000), "the service did not connect to the card peer")
-            Using c As New TcpClient("127.0.0.1", collectorPort)
-                Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""67" & tag.Substring(0, 4) & """," &
-                           """from.venueId"":""" & venue & """,""from.egmElectronicId"":""67" & tag.Substring(0, 4) & """," &
-                           """from.updatedTime"":""" & SiteCollectorTests.UpdatedTime() & """}"
-                Assert.Equal(CByte(6), SiteCollectorTests.SendFrame(c, json))
-            End Using
-            Dim egm = "(SELECT EGM_ID FROM EGMs WHERE egmElectronicId = '67" & tag.Substring(0, 4) & "')"
-            Assert.True(FileImportTests.WaitFor(Function() CInt(Db.Scalar("SELECT COUNT(*) FROM EGMs WHERE EGM_ID IN " & egm)) > 0))
-            Db.Scalar("UPDATE EGMs SET MachineID = @m WHERE EGM_ID IN " & egm, New SqlParameter("@m", machine))
-            Threading.Thread.Sleep(1500)
+            Dim egm = NumberMachine(collectorPort, venue, "67" & tag.Substring(0, 4), machine)
             Using fwd = accepted.Result
                 Dim b = Text.Encoding.ASCII.GetBytes("IN," & member & "," & machine)
                 fwd.GetStream().Write(b, 0, b.Length)
@@ -188,30 +196,13 @@ Public Class InputConnectionTests
                                  New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Persentec)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server)), New SqlParameter("@p", port)))
         Dim scan = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, Enabled) VALUES ('0 Scanner map', @c, @s, 1); SELECT SCOPE_IDENTITY()",
                                   New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Member_Pass_Through_Scanner)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server))))
-        Dim top = CInt(Db.Scalar("INSERT INTO MapItems (Delimiter, DelimitedFixed, Expectedlength, GeneralPartName, MapParent_ID, MessageLen, MessageStart, PartName, Orientation, ItemIndex, AMConnection_ID) " &
-                                 "VALUES (44, @d, 3, 'line', 0, -1, 0, -1, 0, 0, @a); SELECT SCOPE_IDENTITY()",
-                                 New SqlParameter("@d", CInt(DecodeSettings.MSGStructure.Delimited)), New SqlParameter("@a", scan)))
-        Dim parts = {NMPApp.MessageParts.NotifyChars, NMPApp.MessageParts.MemberId, NMPApp.MessageParts.MachineId}
-        For i = 0 To 2
-            Db.Scalar("INSERT INTO MapItems (Delimiter, DelimitedFixed, Expectedlength, GeneralPartName, MapParent_ID, MessageLen, MessageStart, PartName, Orientation, ItemIndex, AMConnection_ID) " &
-                      "VALUES (-1, 0, -1, @g, @t, -1, @i, @n, 0, @i, @a)",
-                      New SqlParameter("@g", parts(i).ToString()), New SqlParameter("@t", top), New SqlParameter("@i", i), New SqlParameter("@n", CInt(parts(i))), New SqlParameter("@a", scan))
-        Next
+        AddLineMap(scan)
         Db.Scalar("INSERT INTO Notifications (InputField, NotifyType, AMConnection_ID) VALUES ('IN', @t1, @a)",
                   New SqlParameter("@t1", CInt(NMPApp.NotifyTypes.ACTIVATE)), New SqlParameter("@a", scan))
         Dim collectorPort As Integer
         Dim ws = SiteCollectorTests.StartService(collectorPort)
         Try
-            Using c As New TcpClient("127.0.0.1", collectorPort)
-                Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""68" & tag.Substring(0, 4) & """," &
-                           """from.venueId"":""" & venue & """,""from.egmElectronicId"":""68" & tag.Substring(0, 4) & """," &
-                           """from.updatedTime"":""" & SiteCollectorTests.UpdatedTime() & """}"
-                Assert.Equal(CByte(6), SiteCollectorTests.SendFrame(c, json))
-            End Using
-            Dim egm = "(SELECT EGM_ID FROM EGMs WHERE egmElectronicId = '68" & tag.Substring(0, 4) & "')"
-            Assert.True(FileImportTests.WaitFor(Function() CInt(Db.Scalar("SELECT COUNT(*) FROM EGMs WHERE EGM_ID IN " & egm)) > 0))
-            Db.Scalar("UPDATE EGMs SET MachineID = @m WHERE EGM_ID IN " & egm, New SqlParameter("@m", machine))
-            Threading.Thread.Sleep(1500)
+            Dim egm = NumberMachine(collectorPort, venue, "68" & tag.Substring(0, 4), machine)
             Dim count = Function() CInt(Db.Scalar("SELECT COUNT(*) FROM MemberDatas WHERE MemberId = @m AND EGM_ID IN " & egm, New SqlParameter("@m", member)))
             Dim handler = DirectCast(ws.Funcs, CyroRo.ServiceFuncs).InputHandler
             handler.StopQue()
