@@ -52,8 +52,7 @@ Public Class InputConnectionTests
         Dim member = "C" & tag
         Db.Scalar("INSERT INTO Sites (SiteName, VenueId, IpAddress, CherryCheckVenueId, NonElectronicFundsInAreCash, JackpotWarnPercent, GamingImportType, TicketingImport) " &
                   "VALUES (@n, @v, '', '', 0, 0.95, 0, 7)", New SqlParameter("@n", "Site " & venue), New SqlParameter("@v", venue))
-        Dim inPort = New TcpListener(Net.IPAddress.Loopback, 0)
-        inPort.Start() : Dim port = CType(inPort.LocalEndpoint, Net.IPEndPoint).Port : inPort.Stop()
+        Dim port = SiteCollectorTests.FreePort()
         Dim srv = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, ListeningPort, IPAddress, Enabled) VALUES ('0 Scanner in', @c, @s, @p, '127.0.0.1', 1); SELECT SCOPE_IDENTITY()",
                                  New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Persentec)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server)), New SqlParameter("@p", port)))
         Dim scan = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, Enabled) VALUES ('0 Scanner map', @c, @s, 1); SELECT SCOPE_IDENTITY()",

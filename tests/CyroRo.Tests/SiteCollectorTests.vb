@@ -7,11 +7,17 @@ Public Class SiteCollectorTests
         Db.UseStandIn()
     End Sub
 
+    ' Ports handed out already: the system may give a port it just gave again, and a service's listener then fails on it.
+    Private Shared ReadOnly _givenPorts As New HashSet(Of Integer)
+
     Friend Shared Function FreePort() As Integer
-        Dim l As New TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim p = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
+        Dim p As Integer
+        Do
+            Dim l As New TcpListener(IPAddress.Loopback, 0)
+            l.Start()
+            p = CType(l.LocalEndpoint, IPEndPoint).Port
+            l.Stop()
+        Loop Until _givenPorts.Add(p)
         Return p
     End Function
 
