@@ -63,24 +63,7 @@ Public Class InputConnectionTests
         Dim collectorPort As Integer
         Dim ws = SiteCollectorTests.StartService(collectorPort)
         Try
-            ' The machine comes from its collector's first reading; the scanner knows it by its machine number.
-            Using c As New TcpClient("127.0.0.1", collectorPort)
-                c.ReceiveTimeout = 5000
-                Dim json = "{""MsgTypeName"":""MeterReading"",""VenueId"":""" & venue & """,""egmElectronicId"":""66" & tag.Substring(0, 4) & """," &
-                           """from.venueId"":""" & venue & """,""from.egmElectronicId"":""66" & tag.Substring(0, 4) & """," &
-                           """from.updatedTime"":""" & Now.ToString("dd/MM/yyyy HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) & """}"
-                Dim frame = {CByte(NMPApp.DataEvent.DataSent)}.Concat(Text.Encoding.ASCII.GetBytes(Now.ToString(CR.DateFMT.LongDate) & json)).Concat({CByte(3)}).ToArray()
-                c.GetStream().Write(frame, 0, frame.Length)
-                Dim reply(0) As Byte
-                c.GetStream().Read(reply, 0, 1)
-            End Using
-            Dim egm = "(SELECT EGM_ID FROM EGMs WHERE egmElectronicId = '66" & tag.Substring(0, 4) & "')"
-            Dim waited = 0
-            While CInt(Db.Scalar("SELECT COUNT(*) FROM EGMs WHERE EGM_ID IN " & egm)) = 0 AndAlso waited < 20000
-                Threading.Thread.Sleep(500) : waited += 500
-            End While
-            Db.Scalar("UPDATE EGMs SET MachineID = @m WHERE EGM_ID IN " & egm, New SqlParameter("@m", machine))
-            Threading.Thread.Sleep(1500)
+            Dim egm = NumberMachine(collectorPort, venue, "66" & tag.Substring(0, 4), machine)
             Dim sent As New List(Of Date)
             Using c As New TcpClient("127.0.0.1", port)
                 For Each line In {"IN," & member & "," & machine, "OUT," & member & "," & machine}
@@ -91,7 +74,7 @@ Public Class InputConnectionTests
                 Next
             End Using
             Dim count = Function(sql As String) CInt(Db.Scalar(sql, New SqlParameter("@m", member)))
-            waited = 0
+            Dim waited = 0
             While count("SELECT COUNT(*) FROM MemberDatas WHERE MemberId = @m") < 2 AndAlso waited < 20000
                 Threading.Thread.Sleep(500) : waited += 500
             End While
