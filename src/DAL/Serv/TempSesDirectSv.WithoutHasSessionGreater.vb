@@ -174,7 +174,7 @@ Public Class TempSesDirectSv
 
         Return Me.GetOne(j.GetMe)
     End Function
-    Public Function GetFromEgmids(lst As List(Of Integer)) As List(Of OBJ.TempMemData)
+    Public Function GetFromEgmids(lst As List(Of Integer)) As List(Of OBJ.TempSesDirect)
         Dim j = Me.GetNewJoin
         j.WhereIn(prop.EGM_ID, lst)
         Return Me.GetListFromQuery(j.GetMe)
