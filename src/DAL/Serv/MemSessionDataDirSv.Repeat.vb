@@ -29,7 +29,7 @@ Public Class MemSessionDataDirSv
     ''' enddate is a lower bound here: it returns rows for the listed sessions updated at or after
     ''' it.
     ''' </summary>
-    Public Function Getsessions(sesspklst As List(Of Long), enddate As DateTime) As List(Of MemberSessionsDir)
+    Public Function Getsessions(sesspklst As List(Of Long), enddate As DateTime) As List(Of MemSessionDataDir)
         Dim ji = GetNewJoin()
         ji.WhereIn(prop.MemberSession_ID, sesspklst)
         ji.WhereGreaterorEqual(prop.UpdateTime, enddate)
