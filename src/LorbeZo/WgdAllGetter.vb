@@ -565,7 +565,7 @@ Public Class WgdAllGetter
                     ' Main and archive rows are limited to IDs below the lowest current-table
                     ' ID. The limit is skipped when the current table gave no rows.
                     If firstid > 0 Then
-                        cmdArch.CommandText += "and  WatchGroupData_ID < " & firstid.ToString
+                        cmdArch.CommandText += " and  WatchGroupData_ID < " & firstid.ToString
                     End If
 
                     cmdArch.CommandText += " Order By " & DAL.OBJ.WatchGroupData.Prop.UpdateTime & " asc "

@@ -25,6 +25,29 @@ Public Class WatchGroupDataTests
     End Sub
 
     <Fact>
+    Public Sub OneMachinesDataReadsItsArchivedRowsWhenTheCurrentTableHasRows()
+        Dim egmId = New Random().Next(100000, 900000)
+        Dim archived = Now.AddDays(-20).Date.AddHours(11)
+        Dim table = "WGD_" & Format(archived, "yyyy_MM_dd")
+        Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime) VALUES (@e, 300, @t)", P("@e", egmId), P("@t", archived))
+        Exec("ValraNia", "DECLARE @rc BIGINT = 100000, @m VARCHAR(2000), @c BIGINT, @f DATETIME, @n BIGINT " &
+             "EXEC sp_ArchiveWgData @rc OUTPUT, @tb, 1000, 10000000, @m OUTPUT, @c OUTPUT, @f OUTPUT, @n OUTPUT", P("@tb", table))
+        If CInt(Exec("ValraNiaArchive", "SELECT COUNT(*) FROM WGD_ArchTables WHERE ArchTableName = @tb", P("@tb", table))) = 0 Then
+            Exec("ValraNiaArchive", "INSERT INTO WGD_ArchTables (ArchTableName, EndDate, RecordCount, LastId) VALUES (@tb, @d, 1, 0)", P("@tb", table), P("@d", Now.AddDays(-8)))
+        End If
+        ' Today's reading: its row in WatchGroupDatas and in the current table.
+        Dim at = Now.AddHours(-1)
+        Dim wgdId = Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime) VALUES (@e, 700, @t); SELECT SCOPE_IDENTITY()", P("@e", egmId), P("@t", at))
+        Exec("ValraNia", "INSERT INTO AACurrentMeterData (EGM_ID, Debit_Non_Electronic, UpdateTime, WatchGroupData_ID) VALUES (@e, 700, @t, @w)", P("@e", egmId), P("@t", at), P("@w", wgdId))
+
+        ' As the one machine short data screen reads it.
+        LorbeZo.WgdAllGetter.Inst.Init()
+        Dim lst = LorbeZo.WgdAllGetter.Inst.GetForEgmAtDates(Of LorbeZo.ReportObjects.WGD, LorbeZo.ReportObjects.WGDAmdN)(egmId, Now.AddDays(-25), Now)
+
+        Assert.Equal({300L, 700L}, lst.Select(Function(w) w.Cash_In).OrderBy(Function(c) c).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub TheMemberDataFinderLeavesTheMachineHistorysRowsAsTheyAre()
         Dim egmId = New Random().Next(100000, 900000)
         Dim at = Now.AddHours(-1)
