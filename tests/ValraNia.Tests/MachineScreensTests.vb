@@ -100,6 +100,17 @@ Public Class MachineScreensTests
     End Sub
 
     ''' <summary>
+    ''' A machine history click made from an amount, a field and a row (ItemClickInfo): a Funds Out click is one to trace,
+    ''' and with no match its message names funds in as the direction not found.
+    ''' </summary>
+    <Fact>
+    Public Sub FundsOutClickOfAnAmountLooksForFundsIn()
+        Dim click As New MachinesHistory.ItemClickInfo(12.5, LorbeZo.ReportObjects.WGD.EProp.Funds_OutDec, New LorbeZo.ReportObjects.WGD)
+        Assert.True(click.ShouldShow())
+        Assert.Equal("no similar funds in found", click.NosimilarMessage)
+    End Sub
+
+    ''' <summary>
     ''' Meter v Cards (and Meter v Ebet Cards, Meter v GG Data) left running past midnight: the 5-second tick moves the start
     ''' from 23:59:58 to 00:00:03 of the next day, not on to the next day's value reset time.
     ''' </summary>

@@ -10,7 +10,7 @@ Namespace MachinesHistory
 Public Class ItemClickInfo
     Public FundAmount As Double
     Public FieldName As String
-    Dim prop As WGD.ExtraProp
+    Dim prop As WGD.ExtraProp = WGD.EProp
     Public Sub New(rowhandle As Integer, col As DevExpress.XtraGrid.Columns.GridColumn, gvGroupData As DevExpress.XtraGrid.Views.Grid.GridView, prop As WGD.ExtraProp)
         Me.prop = prop
         Wd = gvGroupData.GetRow(rowhandle)
