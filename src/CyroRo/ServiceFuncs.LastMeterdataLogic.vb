@@ -83,7 +83,7 @@ Partial Public Class ServiceFuncs
                                 slocation = "gets here too"
                                 Dim emd As Overriders.Temp.TMD = cardData.GetMd(egm)
                                 If emd Is Nothing Then
-                                    Exit For
+                                    Continue For
                                 End If
                                 ' Saved before AddMovement. When AddMovement returns Nothing, its
                                 ' key is the one the card is linked to.

@@ -102,4 +102,30 @@ Public Class WorkerLoopTests
         Assert.Contains(want, msg)
         Assert.Contains("""Threshhold"":2500.0", msg.Substring(msg.IndexOf(want)))
     End Sub
+
+    ''' <summary>
+    ''' Two recent Ebet card events on a machine, a member's card-in, then an employee's clock-in: the worker loop makes
+    ''' no movement of the member's card but still makes the employee's and links the card to it.
+    ''' </summary>
+    <Fact>
+    Public Sub EmployeeCardAfterAMemberCardGetsItsMovement()
+        Dim venue = "V" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        Dim siteId = NewSite(venue, NMPApp.MachineTypes.Slot)
+        Dim cardSql = "INSERT INTO EbetCardDatas (EventTime, MVTAmount, Badge, MembName, MchnLocn, CardDataType, EGM_ID, MeterData_ID) " &
+                      "SELECT @t, 0, 1234, 'Card', 77665544, @c, EGM_ID, 0 FROM EGMs WHERE Site_ID = @s; SELECT SCOPE_IDENTITY()"
+        Db.Scalar(cardSql, New SqlParameter("@t", Now.AddMinutes(-2)), New SqlParameter("@c", CInt(NMPApp.Ebet.SelteToEventTypes.MemberInTrax)), New SqlParameter("@s", siteId))
+        Dim clockIn = Db.Scalar(cardSql, New SqlParameter("@t", Now.AddMinutes(-1)), New SqlParameter("@c", CInt(NMPApp.Ebet.SelteToEventTypes.employeeClockIN)), New SqlParameter("@s", siteId))
+        Dim linked = Function() CLng(Db.Scalar("SELECT COALESCE(MeterData_ID, 0) FROM EbetCardDatas WHERE EbetCardData_ID = @i", New SqlParameter("@i", clockIn)))
+        Dim port As Integer
+        Dim ws = SiteCollectorTests.StartService(port)
+        Try
+            Dim waited = 0
+            While linked() = 0 AndAlso waited < 40000
+                Threading.Thread.Sleep(500) : waited += 500
+            End While
+        Finally
+            ws.StopMe()
+        End Try
+        Assert.NotEqual(0L, linked())
+    End Sub
 End Class
