@@ -988,7 +988,7 @@ Partial Public Class ServiceFuncs
                     Property Message_ID As Long Implements NMPApp.PlaySafe.IWatchGroupListData.Message_ID
                     Property ResetNo As Long Implements NMPApp.PlaySafe.IWatchGroupListData.ResetNo
                         Get
-                            Return LastTempWGDataDirecta?.ResetNo
+                            Return If(LastTempWGDataDirecta?.ResetNo, 0)
                         End Get
                         Set(value As Long)
 
@@ -996,7 +996,7 @@ Partial Public Class ServiceFuncs
                     End Property
                     Property Session_ID As Long Implements NMPApp.ISessionTotalsEX.Session_ID, NMPApp.PlaySafe.IWatchGroupListData.Session_ID
                         Get
-                            Return LastTempWGDataDirecta?.Session_ID
+                            Return If(LastTempWGDataDirecta?.Session_ID, 0)
                         End Get
                         Set(value As Long)
 
@@ -1004,7 +1004,7 @@ Partial Public Class ServiceFuncs
                     End Property
                     Property Cashable As Long Implements NMPApp.PlaySafe.IWatchGroupListData.Cashable
                         Get
-                            Return LastTempWGDataDirecta?.Cashable
+                            Return If(LastTempWGDataDirecta?.Cashable, 0)
                         End Get
                         Set(value As Long)
 

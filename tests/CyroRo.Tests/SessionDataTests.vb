@@ -31,4 +31,25 @@ Public Class SessionDataTests
             ws.StopMe()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' A stored session with no watch-group records yet: its session data, read as watch-group list data, gives 0 for
+    ''' the session, reset number and cashable of its latest record.
+    ''' </summary>
+    <Fact>
+    Public Sub SessionWithoutRecordsReadsZero()
+        Dim id = 9600000L + New Random().Next(1, 99999)
+        Db.Scalar("INSERT INTO TempSess (Session_ID, PrevSession_ID, EGM_ID, FirstUpdate, LastUpdate) VALUES (@i, 0, -1, @t, @t)",
+                  New SqlParameter("@i", id), New SqlParameter("@t", Now))
+        Dim port As Integer
+        Dim ws = SiteCollectorTests.StartService(port)
+        Try
+            Dim wgl As NMPApp.PlaySafe.IWatchGroupListData = New CyroRo.ServiceFuncs.PMMachineInfoHandler.EGMHolder.SessionHandler.TempAllsessionData(Nothing, DAL.Serv.TempSesDirectSv.Inst.ZGetOneBySession(id))
+            Assert.Equal(0L, wgl.Session_ID)
+            Assert.Equal(0L, wgl.ResetNo)
+            Assert.Equal(0L, wgl.Cashable)
+        Finally
+            ws.StopMe()
+        End Try
+    End Sub
 End Class
