@@ -587,6 +587,7 @@ Partial Public Class ServiceFuncs
                             ' Without a site, every funds-in increment counts as tickets.
                             If e?.Site_Parent IsNot Nothing Then
                                 If e.Site_Parent.NonElectronicFundsInAreCash Then
+                                    _Sessioncashin += vc.increment
                                     wg = WatchGoups.Cashin
                                 Else
                                     ' The Mod result is used as a Boolean. An increment that is
