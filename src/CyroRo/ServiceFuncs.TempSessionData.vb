@@ -449,9 +449,9 @@ Partial Public Class ServiceFuncs
                         Dim cur = FirstAd
                         Dim lstegm As List(Of NMPApp.PlaySafe.IEGM)
                         If als = NMPApp.MultiSessionStat.CurrentOnly Then
-                            lst.Add(cur)
+                            lst.Add(Me)
                             lstegm = New List(Of NMPApp.PlaySafe.IEGM)
-                            Dim egm = SI._EgmPkGetter.Getegm(cur.EGM_ID)
+                            Dim egm = SI._EgmPkGetter.Getegm(EGM_ID)
                             If egm IsNot Nothing Then lstegm.Add(egm)
                         Else
                             lstegm = GetEgmList()

@@ -5,12 +5,9 @@ Public Class SessionDataTests
         Db.UseStandIn()
     End Sub
 
-    ''' <summary>
-    ''' A stored session that follows an earlier one (its PrevSession_ID), each with watch-group records: the session's
-    ''' data built from the database with its earlier sessions holds the earlier session's records too.
-    ''' </summary>
-    <Fact>
-    Public Sub EarlierSessionBuiltFromTheDatabaseHoldsItsRecords()
+    ' Two stored sessions of machine -1, the second following the first (its PrevSession_ID), each with watch-group
+    ' records; returns the second's Session_ID.
+    Private Shared Function StoreTwoSessions() As Long
         Dim prev = 9800000L + New Random().Next(1, 99999) * 2
         Dim cur = prev + 1
         Dim t0 = Now.AddHours(-2)
@@ -20,6 +17,16 @@ Public Class SessionDataTests
         Db.Scalar("INSERT INTO TempWGDatas (EGM_ID, Session_ID, UpdateTime, Turnover) VALUES (-1, @p, @t0, 100), (-1, @p, @t1, 200), (-1, @c, @t2, 300)",
                   New SqlParameter("@p", prev), New SqlParameter("@c", cur), New SqlParameter("@t0", t0), New SqlParameter("@t1", t0.AddMinutes(10)),
                   New SqlParameter("@t2", t0.AddMinutes(11)))
+        Return cur
+    End Function
+
+    ''' <summary>
+    ''' A stored session that follows an earlier one (its PrevSession_ID), each with watch-group records: the session's
+    ''' data built from the database with its earlier sessions holds the earlier session's records too.
+    ''' </summary>
+    <Fact>
+    Public Sub EarlierSessionBuiltFromTheDatabaseHoldsItsRecords()
+        Dim cur = StoreTwoSessions()
         Dim port As Integer
         Dim ws = SiteCollectorTests.StartService(port)
         Try
@@ -27,6 +34,25 @@ Public Class SessionDataTests
             sd.BuildPrevious()
             Assert.True(sd.HasPrevioussession)
             Assert.Equal(3, sd.FirstAd.AddWGDToList().Count)
+        Finally
+            ws.StopMe()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The same two sessions as a machine's current session data linked to the earlier one: its totals of the current
+    ''' session only are those of the current session, not of the earliest.
+    ''' </summary>
+    <Fact>
+    Public Sub CurrentOnlyTotalsTakeTheCurrentSession()
+        Dim cur = StoreTwoSessions()
+        Dim port As Integer
+        Dim ws = SiteCollectorTests.StartService(port)
+        Try
+            Dim sd As New CyroRo.ServiceFuncs.Overriders.Temp.TSessDirLogic.TempAllsData2(DAL.Serv.TempSesDirectSv.Inst.ZGetOneBySession(cur), Nothing)
+            sd.BuildPrevious()
+            Assert.True(sd.HasMoreThanOneSession)
+            Assert.Same(sd, sd.GetallAllSessionTotalResults(NMPApp.MultiSessionStat.CurrentOnly).FinalSessList.Single())
         Finally
             ws.StopMe()
         End Try
