@@ -3,18 +3,23 @@ Public Class WatchGroupDataTests
         Db.UseStandIn()
     End Sub
 
-    <Fact>
-    Public Sub AllWatchGroupDataReadsAMachinesRowsFromTheLiveAndTheArchiveDatabase()
-        Dim egmId = New Random().Next(100000, 900000)
-        Dim archived = Now.AddDays(-20).Date.AddHours(10)
-        Dim table = "WGD_" & Format(archived, "yyyy_MM_dd")
-        ' The archive table, as sp_ArchiveWgData leaves it: its rows and its record in WGD_ArchTables.
+    ' The archive table, as sp_ArchiveWgData leaves it: the machine's row of Cash_In 300 at archived, and the table's
+    ' record in WGD_ArchTables.
+    Private Shared Sub ArchiveOneRow(egmId As Integer, archived As Date, table As String)
         Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime) VALUES (@e, 300, @t)", P("@e", egmId), P("@t", archived))
         Exec("ValraNia", "DECLARE @rc BIGINT = 100000, @m VARCHAR(2000), @c BIGINT, @f DATETIME, @n BIGINT " &
              "EXEC sp_ArchiveWgData @rc OUTPUT, @tb, 1000, 10000000, @m OUTPUT, @c OUTPUT, @f OUTPUT, @n OUTPUT", P("@tb", table))
         If CInt(Exec("ValraNiaArchive", "SELECT COUNT(*) FROM WGD_ArchTables WHERE ArchTableName = @tb", P("@tb", table))) = 0 Then
             Exec("ValraNiaArchive", "INSERT INTO WGD_ArchTables (ArchTableName, EndDate, RecordCount, LastId) VALUES (@tb, @d, 1, 0)", P("@tb", table), P("@d", Now.AddDays(-8)))
         End If
+    End Sub
+
+    <Fact>
+    Public Sub AllWatchGroupDataReadsAMachinesRowsFromTheLiveAndTheArchiveDatabase()
+        Dim egmId = New Random().Next(100000, 900000)
+        Dim archived = Now.AddDays(-20).Date.AddHours(10)
+        Dim table = "WGD_" & Format(archived, "yyyy_MM_dd")
+        ArchiveOneRow(egmId, archived, table)
         Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime) VALUES (@e, 700, @t)", P("@e", egmId), P("@t", Now.AddHours(-1)))
 
         Dim egm As New DAL.OBJ.EGM With {.PrimaryKey = egmId}
@@ -29,12 +34,7 @@ Public Class WatchGroupDataTests
         Dim egmId = New Random().Next(100000, 900000)
         Dim archived = Now.AddDays(-20).Date.AddHours(11)
         Dim table = "WGD_" & Format(archived, "yyyy_MM_dd")
-        Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime) VALUES (@e, 300, @t)", P("@e", egmId), P("@t", archived))
-        Exec("ValraNia", "DECLARE @rc BIGINT = 100000, @m VARCHAR(2000), @c BIGINT, @f DATETIME, @n BIGINT " &
-             "EXEC sp_ArchiveWgData @rc OUTPUT, @tb, 1000, 10000000, @m OUTPUT, @c OUTPUT, @f OUTPUT, @n OUTPUT", P("@tb", table))
-        If CInt(Exec("ValraNiaArchive", "SELECT COUNT(*) FROM WGD_ArchTables WHERE ArchTableName = @tb", P("@tb", table))) = 0 Then
-            Exec("ValraNiaArchive", "INSERT INTO WGD_ArchTables (ArchTableName, EndDate, RecordCount, LastId) VALUES (@tb, @d, 1, 0)", P("@tb", table), P("@d", Now.AddDays(-8)))
-        End If
+        ArchiveOneRow(egmId, archived, table)
         ' Today's reading: its row in WatchGroupDatas and in the current table.
         Dim at = Now.AddHours(-1)
         Dim wgdId = Exec("ValraNia", "INSERT INTO WatchGroupDatas (EGM_ID, Cash_In, UpdateTime) VALUES (@e, 700, @t); SELECT SCOPE_IDENTITY()", P("@e", egmId), P("@t", at))
