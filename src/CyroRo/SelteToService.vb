@@ -10,7 +10,6 @@ Public Class SelteToService
     Inherits System.ServiceProcess.ServiceBase
 
     Private _ws As WinServiceInit
-    Private _started As Task
     Private _storeHttp As ClientStore.ClientFileStoreListener
 
     Public Sub New()
@@ -19,7 +18,7 @@ Public Class SelteToService
 
     Protected Overrides Sub OnStart(args() As String)
         _ws = New WinServiceInit(DAL.Serv.PMFieldDataSv.Inst, Logging.NMLogger.Inst, New ServiceFuncs, Me)
-        _started = _ws.StartServiceWithInit(args)
+        _ws.StartServiceWithInit(args)
         Versions.ServerVersionRecord.RecordAtServiceStartAsync()
         Versions.ClientFileStore.StartAsync()
         _storeHttp = New ClientStore.ClientFileStoreListener(New NMPApp.AmRegistry().ClientStoreHttpPort)
@@ -27,8 +26,7 @@ Public Class SelteToService
     End Sub
 
     Protected Overrides Sub OnStop()
-        ' A stop while the work still starts waits for its start-up, which would else start it after the stop.
-        If _ws IsNot Nothing Then _started.Wait() : _ws.StopMe()
+        If _ws IsNot Nothing Then _ws.StopMe()
         Versions.ClientFileStore.StopMe()
         If _storeHttp IsNot Nothing Then _storeHttp.StopMe()
     End Sub

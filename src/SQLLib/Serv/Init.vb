@@ -27,6 +27,7 @@ Public Class WinServiceInit
     Protected ReadOnly _sqlservice As ServiceBase
     Protected WithEvents _funcs As IWinServFunctions
     Private ReadOnly _host As Object
+    Private _started As Task
 
     ''' <summary>host: the System.ServiceProcess.ServiceBase that runs the work, or a form that logs.</summary>
     Public Sub New(sqlservice As ServiceBase, logger As CR.Logging.ALogBase, funcs As IWinServFunctions, Optional host As Object = Nothing)
@@ -78,7 +79,7 @@ Public Class WinServiceInit
 
     ''' <summary>Init and start-up in order, on a worker thread so that a service's OnStart returns.</summary>
     Public Overridable Function StartServiceWithInit(args() As String) As Task
-        Return Task.Run(Sub()
+        _started = Task.Run(Sub()
                             Try
                                 Init()
                                 RunStartupFunctions(True)
@@ -86,10 +87,13 @@ Public Class WinServiceInit
                                 LogException("StartServiceWithInit", ex)
                             End Try
                         End Sub)
+        Return _started
     End Function
 
     Public Sub StopMe()
         LogAlways("Stop " & _funcs.GetType.Name)
+        ' A stop while the work still starts waits for its start-up, which would else start it after the stop.
+        _started?.Wait()
         _funcs.StopMe()
     End Sub
 
