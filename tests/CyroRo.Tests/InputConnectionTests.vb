@@ -22,6 +22,17 @@ Public Class InputConnectionTests
     End Sub
 
     ''' <summary>
+    ''' The scanner's input connection, listening on port (srv), and its map connection with the line map (scan).
+    ''' </summary>
+    Private Shared Sub AddScanner(port As Integer, ByRef srv As Integer, ByRef scan As Integer)
+        srv = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, ListeningPort, IPAddress, Enabled) VALUES ('0 Scanner in', @c, @s, @p, '127.0.0.1', 1); SELECT SCOPE_IDENTITY()",
+                             New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Persentec)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server)), New SqlParameter("@p", port)))
+        scan = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, Enabled) VALUES ('0 Scanner map', @c, @s, 1); SELECT SCOPE_IDENTITY()",
+                              New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Member_Pass_Through_Scanner)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server))))
+        AddLineMap(scan)
+    End Sub
+
+    ''' <summary>
     ''' The machine comes from its collector's first reading (electronic id gmid); the scanner knows it by its machine
     ''' number. Returns a query for its EGM_ID.
     ''' </summary>
@@ -53,11 +64,8 @@ Public Class InputConnectionTests
         Db.Scalar("INSERT INTO Sites (SiteName, VenueId, IpAddress, CherryCheckVenueId, NonElectronicFundsInAreCash, JackpotWarnPercent, GamingImportType, TicketingImport) " &
                   "VALUES (@n, @v, '', '', 0, 0.95, 0, 7)", New SqlParameter("@n", "Site " & venue), New SqlParameter("@v", venue))
         Dim port = SiteCollectorTests.FreePort()
-        Dim srv = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, ListeningPort, IPAddress, Enabled) VALUES ('0 Scanner in', @c, @s, @p, '127.0.0.1', 1); SELECT SCOPE_IDENTITY()",
-                                 New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Persentec)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server)), New SqlParameter("@p", port)))
-        Dim scan = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, Enabled) VALUES ('0 Scanner map', @c, @s, 1); SELECT SCOPE_IDENTITY()",
-                                  New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Member_Pass_Through_Scanner)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server))))
-        AddLineMap(scan)
+        Dim srv As Integer, scan As Integer
+        AddScanner(port, srv, scan)
         Db.Scalar("INSERT INTO Notifications (InputField, NotifyType, AMConnection_ID) VALUES ('IN', @t1, @a), ('OUT', @t2, @a)",
                   New SqlParameter("@t1", CInt(NMPApp.NotifyTypes.ACTIVATE)), New SqlParameter("@t2", CInt(NMPApp.NotifyTypes.DEACIVATE)), New SqlParameter("@a", scan))
         Dim collectorPort As Integer
@@ -174,11 +182,8 @@ Public Class InputConnectionTests
         Db.Scalar("INSERT INTO Sites (SiteName, VenueId, IpAddress, CherryCheckVenueId, NonElectronicFundsInAreCash, JackpotWarnPercent, GamingImportType, TicketingImport) " &
                   "VALUES (@n, @v, '', '', 0, 0.95, 0, 7)", New SqlParameter("@n", "Site " & venue), New SqlParameter("@v", venue))
         Dim port = SiteCollectorTests.FreePort()
-        Dim srv = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, ListeningPort, IPAddress, Enabled) VALUES ('0 Scanner in', @c, @s, @p, '127.0.0.1', 1); SELECT SCOPE_IDENTITY()",
-                                 New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Persentec)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server)), New SqlParameter("@p", port)))
-        Dim scan = CInt(Db.Scalar("INSERT INTO AMConnections (AMName, ConType, SocketType, Enabled) VALUES ('0 Scanner map', @c, @s, 1); SELECT SCOPE_IDENTITY()",
-                                  New SqlParameter("@c", CInt(NMPApp.ConnectionTypes.Member_Pass_Through_Scanner)), New SqlParameter("@s", CInt(NMPApp.SocketTypes.Server))))
-        AddLineMap(scan)
+        Dim srv As Integer, scan As Integer
+        AddScanner(port, srv, scan)
         Db.Scalar("INSERT INTO Notifications (InputField, NotifyType, AMConnection_ID) VALUES ('IN', @t1, @a)",
                   New SqlParameter("@t1", CInt(NMPApp.NotifyTypes.ACTIVATE)), New SqlParameter("@a", scan))
         Dim collectorPort As Integer
