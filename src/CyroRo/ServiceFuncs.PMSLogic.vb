@@ -343,10 +343,12 @@ Partial Public Class ServiceFuncs
                 If site IsNot Nothing Then
                     egm = EGMSv.Inst.MI_GetFromSiteandGMID(site, egmach.GMID)
                     ' Only levels 1 to 3 are handled here, while the import paths handle 1 to 4.
-                    ' If the GMID is not found, egm is Nothing when passed on.
-                    _parent._EJlUpdater.UpdateCreateEJL(egmach, egm, 1)
-                    _parent._EJlUpdater.UpdateCreateEJL(egmach, egm, 2)
-                    _parent._EJlUpdater.UpdateCreateEJL(egmach, egm, 3)
+                    ' If the GMID is not found, no level is touched, as on the import paths.
+                    If egm IsNot Nothing Then
+                        _parent._EJlUpdater.UpdateCreateEJL(egmach, egm, 1)
+                        _parent._EJlUpdater.UpdateCreateEJL(egmach, egm, 2)
+                        _parent._EJlUpdater.UpdateCreateEJL(egmach, egm, 3)
+                    End If
                 End If
             End Sub
         End Class
