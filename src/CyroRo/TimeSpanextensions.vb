@@ -93,7 +93,7 @@ Module DateExtensions
     End Function
     <Runtime.CompilerServices.Extension()>
     Function FiledateTimeFull(sdate As Date) As String
-        Return Format(sdate, "yyyy_MM_dd_HH_ss")
+        Return Format(sdate, "yyyy_MM_dd_HH_mm_ss")
     End Function
 
     <Runtime.CompilerServices.Extension()>
