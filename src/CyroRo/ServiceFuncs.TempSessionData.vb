@@ -1558,7 +1558,7 @@ Partial Public Class ServiceFuncs
                     ''' </summary>
                     Overridable ReadOnly Property HasMemberData As Boolean
                         Get
-                            If TryCast(_session, DAL.OBJ.TempSesDirect).MemberData_ID Then
+                            If TryCast(_session, DAL.OBJ.TempSesDirect)?.MemberData_ID Then
                                 Return True
                             ElseIf _prevsessad IsNot Nothing AndAlso _prevsessad.HasMemberData Then
                                 Return True

@@ -78,4 +78,23 @@ Public Class SessionDataTests
             ws.StopMe()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The same two sessions, with the earlier session's row gone (its records stay): the current session's data, built
+    ''' from the database with its earlier sessions, has no member data, and reading that does not throw.
+    ''' </summary>
+    <Fact>
+    Public Sub NoMemberDataWhenTheEarlierSessionRowIsMissing()
+        Dim cur = StoreTwoSessions()
+        Db.Scalar("DELETE FROM TempSess WHERE Session_ID = @p", New SqlParameter("@p", cur - 1))
+        Dim port As Integer
+        Dim ws = SiteCollectorTests.StartService(port)
+        Try
+            Dim sd As New CyroRo.ServiceFuncs.PMMachineInfoHandler.EGMHolder.SessionHandler.TempAllsessionData(Nothing, DAL.Serv.TempSesDirectSv.Inst.ZGetOneBySession(cur))
+            Assert.True(sd.IsMultiSession)
+            Assert.False(sd.HasMemberData)
+        Finally
+            ws.StopMe()
+        End Try
+    End Sub
 End Class
