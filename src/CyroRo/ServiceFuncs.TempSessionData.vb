@@ -1626,7 +1626,7 @@ Partial Public Class ServiceFuncs
                     End Sub
                     ''' <summary>
                     ''' Adds to fototal the Funds_Out of the first record in the previous session
-                    ''' whose Funds_Out equals a TicketedFundsIn of this session, then repeats for
+                    ''' whose Funds_Out equals a positive TicketedFundsIn of this session, then repeats for
                     ''' each earlier pair. At most one amount is taken per pair of adjacent
                     ''' sessions.
                     ''' </summary>
@@ -1639,7 +1639,7 @@ Partial Public Class ServiceFuncs
                             For Each wgd In _lst
 
                                 Dim wgdo = _prevsessad.FindFundsout(wgd.TicketedFundsIn)
-                                If Not wgdo Is Nothing Then
+                                If wgd.TicketedFundsIn > 0 AndAlso Not wgdo Is Nothing Then
                                     fototal += wgdo.FundsOut
                                     ' Only the first match per pair counts; further equal amounts
                                     ' in this session are not looked up.
@@ -1839,7 +1839,7 @@ Partial Public Class ServiceFuncs
                             For Each wgd In _lstWGD
 
                                 Dim wgdo = _prevsessad.FindFundsout(wgd.TicketedFundsIn)
-                                If Not wgdo Is Nothing Then
+                                If wgd.TicketedFundsIn > 0 AndAlso Not wgdo Is Nothing Then
                                     fototal += wgdo.FundsOut
                                     Exit For
                                 End If

@@ -97,4 +97,24 @@ Public Class SessionDataTests
             ws.StopMe()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The same two sessions, then 5000 paid out by ticket in the earlier one and that ticket put in in the current one
+    ''' (the current session's first record has no ticket in, the earlier one's records no funds out): the tickets in
+    ''' carried over from the earlier session are the 5000.
+    ''' </summary>
+    <Fact>
+    Public Sub TicketCarriedOverFromTheEarlierSessionIsFoundPastRecordsWithoutTickets()
+        Dim cur = StoreTwoSessions()
+        Db.Scalar("INSERT INTO TempWGDatas (EGM_ID, Session_ID, UpdateTime, Funds_Out, TicketedFundsIn) VALUES (-1, @p, @t, 5000, 0), (-1, @c, @t, 0, 5000)",
+                  New SqlParameter("@p", cur - 1), New SqlParameter("@c", cur), New SqlParameter("@t", Now))
+        Dim port As Integer
+        Dim ws = SiteCollectorTests.StartService(port)
+        Try
+            Dim wgl As NMPApp.PlaySafe.IWatchGroupListData = New CyroRo.ServiceFuncs.PMMachineInfoHandler.EGMHolder.SessionHandler.TempAllsessionData(Nothing, DAL.Serv.TempSesDirectSv.Inst.ZGetOneBySession(cur))
+            Assert.Equal(5000L, wgl.PreviousSessionTicketsIn)
+        Finally
+            ws.StopMe()
+        End Try
+    End Sub
 End Class
