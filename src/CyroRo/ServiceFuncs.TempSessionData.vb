@@ -1355,7 +1355,7 @@ Partial Public Class ServiceFuncs
                     End Property
 
                     ''' <summary>
-                    ''' Starts from GetFirst, which is at most one session back, and lists one ID
+                    ''' Starts from GetFirst, the earliest session, and lists one ID
                     ''' per record.
                     ''' </summary>
                     Public Function SessionIdlist() As List(Of Long) Implements NMPApp.PlaySafe.IWatchGroupListData.SessionIdlist
@@ -1578,15 +1578,13 @@ Partial Public Class ServiceFuncs
                         End Get
                     End Property
                     ''' <summary>
-                    ''' Steps back at most one session and returns the immediate previous one,
-                    ''' unlike FirstAd, which walks to the earliest. With three linked sessions this
-                    ''' starts at the middle one.
+                    ''' The earliest session of the chain, as FirstAd; Me for a lone session.
                     ''' </summary>
                     Function GetFirst() As PMMachineInfoHandler.EGMHolder.SessionHandler.TempSessionAd
                         If _prevsessad Is Nothing Then
                             Return Me
                         Else
-                            Return _prevsessad
+                            Return _prevsessad.FirstAd
                         End If
 
                     End Function

@@ -117,4 +117,27 @@ Public Class SessionDataTests
             ws.StopMe()
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The same two sessions, the earlier of them following a third, still earlier session with a record: the current
+    ''' session's data lists the three session IDs earliest first and starts at the earliest session's first record.
+    ''' </summary>
+    <Fact>
+    Public Sub ThreeLinkedSessionsStartAtTheEarliest()
+        Dim cur = StoreTwoSessions()
+        Dim first = 9700000L + New Random().Next(1, 99999)
+        Db.Scalar("INSERT INTO TempSess (Session_ID, PrevSession_ID, EGM_ID, FirstUpdate, LastUpdate) VALUES (@e, 0, -1, @t, @t)",
+                  New SqlParameter("@e", first), New SqlParameter("@t", Now.AddHours(-3)))
+        Db.Scalar("INSERT INTO TempWGDatas (EGM_ID, Session_ID, UpdateTime, Turnover) VALUES (-1, @e, @t, 50)", New SqlParameter("@e", first), New SqlParameter("@t", Now.AddHours(-3)))
+        Db.Scalar("UPDATE TempSess SET PrevSession_ID = @e WHERE Session_ID = @p", New SqlParameter("@e", first), New SqlParameter("@p", cur - 1))
+        Dim port As Integer
+        Dim ws = SiteCollectorTests.StartService(port)
+        Try
+            Dim wgl As NMPApp.PlaySafe.IWatchGroupListData = New CyroRo.ServiceFuncs.PMMachineInfoHandler.EGMHolder.SessionHandler.TempAllsessionData(Nothing, DAL.Serv.TempSesDirectSv.Inst.ZGetOneBySession(cur))
+            Assert.Equal(first & "," & (cur - 1) & "," & cur, wgl.SessionIDs)
+            Assert.Equal(DAL.Serv.TempWgdDataDirectSv.Inst.ZGetBySession(first).Single().UpdateTime, wgl.FirstUpdateTime)
+        Finally
+            ws.StopMe()
+        End Try
+    End Sub
 End Class
