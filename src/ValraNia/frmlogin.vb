@@ -19,9 +19,9 @@ Public Class frmlogin
         If frmlogin.FirstUserAccesslevel < UserAcess.NmpAcessSoftwareHouse Then
             Dim flogin As New frmlogin
             flogin.minALevel = arequired
-            secretkeypressed = flogin.SecretKeyPressed
 
             If flogin.ShowDialog = Windows.Forms.DialogResult.OK Then
+                secretkeypressed = flogin.SecretKeyPressed
                 If LastUser.AccessLevel >= arequired Then
                     Return True
 

@@ -121,4 +121,28 @@ Public Class LoginTests
             frmlogin.StartupComplete = startup : frmlogin.Firstuser = first : frmlogin.LastUser = last
         End Try
     End Sub
+
+    ''' <summary>
+    ''' frmlogin.ShowmeGetAccess with the secret key flag, the gate the jackpot links' EGM delete asks: Shift+F5 pressed
+    ''' in the dialog, then a login high enough, comes back in the flag, so the later deletes ask no more.
+    ''' </summary>
+    <Fact>
+    Public Sub AccessGateReportsTheSecretKeyPressedInItsDialog()
+        Dim admin = AddUser(NMPApp.UserAcess.Admin)
+        Dim startup = frmlogin.StartupComplete, first = frmlogin.Firstuser, last = frmlogin.LastUser
+        frmlogin.StartupComplete = True ' the back office is already open
+        frmlogin.Firstuser = New DAL.OBJ.AnUser With {.UserID = "x", .AccessLevel = NMPApp.UserAcess.Viewer}
+        Try
+            Dim pressed = False
+            Ui.OnDialog(Of frmlogin)(Sub(dlg)
+                                         Ui.Press(dlg.Controls.Find("UsernameTextBox", True).Single(), Keys.Shift Or Keys.F5)
+                                         TypeAndOk(dlg, admin, "pw1")
+                                         If Not dlg.IsDisposed AndAlso dlg.Visible Then dlg.Close()
+                                     End Sub)
+            Assert.True(frmlogin.ShowmeGetAccess(NMPApp.UserAcess.Cleanup, pressed))
+            Assert.True(pressed)
+        Finally
+            frmlogin.StartupComplete = startup : frmlogin.Firstuser = first : frmlogin.LastUser = last
+        End Try
+    End Sub
 End Class
