@@ -130,6 +130,29 @@ Public Class MachineScreensTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Meter v GG Data lists the last hour's tickets: a ticket out of 12.50 that no CRT has paid (CrtPaidAmount NULL, as
+    ''' the service stores each ticket) shows 12.50 out and 0 paid; a ticket in whose ticket out was not seen shows 0 out.
+    ''' </summary>
+    <Fact>
+    Public Sub MeterVGGDataListsTicketsWithoutAnAmount()
+        Dim outTicket = Guid.NewGuid().ToString("N").Substring(0, 12), inTicket = Guid.NewGuid().ToString("N").Substring(0, 12)
+        Db.Scalar("INSERT INTO TempGlobalGamings (RecordedDateTime, TicketOutBarcode, TicketOutAmount) VALUES (@t, @o, 1250); " &
+                  "INSERT INTO TempGlobalGamings (RecordedDateTime, TicketOutBarcode, TicketInDateTime) VALUES (@t, @i, @t)",
+                  New SqlParameter("@t", Now.AddMinutes(-1)), New SqlParameter("@o", outTicket), New SqlParameter("@i", inTicket))
+        Using frm As New frmMetervGGData
+            frm.Show()
+            frm.SetDatasource()
+            Dim gv As DevExpress.XtraGrid.Views.Grid.GridView = CObj(frm.Controls.Find("TempGlobalGamingGridControl", True).Single()).MainView
+            Dim amounts = Function(barcode As String)
+                              Dim row = Enumerable.Range(0, gv.DataRowCount).Single(Function(i) CStr(gv.GetRowCellValue(i, "TicketOutBarcode")) = barcode)
+                              Return {CDbl(gv.GetRowCellValue(row, "TicketOutAmountDec")), CDbl(gv.GetRowCellValue(row, "CRTPaidAmountDec"))}
+                          End Function
+            Assert.Equal({12.5, 0.0}, amounts(outTicket))
+            Assert.Equal({0.0, 0.0}, amounts(inTicket))
+        End Using
+    End Sub
+
     ''' <summary>Chooses, as the user does in the list of a lookup editor, the entry shown as text.</summary>
     Private Shared Sub Choose(editor As Control, text As String)
         Dim cb = editor.Controls.OfType(Of ComboBox)().Single()

@@ -305,13 +305,13 @@ Namespace MeterIxlero
 
         Public ReadOnly Property TicketOutAmountDec As Double
             Get
-                Return TicketOutAmount / 100
+                Return If(TicketOutAmount, 0) / 100
             End Get
         End Property
 
         Public ReadOnly Property CRTPaidAmountDec As Double
             Get
-                Return CrtPaidAmount / 100
+                Return If(CrtPaidAmount, 0) / 100
             End Get
         End Property
     End Class

@@ -32,14 +32,14 @@ Namespace MeterIxlero
       Get
 
         ' Ticket amounts are held in cents, so 2500 is shown as 25.00.
-        Return CType(TicketOutAmount, Double?) / 100
+        Return If(TicketOutAmount, 0) / 100
 
       End Get
     End Property
 
     Public ReadOnly Property CRTPaidAmountDec As Double
       Get
-        Return CType(CrtPaidAmount, Double?) / 100
+        Return If(CrtPaidAmount, 0) / 100
       End Get
     End Property
 
