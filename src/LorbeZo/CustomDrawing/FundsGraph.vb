@@ -13,17 +13,7 @@ Namespace CustomDrawing
 ''' <summary>Displays a graph from a collection of WGD objects ordered by Update date.</summary>
 <ToolboxItem(True)> Public Class FundsGraph
     Inherits XRControl
-    ''' <summary>
-    ''' Holds the most recently constructed graph. The nested classes reach the series list, the
-    ''' graph bounds and the value holder through it, so they all read whichever FundsGraph was
-    ''' created last.
-    ''' </summary>
-    Shared FG As FundsGraph
-
     Public Sub New()
-        ' Must run before any nested class reads FG. Creating another FundsGraph redirects every
-        ' nested object to the new one.
-        FG = Me
         Dim ep = WGD.EProp
         ' The order of these adds must match the Seriesprops enum, because GetSeries indexes this
         ' list by enum ordinal. Reordering either one hands bars and legend entries the wrong
@@ -110,6 +100,8 @@ Namespace CustomDrawing
     End Class
 
     Public Class ValueMaxHolder
+        ''' <summary>The graph that owns this holder; Getwidth reads its bounds.</summary>
+        Friend FG As FundsGraph
         Protected _lst As List(Of WGD)
         Protected _MaxValue As Double
         Protected _minValue As Double
@@ -185,9 +177,10 @@ Namespace CustomDrawing
 
     Public Class GraphBounds
         Inherits BrickControl
+        Private FG As FundsGraph
 
         Sub New(brickOwner As IBrickOwner, panel As PanelBrick)
-            MyBase.New(brickOwner, panel)
+            MyBase.New(brickOwner, panel) : FG = CType(brickOwner, FundsGraph)
         End Sub
 
         Protected Overrides ReadOnly Property GetBriktype As Bricktype
@@ -258,6 +251,7 @@ Namespace CustomDrawing
             ' First legend column holds one SQUAREWIDTH square per series, starting at SQUARELEFT.
             ' GetFixedSizeRects must return at least one rect per series, because i walks rectsA
             ' in step with the list.
+            Dim FG = CType(brickOwner, FundsGraph)
             Dim rectsA = _brick.Rect.GetFixedSizeRects(SQUARELEFT, SQUAREWIDTH, SQUAREWIDTH, FG._SeriesList.Count)
             Dim lst As New List(Of BrickControl)
             Dim i As Int32 = 0
@@ -425,7 +419,7 @@ Namespace CustomDrawing
             ' _series is assigned here, inside the base constructor, through the overridable
             ' getSeries. The override runs before the derived constructor body, so it may use only
             ' its FG argument and no fields of the derived class.
-            MyBase.New(brickOwner, panel) : _parent = parent : _prev = prev : _series = getSeries(FG)
+            MyBase.New(brickOwner, panel) : _parent = parent : _prev = prev : _series = getSeries(CType(brickOwner, FundsGraph))
         End Sub
 
         Protected Overrides ReadOnly Property GetBriktype As Bricktype
@@ -585,7 +579,7 @@ Namespace CustomDrawing
     End Class
 
 
-    Private _ValueMaxHolder As New ValueMaxHolder
+    Private _ValueMaxHolder As New ValueMaxHolder With {.FG = Me}
 End Class
 
 End Namespace
