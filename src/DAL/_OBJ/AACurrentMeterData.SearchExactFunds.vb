@@ -533,6 +533,10 @@ Public Class AACurrentMeterData
             gg.TicketInGMID = egm.egmElectronicId
             EGM_Parent = egm
         End If
+        If EGM_Parent Is Nothing Then
+            serr = "cannot find EGM"
+            Return
+        End If
 
         gg.EGMIN = EGM_Parent
         ' The ticket-in time is set one minute before this reading's update time.
