@@ -487,6 +487,10 @@ Public Class AACurrentMeterData
             EGM_Parent = egmItem
 
         End If
+        If Me.EGM_Parent Is Nothing Then
+            serr = "cannot find EGM"
+            Return
+        End If
 
         gg.EGMIN = Me.EGM_Parent
 
