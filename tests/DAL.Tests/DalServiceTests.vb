@@ -136,6 +136,22 @@ Public Class DalServiceTests
         Assert.Equal(TimeSpan.FromMinutes(40), DAL.Serv.TempMemSessDirectSv.Inst.GetOneByPk(ms.PrimaryKey).TimeAtMachine)
     End Sub
 
+    ''' <summary>
+    ''' A jackpot takes its member from the session on the machine at the hit (EgmJackpotUpdater.GetjackpotList):
+    ''' the one running then, not a later one that is still open.
+    ''' </summary>
+    <Fact>
+    Public Sub FirstSessionIsTheOneRunningAtTheTime()
+        Dim tag = Guid.NewGuid().ToString("N").Substring(0, 10)
+        Dim egm = NewEgms(tag, "A" & tag)(0)
+        Dim t0 = #3/1/2024 10:00:00 AM#
+        For Each sess In {New DAL.OBJ.TempMemSessDirect With {.EGM_ID = egm.PrimaryKey, .MemberId = "running", .CardTimeStart = t0, .CardTimeFinish = t0.AddHours(1)},
+                        New DAL.OBJ.TempMemSessDirect With {.EGM_ID = egm.PrimaryKey, .MemberId = "later", .CardTimeStart = t0.AddHours(2), .CardTimeFinish = #1/1/1900#}}
+            Assert.True(DAL.Serv.TempMemSessDirectSv.Inst.SaveObject(sess))
+        Next
+        Assert.Equal("running", DAL.Serv.TempMemSessDirectSv.Inst.Get1stsession(Of DAL.OBJ.TempMemSessDirect)(t0.AddMinutes(30), egm).MemberId)
+    End Sub
+
     Private Shared Function NewWgdsOfSessions(ParamArray sessions() As Long) As Integer
         Dim egm = New Random().Next(100000, 999999)
         For Each sess In sessions

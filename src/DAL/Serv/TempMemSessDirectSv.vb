@@ -45,7 +45,7 @@ Public Class TempMemSessDirectSv
     End Function
     ''' <summary>
     ''' Finds the session on this machine that covers dt, with a one-minute margin each side. For dt
-    ''' = 10:00 it needs a start at or after 09:59 and a finish at or after 10:01, or a finish equal
+    ''' = 10:00 it needs a start at or before 09:59 and a finish at or after 10:01, or a finish equal
     ''' to the fixed 1900-01-01 date. Rows are sorted by start descending, so the latest start wins.
     ''' With no rows the function reaches its end without a Return, so VB returns Nothing.
     ''' </summary>
@@ -54,7 +54,7 @@ Public Class TempMemSessDirectSv
         Dim stg = "(" & prop.CardTimeFinish & " >= " & DAL.DateExtensions.Sqlstring(dt.AddMinutes(1)) & " or "
         stg &= prop.CardTimeFinish & " = " & "'1900-01-01 00:00:00.000')"
         j.Where(stg)
-        j.WhereGreaterorEqual(prop.CardTimeStart, dt.AddMinutes(-1))
+        j.WhereLessorEqual(prop.CardTimeStart, dt.AddMinutes(-1))
 
         j.Where(prop.EGM_ID, egm.PrimaryKey)
         j.OrderDescending(prop.CardTimeStart)
