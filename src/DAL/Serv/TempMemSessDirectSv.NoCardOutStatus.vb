@@ -46,10 +46,10 @@ Public Class TempMemSessDirectSv
     End Function
 
     ''' <summary>
-    ''' Picks the machine's session whose start is no more than a minute before dt, and whose finish
+    ''' Picks the machine's session whose start is a minute or more before dt, and whose finish
     ''' is a minute or more after dt or still the placeholder literal. When several rows match, the
     ''' newest start wins; if none match, it returns Nothing. For example, dt 12:00 needs a start at
-    ''' or after 11:59 and a finish at or after 12:01.
+    ''' or before 11:59 and a finish at or after 12:01.
     ''' </summary>
     Public Function GetTempMemberSessionsFromMemberSessiondinteOI_old(Of t As {TempMemSessDirect, New})(dt As DateTime,
                                           egm As EGM) As t
@@ -58,7 +58,7 @@ Public Class TempMemSessDirectSv
         Dim _where As String = "(" & prop.CardTimeFinish & " >= " & dt.AddMinutes(1).Sqlstring & " or "
         _where &= prop.CardTimeFinish & " = '1900-01-01 00:00:00.000')"
         sdata.Where(_where)
-        sdata.WhereGreaterorEqual(prop.CardTimeStart, dt.AddMinutes(-1))
+        sdata.WhereLessorEqual(prop.CardTimeStart, dt.AddMinutes(-1))
         sdata.Where(prop.EGM_ID, egm.PrimaryKey)
         sdata.OrderDescending(prop.CardTimeStart)
         Dim col As IList = GetListFromQuery(sdata.GetMe)
