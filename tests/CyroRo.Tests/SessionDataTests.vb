@@ -20,6 +20,18 @@ Public Class SessionDataTests
         Return cur
     End Function
 
+    ' Runs check on a stored session's data as a machine's current session data (built with its earlier sessions), with
+    ' the service started around it.
+    Private Shared Sub WithSessionData(sessionId As Long, check As Action(Of NMPApp.PlaySafe.IWatchGroupListData))
+        Dim port As Integer
+        Dim ws = SiteCollectorTests.StartService(port)
+        Try
+            check(New CyroRo.ServiceFuncs.PMMachineInfoHandler.EGMHolder.SessionHandler.TempAllsessionData(Nothing, DAL.Serv.TempSesDirectSv.Inst.ZGetOneBySession(sessionId)))
+        Finally
+            ws.StopMe()
+        End Try
+    End Sub
+
     ''' <summary>
     ''' A stored session that follows an earlier one (its PrevSession_ID), each with watch-group records: the session's
     ''' data built from the database with its earlier sessions holds the earlier session's records too.
@@ -67,16 +79,11 @@ Public Class SessionDataTests
         Dim id = 9600000L + New Random().Next(1, 99999)
         Db.Scalar("INSERT INTO TempSess (Session_ID, PrevSession_ID, EGM_ID, FirstUpdate, LastUpdate) VALUES (@i, 0, -1, @t, @t)",
                   New SqlParameter("@i", id), New SqlParameter("@t", Now))
-        Dim port As Integer
-        Dim ws = SiteCollectorTests.StartService(port)
-        Try
-            Dim wgl As NMPApp.PlaySafe.IWatchGroupListData = New CyroRo.ServiceFuncs.PMMachineInfoHandler.EGMHolder.SessionHandler.TempAllsessionData(Nothing, DAL.Serv.TempSesDirectSv.Inst.ZGetOneBySession(id))
-            Assert.Equal(0L, wgl.Session_ID)
-            Assert.Equal(0L, wgl.ResetNo)
-            Assert.Equal(0L, wgl.Cashable)
-        Finally
-            ws.StopMe()
-        End Try
+        WithSessionData(id, Sub(wgl)
+                                Assert.Equal(0L, wgl.Session_ID)
+                                Assert.Equal(0L, wgl.ResetNo)
+                                Assert.Equal(0L, wgl.Cashable)
+                            End Sub)
     End Sub
 
     ''' <summary>
@@ -87,15 +94,11 @@ Public Class SessionDataTests
     Public Sub NoMemberDataWhenTheEarlierSessionRowIsMissing()
         Dim cur = StoreTwoSessions()
         Db.Scalar("DELETE FROM TempSess WHERE Session_ID = @p", New SqlParameter("@p", cur - 1))
-        Dim port As Integer
-        Dim ws = SiteCollectorTests.StartService(port)
-        Try
-            Dim sd As New CyroRo.ServiceFuncs.PMMachineInfoHandler.EGMHolder.SessionHandler.TempAllsessionData(Nothing, DAL.Serv.TempSesDirectSv.Inst.ZGetOneBySession(cur))
-            Assert.True(sd.IsMultiSession)
-            Assert.False(sd.HasMemberData)
-        Finally
-            ws.StopMe()
-        End Try
+        WithSessionData(cur, Sub(wgl)
+                                 Dim sd = CType(wgl, CyroRo.ServiceFuncs.PMMachineInfoHandler.EGMHolder.SessionHandler.TempAllsessionData)
+                                 Assert.True(sd.IsMultiSession)
+                                 Assert.False(sd.HasMemberData)
+                             End Sub)
     End Sub
 
     ''' <summary>
@@ -108,14 +111,7 @@ Public Class SessionDataTests
         Dim cur = StoreTwoSessions()
         Db.Scalar("INSERT INTO TempWGDatas (EGM_ID, Session_ID, UpdateTime, Funds_Out, TicketedFundsIn) VALUES (-1, @p, @t, 5000, 0), (-1, @c, @t, 0, 5000)",
                   New SqlParameter("@p", cur - 1), New SqlParameter("@c", cur), New SqlParameter("@t", Now))
-        Dim port As Integer
-        Dim ws = SiteCollectorTests.StartService(port)
-        Try
-            Dim wgl As NMPApp.PlaySafe.IWatchGroupListData = New CyroRo.ServiceFuncs.PMMachineInfoHandler.EGMHolder.SessionHandler.TempAllsessionData(Nothing, DAL.Serv.TempSesDirectSv.Inst.ZGetOneBySession(cur))
-            Assert.Equal(5000L, wgl.PreviousSessionTicketsIn)
-        Finally
-            ws.StopMe()
-        End Try
+        WithSessionData(cur, Sub(wgl) Assert.Equal(5000L, wgl.PreviousSessionTicketsIn))
     End Sub
 
     ''' <summary>
@@ -130,14 +126,9 @@ Public Class SessionDataTests
                   New SqlParameter("@e", first), New SqlParameter("@t", Now.AddHours(-3)))
         Db.Scalar("INSERT INTO TempWGDatas (EGM_ID, Session_ID, UpdateTime, Turnover) VALUES (-1, @e, @t, 50)", New SqlParameter("@e", first), New SqlParameter("@t", Now.AddHours(-3)))
         Db.Scalar("UPDATE TempSess SET PrevSession_ID = @e WHERE Session_ID = @p", New SqlParameter("@e", first), New SqlParameter("@p", cur - 1))
-        Dim port As Integer
-        Dim ws = SiteCollectorTests.StartService(port)
-        Try
-            Dim wgl As NMPApp.PlaySafe.IWatchGroupListData = New CyroRo.ServiceFuncs.PMMachineInfoHandler.EGMHolder.SessionHandler.TempAllsessionData(Nothing, DAL.Serv.TempSesDirectSv.Inst.ZGetOneBySession(cur))
-            Assert.Equal(first & "," & (cur - 1) & "," & cur, wgl.SessionIDs)
-            Assert.Equal(DAL.Serv.TempWgdDataDirectSv.Inst.ZGetBySession(first).Single().UpdateTime, wgl.FirstUpdateTime)
-        Finally
-            ws.StopMe()
-        End Try
+        WithSessionData(cur, Sub(wgl)
+                                 Assert.Equal(first & "," & (cur - 1) & "," & cur, wgl.SessionIDs)
+                                 Assert.Equal(DAL.Serv.TempWgdDataDirectSv.Inst.ZGetBySession(first).Single().UpdateTime, wgl.FirstUpdateTime)
+                             End Sub)
     End Sub
 End Class
